@@ -1,0 +1,291 @@
+Imports MQTTnet
+Imports MQTTnet.Client
+
+Partial Public Class Control1
+    Inherits Form
+
+    ''' <summary>
+    ''' Switches loop 3 to automatic mode. On a non-20 channel it writes 10 to Mode3Addr, reads
+    ''' Mode3ActiveAddr back, updates the label and optionally audits the change. On channel 20 it
+    ''' only prepares a preset of register 9. In both cases it then publishes "Auto" over MQTT. Any
+    ''' exception, including one from the awaited publish, ends in the message box of the Catch
+    ''' block.
+    ''' </summary>
+    Private Async Sub Auto3Btn_Click(sender As Object, e As EventArgs) Handles Auto3Btn.Click
+        Dim pid As Integer
+        Dim slavedintstatus As Integer
+        Dim x As Short
+
+        Try
+            SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Me, Alarm11, Alarm22, FileName, Tune, DataLogSetup,
+                    Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database,
+                    ReportSettingsTemp, Tolerance, PidSets)
+
+            ' When re-authentication is on, the login dialog must close before the check below.
+            If MainStartup.Menus.ReAuthenticationCkBx = True Then
+                Login1.ShowDialog()
+            End If
+
+            ' VB's And/Or do not short-circuit, so Login1.DialogResult is read even when
+            ' re-authentication is off. A result of 1 is DialogResult.OK. Changes go ahead only
+            ' for an accepted login with LoginFlag set, or when re-authentication is disabled.
+            If (Login1.DialogResult = 1 And MainStartup.LoginFlag = True) Or (MainStartup.Menus.ReAuthenticationCkBx = False) Then
+                ' The label is captured before the write so the audit entry can record the old
+                ' mode next to the new one.
+                TempControlMode = CMode3Label.Text
+                ' The setpoint boxes switch before the controller answers, so they show
+                ' closed-loop entry even if the write later fails.
+                PowerSP3.Visible = False
+                ClosedLoopSP3.Visible = True
+
+                If SetupInfoTemp.F4ChannelNumber <> 20 Then
+                    ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode3Addr, MainStartup.UpdateRate0)
+                    ' The value is placed in slot (0,0) after PresetSingleRegister sets up the
+                    ' request and before UpdateOnce sends it.
+                    ComPort.Register(0, 0) = 10
+                    ComPort.UpdateOnce(0)
+                    pid = 0
+                    ' This counts passes while the port is busy. If pid reaches TimeoutCount, the
+                    ' message is shown once and CommError becomes True, which also ends the loop.
+                    ' If CommError is already True on entry, the loop never runs and pid stays 0.
+                    Do While ComPort.IsBusy(0) And (pid < MainStartup.TimeoutCount) And (ControlMain.CommError = False)
+                        pid += 1
+                        If pid = MainStartup.TimeoutCount Then
+                            MessageBox.Show("69-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
+                            ControlMain.CommError = True
+                        End If
+                    Loop
+                    ' When pid stays below TimeoutCount, CommError is cleared again, including a
+                    ' True that was carried in on entry. With TimeoutCount 500 and 500 busy
+                    ' passes, pid ends at 500 and the error stays set.
+                    If pid < MainStartup.TimeoutCount Then
+                        ControlMain.CommError = False
+                    Else
+                    End If
+
+                    x = ComPort.GetResult(0)
+                    ' The read-back runs only when the write result is 0. Otherwise the label and
+                    ' audit are left as they were, but the MQTT publish below still happens.
+                    If x = 0 Then
+                        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode3ActiveAddr, 1, MainStartup.UpdateRate0)
+                        ComPort.UpdateOnce(0)
+                        slavedintstatus = 0
+                        ' The same bounded wait as above, applied to the read request.
+                        Do While ComPort.IsBusy(0) And (slavedintstatus < MainStartup.TimeoutCount) And (ControlMain.CommError = False)
+                            slavedintstatus += 1
+                            If slavedintstatus = MainStartup.TimeoutCount Then
+                                MessageBox.Show("70-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
+                                ControlMain.CommError = True
+                            End If
+                        Loop
+                        If slavedintstatus < MainStartup.TimeoutCount Then
+                            ControlMain.CommError = False
+                        Else
+                        End If
+
+                        ' The read value lands in the same slot the write used. 10, 54 and 62 map
+                        ' to Auto, Manual and Off, and anything else shows Error.
+                        Select Case ComPort.Register(0, 0)
+                            Case 10
+                                CMode3Label.Text = "Auto"
+                                ' Only a confirmed Auto moves the "PID 3 Setpoint" series to axis
+                                ' 1. The ?. skips this when no chart manager exists.
+                                ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Setpoint", 1)
+                                Check.RightAxis(SetupInfoTemp, ControlMain)
+                            Case 54
+                                CMode3Label.Text = "Manual"
+                            Case 62
+                                CMode3Label.Text = "Off"
+                            Case Else
+                                CMode3Label.Text = "Error"
+                        End Select
+
+                        If MainStartup.Menus.AuditEnableCkBx = True Then
+                            ' The old mode and the freshly read label are logged, so a failed read
+                            ' records "Error" as the new mode.
+                            AddAudit.Controller(ControlMain, TempControlMode, CMode3Label.Text, "Change Control Mode " & SetupInfoTemp.ZoneName3, SetupInfoTemp, DataLogSettingsTemp)
+                        End If
+
+                    End If
+                Else
+                    ' Channel 20 uses register 9 instead of Mode3Addr. No UpdateOnce, wait,
+                    ' read-back, label change or audit follows here.
+                    ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 9, MainStartup.UpdateRate0)
+                    ' The Auto value depends on ManualStatus. For example, 5 gives 1, 6 gives 2,
+                    ' and 1 or 4 gives 0. A status outside 0–7 leaves slot (0,0) holding whatever
+                    ' it had.
+                    Select Case ControlMain.ManualStatus
+                        Case 0
+                            ComPort.Register(0, 0) = 0
+                        Case 1
+                            ComPort.Register(0, 0) = 0
+                        Case 2
+                            ComPort.Register(0, 0) = 2
+                        Case 3
+                            ComPort.Register(0, 0) = 3
+                        Case 4
+                            ComPort.Register(0, 0) = 0
+                        Case 5
+                            ComPort.Register(0, 0) = 1
+                        Case 6
+                            ComPort.Register(0, 0) = 2
+                        Case 7
+                            ComPort.Register(0, 0) = 3
+                    End Select
+
+
+                End If
+
+                Login1.Dispose()
+                ' The payload is the fixed text "Auto", whatever the read-back showed. It is
+                ' retained with at-least-once QoS, so the broker hands the last mode to new
+                ' subscribers. For example, WelvimexNumber 2 gives topic "WELVIMEX/C2/CMode3".
+                If (MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected) Then
+                    Dim v As String = "Auto"
+                    Dim v4 As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/" & "CMode3"
+                    Dim m As MqttApplicationMessage = (New MqttApplicationMessageBuilder).WithTopic(v4).WithPayload(v).WithAtLeastOnceQoS().WithRetainFlag(True).Build
+                    Await MainStartup.mqClient.PublishAsync(m)
+                End If
+            Else
+                ' On a rejected login, nothing is written or published.
+                MessageBox.Show("Invalid Login Attempt, Parameter will not be changed!")
+                Login1.Dispose()
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Mirrors the Auto handler for manual mode. It writes 54 and shows the power setpoint instead
+    ''' of the closed-loop one. On channel 20 it picks values 4–7, and it publishes "Man".
+    ''' </summary>
+    Private Async Sub Manual3Btn_Click(sender As Object, e As EventArgs) Handles Manual3Btn.Click
+        Dim pid As Integer
+        Dim slavedintstatus As Integer
+        Dim x As Short
+
+        Try
+
+            SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Me, Alarm11, Alarm22, FileName, Tune, DataLogSetup,
+                    Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database,
+                    ReportSettingsTemp, Tolerance, PidSets)
+            If MainStartup.Menus.ReAuthenticationCkBx = True Then
+                Login1.ShowDialog()
+            End If
+
+            ' The same gate as the Auto handler: an OK login with LoginFlag set, or
+            ' re-authentication turned off.
+            If (Login1.DialogResult = 1 And MainStartup.LoginFlag = True) Or (MainStartup.Menus.ReAuthenticationCkBx = False) Then
+                TempControlMode = CMode3Label.Text
+                ' Manual shows the power setpoint box and hides the closed-loop one, the reverse
+                ' of Auto.
+                PowerSP3.Visible = True
+                ClosedLoopSP3.Visible = False
+
+                If SetupInfoTemp.F4ChannelNumber <> 20 Then
+
+                    ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode3Addr, MainStartup.UpdateRate0)
+                    ComPort.Register(0, 0) = 54
+                    ComPort.UpdateOnce(0)
+                    pid = 0
+                    ' A bounded busy wait. Reaching TimeoutCount shows error 71 and sets
+                    ' CommError, which stops the loop.
+                    Do While ComPort.IsBusy(0) And (pid < MainStartup.TimeoutCount) And (ControlMain.CommError = False)
+                        pid += 1
+                        If pid = MainStartup.TimeoutCount Then
+                            MessageBox.Show("71-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
+                            ControlMain.CommError = True
+                        End If
+                    Loop
+                    If pid < MainStartup.TimeoutCount Then
+                        ControlMain.CommError = False
+                    Else
+                    End If
+
+                    x = ComPort.GetResult(0)
+                    ' A non-zero write result skips the read-back, so the label keeps its previous
+                    ' text.
+                    If x = 0 Then
+                        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode3ActiveAddr, 1, MainStartup.UpdateRate0)
+                        ComPort.UpdateOnce(0)
+                        slavedintstatus = 0
+                        ' The second wait covers the read of Mode3ActiveAddr and reports error 72
+                        ' on timeout.
+                        Do While ComPort.IsBusy(0) And (slavedintstatus < MainStartup.TimeoutCount) And (ControlMain.CommError = False)
+                            slavedintstatus += 1
+                            If slavedintstatus = MainStartup.TimeoutCount Then
+                                MessageBox.Show("72-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
+                                ControlMain.CommError = True
+                            End If
+                        Loop
+                        If slavedintstatus < MainStartup.TimeoutCount Then
+                            ControlMain.CommError = False
+                        Else
+                        End If
+
+                        Select Case ComPort.Register(0, 0)
+                            Case 10
+                                CMode3Label.Text = "Auto"
+                            Case 54
+                                CMode3Label.Text = "Manual"
+
+                                ' Here the chart axis change follows a confirmed Manual (54), not
+                                ' Auto.
+                                ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Setpoint", 1)
+                            Case 62
+                                CMode3Label.Text = "Off"
+                            Case Else
+                                CMode3Label.Text = "Error"
+                        End Select
+
+                        If MainStartup.Menus.AuditEnableCkBx = True Then
+                            AddAudit.Controller(ControlMain, TempControlMode, CMode3Label.Text, "Change Control Mode " & SetupInfoTemp.ZoneName3, SetupInfoTemp, DataLogSettingsTemp)
+                        End If
+                    End If
+                Else
+                    ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 9, MainStartup.UpdateRate0)
+                    ' The Manual value is always 4 plus ManualStatus mod 4 for statuses 0–7. For
+                    ' example, 1 gives 5 and 6 gives 6.
+                    Select Case ControlMain.ManualStatus
+                        Case 0
+                            ComPort.Register(0, 0) = 4
+                        Case 1
+                            ComPort.Register(0, 0) = 5
+                        Case 2
+                            ComPort.Register(0, 0) = 6
+                        Case 3
+                            ComPort.Register(0, 0) = 7
+                        Case 4
+                            ComPort.Register(0, 0) = 4
+                        Case 5
+                            ComPort.Register(0, 0) = 5
+                        Case 6
+                            ComPort.Register(0, 0) = 6
+                        Case 7
+                            ComPort.Register(0, 0) = 7
+                    End Select
+                End If
+
+                Login1.Dispose()
+
+                If (MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected) Then
+                    ' "Man" is published even when the channel 20 branch ran, or when the
+                    ' read-back did not confirm manual mode.
+                    Dim v As String = "Man"
+                    Dim v4 As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/" & "CMode3"
+                    Dim m As MqttApplicationMessage = (New MqttApplicationMessageBuilder).WithTopic(v4).WithPayload(v).WithAtLeastOnceQoS().WithRetainFlag(True).Build
+                    Await MainStartup.mqClient.PublishAsync(m)
+                End If
+            Else
+                MessageBox.Show("Invalid Login Attempt, Parameter will not be changed!")
+                Login1.Dispose()
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
+
+    End Sub
+
+End Class

@@ -1,0 +1,65 @@
+Partial Class Control1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ReturnBtn As Button
+    Friend WithEvents Loop1Temp As Label
+    Friend WithEvents Loop2Temp As Label
+    Friend WithEvents ControlModeLbl1 As Label
+    Friend WithEvents HeatPwrLbl1 As Label
+    Friend WithEvents HeatPwrLbl2 As Label
+    Friend WithEvents MonitorLbl1 As Label
+    Friend WithEvents ControlModeLbl2 As Label
+    Friend WithEvents PV2 As Label
+    Friend WithEvents PV1 As Label
+    Friend WithEvents Monitor1 As Label
+    Friend WithEvents ClosedLoopSP2 As Label
+    Friend WithEvents Cmode1Label As Label
+    Friend WithEvents Cmode2Label As Label
+    Friend WithEvents Power1 As Label
+    Friend WithEvents Power2 As Label
+    Friend WithEvents Auto1Btn As Button
+    Friend WithEvents Off1Btn As Button
+    Friend WithEvents Manual1Btn As Button
+    Friend WithEvents Off2Btn As Button
+    Friend WithEvents Manual2Btn As Button
+    Friend WithEvents Auto2Btn As Button
+    Friend WithEvents SPBtn1 As Button
+    Friend WithEvents SPBtn2 As Button
+    Friend WithEvents ControlGrpBx2 As RoundedPanel
+    Friend WithEvents ControlGrpBx1 As RoundedPanel
+    Friend WithEvents CoolPwrLbl2 As Label
+    Friend WithEvents CoolPower2 As Label
+    Friend WithEvents CoolPwrLbl1 As Label
+    Friend WithEvents CoolPower1 As Label
+    Friend WithEvents Monitor2 As Label
+    Friend WithEvents MonitorLbl2 As Label
+    Friend WithEvents ControlGrpBx3 As RoundedPanel
+    Friend WithEvents CoolPwrLbl3 As Label
+    Friend WithEvents CoolPower3 As Label
+    Friend WithEvents SPBtn3 As Button
+    Friend WithEvents Loop3Temp As Label
+    Friend WithEvents HeatPwrLbl3 As Label
+    Friend WithEvents ClosedLoopSP3 As Label
+    Friend WithEvents Auto3Btn As Button
+    Friend WithEvents CMode3Label As Label
+    Friend WithEvents Manual3Btn As Button
+    Friend WithEvents OffBtn3 As Button
+    Friend WithEvents PV3 As Label
+    Friend WithEvents Power3 As Label
+    Friend WithEvents ControlGrpBx4 As RoundedPanel
+    Friend WithEvents CoolPwrLbl4 As Label
+    Friend WithEvents CoolPower4 As Label
+    Friend WithEvents SPBtn4 As Button
+    Friend WithEvents Loop4Temp As Label
+    Friend WithEvents HeatPwrLbl4 As Label
+    Friend WithEvents ClosedLoopSP4 As Label
+    Friend WithEvents Auto4Btn As Button
+    Friend WithEvents CMode4Label As Label
+    Friend WithEvents Manual4Btn As Button
+    Friend WithEvents OffBtn4 As Button
+    Friend WithEvents ControlModeLbl4 As Label
+    Friend WithEvents PV4 As Label
+    Friend WithEvents Power4 As Label
+    Friend WithEvents ControlModeLbl3 As Label
+    Public Control As Control1
+End Class

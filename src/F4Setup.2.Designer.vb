@@ -1,0 +1,66 @@
+Partial Class F4Setup
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SetupTab As TabControl
+    Friend WithEvents SensorPage As TabPage
+    Friend WithEvents NameTxBx3 As TextBox
+    Friend WithEvents NameTxBx2 As TextBox
+    Friend WithEvents NameTxBx1 As TextBox
+    Friend WithEvents SensorPresentBtn3 As Button
+    Friend WithEvents SensorPresentBtn2 As Button
+    Friend WithEvents SensorPresentBtn1 As Button
+    Friend WithEvents Label22 As Label
+    Friend WithEvents Label21 As Label
+    Friend WithEvents EventsPage As TabPage
+    Friend WithEvents AlarmText2 As TextBox
+    Friend WithEvents EventText8 As TextBox
+    Friend WithEvents EventText7 As TextBox
+    Friend WithEvents EventText6 As TextBox
+    Friend WithEvents EventText5 As TextBox
+    Friend WithEvents EventText4 As TextBox
+    Friend WithEvents EventText3 As TextBox
+    Friend WithEvents EventText2 As TextBox
+    Friend WithEvents AlarmText1 As TextBox
+    Friend WithEvents EventText1 As TextBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents AlarmButton2 As Button
+    Friend WithEvents OutButton8 As Button
+    Friend WithEvents OutButton7 As Button
+    Friend WithEvents OutButton6 As Button
+    Friend WithEvents OutButton5 As Button
+    Friend WithEvents OutButton4 As Button
+    Friend WithEvents OutButton3 As Button
+    Friend WithEvents OutButton2 As Button
+    Friend WithEvents AlarmButton1 As Button
+    Friend WithEvents Label8 As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents OutButton1 As Button
+    Friend WithEvents F4NameTxtBx As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents ExitButton As Button
+    Friend WithEvents CancelBut As Button
+    Friend WithEvents LoopCmboBx3 As ComboBox
+    Friend WithEvents LoopCmboBx2 As ComboBox
+    Friend WithEvents Label20 As Label
+    Friend WithEvents LoopCmboBx1 As ComboBox
+    Friend WithEvents Comms As TabPage
+    Friend WithEvents BaudRateCmboBx As ComboBox
+    Friend WithEvents SerialTitleLbl As Label
+    Friend WithEvents PCComLbl As Label
+    Friend WithEvents PortCmboBx As ComboBox
+    Friend WithEvents BaudRateLbl As Label
+    Friend WithEvents NetworkAddrBtn As Button
+    Friend WithEvents AddressLbl As Label
+    Friend WithEvents NetworkAddr As Label
+    Friend WithEvents ReadOnly8 As CheckBox
+    Friend WithEvents ReadOnly7 As CheckBox
+    Friend WithEvents ReadOnly6 As CheckBox
+    Friend WithEvents ReadOnly5 As CheckBox
+    Friend WithEvents ReadOnly4 As CheckBox
+    Friend WithEvents ReadOnly3 As CheckBox
+    Friend WithEvents ReadOnly2 As CheckBox
+    Friend WithEvents ReadOnly1 As CheckBox
+    Friend WithEvents EditLbl As Label
+    Friend WithEvents CommsTitle As Label
+    Public Control As Control1
+End Class

@@ -1,0 +1,65 @@
+Partial Class Main1
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents TotalTimeLbl As Label
+    Friend WithEvents OfLbl As Label
+    Friend WithEvents TotalStepLbl As Label
+    Friend WithEvents TotalTimeRaimLbl As Label
+    Friend WithEvents CalenderLbl As Label
+    Friend WithEvents StepName As Label
+    Friend WithEvents StepTypeValue1 As Label
+    Friend WithEvents StepTimeRemainLbl As Label
+    Friend WithEvents AlarmStatus8 As Label
+    Friend WithEvents AlarmLbl8 As Label
+    Friend WithEvents AlarmStatus1 As Label
+    Friend WithEvents AlarmStatus4 As Label
+    Friend WithEvents AlarmLbl1 As Label
+    Friend WithEvents AlarmStatus7 As Label
+    Friend WithEvents AlarmLbl7 As Label
+    Friend WithEvents AlarmStatus6 As Label
+    Friend WithEvents AlarmLbl6 As Label
+    Friend WithEvents AlarmLbl2 As Label
+    Friend WithEvents AlarmStatus2 As Label
+    Friend WithEvents AlarmLbl4 As Label
+    Friend WithEvents AlarmLbl3 As Label
+    Friend WithEvents AlarmStatus5 As Label
+    Friend WithEvents AlarmLbl5 As Label
+    Friend WithEvents AlarmStatus3 As Label
+    Friend WithEvents EventText8 As TextBox
+    Friend WithEvents EventText7 As TextBox
+    Friend WithEvents EventText1 As TextBox
+    Friend WithEvents EventText6 As TextBox
+    Friend WithEvents EventText5 As TextBox
+    Friend WithEvents EventText2 As TextBox
+    Friend WithEvents EventText3 As TextBox
+    Friend WithEvents EventText4 As TextBox
+    Friend WithEvents TopPanel As Panel
+    Friend WithEvents CenterPanel As Panel
+    Friend WithEvents ProfilePanel As RoundedPanel
+    Friend WithEvents AlarmPanel As RoundedPanel
+    Friend WithEvents EventOutPanel As RoundedPanel
+    Friend WithEvents DigitalInPanel As RoundedPanel
+    Friend WithEvents RightPanel As Panel
+    Friend WithEvents ZonePanel1 As RoundedPanel
+    Friend WithEvents ZonePanel2 As RoundedPanel
+    Friend WithEvents ZonePanel4 As RoundedPanel
+    Friend WithEvents ZonePanel3 As RoundedPanel
+    Friend WithEvents LimitPanel As RoundedPanel
+    Friend WithEvents LimitStatusPanel As RoundedPanel
+    Friend WithEvents SetPointPanel As RoundedPanel
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents Panel4 As Panel
+    Protected Friend WithEvents Panel5 As Panel
+    Friend WithEvents GraphSetupMenuItem As ToolStripMenuItem
+    Friend WithEvents ZoneSetpointsCard2 As Panel
+    Friend WithEvents Toggle1 As ModernToggleSwitch
+    Friend WithEvents Toggle8 As ModernToggleSwitch
+    Friend WithEvents Toggle7 As ModernToggleSwitch
+    Friend WithEvents Toggle6 As ModernToggleSwitch
+    Friend WithEvents Toggle5 As ModernToggleSwitch
+    Friend WithEvents Toggle4 As ModernToggleSwitch
+    Friend WithEvents Toggle3 As ModernToggleSwitch
+    Friend WithEvents Toggle2 As ModernToggleSwitch
+    Friend WithEvents WaitEventLbl As Label
+End Class

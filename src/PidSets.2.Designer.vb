@@ -1,0 +1,54 @@
+Partial Class PidSets
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PB1ALbl As Label
+    Friend WithEvents PIDSet1GrpBx As GroupBox
+    Friend WithEvents PIDSet2GrpBx As GroupBox
+    Friend WithEvents His2BTxBx As TextBox
+    Friend WithEvents His2BLbl As Label
+    Friend WithEvents DB2BTxBx As TextBox
+    Friend WithEvents DB2BLbl As Label
+    Friend WithEvents Der2BTxBx As TextBox
+    Friend WithEvents Der2BLbl As Label
+    Friend WithEvents Int2BTxBx As TextBox
+    Friend WithEvents Int2BLbl As Label
+    Friend WithEvents PB2BTxBx As TextBox
+    Friend WithEvents PB2BLbl As Label
+    Friend WithEvents His2ATxBx As TextBox
+    Friend WithEvents His2ALbl As Label
+    Friend WithEvents DB2ATxBx As TextBox
+    Friend WithEvents DB2ALbl As Label
+    Friend WithEvents Der2ATxBx As TextBox
+    Friend WithEvents Der2ALbl As Label
+    Friend WithEvents Int2ATxBx As TextBox
+    Friend WithEvents Int2ALbl As Label
+    Friend WithEvents PidSetLbl2 As Label
+    Friend WithEvents PidSetCmBx2 As ComboBox
+    Friend WithEvents PB2ATxBx As TextBox
+    Friend WithEvents PB2ALbl As Label
+    Friend WithEvents His1BTxBx As TextBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents DB1BTxBx As TextBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Der1BTxBx As TextBox
+    Friend WithEvents Der1BLbl As Label
+    Friend WithEvents Int1BTxBx As TextBox
+    Friend WithEvents Int1BLbl As Label
+    Friend WithEvents PB1BTxBx As TextBox
+    Friend WithEvents PB1BLbl As Label
+    Friend WithEvents His1ATxBx As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents DB1ATxBx As TextBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Der1ATxBx As TextBox
+    Friend WithEvents Der1ALbl As Label
+    Friend WithEvents Int1ATxBx As TextBox
+    Friend WithEvents Int1ALbl As Label
+    Friend WithEvents PidSetLbl1 As Label
+    Friend WithEvents PidSetCmBx1 As ComboBox
+    Friend WithEvents PB1ATxBx As TextBox
+    Friend WithEvents CascadeGrpBx As GroupBox
+    Friend WithEvents His3BTxBx As TextBox
+    Friend WithEvents CasHisBLbl As Label
+    Friend WithEvents DB3BTxBx As TextBox
+End Class

@@ -1,0 +1,59 @@
+Partial Class ProfileEditor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CurrentStepLbl As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents StepTypeCmboBx As ComboBox
+    Friend WithEvents TimeGrpBx As GroupBox
+    Friend WithEvents SecTxBx As TextBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents MinTxBx As TextBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents HourTxBx As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents ControlGrpBx1 As GroupBox
+    Friend WithEvents GSoakLbl1 As Label
+    Friend WithEvents SP1TxBx As TextBox
+    Friend WithEvents SP1Lbl As Label
+    Friend WithEvents EventOutGrpBx As GroupBox
+    Friend WithEvents EventOutLbl1 As Label
+    Friend WithEvents GuarSoak1CmboBx As ComboBox
+    Friend WithEvents EventCmboBx8 As ComboBox
+    Friend WithEvents EventOutLbl8 As Label
+    Friend WithEvents EventCmboBx7 As ComboBox
+    Friend WithEvents EventOutLbl7 As Label
+    Friend WithEvents EventCmboBx6 As ComboBox
+    Friend WithEvents EventOutLbl6 As Label
+    Friend WithEvents EventCmboBx5 As ComboBox
+    Friend WithEvents EventOutLbl5 As Label
+    Friend WithEvents EventCmboBx4 As ComboBox
+    Friend WithEvents EventOutLbl4 As Label
+    Friend WithEvents EventCmboBx3 As ComboBox
+    Friend WithEvents EventOutLbl3 As Label
+    Friend WithEvents EventCmboBx2 As ComboBox
+    Friend WithEvents EventOutLbl2 As Label
+    Friend WithEvents EventCmboBx1 As ComboBox
+    Friend WithEvents ControlGrpBx2 As GroupBox
+    Friend WithEvents GuarSoak2CmboBx As ComboBox
+    Friend WithEvents GSoakLbl2 As Label
+    Friend WithEvents SP2TxBx As TextBox
+    Friend WithEvents SP2Lbl As Label
+    Friend WithEvents ControlGrpBx3 As GroupBox
+    Friend WithEvents GuarSoak3CmboBx As ComboBox
+    Friend WithEvents GSoakLbl3 As Label
+    Friend WithEvents SP3TxBx As TextBox
+    Friend WithEvents SP3Lbl As Label
+    Friend WithEvents ControlGrpBx4 As GroupBox
+    Friend WithEvents GuarSoak4CmboBx As ComboBox
+    Friend WithEvents GSoakLbl4 As Label
+    Friend WithEvents SP4TxBx As TextBox
+    Friend WithEvents SP4Lbl As Label
+    Friend WithEvents RampRate1TxBx As TextBox
+    Friend WithEvents RampRatelbl1 As Label
+    Friend WithEvents JumpGrpBx As GroupBox
+    Friend WithEvents JumpCntTxBx As TextBox
+    Friend WithEvents JumpCountLbl As Label
+    Friend WithEvents JumpStepLbl As Label
+    Friend WithEvents EndLbl1 As Label
+    Public Control As Control1
+End Class

@@ -1,0 +1,57 @@
+Partial Class ProfileEditor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CreateProfileBtn As System.Windows.Forms.Button
+    Friend WithEvents JumpProfileTxBx As System.Windows.Forms.TextBox
+    Friend WithEvents JumpProfileLbl As System.Windows.Forms.Label
+    Friend WithEvents EndSP2TxBx As System.Windows.Forms.TextBox
+    Friend WithEvents EndSP2Lbl As System.Windows.Forms.Label
+    Friend WithEvents EndSP1TxBx As System.Windows.Forms.TextBox
+    Friend WithEvents EndSP1Lbl As System.Windows.Forms.Label
+    Friend WithEvents PID1TxBx As Windows.Forms.TextBox
+    Friend WithEvents PID1Lbl As Windows.Forms.Label
+    Friend WithEvents PID2TxBx As Windows.Forms.TextBox
+    Friend WithEvents PID2Lbl As Windows.Forms.Label
+    Friend WithEvents ProfileNumberLbl As Windows.Forms.Label
+    Friend WithEvents ProfileProgressBar1 As Windows.Forms.ProgressBar
+    Friend WithEvents UpdateProfileBtn As Windows.Forms.Button
+    Friend WithEvents LogDataCkBx As Windows.Forms.CheckBox
+    Friend WithEvents AutostartGpBx As Windows.Forms.GroupBox
+    Friend WithEvents AutoSecondTxBx As Windows.Forms.TextBox
+    Friend WithEvents AutoMinuteTxBx As Windows.Forms.TextBox
+    Friend WithEvents AutoHourTxBx As Windows.Forms.TextBox
+    Friend WithEvents SecondLbl As Windows.Forms.Label
+    Friend WithEvents MinuteLbl As Windows.Forms.Label
+    Friend WithEvents HourLbl As Windows.Forms.Label
+    Friend WithEvents DayDateCmboBx As Windows.Forms.ComboBox
+    Friend WithEvents YearLbl As Windows.Forms.Label
+    Friend WithEvents DayLbl As Windows.Forms.Label
+    Friend WithEvents MonthCmboBx As Windows.Forms.ComboBox
+    Friend WithEvents MonthLbl As Windows.Forms.Label
+    Friend WithEvents DayDateLbl As Windows.Forms.Label
+    Friend WithEvents AutoYearTxBx As Windows.Forms.TextBox
+    Friend WithEvents DOWLbl As Windows.Forms.Label
+    Friend WithEvents DayOfWeekCmboBx As Windows.Forms.ComboBox
+    Friend WithEvents AutoDayTxBx As Windows.Forms.TextBox
+    Friend WithEvents RampScaleLbl1 As Windows.Forms.Label
+    Friend WithEvents RampScaleLbl2 As Windows.Forms.Label
+    Friend WithEvents RampScaleLbl3 As Windows.Forms.Label
+    Friend WithEvents RampScaleLbl4 As Windows.Forms.Label
+    Friend WithEvents JumpInfoLbl As Windows.Forms.Label
+    Friend WithEvents JoinProfileLstBx As Windows.Forms.ListBox
+    Friend WithEvents ProfileSeqLbl As Windows.Forms.Label
+    Friend WithEvents AddProfileBtn As Windows.Forms.Button
+    Friend WithEvents RemoveProfileBtn As Windows.Forms.Button
+    Friend WithEvents InfoLbl As Windows.Forms.Label
+    Friend WithEvents JoinProfileCkBx As Windows.Forms.CheckBox
+    Friend WithEvents GSDevLbl1 As Windows.Forms.Label
+    Friend WithEvents GSDevTxBx1 As Windows.Forms.TextBox
+    Friend WithEvents GSEnableLbl1 As Windows.Forms.Label
+    Friend WithEvents GSDevLbl2 As Windows.Forms.Label
+    Friend WithEvents GSEnableLbl2 As Windows.Forms.Label
+    Friend WithEvents GSDevTxBx2 As Windows.Forms.TextBox
+    Friend WithEvents GSDevTxBx3 As Windows.Forms.TextBox
+    Friend WithEvents GSDevLbl3 As Windows.Forms.Label
+    Friend WithEvents GSEnableLbl3 As Windows.Forms.Label
+    Friend WithEvents GSDevLbl4 As Windows.Forms.Label
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' No behaviour here; the wait message comes from the designer partial.
+''' </summary>
+Friend Class ProfileLoading
+
+End Class

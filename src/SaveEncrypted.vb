@@ -1,0 +1,27 @@
+Imports System.Configuration
+
+Public Class SaveEncrypted
+
+    Public Shared Sub ConnectionString(ConfigFilePath As String, ConnectionString As String)
+        Try
+            Dim config As Configuration = ConfigurationManager.OpenExeConfiguration(ConfigFilePath)
+            Dim section As ConnectionStringsSection = DirectCast(config.GetSection("connectionStrings"), ConnectionStringsSection)
+
+            ' Skips sections already protected, so an encrypted section is not encrypted again.
+            If Not section.SectionInformation.IsProtected Then
+
+                ' Encrypts the section with the Windows DPAPI provider, tying the stored text to
+                ' this machine.
+                section.SectionInformation.ProtectSection("DataProtectionConfigurationProvider")
+
+            End If
+
+            ' Writes the change back to the file; until then it exists only in memory.
+            config.Save()
+
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+End Class

@@ -1,0 +1,51 @@
+Partial Class Setup
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents IPlbl2 As Label
+    Friend WithEvents IPLbl3 As Label
+    Friend WithEvents IPLbl4 As Label
+    Friend WithEvents IPLbl5 As Label
+    Friend WithEvents IPLbl6 As Label
+    Friend WithEvents ConfigPage As TabPage
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label11 As Label
+    Friend WithEvents Label17 As Label
+    Friend WithEvents Label26 As Label
+    Friend WithEvents Label27 As Label
+    Friend WithEvents Label28 As Label
+    Friend WithEvents Units64 As TextBox
+    Friend WithEvents Units63 As TextBox
+    Friend WithEvents Units62 As TextBox
+    Friend WithEvents Units61 As TextBox
+    Friend WithEvents Units54 As TextBox
+    Friend WithEvents Units53 As TextBox
+    Friend WithEvents Units52 As TextBox
+    Friend WithEvents Units51 As TextBox
+    Friend WithEvents Units44 As TextBox
+    Friend WithEvents Units43 As TextBox
+    Friend WithEvents Units42 As TextBox
+    Friend WithEvents Units41 As TextBox
+    Friend WithEvents Units34 As TextBox
+    Friend WithEvents Units33 As TextBox
+    Friend WithEvents Units32 As TextBox
+    Friend WithEvents Units31 As TextBox
+    Friend WithEvents Units24 As TextBox
+    Friend WithEvents Units23 As TextBox
+    Friend WithEvents Units22 As TextBox
+    Friend WithEvents Units21 As TextBox
+    Friend WithEvents Units14 As TextBox
+    Friend WithEvents Units13 As TextBox
+    Friend WithEvents Units12 As TextBox
+    Friend WithEvents Units11 As TextBox
+    Friend WithEvents SlotTxBx64 As TextBox
+    Friend WithEvents SlotTxBx63 As TextBox
+    Friend WithEvents SlotTxBx62 As TextBox
+    Friend WithEvents SlotTxBx61 As TextBox
+    Friend WithEvents SlotTxBx54 As TextBox
+    Friend WithEvents SlotTxBx53 As TextBox
+    Friend WithEvents SlotTxBx52 As TextBox
+    Friend WithEvents SlotTxBx51 As TextBox
+    Friend WithEvents SlotTxBx44 As TextBox
+    Friend WithEvents SlotTxBx43 As TextBox
+    Friend WithEvents SlotTxBx42 As TextBox
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class SetupEdit
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,63 @@
+Partial Class SetupEdit
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents OutButton1 As System.Windows.Forms.Button
+    Friend WithEvents SetupTab As System.Windows.Forms.TabControl
+    Friend WithEvents EventsPage As System.Windows.Forms.TabPage
+    Friend WithEvents OutButton8 As System.Windows.Forms.Button
+    Friend WithEvents OutButton7 As System.Windows.Forms.Button
+    Friend WithEvents OutButton6 As System.Windows.Forms.Button
+    Friend WithEvents OutButton5 As System.Windows.Forms.Button
+    Friend WithEvents OutButton4 As System.Windows.Forms.Button
+    Friend WithEvents OutButton3 As System.Windows.Forms.Button
+    Friend WithEvents OutButton2 As System.Windows.Forms.Button
+    Friend WithEvents SaveFD As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents OpenFD As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents CancelBut As System.Windows.Forms.Button
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents ExitButton As System.Windows.Forms.Button
+    Friend WithEvents ReadOnly8 As System.Windows.Forms.CheckBox
+    Friend WithEvents ReadOnly7 As System.Windows.Forms.CheckBox
+    Friend WithEvents ReadOnly6 As System.Windows.Forms.CheckBox
+    Friend WithEvents ReadOnly5 As System.Windows.Forms.CheckBox
+    Friend WithEvents ReadOnly4 As System.Windows.Forms.CheckBox
+    Friend WithEvents ReadOnly3 As System.Windows.Forms.CheckBox
+    Friend WithEvents ReadOnly2 As System.Windows.Forms.CheckBox
+    Friend WithEvents ReadOnly1 As System.Windows.Forms.CheckBox
+    Friend WithEvents WELVIMEXNameTxtBx As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents IOVariables As System.Windows.Forms.TabPage
+    Friend WithEvents EventText1 As System.Windows.Forms.TextBox
+    Friend WithEvents ConfigPage As System.Windows.Forms.TabPage
+    Friend WithEvents InnerTxBx2 As System.Windows.Forms.TextBox
+    Friend WithEvents InnerTxBx1 As System.Windows.Forms.TextBox
+    Friend WithEvents LPBtn4 As System.Windows.Forms.Button
+    Friend WithEvents CntrlTxBx4 As System.Windows.Forms.TextBox
+    Friend WithEvents LPBtn3 As System.Windows.Forms.Button
+    Friend WithEvents LPBtn2 As System.Windows.Forms.Button
+    Friend WithEvents LPBtn1 As System.Windows.Forms.Button
+    Friend WithEvents WELVIMEXPartNumLbl As System.Windows.Forms.Label
+    Friend WithEvents CntrlTxBx3 As System.Windows.Forms.TextBox
+    Friend WithEvents CntrlTxBx2 As System.Windows.Forms.TextBox
+    Friend WithEvents CntrlTxBx1 As System.Windows.Forms.TextBox
+    Friend WithEvents CntLpNameLbl As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents LoopLbl1 As System.Windows.Forms.Label
+    Friend WithEvents LoopLbl2 As System.Windows.Forms.Label
+    Friend WithEvents LoopLbl3 As System.Windows.Forms.Label
+    Friend WithEvents LoopLbl4 As System.Windows.Forms.Label
+    Friend WithEvents AnalogInPage As System.Windows.Forms.TabPage
+    Friend WithEvents SlotTxBx64 As System.Windows.Forms.TextBox
+    Friend WithEvents SlotTxBx63 As System.Windows.Forms.TextBox
+    Friend WithEvents SlotTxBx62 As System.Windows.Forms.TextBox
+    Friend WithEvents SlotTxBx61 As System.Windows.Forms.TextBox
+    Friend WithEvents SlotTxBx54 As System.Windows.Forms.TextBox
+    Friend WithEvents SlotTxBx53 As System.Windows.Forms.TextBox
+    Friend WithEvents SlotTxBx52 As System.Windows.Forms.TextBox
+    Friend WithEvents SlotTxBx51 As System.Windows.Forms.TextBox
+    Friend WithEvents SlotTxBx44 As System.Windows.Forms.TextBox
+    Friend WithEvents SlotTxBx43 As System.Windows.Forms.TextBox
+    Friend WithEvents SlotTxBx42 As System.Windows.Forms.TextBox
+    Public Control As Control1
+End Class

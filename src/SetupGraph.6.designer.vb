@@ -1,0 +1,52 @@
+Partial Class SetupGraph
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PenColorBtn15 As System.Windows.Forms.Button
+    Friend WithEvents PenChkBx15 As System.Windows.Forms.CheckBox
+    Friend WithEvents PID4Heat As System.Windows.Forms.Label
+    Friend WithEvents PenColorBtn16 As System.Windows.Forms.Button
+    Friend WithEvents PenChkBx16 As System.Windows.Forms.CheckBox
+    Friend WithEvents PID4Cool As System.Windows.Forms.Label
+    Friend WithEvents CurSPColorBtn1 As System.Windows.Forms.Button
+    Friend WithEvents CurrentSPCkBx1 As System.Windows.Forms.CheckBox
+    Friend WithEvents CurrentSp1 As System.Windows.Forms.Label
+    Friend WithEvents PenColorBtn18 As System.Windows.Forms.Button
+    Friend WithEvents PenChkBx18 As System.Windows.Forms.CheckBox
+    Friend WithEvents Limit1Lbl As System.Windows.Forms.Label
+    Friend WithEvents PenColorBtn19 As System.Windows.Forms.Button
+    Friend WithEvents PenChkBx19 As System.Windows.Forms.CheckBox
+    Friend WithEvents Limit2Lbl As System.Windows.Forms.Label
+    Friend WithEvents LeftAxisNameTxBx As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents RightAxisNameTxBx As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents LowBandChkBx As System.Windows.Forms.CheckBox
+    Friend WithEvents HighBandChkBx As System.Windows.Forms.CheckBox
+    Friend WithEvents ProfileSPGrpBx1 As System.Windows.Forms.GroupBox
+    Friend WithEvents PenColorBtn20 As System.Windows.Forms.Button
+    Friend WithEvents PenChkBx20 As System.Windows.Forms.CheckBox
+    Friend WithEvents SPLabel1 As System.Windows.Forms.Label
+    Friend WithEvents PenColorBtn21 As System.Windows.Forms.Button
+    Friend WithEvents PenChkBx21 As System.Windows.Forms.CheckBox
+    Friend WithEvents SPLabel2 As System.Windows.Forms.Label
+    Friend WithEvents PenColorBtn22 As System.Windows.Forms.Button
+    Friend WithEvents PenChkBx22 As System.Windows.Forms.CheckBox
+    Friend WithEvents SPLabel3 As System.Windows.Forms.Label
+    Friend WithEvents PenColorBtn23 As System.Windows.Forms.Button
+    Friend WithEvents PenChkBx23 As System.Windows.Forms.CheckBox
+    Friend WithEvents SPLabel4 As System.Windows.Forms.Label
+    Friend WithEvents ProfileSPGrpBx2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents LowBandChkBx2 As System.Windows.Forms.CheckBox
+    Friend WithEvents HighBandChkBx2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CurSPColorBtn2 As System.Windows.Forms.Button
+    Friend WithEvents CurrentSP2 As System.Windows.Forms.Label
+    Friend WithEvents CurrentSPCkBx2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CurSPBtn1 As System.Windows.Forms.Button
+    Friend WithEvents CurSPCkBx1 As System.Windows.Forms.CheckBox
+    Friend WithEvents PIDCurSP1 As System.Windows.Forms.Label
+    Friend WithEvents CurSPBtn2 As System.Windows.Forms.Button
+    Friend WithEvents CurSPCkBx2 As System.Windows.Forms.CheckBox
+End Class

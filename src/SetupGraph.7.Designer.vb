@@ -1,0 +1,55 @@
+Partial Class SetupGraph
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PIDCurSP2 As Label
+    Friend WithEvents CurSPBtn3 As Button
+    Friend WithEvents CurSPCkBx3 As CheckBox
+    Friend WithEvents PIDCurSP3 As Label
+    Friend WithEvents CurSPBtn4 As Button
+    Friend WithEvents CurSPCkBx4 As CheckBox
+    Friend WithEvents PIDCurSP4 As Label
+    Friend WithEvents AxisGrpBx As GroupBox
+    Friend WithEvents YRHminBtn As Button
+    Friend WithEvents YminBtn As Button
+    Friend WithEvents YRHmaxBtn As Button
+    Friend WithEvents YmaxBtn As Button
+    Friend WithEvents PIDGrpBx4 As GroupBox
+    Friend WithEvents PIDGrpBx3 As GroupBox
+    Friend WithEvents PIDGrpBx2 As GroupBox
+    Friend WithEvents PIDGrpBx1 As GroupBox
+    Friend WithEvents SensorGrpBx As GroupBox
+    Friend WithEvents LimitGrpBx As GroupBox
+    Friend WithEvents AxisCmboBx9 As ComboBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents AxisCmboBx10 As ComboBox
+    Friend WithEvents Zone2Axis As Label
+    Friend WithEvents TrendRunCkBx As CheckBox
+    Friend WithEvents RightScaleCkBx As CheckBox
+    Friend WithEvents LeftScaleCkBx As CheckBox
+    Friend WithEvents SampleBtn As Button
+    Friend WithEvents UnitsCmboBx As ComboBox
+    Friend WithEvents UnitsLbl As Label
+    Friend WithEvents SamRateValue As Label
+    Friend WithEvents MaxTimeLbl As Label
+    Friend WithEvents CalcTimeLbl As Label
+    Friend WithEvents UnitLbl As Label
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents ToolTip2 As ToolTip
+    Friend WithEvents BackColorBtn As Button
+    Friend WithEvents BackColorLbl As Label
+    Friend WithEvents GridLineLbl As Label
+    Friend WithEvents GridLineBtn As Button
+    Friend WithEvents AnalogGrpBx As GroupBox
+    Friend WithEvents AInBtn14 As Button
+    Friend WithEvents AInTxBx14 As Label
+    Friend WithEvents AinCkBx14 As CheckBox
+    Friend WithEvents AinCkBx13 As CheckBox
+    Friend WithEvents AinBtn13 As Button
+    Friend WithEvents AinCkBx12 As CheckBox
+    Friend WithEvents AInBtn11 As Button
+    Friend WithEvents AinBtn12 As Button
+    Friend WithEvents AInTxBx11 As Label
+    Friend WithEvents AinCkBx11 As CheckBox
+    Friend WithEvents AInTxBx13 As Label
+    Friend WithEvents AInTxBx12 As Label
+End Class

@@ -1,0 +1,55 @@
+Partial Class Tune
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CoolPBBtn1 As Button
+    Friend WithEvents IntLbl1 As Label
+    Friend WithEvents IntBtn1 As Button
+    Friend WithEvents DerLbl1 As Label
+    Friend WithEvents DerBtn1 As Button
+    Friend WithEvents DeadBandLbl1 As Label
+    Friend WithEvents DeadBandBtn1 As Button
+    Friend WithEvents OuterPIDGrpBx1 As RoundedPanel
+    Friend WithEvents OuterHeatPBLbl1 As Label
+    Friend WithEvents OuterHeatPBBtn1 As Button
+    Friend WithEvents OuterCoolPBLbl1 As Label
+    Friend WithEvents OuterCoolPBBtn1 As Button
+    Friend WithEvents OuterIntLbl1 As Label
+    Friend WithEvents OuterIntBtn1 As Button
+    Friend WithEvents OuterDerLbl1 As Label
+    Friend WithEvents OuterDerBtn1 As Button
+    Friend WithEvents OuterDBLbl1 As Label
+    Friend WithEvents OuterDBBtn1 As Button
+    Friend WithEvents CascadeRangeGrpBx1 As RoundedPanel
+    Friend WithEvents CascadeLbl1 As Label
+    Friend WithEvents FunctionCmboBx1 As ComboBox
+    Friend WithEvents RangeLowLbl1 As Label
+    Friend WithEvents RangeLowBtn1 As Button
+    Friend WithEvents RangeHighLbl1 As Label
+    Friend WithEvents RangeHighBtn1 As Button
+    Friend WithEvents InnerPIDGrpBx2 As RoundedPanel
+    Friend WithEvents HeatPBLbl2 As Label
+    Friend WithEvents HeatPBBtn2 As Button
+    Friend WithEvents CoolPBLbl2 As Label
+    Friend WithEvents CoolPBBtn2 As Button
+    Friend WithEvents IntLbl2 As Label
+    Friend WithEvents IntBtn2 As Button
+    Friend WithEvents DerLbl2 As Label
+    Friend WithEvents DerBtn2 As Button
+    Friend WithEvents DeadBandLbl2 As Label
+    Friend WithEvents DeadBandBtn2 As Button
+    Friend WithEvents OuterPIDGrpBx2 As RoundedPanel
+    Friend WithEvents OuterHeatPBLbl2 As Label
+    Friend WithEvents OuterHeatPBBtn2 As Button
+    Friend WithEvents OuterCoolLbl2 As Label
+    Friend WithEvents OuterCoolPBBtn2 As Button
+    Friend WithEvents OuterIntLbl2 As Label
+    Friend WithEvents OuterIntBtn2 As Button
+    Friend WithEvents OuterDerLbl2 As Label
+    Friend WithEvents OuterDerBtn2 As Button
+    Friend WithEvents OuterDBLbl2 As Label
+    Friend WithEvents OuterDBBtn2 As Button
+    Friend WithEvents CascadeRangeGrpBx2 As RoundedPanel
+    Friend WithEvents CascadeLbl2 As Label
+    Friend WithEvents FunctionCmboBx2 As ComboBox
+    Friend WithEvents RangeLowLbl2 As Label
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class Variables
+    Inherits System.Windows.Forms.Form
+
+End Class
