@@ -67,6 +67,12 @@ Namespace MBAXPLib
     End Enum
 End Namespace
 
+' The interop assembly's namespace, imported by Main1, BarcodeMap and PidSets; they name nothing in it.
+Namespace Interop.MBAXPLib
+    Public Interface _DMbaxp
+    End Interface
+End Namespace
+
 Namespace AxMBAXPLib
     Public Class _DMbaxpEvents_ResultOkEvent
         Public handle As Short

@@ -1,0 +1,35 @@
+Imports AxMBAXPLib
+Imports ControllerStandIn
+
+Public Class CommsTests
+    Private Shared Function ControlFor(ip As String) As AxMbaxp
+        Dim parts = ip.Split("."c)
+        Return New AxMbaxp With {.Connection = 0, .IPAddr1 = parts(0), .IPAddr2 = parts(1), .IPAddr3 = parts(2), .IPAddr4 = parts(3), .ConnectTimeout = 1000}
+    End Function
+
+    <Fact>
+    Public Sub ModbusClientWritesAndReadsControllerRegisters()
+        Using controller As New ModbusController("127.0.0.41"), comPort = ControlFor("127.0.0.41")
+            controller.Start()
+            controller.Register(3, 10) = CUShort(&HFFFE)
+            Dim client = ModbusClientFactory.CreateModbusClient(comPort, 3, 25)
+            Assert.True(client.WriteMultipleRegisters(20, {250, 7}))
+            Assert.Equal(250US, controller.Register(3, 20))
+            Assert.Equal(7US, controller.Register(3, 21))
+            Assert.Equal(New Integer() {-2, 0}, client.ReadHoldingRegisters(10, 2))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ControllerThatStopsAnsweringFailsThenComesBack()
+        Using controller As New ModbusController("127.0.0.42"), comPort = ControlFor("127.0.0.42")
+            controller.Start()
+            Dim client As New AxMbaxpModbusClient(comPort)
+            Assert.True(client.TestCommunication())
+            controller.Stop()
+            Assert.False(client.TestCommunication())
+            controller.Start()
+            Assert.True(client.TestCommunication())
+        End Using
+    End Sub
+End Class
