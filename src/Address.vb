@@ -359,6 +359,15 @@ Public Class Address
     Public Shared F4TerminateAddr As Short = &H4C1
     Public Shared F4HoldAddr As Short = &H4BA
     Public Shared F4ResumeAddr As Short = &H4B9
+    ' The F4 profile status register, the one F4SetupExit sets as ProfileStatusAddr.
+    Public Shared F4ResStateAddr As Short = 200
+
+    ' Stop commands (Main1.SendStopCommand): the WELVIMEX profile action register that WELVIMEXStop
+    ' writes 148 to, the PM control block that pause and resume write at 4360 + RuiOffset, and the
+    ' MCT4 run control register that pause (1) and resume (0) write as register 15.
+    Public Shared PDim As Short = &H40B6
+    Public Shared ControlBlock1 As Short = 4360
+    Public Shared MCRCReg As Short = 15
 
 
 End Class

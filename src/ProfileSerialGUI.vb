@@ -609,7 +609,7 @@ Public Class ProfileSerialGUI
                                         ' every other channel number, this handle only sets its
                                         ' done flag.
                                         If SetupInfoTemp.F4ChannelNumber = 0 Then
-                                            CommPort.Register(7, 0)
+                                            CommPort.get_Register(7, 0)
                                             ' Outputs sit at every second offset, 2, 4, 6 and 8,
                                             ' which map in order to toggles 5, 6, 7 and 8 and to
                                             ' event output numbers 5 to 8.

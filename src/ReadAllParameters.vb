@@ -880,7 +880,7 @@ Public Class ReadAllParameters
     ''' operator's button and alarm settings. The blocks must already have been defined by the
     ''' helpers above.
     ''' </summary>
-    Private Shared Sub EnableCommonPolling(ComPort As AxMBAXPLib.AxMbaxp, SetupInfoTemp As SetupInfo, ControlMain As Main1, SlaveAddress As Integer, Offset As Integer)
+    Friend Shared Sub EnableCommonPolling(ComPort As AxMBAXPLib.AxMbaxp, SetupInfoTemp As SetupInfo, ControlMain As Main1, SlaveAddress As Integer, Offset As Integer)
 
         ' LimitButton1 "YES" enables limit temperature blocks 31 to 33 and limit status block 16
         ' together.
@@ -936,7 +936,7 @@ Public Class ReadAllParameters
     ''' MCT4 version of EnableCommonPolling. It applies the same limit and alarm rules but enables
     ''' no zone blocks and does not enable blocks 4 and 5.
     ''' </summary>
-    Private Shared Sub EnableCommonPolling_MCT4(ComPort As AxMBAXPLib.AxMbaxp, SetupInfoTemp As SetupInfo, ControlMain As Main1, SlaveAddress As Integer, Offset As Integer)
+    Friend Shared Sub EnableCommonPolling_MCT4(ComPort As AxMBAXPLib.AxMbaxp, SetupInfoTemp As SetupInfo, ControlMain As Main1, SlaveAddress As Integer, Offset As Integer)
 
         If SetupInfoTemp.LimitButton1 = "YES" Then
             ComPort.UpdateEnable(31)
