@@ -32,4 +32,32 @@ Public Class CommsTests
             Assert.True(client.TestCommunication())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Mct4PollBlockDecodesIntoTheDataModel()
+        Using controller As New ModbusController("127.0.0.43"), comPort = ControlFor("127.0.0.43")
+            controller.Start()
+            controller.Register(1, 0) = 725US
+            controller.Register(1, 71) = 1US
+            controller.Register(1, 16) = 2US
+            controller.Register(1, 27) = 1US
+            comPort.ReadHoldingRegisters(180, 1, 0, 100, 1000)
+            comPort.UpdateOnce(180)
+            Dim data(99) As Integer
+            For i = 0 To 72
+                data(i) = comPort.Register(180, i)
+            Next
+            Dim processor As New MCT4ModbusProcessor()
+            Dim changed As New List(Of String)
+            AddHandler processor.DataModel.PropertyChanged, Sub(sender, e) changed.Add(e.PropertyName)
+            processor.ProcessModbusData(data)
+            Assert.Equal("72.5 " & Chr(176) & "F", processor.DataModel.ZonePV1Formatted)
+            Assert.Equal("Paused", processor.DataModel.ProgramStatus)
+            Assert.True(processor.DataModel.Alarm3Active)
+            Assert.Equal("Alarm", processor.DataModel.AlarmStatus)
+            changed.Clear()
+            processor.ProcessModbusData(data)
+            Assert.Empty(changed)
+        End Using
+    End Sub
 End Class
