@@ -34,6 +34,26 @@ Public Class CommsTests
     End Sub
 
     <Fact>
+    Public Sub SwitchingAControllerOffStopsItsPolling()
+        Using controller As New ModbusController("127.0.0.44"), comPort = ControlFor("127.0.0.44")
+            controller.Start()
+            controller.Register(1, 100) = 250US
+            comPort.ReadHoldingRegisters(1, 1, 100, 1, 50)
+            comPort.UpdateEnable(1)
+            Dim deadline = DateTime.Now.AddSeconds(5)
+            Do Until comPort.Register(1, 0) = 250 OrElse DateTime.Now > deadline
+                Threading.Thread.Sleep(20)
+            Loop
+            Assert.Equal(250, comPort.Register(1, 0))
+            DisableComs.Address(comPort, Nothing, New SetupInfo())
+            Threading.Thread.Sleep(200)
+            controller.Register(1, 100) = 300US
+            Threading.Thread.Sleep(300)
+            Assert.Equal(250, comPort.Register(1, 0))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Mct4PollBlockDecodesIntoTheDataModel()
         Using controller As New ModbusController("127.0.0.43"), comPort = ControlFor("127.0.0.43")
             controller.Start()
