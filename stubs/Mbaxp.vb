@@ -9,6 +9,7 @@
 ' - UpdateOnce runs a request synchronously, so IsBusy is False when it returns; UpdateEnable polls a
 '   request on a worker thread at its update rate until UpdateDisable.
 ' - ResultOk/ResultError are raised on the thread that created the control (the UI thread).
+' - Timeout (reply) and ConnectTimeout are in milliseconds; 0 or less means 1000 and 3000.
 ' - LicenseKey checks nothing and unlocks nothing.
 Imports System.ComponentModel
 Imports System.IO.Ports
@@ -392,7 +393,7 @@ Namespace AxMBAXPLib
                 Dim client As New TcpClient
                 Try
                     Dim pending = client.BeginConnect(String.Join(".", parts), 502, Nothing, Nothing)
-                    If Not pending.AsyncWaitHandle.WaitOne(Math.Max(ConnectTimeout, 1)) Then
+                    If Not pending.AsyncWaitHandle.WaitOne(If(ConnectTimeout > 0, ConnectTimeout, 3000)) Then
                         client.Close()
                         Return ErrConnectTimeout
                     End If
@@ -456,7 +457,7 @@ Namespace AxMBAXPLib
             Dim frame As New List(Of Byte) From {CByte(_transaction >> 8), CByte(_transaction And &HFF), 0, 0, CByte((pdu.Length + 1) >> 8), CByte((pdu.Length + 1) And &HFF), node}
             frame.AddRange(pdu)
             Dim stream = _tcp.GetStream()
-            stream.ReadTimeout = Math.Max(Timeout, 1)
+            stream.ReadTimeout = If(Timeout > 0, Timeout, 1000)
             Try
                 stream.Write(frame.ToArray, 0, frame.Count)
             Catch ex As Exception
@@ -508,7 +509,7 @@ Namespace AxMBAXPLib
                 CloseConnection()
                 Return ErrWrite
             End Try
-            _serial.ReadTimeout = Math.Max(Timeout, 1)
+            _serial.ReadTimeout = If(Timeout > 0, Timeout, 1000)
             Try
                 Dim head = ReadExactly(_serial.BaseStream, 3)
                 Dim rest As Integer
