@@ -501,7 +501,7 @@ Public Class SeriesNameMapper
         End Get
     End Property
 
-    Public Sub ApplyAllDisplayNames(chartManager As Monitoring.RealTimeChartManager)
+    Public Sub ApplyAllDisplayNames(chartManager As RealTimeChartManager)
         ' A missing chart manager is ignored, and no display names are pushed.
         If chartManager Is Nothing Then Return
 
