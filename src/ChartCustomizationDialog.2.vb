@@ -38,7 +38,7 @@ Partial Public Class ChartCustomizationDialog
             ' The filter keeps the mapping order and drops unmatched names; for example, pairs A,
             ' B, C with visible keys A and C leave A, C. The HashSet uses the default comparer, so
             ' matching is case-sensitive, and an empty SeriesVisible leaves no pairs at all.
-            _parameterPairs = _parameterPairs.Where(Function(p) visibleKeys.Contains(p.EngineeringName)).ToList()
+            _parameterPairs = _parameterPairs.Where(Function(p) visibleKeys.Contains(p.InternalName)).ToList()
         Else
             ' Fallback: no PLC mapping, use enabled parameters
             _parameterPairs = New List(Of ParameterNamePair)()

@@ -9,7 +9,7 @@ Partial Class SetupMonitorGraph
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As ComponentModel.ComponentResourceManager = New ComponentModel.ComponentResourceManager(GetType(SetupMonitorGraph))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(SetupMonitorGraph))
         Label1 = New Label()
         RightAxisNameTxBx = New TextBox()
         RAxisGrpBx = New GroupBox()

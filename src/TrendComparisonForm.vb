@@ -665,7 +665,7 @@ Partial Public Class TrendComparisonForm
 
             ' Only show parameters present in at least 2 sessions
             validParams = sessionParameterSets _
-                .Where(Function(p) _sessionData.Values.Count(Function(sd) sd.ContainsKey(p)) >= 2) _
+                .Where(Function(p) _sessionData.Values.Where(Function(sd) sd.ContainsKey(p)).Count() >= 2) _
                 .OrderBy(Function(p) p).ToList()
 
             ' validParams holds names found in at least two loaded sessions, sorted by name. With
@@ -691,8 +691,8 @@ Partial Public Class TrendComparisonForm
                     ' Pre-checks parameters whose internal name starts with "Zone" or contains
                     ' "Setpoint" or "Current SP", ignoring case.
                     Dim shouldCheck As Boolean = param.StartsWith("Zone", StringComparison.OrdinalIgnoreCase) OrElse
-                                                 param.Contains("Setpoint", StringComparison.OrdinalIgnoreCase) OrElse
-                                                 param.Contains("Current SP", StringComparison.OrdinalIgnoreCase)
+                                                 param.IndexOf("Setpoint", StringComparison.OrdinalIgnoreCase) >= 0 OrElse
+                                                 param.IndexOf("Current SP", StringComparison.OrdinalIgnoreCase) >= 0
                     ' Items are plain display strings; btnDrawChart turns them back into internal
                     ' names through _displayToInternal.
                     chkParameters.Items.Add(displayName, shouldCheck)
