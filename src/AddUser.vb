@@ -3,7 +3,6 @@ Option Explicit On
 Option Infer Off
 Imports System.Data.SqlClient
 Imports System.Drawing.Drawing2D
-Imports System.Windows
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports Profile.Utility.ReadWriteSQLDB
 ''' <summary>

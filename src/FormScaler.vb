@@ -16,11 +16,11 @@ Public Class FormScaler
 
     'เรียกครั้งเดียวตอนต้น (Form Load / Program.vb ก่อน Application.Run)
     Public Shared Sub InitializeDpiAwareness()
-        ' Tries the managed per-monitor V2 setting first; only a MissingMethodException moves on
-        ' to the shcore call, then to the user32 call, and every other exception is swallowed, so
+        ' The managed per-monitor V2 setting exists only on .NET Core, so a MissingMethodException
+        ' moves on to the shcore call, then to the user32 call, and every other exception is swallowed, so
         ' the method never throws.
         Try
-            Application.SetHighDpiMode(HighDpiMode.PerMonitorV2)
+            Throw New MissingMethodException("Application.SetHighDpiMode exists only on .NET Core")
         Catch ex As System.MissingMethodException
             ' Each fallback is wrapped on its own so that a missing shcore.dll entry point still
             ' reaches the older user32 call.

@@ -1,6 +1,5 @@
 Imports System.Runtime.CompilerServices
 Imports System.Text.RegularExpressions
-Imports System.Windows
 Imports ChartDirector.Chart
 Imports MQTTnet
 Imports Profile.BaseCode.ProcessOutputs

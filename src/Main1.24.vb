@@ -25,7 +25,6 @@ Imports Nancy
 Imports Nancy.ModelBinding
 Imports Profile.Utility.Logging
 Imports System.Diagnostics.Tracing
-Imports System.Windows.Controls
 
 Partial Public Class Main1
     Inherits System.Windows.Forms.UserControl

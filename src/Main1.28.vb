@@ -5,7 +5,6 @@ Imports System.Security.Cryptography
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement.ToolBar
 Imports System.Net.Mail
 Imports System.Data.OleDb
-Imports System.Windows
 Imports System.Math
 
 #Disable Warning BC42353, BC42105, BC42106

@@ -1,4 +1,3 @@
-Imports System.Printing
 Imports System.Security.Cryptography
 Imports System.IO
 Imports System.Management
@@ -7,7 +6,6 @@ Imports System.Net.Mail
 Imports System.Security.Permissions
 Imports ChartDirector
 Imports System.Configuration
-Imports System.Windows.Input
 Imports Interop.MBAXPLib
 Imports Nancy
 Imports Nancy.Hosting.Self

@@ -1265,7 +1265,7 @@ Public Class MainForm
             Dim totalTimers As Integer = allTimers.Count
             ' A record counts as passed only when its status is exactly "Passed". The fail count
             ' is the remainder, so any other status counts as a fail.
-            Dim passedTimers As Integer = allTimers.Count(Function(t) t.TimerStatus = "Passed")
+            Dim passedTimers As Integer = allTimers.AsEnumerable().Count(Function(t) t.TimerStatus = "Passed")
             Dim avgTargetDuration As TimeSpan = TimeSpan.FromSeconds(allTimers.Average(Function(t) t.TargetDuration.TotalSeconds))
             Dim avgActualSoakTime As TimeSpan = TimeSpan.FromSeconds(allTimers.Average(Function(t) t.ActualRunTime.TotalSeconds))
             Dim avgTotalElapsed As TimeSpan = TimeSpan.FromSeconds(allTimers.Average(Function(t) t.TotalElapsedTime.TotalSeconds))

@@ -327,10 +327,9 @@ Public Class PCDiagnostics
                 GCGen2Lbl.ForeColor = Color.Black
             End If
 
-            ' GetGCMemoryInfo describes the most recent collection. HeapSizeBytes is the whole
-            ' managed heap at that point, so LOHSizeLbl shows the total heap; FragmentedBytes is
-            ' the free space left between objects.
-            Dim gcInfo As GCMemoryInfo = GC.GetGCMemoryInfo()
+            ' HeapSizeBytes is the whole managed heap, so LOHSizeLbl shows the total heap. The .NET
+            ' Framework does not report the free space left between objects, so FragLbl shows 0.
+            Dim gcInfo = New With {.HeapSizeBytes = GC.GetTotalMemory(False), .FragmentedBytes = 0L}
             LOHSizeLbl.Text = FormatMB(gcInfo.HeapSizeBytes * Converter * 0.000001)
             FragLbl.Text = FormatMB(gcInfo.FragmentedBytes * Converter * 0.000001)
 

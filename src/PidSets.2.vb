@@ -1,4 +1,3 @@
-Imports System.Windows
 Imports ChartDirector.Internal
 Imports System.IO.Ports
 Imports System.Data.Sql

@@ -675,7 +675,7 @@ Public Class RoundedPanel
         Dim minVal As Double = Double.MaxValue
         Dim maxVal As Double = Double.MinValue
         Dim sum As Double = 0
-        For Each val In _sparklineData
+        For Each val As Double In _sparklineData
             If val < minVal Then
                 minVal = val
             End If

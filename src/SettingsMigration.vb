@@ -113,7 +113,7 @@ Public Class SettingsMigration
 
         Dim typeAttr As String = varButton5.GetAttribute("type", XsiNamespace)
         ' Any prefix is accepted, so "q2:string" and "q9:String" both match.
-        Return typeAttr.Contains(":string", StringComparison.OrdinalIgnoreCase)
+        Return typeAttr.IndexOf(":string", StringComparison.OrdinalIgnoreCase) >= 0
     End Function
 
     Private Shared Function ConvertVarButtonToBool(ByVal doc As XmlDocument, ByVal root As XmlElement, ByVal nodeName As String, ByVal index As Integer) As Boolean

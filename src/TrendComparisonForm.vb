@@ -691,8 +691,8 @@ Partial Public Class TrendComparisonForm
                     ' Pre-checks parameters whose internal name starts with "Zone" or contains
                     ' "Setpoint" or "Current SP", ignoring case.
                     Dim shouldCheck As Boolean = param.StartsWith("Zone", StringComparison.OrdinalIgnoreCase) OrElse
-                                                 param.Contains("Setpoint", StringComparison.OrdinalIgnoreCase) OrElse
-                                                 param.Contains("Current SP", StringComparison.OrdinalIgnoreCase)
+                                                 param.IndexOf("Setpoint", StringComparison.OrdinalIgnoreCase) >= 0 OrElse
+                                                 param.IndexOf("Current SP", StringComparison.OrdinalIgnoreCase) >= 0
                     ' Items are plain display strings; btnDrawChart turns them back into internal
                     ' names through _displayToInternal.
                     chkParameters.Items.Add(displayName, shouldCheck)
