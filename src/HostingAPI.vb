@@ -31,10 +31,17 @@ Public Class HostingAPI
     End Sub
 
     ''' <summary>
-    ''' Serves the files under the program's Debug folder, such as the Splash.jpg the views show.
+    ''' Roots the site in the program's folder and serves the files under its Debug folder, such
+    ''' as the Splash.jpg the views show.
     ''' </summary>
     Private Class WebBootstrapper
         Inherits DefaultNancyBootstrapper
+
+        Protected Overrides ReadOnly Property RootPathProvider As IRootPathProvider
+            Get
+                Return New DefaultRootPathProvider()
+            End Get
+        End Property
 
         Protected Overrides Sub ConfigureConventions(nancyConventions As NancyConventions)
             MyBase.ConfigureConventions(nancyConventions)

@@ -28,7 +28,7 @@ Public Class VbhtmlViewEngine
         Using reader = viewLocationResult.Contents()()
             template = reader.ReadToEnd()
         End Using
-        Dim html = _engine.Render(template, ViewModel(model), New NancyViewEngineHost(renderContext))
+        Dim html = _engine.Render(template, ViewModel(model, renderContext), New NancyViewEngineHost(renderContext))
         Return New Responses.HtmlResponse(contents:=Sub(stream)
                                                          Dim bytes = System.Text.Encoding.UTF8.GetBytes(html)
                                                          stream.Write(bytes, 0, bytes.Length)
@@ -36,9 +36,10 @@ Public Class VbhtmlViewEngine
     End Function
 
     ''' <summary>
-    ''' The model's properties by name, each DataTable turned into its rows.
+    ''' The model's properties by name, each DataTable turned into its rows and each path under
+    ''' the site root ("~/Debug/Splash.jpg") into its URL.
     ''' </summary>
-    Private Shared Function ViewModel(model As Object) As IDictionary(Of String, Object)
+    Private Shared Function ViewModel(model As Object, renderContext As IRenderContext) As IDictionary(Of String, Object)
         Dim values As New Dictionary(Of String, Object)
         If model Is Nothing Then Return values
         For Each prop In model.GetType().GetProperties()
@@ -55,6 +56,8 @@ Public Class VbhtmlViewEngine
                     rows.Add(cells)
                 Next
                 value = rows
+            ElseIf TypeOf value Is String AndAlso CStr(value).StartsWith("~/") Then
+                value = renderContext.ParsePath(CStr(value))
             End If
             values(prop.Name) = value
         Next
