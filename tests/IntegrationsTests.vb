@@ -1,0 +1,108 @@
+Imports System.ComponentModel
+Imports System.Drawing
+Imports System.Windows.Forms
+
+Public Class IntegrationsTests
+
+    Private Shared Sub Pump(done As Func(Of Boolean), Optional timeoutMs As Integer = 5000)
+        Dim watch = Stopwatch.StartNew()
+        While Not done() AndAlso watch.ElapsedMilliseconds < timeoutMs
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    Private Shared Sub Click(ctrl As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctrl, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub SidePanelButtonCollapsesAndExpandsThePanel()
+        Using form As New Form With {.Size = New Size(900, 600)}
+            Dim host As New UserControl With {.Size = New Size(880, 560)}
+            Dim left As New Panel With {.Width = 200}, center As New Panel With {.Width = 400}, right As New Panel With {.Width = 200}
+            Dim top As New Panel With {.Height = 40}, chart As New Panel()
+            center.Controls.Add(chart)
+            host.Controls.AddRange({top, left, center, right})
+            form.Controls.Add(host)
+            form.Show()
+            Dim layout As New CollapsibleLayoutManager(host, left, center, right, top, chart) With {.AnimationDuration = 50, .CollapsedWidth = 8, .RememberState = False}
+            Dim button = host.Controls.OfType(Of CollapsiblePanelButton)().Single(Function(b) b.Direction = CollapsiblePanelButton.CollapseDirection.Left)
+
+            Click(button)
+            Pump(Function() layout.LeftPanelState = CollapsibleLayoutManager.PanelState.Collapsed)
+            Assert.Equal(8, left.Width)
+            Assert.False(button.IsExpanded)
+
+            Click(button)
+            Pump(Function() layout.LeftPanelState = CollapsibleLayoutManager.PanelState.Expanded)
+            Assert.Equal(200, left.Width)
+            Assert.True(button.IsExpanded)
+        End Using
+    End Sub
+
+    Public Class EventModel
+        Implements INotifyPropertyChanged
+        Private _active As Boolean
+        Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+        Public Property Event1Active As Boolean
+            Get
+                Return _active
+            End Get
+            Set(value As Boolean)
+                _active = value
+                RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(NameOf(Event1Active)))
+            End Set
+        End Property
+    End Class
+
+    <Fact>
+    Public Sub ToggleSwitchFollowsItsEventAndFlipsBeforeClickHandlers()
+        Using form As New Form()
+            Dim toggle As New ModernToggleSwitch With {.SwitchStyle = ModernToggleSwitch.ToggleSwitchStyle.Modern}
+            form.Controls.Add(toggle)
+            form.Show()
+            ' Mono's bindings don't follow PropertyChanged, so the state is set before binding.
+            Dim model As New EventModel With {.Event1Active = True}
+            toggle.DataBindings.Add("Checked", model, "Event1Active")
+            Assert.True(toggle.Checked)
+
+            Dim seen As Boolean? = Nothing
+            AddHandler toggle.Click, Sub() seen = toggle.Checked
+            Click(toggle)
+            Assert.False(seen)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ThemeToggleRecoloursOpenForms()
+        Using form As New Form()
+            Dim panel As New Panel With {.Dock = DockStyle.Fill}
+            Dim toggle As New ModernToggleSwitch()
+            panel.Controls.Add(toggle)
+            form.Controls.Add(panel)
+            form.Show()
+            Dim wasDark = ThemeManager.IsDarkMode
+            Try
+                ThemeManager.ToggleTheme()
+                Assert.NotEqual(wasDark, ThemeManager.IsDarkMode)
+                Assert.Equal(ThemeManager.Colors.Background, form.BackColor)
+                Assert.Equal(panel.BackColor, toggle.BackColor)
+            Finally
+                ThemeManager.ToggleTheme()
+            End Try
+            Assert.Equal(wasDark, ThemeManager.IsDarkMode)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PCDiagnosticsShowsTheMachineAndTheManagedHeap()
+        Using form As New PCDiagnostics()
+            form.Show()
+            Dim heap = form.Controls.Find("LOHSizeLbl", True).Single()
+            Pump(Function() heap.Text <> "XXX", 8000)
+            Assert.Matches("^[0-9.,]+ (MB|GB)$", heap.Text)
+            Assert.Matches("^[0-9.,]+ (MB|GB)$", form.Controls.Find("TotalPhLbl", True).Single().Text)
+        End Using
+    End Sub
+End Class
