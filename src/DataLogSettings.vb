@@ -160,7 +160,7 @@
     Public Property ListBx9 As String
     Public Property LogIntervalValue As String
     Public Property TolEventCmBx As Object
-    Public Property UnitsCmboBx As Integer = 0
+    Public Property UnitsCmboBx As Short = 0
 
     ' Chart appearance, stored as text like the setup record's chart fields
     Public Property ChartAxisAssignments As String = ""

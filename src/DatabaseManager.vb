@@ -181,18 +181,18 @@ Public Class DatabaseManager
                     cmd.ExecuteNonQuery()
                 End If
 
-                ' Create SessionStatistics table
+                ' Create SessionStatistics table, with the columns SessionStatisticsManager writes and reads
                 cmd.CommandText = "
                     CREATE TABLE IF NOT EXISTS SessionStatistics (
-                        Id INTEGER PRIMARY KEY AUTOINCREMENT,
+                        StatId INTEGER PRIMARY KEY AUTOINCREMENT,
                         SessionId INTEGER NOT NULL,
-                        ParameterId INTEGER NOT NULL,
-                        MinValue REAL,
-                        MaxValue REAL,
-                        AvgValue REAL,
-                        DataPointCount INTEGER,
-                        FOREIGN KEY (SessionId) REFERENCES LoggingSessions(SessionId),
-                        FOREIGN KEY (ParameterId) REFERENCES ParameterDefinitions(ParameterId)
+                        ParameterName TEXT NOT NULL, DisplayName TEXT,
+                        SetpointParameter TEXT, SetpointDisplayName TEXT,
+                        RecordCount INTEGER, StartTime TEXT, EndTime TEXT,
+                        PVMin REAL, PVMax REAL, PVAvg REAL, PVStdDev REAL, SPAvg REAL,
+                        ErrorMin REAL, ErrorMax REAL, ErrorAvg REAL, ErrorStdDev REAL,
+                        CalculatedDate TEXT DEFAULT CURRENT_TIMESTAMP,
+                        UNIQUE(SessionId, ParameterName)
                     )"
                 ' Rows here are removed together with their session by DeleteTrendSession and both
                 ' purge methods.

@@ -23,7 +23,8 @@ Public Class SMS
             ToPhone(8) = Environment.GetEnvironmentVariable("MY_TO_PHONE9", EnvironmentVariableTarget.User)
             ToPhone(9) = Environment.GetEnvironmentVariable("MY_TO_PHONE10", EnvironmentVariableTarget.User)
 
-            Dim url As String = $"https://api.twilio.com/2010-04-01/Accounts/{twilioAuthSid}/Messages.json"
+            ' The service address is the SmsServiceAddress app setting (App.config), this machine for runs and tests.
+            Dim url As String = $"{System.Configuration.ConfigurationManager.AppSettings("SmsServiceAddress")}/2010-04-01/Accounts/{twilioAuthSid}/Messages.json"
             Dim credentials As String = Convert.ToBase64String(Encoding.ASCII.GetBytes($"{twilioAuthSid}:{twilioApiKey}"))
 
             Using client As New HttpClient()

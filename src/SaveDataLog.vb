@@ -1,7 +1,8 @@
 ''' <summary>
 ''' Copies DataLogSettings to and from the DataLogSetup form. Each property goes to the control of
 ''' the same name (check boxes by Checked, the units box by SelectedIndex, others by Text); the
-''' analog input and input boxes are named AnInCxBx and InputChkBx on the form.
+''' analog input and input boxes are named AnInCxBx and InputChkBx on the form. SettingsSave also
+''' stores the file-name parts of FileListView as ListBx1-9 and ListCkBx1-9.
 ''' </summary>
 Public Class SaveDataLog
     Public Shared Sub SettingsRead(form As DataLogSetup, settings As DataLogSettings)
@@ -31,6 +32,12 @@ Public Class SaveDataLog
                 prop.SetValue(settings, ctl.Text, Nothing)
             End If
         Next
+        ' The file-name parts are kept in the list's order, with their check marks.
+        For i As Integer = 0 To Math.Min(form.FileListView.Items.Count, 9) - 1
+            CallByName(settings, "ListBx" & (i + 1), CallType.Let, form.FileListView.Items(i).Text)
+            CallByName(settings, "ListCkBx" & (i + 1), CallType.Let, form.FileListView.Items(i).Checked)
+        Next
+        settings.FileFormat = form.FileFormat
     End Sub
 
     Private Shared Function FindControl(form As DataLogSetup, name As String) As Control

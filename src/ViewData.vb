@@ -212,7 +212,7 @@ Public Class ViewData
             End If
             ' Writes ControlMain.DataRow to ControlMain.FullPath as chosen above, and refreshes
             ' ControlMain.StoreDataTable, which is then copied into DataLogTable.
-            CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
+            WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
             DataLogTable = ControlMain.StoreDataTable
             ' Confirmation and the text box reset happen only when the write reported no network
             ' error. Otherwise the typed note stays in the box.
@@ -444,7 +444,7 @@ Public Class ViewData
                     ' Reloads the table from the target file, so that the rows appended next
                     ' extend what is on disk.
                     DataLogTable = GetCsvData(ControlMain.FolderPath, ControlMain.FileName2, ControlMain.NetworkError)
-                    CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
+                    WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
                     If ControlMain.NetworkError = False Then
                         DataLogTable = ControlMain.StoreDataTable
                     End If
@@ -453,34 +453,34 @@ Public Class ViewData
                     ' to FullPath, and each one is followed by a refresh of DataLogTable when no
                     ' network error is reported.
                     ControlMain.DataRow = HeaderText & "Digital Signature:"
-                    CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
+                    WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
                     If ControlMain.NetworkError = False Then
                         DataLogTable = ControlMain.StoreDataTable
                     End If
                     ControlMain.DataRow = HeaderText & "User: " & MainStartup.UserSignature
-                    CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
+                    WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
                     If ControlMain.NetworkError = False Then
                         DataLogTable = ControlMain.StoreDataTable
                     End If
                     ControlMain.DataRow = HeaderText & " Signature Signing Time: " & Date.Now.ToString
-                    CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
+                    WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
                     If ControlMain.NetworkError = False Then
                         DataLogTable = ControlMain.StoreDataTable
                     End If
                     ControlMain.DataRow = HeaderText & DecisionInfo
-                    CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
+                    WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
                     If ControlMain.NetworkError = False Then
                         DataLogTable = ControlMain.StoreDataTable
                     End If
                     ControlMain.DataRow = HeaderText & "Meaning of change: " & MainStartup.MeanofChange
-                    CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
+                    WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
                     If ControlMain.NetworkError = False Then
                         DataLogTable = ControlMain.StoreDataTable
                     End If
                     ' This marker is what the check at the top of this method accepts on a later
                     ' signing attempt.
                     ControlMain.DataRow = HeaderText & "End of Digital Signature"
-                    CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
+                    WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
                     DataLogTable = ControlMain.StoreDataTable
                     If ControlMain.NetworkError = False Then
                         DataLogTable = ControlMain.StoreDataTable
@@ -608,8 +608,8 @@ Public Class ViewData
                         ' Key and IV are both derived from the audit password. The same derivation
                         ' is used in every encrypt and decrypt call in this class, which lets
                         ' files written at stop time be read here.
-                        key = CreateKey(MainStartup.AuditPassword) ' the key used to decrypt the target file
-                        IV = CreateIV(MainStartup.AuditPassword)
+                        key = Key.CreateKey(MainStartup.AuditPassword) ' the key used to decrypt the target file
+                        IV = IVector.CreateIV(MainStartup.AuditPassword)
 
                         ' The source of the decryption is the controller's current data log file,
                         ' not the label text.
@@ -684,8 +684,8 @@ Public Class ViewData
                     Dim data As String = ""
                     Dim number As String = ""
                     Dim strSourceFile As String = FileName ' put in data log file name here
-                    key = CreateKey(MainStartup.AuditPassword) ' the key used to decrypt the target file
-                    IV = CreateIV(MainStartup.AuditPassword)
+                    key = Key.CreateKey(MainStartup.AuditPassword) ' the key used to decrypt the target file
+                    IV = IVector.CreateIV(MainStartup.AuditPassword)
                     ' Decryption must finish before GetCsvData reads the temporary CSV on the next
                     ' line.
                     EncryptOrDecryptFile(FileName, Path.GetFullPath(strdecryptfile), key, IV, CryptoAction.ActionDecrypt, ControlMain, False)
@@ -851,8 +851,8 @@ Public Class ViewData
                     ControlMain.strFileToDecrypt = strFileToDecrypt
                     Dim key() As Byte
                     Dim IV() As Byte
-                    key = CreateKey(Password)
-                    IV = CreateIV(Password)
+                    key = Key.CreateKey(Password)
+                    IV = IVector.CreateIV(Password)
 
                     ' Encrypts the temp CSV into the destination with the password-derived key and
                     ' IV, the pair that the decrypt handlers rebuild.
@@ -891,8 +891,8 @@ Public Class ViewData
 
         Dim strSourceFile As String = filename2
 
-        key = CreateKey(MainStartup.AuditPassword) ' the key used to decrypt the target file
-        IV = CreateIV(MainStartup.AuditPassword)
+        key = Key.CreateKey(MainStartup.AuditPassword) ' the key used to decrypt the target file
+        IV = IVector.CreateIV(MainStartup.AuditPassword)
         ' Uses the same audit-password key and IV as encryption at stop time. A different password
         ' gives a different key.
         EncryptOrDecryptFile(filename2, Path.GetFullPath(strdecryptfile), key, IV, CryptoAction.ActionDecrypt, ControlMain, False)
