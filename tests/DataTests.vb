@@ -1,0 +1,93 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Xml.Serialization
+
+Public Class DataTests
+    Private Shared Function TempPath(name As String) As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "DataTests")
+        Directory.CreateDirectory(folder)
+        Return Path.Combine(folder, name)
+    End Function
+
+    ' Job 1: a controller's data log set-up is kept in ProcessData.db and in DataLogSettings{N}.XML.
+    <Fact>
+    Public Sub DataLogSettingsSurviveTheDatabaseAndTheXmlFile()
+        Dim settings As New DataLogSettings With {.VarCkBx3 = True, .LogIntervalValue = "10.0", .UnitsCmboBx = 1, .TolEventCmBx = 2, .DataFileFolderPath = "/tmp/logs"}
+        Dim dbPath As String = TempPath("ProcessData.db")
+        File.Delete(dbPath)
+        Dim manager As New DataLogConfigurationManager(dbPath)
+        Assert.True(manager.SaveConfiguration(3, settings))
+        Dim loaded As DataLogSettings = manager.LoadConfiguration(3)
+        Assert.True(loaded.VarCkBx3)
+        Assert.False(loaded.VarCkBx4)
+        Assert.Equal(CShort(1), loaded.UnitsCmboBx)
+        Assert.Equal("10.0", loaded.LogIntervalValue)
+        Assert.Null(manager.LoadConfiguration(4))
+
+        Dim settingsFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
+        Directory.CreateDirectory(settingsFolder)
+        Using writer As New StreamWriter(Path.Combine(settingsFolder, "DataLogSettings49.XML"))
+            Call New XmlSerializer(GetType(DataLogSettings)).Serialize(writer, settings)
+        End Using
+        Dim fromFile As DataLogSettings = GetDataLogSettings.Readfile(New DataLogSettings, "DataLogSettings49.XML")
+        Assert.True(fromFile.VarCkBx3)
+        Assert.Equal(2, CInt(fromFile.TolEventCmBx))
+        Dim missing As New DataLogSettings
+        Assert.Same(missing, GetDataLogSettings.Readfile(missing, "DataLogSettings48.XML"))
+    End Sub
+
+    ' Job 5: a data log is turned into XML, signed, and the signature verifies until the file changes.
+    <Fact>
+    Public Sub SignedDataLogVerifiesAndDetectsChanges()
+        Dim csv As String = TempPath("Run1.csv")
+        File.WriteAllText(csv, "Date,Time,Zone 1" & vbCrLf & "12182026,0401:05,""21,5""" & vbCrLf)
+        Dim xml As String = TempPath("Run1_csv_signed.xml")
+        ConvertCSVto.Xml(csv, "Data Log", ","c, xml, Nothing)
+        Sign.AndCreateSignedXMLFile(New Windows.Forms.ProgressBar(), xml)
+        Assert.True(SignVerify.File(xml))
+        Assert.Contains("<Zone_x0020_1>21,5</Zone_x0020_1>", File.ReadAllText(xml))
+        File.WriteAllText(xml, File.ReadAllText(xml).Replace("21,5", "25,0"))
+        Assert.False(SignVerify.File(xml))
+    End Sub
+
+    ' Job 7: an alarm notice goes by SMTP to the server on the e-mail settings (a local one here).
+    <Fact>
+    Public Sub AlarmEmailReachesTheLocalSmtpServer()
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim received As String = ""
+        Dim server = Task.Run(Sub()
+                                  Using client = listener.AcceptTcpClient(), stream = client.GetStream(),
+                                        reader As New StreamReader(stream), writer As New StreamWriter(stream) With {.AutoFlush = True, .NewLine = vbCrLf}
+                                      writer.WriteLine("220 localhost")
+                                      Dim inData As Boolean = False
+                                      Do
+                                          Dim line As String = reader.ReadLine()
+                                          If line Is Nothing Then Exit Do
+                                          If inData Then
+                                              If line = "." Then inData = False : writer.WriteLine("250 OK") Else received &= line & vbLf
+                                          ElseIf line.StartsWith("DATA") Then
+                                              inData = True : writer.WriteLine("354 Go on")
+                                          ElseIf line.StartsWith("QUIT") Then
+                                              writer.WriteLine("221 Bye") : Exit Do
+                                          Else
+                                              writer.WriteLine(If(line.StartsWith("EHLO"), "250 localhost", "250 OK"))
+                                          End If
+                                      Loop
+                                  End Using
+                              End Sub)
+        ' The server profile and recipients as the e-mail settings (Emailaddr, Email1) store them.
+        SaveSetting("EmailContacts", "Selected", "Name", "Local")
+        SaveSetting("EmailContacts", "Local", "SmtpServer", "127.0.0.1")
+        SaveSetting("EmailContacts", "Local", "UserName", "oven@localhost")
+        SaveSetting("EmailContacts", "Local", "PassWord", "")
+        SaveSetting("EmailContacts", "Local", "Port", CType(listener.LocalEndpoint, IPEndPoint).Port.ToString())
+        SaveSetting("EmailContacts", "Email1", "To", "operator@localhost; shift@localhost")
+        Assert.True(Email.Send("Chamber 1 Alarm Status: High"))
+        server.Wait(5000)
+        listener.Stop()
+        Assert.Contains("Chamber 1 Alarm Status: High", received)
+        Assert.Contains("shift@localhost", received)
+    End Sub
+End Class
