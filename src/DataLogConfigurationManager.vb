@@ -376,16 +376,16 @@ Public Class DataLogConfigurationManager
                 Return 0
             End If
 
-            ' Find all SettingsWELVIMEX*.XML files
-            Dim xmlFiles = IO.Directory.GetFiles(folderPath, "SettingsWELVIMEX*.XML")
+            ' Find all DataLogSettings*.XML files
+            Dim xmlFiles = IO.Directory.GetFiles(folderPath, "DataLogSettings*.XML")
 
             For Each xmlFile In xmlFiles
                 Dim fileName = IO.Path.GetFileNameWithoutExtension(xmlFile)
-                ' Extract WELVIMEX number from filename (e.g., "SettingsWELVIMEX001" -> 1)
-                Dim numberStr = fileName.Replace("SettingsWELVIMEX", "")
+                ' Extract WELVIMEX number from filename (e.g., "DataLogSettings001" -> 1)
+                Dim numberStr = fileName.Replace("DataLogSettings", "")
 
-                ' TryParse accepts leading zeros, so "SettingsWELVIMEX012" yields "012" and then 12; a
-                ' name such as "SettingsWELVIMEX60" or "SettingsWELVIMEXBackup" is skipped by the range
+                ' TryParse accepts leading zeros, so "DataLogSettings012" yields "012" and then 12; a
+                ' name such as "DataLogSettings60" or "DataLogSettingsBackup" is skipped by the range
                 ' check or the failed parse.
                 Dim welvimexNumber As Integer
                 If Integer.TryParse(numberStr, welvimexNumber) AndAlso welvimexNumber >= 1 AndAlso welvimexNumber <= 50 Then

@@ -15,7 +15,7 @@ Public Class DataLogMigrationDialog
     ''' </summary>
     Private _configManager As DataLogConfigurationManager
     ''' <summary>
-    ''' Folder searched for files named SettingsWELVIMEX*.XML; a missing folder gives a placeholder entry
+    ''' Folder searched for files named DataLogSettings*.XML; a missing folder gives a placeholder entry
     ''' rather than an exception.
     ''' </summary>
     Private _xmlFolderPath As String
@@ -31,8 +31,8 @@ Public Class DataLogMigrationDialog
 
         Public Overrides Function ToString() As String
             Dim dbStatus As String = If(InDatabase, "[EXISTS IN DB] ", "[NEW] ")
-            ' D2 pads to two digits, so controller 3 from SettingsWELVIMEX03.XML that is already stored
-            ' shows as "[EXISTS IN DB] WELVIMEX03 - SettingsWELVIMEX03.XML".
+            ' D2 pads to two digits, so controller 3 from DataLogSettings03.XML that is already stored
+            ' shows as "[EXISTS IN DB] WELVIMEX03 - DataLogSettings03.XML".
             Return $"{dbStatus}WELVIMEX{WELVIMEXNumber:D2} - {FileName}"
         End Function
     End Class
@@ -173,7 +173,7 @@ Public Class DataLogMigrationDialog
                 Return
             End If
 
-            Dim xmlFiles = IO.Directory.GetFiles(_xmlFolderPath, "SettingsWELVIMEX*.XML")
+            Dim xmlFiles = IO.Directory.GetFiles(_xmlFolderPath, "DataLogSettings*.XML")
 
             If xmlFiles.Length = 0 Then
                 lstXmlFiles.Items.Add("(No XML configuration files found)")
@@ -184,8 +184,8 @@ Public Class DataLogMigrationDialog
             For Each xmlFile In xmlFiles
                 Dim fileName = Path.GetFileName(xmlFile)
                 ' The controller number is the file name minus its extension and prefix, so
-                ' "SettingsWELVIMEX07.XML" yields "07" and then 7.
-                Dim numStr = Path.GetFileNameWithoutExtension(fileName).Replace("SettingsWELVIMEX", "")
+                ' "DataLogSettings07.XML" yields "07" and then 7.
+                Dim numStr = Path.GetFileNameWithoutExtension(fileName).Replace("DataLogSettings", "")
                 Dim welvimexNum As Integer
 
                 ' Names that do not parse, or numbers outside 1 to 50, are skipped silently. If

@@ -709,7 +709,7 @@ Partial Public Class DataLogSetup
             EventOutCkBx8.Text = EventOutCkBx8.Text.Replace(vbLf, " ").Replace(vbCr, "")
 
             ' The settings saved for this controller are loaded only while ControlMain shows
-            ' "OFF". Otherwise the method skips straight to the lookup keyed by the COM port
+            ' "OFF". Otherwise the method skips straight to the lookup keyed by the controller
             ' number.
             If ControlMain.EnableLbl.Text = "OFF" Then
                 ' The first data row holds the current date in the saved format and the time as
@@ -860,10 +860,10 @@ Partial Public Class DataLogSetup
 
             Try
 
-                ' This second lookup is keyed by the COM port number and runs whether or not the
-                ' controller was off. When it finds settings, it replaces DataLogSettingsTemp
-                ' again and overwrites the checkboxes and both path labels.
-                Dim config As DataLogSettings = _dataLogConfigMgr.LoadConfiguration(SetupInfoTemp.ComPortNumber)
+                ' This second lookup is keyed, like the save, by the controller number and runs
+                ' whether or not the controller was off. When it finds settings, it replaces
+                ' DataLogSettingsTemp again and overwrites the checkboxes and both path labels.
+                Dim config As DataLogSettings = _dataLogConfigMgr.LoadConfiguration(SetupInfoTemp.WelvimexNumber)
                 If config IsNot Nothing Then
                     DataLogSettingsTemp = config
 

@@ -29,7 +29,7 @@ Partial Public Class EditReport
             ' ReportPath starts as the stored folder and is reassigned in both branches below, so
             ' this first value is never the one used.
             Dim ReportPath As String = ReportSettingsTemp.PDFReportFolder
-            If File.Exists(FolderPath & FileNameTemp) Then
+            If File.Exists(Path.Combine(Me.folderPath, FileNameTemp)) Then
                 ' Readfile's result replaces ReportSettingsTemp entirely. If it returns another
                 ' type, the DirectCast to ReportMgr throws, and the outer Catch ends the load.
                 ReportSettingsTemp = DirectCast(GetReport.Readfile(ReportSettingsTemp, FileNameTemp), ReportMgr)
