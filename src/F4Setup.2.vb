@@ -9,7 +9,7 @@ Partial Public Class F4Setup
 	''' Runs in three separately guarded stages, so a failure in the defaults stage does not stop
 	''' the host lookup, the IP list or the label text from being set.
 	''' </summary>
-	Private Sub F4Setup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+	Protected Overridable Sub F4Setup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 		Dim ComputerName As String
 

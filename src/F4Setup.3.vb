@@ -10,7 +10,7 @@ Partial Public Class F4Setup
     'Ending of WELVIMEX wizard & escape
     'Save the Settings for .xml files
     'Goes to Polling module
-    Private Sub ExitButton_Click(sender As Object, e As EventArgs) Handles ExitButton.Click
+    Protected Overridable Sub ExitButton_Click(sender As Object, e As EventArgs) Handles ExitButton.Click
         ' SettingsF4xml starts empty here. Before the first save it is only passed to
         ' SelectForm.Used, and this method assigns it itself only in the shared-port branch near
         ' the end, where it becomes "SettingsWELVIMEX" plus the port number plus ".XML".

@@ -9,7 +9,7 @@ Imports System.Net.NetworkInformation
 Partial Public Class MCT4Setup
     Inherits System.Windows.Forms.Form
 
-    Private Sub Setup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Protected Overridable Sub Setup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Call ThemeManager.ApplyTheme(Me)
             ' Adjust form size for display scale

@@ -11,7 +11,7 @@ Partial Public Class MCT4Setup
     ''' Each step has its own Try block, so a failure shows a message box and the later steps still
     ''' run; an exception outside those blocks is caught at the end with nothing shown.
     ''' </summary>
-    Private Sub Button1_Click_3(sender As Object, e As EventArgs) Handles ExitButton.Click
+    Protected Overridable Sub Button1_Click_3(sender As Object, e As EventArgs) Handles ExitButton.Click
         Dim SetupName As String = ""
         Dim Rowcount As Int16 = MainStartup.DataGridView1.RowCount
         Dim F4tnumber As Int16
