@@ -39,6 +39,32 @@ Partial Public Class Analog
     Private ComPort As New AxMBAXPLib.AxMbaxp
     Private ControlMain As Main1
     Private SetupInfoTemp As SetupInfo
+    Private Alarm11 As Alarm1
+    Private Alarm22 As Alarm2
+    Private Tune As Tune
+    Private DataLogSetup As DataLogSetup
+    Private Limit As Limit
+    Private ViewData As ViewData
+    Private SetupEdit As SetupEdit
+    Private F4SetupEdit As F4SetupEdit
+    Private SoftAlarms As SoftAlarms
+    Private ProfileEditor As ProfileEditor
+    Private SetupGraph As SetupGraph
+    Private PMSetupEdit As PMSetupEdit
+    Private DataLogSettingsTemp As DataLogSettings
+    Private Variables As Variables
+    Private AnalogRef As Analog
+    Private Database As Database
+    Private ReportSettingsTemp As ReportMgr
+    Private Tolerance As Tolerance
+    Private PidSets As PidSets
+    ' Window messages and system commands handled in WndProc.
+    Private Const WM_NCHITTEST As Integer = &H84
+    Private Const WM_GETMINMAXINFO As Integer = &H24
+    Private Const WM_SYSCOMMAND As Integer = &H112
+    Private Const SC_MINIMIZE As Integer = &HF020
+    Private Const SC_MAXIMIZE As Integer = &HF030
+    Private Const SC_RESTORE As Integer = &HF120
     Private FileName As String = ""
     Private TempValue As String = ""
     Private MouseToggle As Boolean = False

@@ -385,4 +385,30 @@ Partial Public Class PidSets
             PidSets.Crossover4TxBx.Text = ControlMain.CasWELVIMEXPidSetsOut1(3).ToString("F3")
         End If
     End Sub
+
+    ''' <summary>
+    ''' Reads the F4 PID sets: for each loop and each half (A, B) the five sets of ten registers
+    ''' from PB1AAddrN / PB1BAddrN into ControlMain.PidSet{loop}{half}1 to 5, eight values each.
+    ''' </summary>
+    Private Shared Sub ReadPID1(ControlMain As Main1, ComPort As AxMBAXPLib.AxMbaxp, SetupInfoTemp As SetupInfo)
+        Dim Bases = {ControlMain.PB1AAddr1, ControlMain.PB1BAddr1, ControlMain.PB1AAddr2, ControlMain.PB1BAddr2, ControlMain.PB1AAddr3, ControlMain.PB1BAddr3}
+        Dim Sets = {
+            {ControlMain.PidSet1A1, ControlMain.PidSet1A2, ControlMain.PidSet1A3, ControlMain.PidSet1A4, ControlMain.PidSet1A5},
+            {ControlMain.PidSet1B1, ControlMain.PidSet1B2, ControlMain.PidSet1B3, ControlMain.PidSet1B4, ControlMain.PidSet1B5},
+            {ControlMain.PidSet2A1, ControlMain.PidSet2A2, ControlMain.PidSet2A3, ControlMain.PidSet2A4, ControlMain.PidSet2A5},
+            {ControlMain.PidSet2B1, ControlMain.PidSet2B2, ControlMain.PidSet2B3, ControlMain.PidSet2B4, ControlMain.PidSet2B5},
+            {ControlMain.PidSet3A1, ControlMain.PidSet3A2, ControlMain.PidSet3A3, ControlMain.PidSet3A4, ControlMain.PidSet3A5},
+            {ControlMain.PidSet3B1, ControlMain.PidSet3B2, ControlMain.PidSet3B3, ControlMain.PidSet3B4, ControlMain.PidSet3B5}}
+        For h = 0 To 5
+            ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, Bases(h), 50, MainStartup.UpdateRate0)
+            ComPort.UpdateOnce(0)
+            If WaitFor.F4CommOK(ComPort) = True Then
+                For k = 0 To 4
+                    For i = 0 To 7
+                        Sets(h, k)(i) = ComPort.Register(0, k * 10 + i)
+                    Next
+                Next
+            End If
+        Next
+    End Sub
 End Class

@@ -669,7 +669,7 @@ Partial Public Class ProfileEditor
                             GetF4Profile.FromF4(ControlMain, ComPort, SetupInfoTemp, Me) ' Get Data From F4
                         Else
                             'profile manager
-                            GetPMProfile.FromPM(ControlMain, ComPort, SetupInfoTemp, Me) ' Get Data From Profile Manager
+                            ReadProfile.FromPM(ControlMain, ComPort, SetupInfoTemp, Me) ' Get Data From Profile Manager
                         End If
 
                         EnableComs.Address(ComPort, SetupInfoTemp)

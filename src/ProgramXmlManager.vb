@@ -104,7 +104,7 @@ Public Class ProgramXmlManager
 
             If validationErrors.Count > 0 Then
                 Console.WriteLine("Program validation failed:")
-                For Each err In validationErrors
+                For Each err As String In validationErrors
                     Console.WriteLine($"  - {err}")
                 Next
                 Return False
@@ -155,7 +155,7 @@ Public Class ProgramXmlManager
 
             If validationErrors.Count > 0 Then
                 Console.WriteLine("Program validation failed:")
-                For Each err In validationErrors
+                For Each err As String In validationErrors
                     Console.WriteLine($"  - {err}")
                 Next
                 Return False

@@ -70,9 +70,9 @@ Partial Public Class Variables
     Private SetupInfoTemp As SetupInfo
     Private Alarm11 As Alarm1
     Private Alarm22 As Alarm2
-    Private Limit As Profile.Core.Limit
-    Private SetupGraph As Profile.Core.SetupGraph
-    Private Tune As Profile.Core.Tune
+    Private Limit As Limit
+    Private SetupGraph As SetupGraph
+    Private Tune As Tune
     Private DataLogSetup As DataLogSetup
     Private SoftAlarms As SoftAlarms
     Private ProfileEditor As ProfileEditor
