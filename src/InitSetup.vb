@@ -1,4 +1,5 @@
 Imports System.IO
+Imports Profile.Utility.MainStartup
 Public Class InitSetup
     ''' <summary>
     ''' Collapses a port list to its distinct non-zero values. They keep their first-seen order and

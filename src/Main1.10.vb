@@ -95,7 +95,6 @@ Partial Public Class Main1
         End Select
     End Function
 
-    Public SQLDataTable As DataTable
 
 
 ''STOP____________________________________________________________________________________
@@ -321,7 +320,6 @@ Private Sub HandleDataLoggingAfterStop()
 End Sub
 
 ' Property for profile folder path
-Public Property ProfileFolderPath As String
 
 ''' <summary>
 ''' Rebuilt on every read from the shared application data folder. On a typical Windows install this

@@ -3,21 +3,10 @@ Imports System.IO
 Partial Public Class Main1
     Inherits System.Windows.Forms.UserControl
 
-    ''' <summary>
-    ''' FreezeChart sets this and StartChart clears it. While it is True, IsChartReadyForData
-    ''' returns False, so SafeAddDataPoint drops incoming samples.
-    ''' </summary>
-    Public IsChartFrozen As Boolean
-    ''' <summary>
-    ''' This is the second flag that IsChartReadyForData checks. StartChart resets it to False
-    ''' together with the frozen and paused flags.
-    ''' </summary>
-    Private IsChartStopped As Boolean
 
     ' FORMS DECLARED HERE
     'initialize profile data collection for outer and inner error values
 
-    Public SQLDataTable As DataTable
 
     ' Enhanced initialization methods
     Private Sub EnableDataLogging()

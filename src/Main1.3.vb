@@ -249,15 +249,6 @@ Partial Public Class Main1
     Public JoinedProfiles As New List(Of String)()
 
     Public IsChartPaused As Boolean = False
-    ''' <summary>
-    ''' A value type, so List(Of BufferedDataPoint) hands out copies and the compiler rejects
-    ''' BufferedDataPoints(i).PV1 = x. To change an entry, copy it out, change the copy and assign
-    ''' it back to the same index.
-    ''' </summary>
-    Private Structure BufferedDataPoint
-        Public PV1 As Double
-        Public PV2 As Double
-    End Structure
     Private BufferedDataPoints As New List(Of BufferedDataPoint)()
 
     Private _annotationMode As Boolean = False
@@ -265,10 +256,10 @@ Partial Public Class Main1
     Dim _processDataStore As New ProcessDataStore
 
     ''' <summary>
-    ''' Declared without New. If ProgramTimes is a class this stays Nothing until assigned; if it is
+    ''' Declared without New. If ProfileTimes is a class this stays Nothing until assigned; if it is
     ''' a structure it holds default field values.
     ''' </summary>
-    Dim ProgramTiming As ProgramTimes
+    Dim ProgramTiming As ProfileTimes
 
     Dim RunEndTime As String = ""               'time program ended and print to report
     Dim RunStartTime As String = ""             'time program was started and print to report
@@ -832,7 +823,7 @@ Partial Public Class Main1
     ''' Declared without As, so the field is typed Object, though it holds a DataTable; members
     ''' reached through it are late bound.
     ''' </summary>
-    Dim SQLDataTable = New DataTable   'Rows retrieved from SQL
+    Public SQLDataTable = New DataTable   'Rows retrieved from SQL
 
     Dim MCT4Config As Integer = 0
 
@@ -840,9 +831,9 @@ Partial Public Class Main1
     ''' Also typed Object for lack of an As clause, holding a boxed Integer. ProfileDataStartAddr
     ''' below holds 16588, the same number as ActiveProfileAddr.
     ''' </summary>
-    Dim CurrentProfileAddr = 18566
+    Public CurrentProfileAddr = 18566
 
-    Dim ProfileDataStartAddr = 16588
+    Public ProfileDataStartAddr = 16588
 
     ''' <summary>
     ''' Forty fields, each set by its own CreateProfile.DataTable() call during construction, so all
@@ -1586,14 +1577,6 @@ Partial Public Class Main1
 
 #Region " ZoneAlarmState Class "
 
-    ''' <summary>
-    ''' A value type holding one Boolean. The array below has an upper bound of 6, giving seven
-    ''' entries, all with HistoryEnabled False until set. Array elements, unlike List items, are
-    ''' variables, so _zoneAlarmStates(3).HistoryEnabled = True changes the stored entry in place.
-    ''' </summary>
-    Private Structure ZoneAlarmState
-        Public HistoryEnabled As Boolean ' True if history alarm latch is enabled for logging
-    End Structure
 
     ' Per-zone alarm state array (indices 1-6; index 0 unused, 1-based zones)
     Private _zoneAlarmStates(6) As Main1.ZoneAlarmState

@@ -6,12 +6,6 @@ Partial Public Class Main1
 
 
 
-    Public IsChartFrozen As Boolean
-    ''' <summary>
-    ''' For profiles 1 to 40 this is 3500 + 10 × (profile − 1); for example, profile 4 gives 3530.
-    ''' Profile 0 also gives 3500.
-    ''' </summary>
-    Public CurrentProfileAddr As Integer
 
     ''' <summary>
     ''' Takes a value from the on-screen keyboard and writes it to channel 3. It then reads the

@@ -9,11 +9,6 @@ Imports System.Threading
 Partial Public Class Main1
     Inherits System.Windows.Forms.UserControl
 
-    ''' <summary>
-    ''' Set from the profile number for channels 1 to 3. Numbers above 40 leave the previous value
-    ''' in place.
-    ''' </summary>
-    Public CurrentProfileAddr As Integer
 
     ''' <summary>
     ''' Polls the controller once a second and pushes the results to this panel's labels and toggles

@@ -88,12 +88,6 @@ Partial Public Class Main1
 
     Public ManualStatus As Integer
 
-    ''' <summary>
-    ''' The chart has four independent state Booleans: IsChartFrozen here, IsChartStopped,
-    ''' IsChartPaused and _chartDisplayPaused. Setting one does not change the others.
-    ''' </summary>
-    Public IsChartFrozen As Boolean
-    Private IsChartStopped As Boolean
 
     ''' <summary>
     ''' Dim at class level declares Private fields. These four Long values are 64-bit and start at
@@ -356,9 +350,6 @@ Partial Public Class Main1
     ''' Accumulator starts at 0.0.
     ''' </summary>
     Public Chart1Accumulator As Double
-    Public SQLDataTable As DataTable
-    Public CurrentProfileAddr As Integer
-    Public ProfileDataStartAddr As Integer
 
     ''' <summary>
     ''' Cascade crossover type, active set and total are scalar Integers, while the non-cascade

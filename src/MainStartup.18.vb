@@ -28,7 +28,6 @@ Partial Public Class MainStartup
 
 #Region "Helper Routines"
     Private Const ThrottleWindowSeconds As Integer = 30
-    Private Const MiniDumpWithUnloadedModules As Integer = 16
     Private Const MiniDumpWithProcessThreadData As Integer = 32
 #End Region
     ''' <summary>
