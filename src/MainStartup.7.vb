@@ -27,34 +27,34 @@ Partial Public Class MainStartup
     ''' Rolling history of the last 10 file operations, kept by LogFileOperation, which locks on the
     ''' list object itself; other code reading it should take the same lock.
     ''' </summary>
-    Public ReadOnly FileOperationLog As List(Of FileOperation)
+    Public ReadOnly FileOperationLog As New List(Of FileOperation)
     ''' <summary>
     ''' Rolling history of the last 10 user actions, appended and trimmed by LogUserAction while
     ''' holding a lock on this list.
     ''' </summary>
-    Public ReadOnly UserActions As List(Of UserAction)
+    Public ReadOnly UserActions As New List(Of UserAction)
     ''' <summary>
     ''' Rolling history of the last 10 memory snapshots, appended and trimmed by LogMemorySnapshot
     ''' under a lock on this list.
     ''' </summary>
-    Public ReadOnly MemorySnapshots As List(Of MemorySnapshot)
+    Public ReadOnly MemorySnapshots As New List(Of MemorySnapshot)
     ''' <summary>
     ''' Maps a port control name to the path passed to FlushLogBuffer when that port's buffer
     ''' reaches 50 entries; a name present in logBuffer but missing here makes the dictionary
     ''' indexer throw KeyNotFoundException during the flush.
     ''' </summary>
-    Public ReadOnly ComFilePaths As Dictionary(Of String, String)
+    Public ReadOnly ComFilePaths As New Dictionary(Of String, String)
     ''' <summary>
     ''' Text form of file operations, capped at 1000 lines by LogFileOperation, with the oldest
     ''' removed first.
     ''' </summary>
-    Private ReadOnly inMemoryLog As List(Of String)
+    Private ReadOnly inMemoryLog As New List(Of String)
     ''' <summary>
     ''' Per-port message lists keyed by control name; BufferLogMessage rejects any name not already
     ''' a key, so every port that logs must be registered here first, and each list is locked on its
     ''' own so ports do not block each other.
     ''' </summary>
-    Private ReadOnly logBuffer As ConcurrentDictionary(Of String, List(Of String))
+    Private ReadOnly logBuffer As New ConcurrentDictionary(Of String, List(Of String))
 
     ''' <summary>
     ''' Builds one multi-line report in a fixed order: interfaces, DNS, gateways, TCP counters, up
