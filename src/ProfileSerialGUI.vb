@@ -93,7 +93,7 @@ Public Class ProfileSerialGUI
                         ' Allow processing if the read is OK (0) or if it was successfull, but had to wait for the instrument (23).
                         If result = 0 OrElse result = 23 Then
                             'V8.0m Add variable to hold last device to communicate
-                            If ControlMain.connection <> 0 Then MainStartup.LastSerialComs = RowNum + 1
+                            If ControlMain.ComPort.Connection <> 0 Then MainStartup.LastSerialComs = RowNum + 1
 
                             ' Every Register call inside a case passes that case's own handle as
                             ' its first argument and an offset within its data as the second, so
