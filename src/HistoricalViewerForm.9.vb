@@ -465,7 +465,7 @@ Partial Public Class HistoricalViewerForm
                 Dim fields$() = SplitCsvLine(allLines(i))
                 If notesIdx < fields.Length AndAlso
                    fields(notesIdx).Trim().Equals("Data Log Ended", StringComparison.OrdinalIgnoreCase) Then
-                    dataEndLine = i - 3
+                    dataEndLine = i - 2
                     If dataEndLine < 1 Then dataEndLine = 1
                     Exit For
                 End If

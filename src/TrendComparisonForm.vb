@@ -432,6 +432,9 @@ Partial Public Class TrendComparisonForm
     End Sub
 
     Private Sub lstTrendSessions_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles lstTrendSessions.ItemCheck
+        ' Checks made by the constructor come before the window exists, when BeginInvoke would
+        ' throw; the designer's delta state already fits the one session a caller pre-selects.
+        If Not IsHandleCreated Then Return
         ' Use BeginInvoke to update after the check state changes
         BeginInvoke(New Action(Sub()
                                    UpdateDeltaControlState()
