@@ -2,6 +2,9 @@ Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Windows.Forms
 
+' Forms of tests running side by side would share Application.OpenForms, which the theme toggle walks.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class IntegrationsTests
 
     Private Shared Sub Pump(done As Func(Of Boolean), Optional timeoutMs As Integer = 5000)
