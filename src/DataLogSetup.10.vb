@@ -1,9 +1,6 @@
 Partial Public Class DataLogSetup
     Inherits Form
 
-    Private Property btnStartLogging As Button
-    Private Property btnStopLogging As Button
-
     ''' <summary>
     ''' Turns the stored units index into a unit name: 0 gives Seconds, 1 gives Minutes and 2 gives
     ''' Hours. Any other index, such as 5 or -1, gives Seconds. So does any exception raised while

@@ -475,6 +475,10 @@ Partial Public Class DataLogSetup
                 Exit Sub
             End If
 
+            mainControl.StartDataLoggingSession(txtSessionName.Text)
+            UpdateLoggingStatus()
+            SetInputsEnabled(False)
+
         Catch ex As Exception
             MessageBox.Show("Error starting logging session:" & vbNewLine & ex.Message,
                            "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
