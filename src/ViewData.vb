@@ -608,7 +608,7 @@ Public Class ViewData
                         ' Key and IV are both derived from the audit password. The same derivation
                         ' is used in every encrypt and decrypt call in this class, which lets
                         ' files written at stop time be read here.
-                        key = Key.CreateKey(MainStartup.AuditPassword) ' the key used to decrypt the target file
+                        key = Profile.Utility.Key.CreateKey(MainStartup.AuditPassword) ' the key used to decrypt the target file
                         IV = IVector.CreateIV(MainStartup.AuditPassword)
 
                         ' The source of the decryption is the controller's current data log file,
@@ -684,7 +684,7 @@ Public Class ViewData
                     Dim data As String = ""
                     Dim number As String = ""
                     Dim strSourceFile As String = FileName ' put in data log file name here
-                    key = Key.CreateKey(MainStartup.AuditPassword) ' the key used to decrypt the target file
+                    key = Profile.Utility.Key.CreateKey(MainStartup.AuditPassword) ' the key used to decrypt the target file
                     IV = IVector.CreateIV(MainStartup.AuditPassword)
                     ' Decryption must finish before GetCsvData reads the temporary CSV on the next
                     ' line.
@@ -851,7 +851,7 @@ Public Class ViewData
                     ControlMain.strFileToDecrypt = strFileToDecrypt
                     Dim key() As Byte
                     Dim IV() As Byte
-                    key = Key.CreateKey(Password)
+                    key = Profile.Utility.Key.CreateKey(Password)
                     IV = IVector.CreateIV(Password)
 
                     ' Encrypts the temp CSV into the destination with the password-derived key and
@@ -891,7 +891,7 @@ Public Class ViewData
 
         Dim strSourceFile As String = filename2
 
-        key = Key.CreateKey(MainStartup.AuditPassword) ' the key used to decrypt the target file
+        key = Profile.Utility.Key.CreateKey(MainStartup.AuditPassword) ' the key used to decrypt the target file
         IV = IVector.CreateIV(MainStartup.AuditPassword)
         ' Uses the same audit-password key and IV as encryption at stop time. A different password
         ' gives a different key.
