@@ -51,6 +51,19 @@ Public Class DataTests
         Assert.False(SignVerify.File(xml))
     End Sub
 
+    ' Job 6: the report editor saves the report set-up that the report reads back for its controller.
+    <Fact>
+    Public Sub ReportEditorSavesTheSettingsTheReportReads()
+        Dim setup As New SetupInfo With {.WelvimexNumber = 47}
+        Using editor As New ReportEditorForm(Nothing, setup, New ReportMgr())
+            editor.Show()
+            editor.Controls.Find("txtTitle1", True).Single().Text = "Cure Oven 7"
+            CType(editor.Controls.Find("btnSave", True).Single(), Windows.Forms.Button).PerformClick()
+        End Using
+        Assert.True(CBool(setup.ViewReportNode))
+        Assert.Equal("Cure Oven 7", GetReport.Readfile(New ReportMgr(), "ReportSettings47.XML").TitleLbl1)
+    End Sub
+
     ' Job 7: an alarm notice goes by SMTP to the server on the e-mail settings (a local one here).
     <Fact>
     Public Sub AlarmEmailReachesTheLocalSmtpServer()
