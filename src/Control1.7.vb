@@ -69,6 +69,96 @@ Partial Public Class Control1
         End Try
     End Sub
 
+    Private Sub RampActionCmboBx1_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RampActionCmboBx1.DropDown
+        TempValue = RampActionCmboBx1.SelectedItem
+    End Sub
+    Private Sub RampActionCmboBx2_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RampActionCmboBx2.DropDown
+        TempValue = RampActionCmboBx2.SelectedItem
+    End Sub
+
+    ''' <summary>
+    ''' Zones 1, 3 and 4's ramp action, as RampActionCmboBx2_SelectedIndexChanged does for zone 2.
+    ''' </summary>
+    Private Sub RampActionCmboBx_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As EventArgs) Handles RampActionCmboBx1.SelectedIndexChanged, RampActionCmboBx3.SelectedIndexChanged, RampActionCmboBx4.SelectedIndexChanged
+        Dim Zone As Integer = If(sender Is RampActionCmboBx1, 1, If(sender Is RampActionCmboBx3, 3, 4))
+        Dim Addr = {ControlMain.RampActionAddr1, ControlMain.RampActionAddr2, ControlMain.RampActionAddr3, ControlMain.RampActionAddr4}(Zone - 1)
+        Dim ZoneName = {SetupInfoTemp.ZoneName1, SetupInfoTemp.ZoneName2, SetupInfoTemp.ZoneName3, SetupInfoTemp.ZoneName4}(Zone - 1)
+        WriteRampCombo(CType(sender, ComboBox), {62, 88, 85, 13}, Addr, "Change Ramp Action " & ZoneName)
+    End Sub
+
+    ''' <summary>
+    ''' Ramp scale of zones 1 to 4: Hours writes 39 and Minutes 57 to RampScaleAddrN.
+    ''' </summary>
+    Private Sub RampScaleCmboBx_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As EventArgs) Handles RampScaleCmboBx1.SelectedIndexChanged, RampScaleCmboBx2.SelectedIndexChanged, RampScaleCmboBx3.SelectedIndexChanged, RampScaleCmboBx4.SelectedIndexChanged
+        Dim Zone As Integer = Array.IndexOf({RampScaleCmboBx1, RampScaleCmboBx2, RampScaleCmboBx3, RampScaleCmboBx4}, sender) + 1
+        Dim Addr = {ControlMain.RampScaleAddr1, ControlMain.RampScaleAddr2, ControlMain.RampScaleAddr3, ControlMain.RampScaleAddr4}(Zone - 1)
+        Dim ZoneName = {SetupInfoTemp.ZoneName1, SetupInfoTemp.ZoneName2, SetupInfoTemp.ZoneName3, SetupInfoTemp.ZoneName4}(Zone - 1)
+        WriteRampCombo(CType(sender, ComboBox), {39, 57}, Addr, "Change Ramp Scale " & ZoneName)
+    End Sub
+
+    ' The body of RampActionCmboBx2_SelectedIndexChanged for any ramp list: optional re-login, the
+    ' code of the chosen item to Addr + RuiOffset, then the audit against the value kept on DropDown.
+    Private Sub WriteRampCombo(Box As ComboBox, Codes As Integer(), Addr As Integer, AuditText As String)
+        Try
+            If IsLoaded And Box.SelectedIndex >= 0 And Box.SelectedIndex < Codes.Length Then
+                If MainStartup.Menus.ReAuthenticationCkBx = True Then
+                    Login1.ShowDialog()
+                End If
+                If Login1.DialogResult = Windows.Forms.DialogResult.OK And MainStartup.LoginFlag Or MainStartup.Menus.ReAuthenticationCkBx = False Then
+                    ComPort.PresetSingleRegister(0, CShort(SetupInfoTemp.NetworkAddr), Addr + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
+                    ComPort.set_Register(0, 0, Codes(Box.SelectedIndex))
+                    ComPort.UpdateOnce(0)
+                    WaitFor.F4CommOK(ComPort)
+                    Login1.Dispose()
+                Else : MessageBox.Show("Invalid Login Attempt, Parameter will not be changed!")
+                    Login1.Dispose()
+                End If
+                If TempValue IsNot Box.SelectedItem.ToString And TempValue IsNot "" Then
+                    AddAudit.Controller(ControlMain, TempValue, Box.SelectedItem.ToString, AuditText, SetupInfoTemp, DataLogSettingsTemp)
+                End If
+            End If
+        Catch
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Single setpoint of loop 2, as SingleSPCkBx1_CheckedChanged does for loop 1: channel 0 writes
+    ''' 63 (on) or 62 (off), F4 channels 1 to 3 write 1 or 0, to CascadeSingleSPAddr2.
+    ''' </summary>
+    Private Sub SingleSPCkBx2_CheckedChanged(sender As Object, e As EventArgs) Handles SingleSPCkBx2.CheckedChanged
+        Call SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Me, Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph,
+                 PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
+        Try
+            If IsLoaded = False Or SetupInfoTemp Is Nothing Then Exit Sub
+            If MainStartup.Menus.ReAuthenticationCkBx = True Then
+                Login1.ShowDialog()
+            End If
+            If ((Login1.DialogResult = System.Windows.Forms.DialogResult.OK And MainStartup.LoginFlag = True)) Or (MainStartup.Menus.ReAuthenticationCkBx = False) Then
+                TempValue = (Not SingleSPCkBx2.Checked).ToString
+                Dim Value As Integer
+                If SetupInfoTemp.F4ChannelNumber = 0 Then
+                    Value = If(SingleSPCkBx2.Checked, 63, 62)
+                ElseIf SetupInfoTemp.F4ChannelNumber < 4 Then
+                    Value = If(SingleSPCkBx2.Checked, 1, 0)
+                Else
+                    Exit Sub
+                End If
+                ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), ControlMain.CascadeSingleSPAddr2 + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
+                ComPort.Register(0, 0) = Value
+                ComPort.UpdateOnce(0)
+                If WaitFor.F4CommOK(ComPort) Then
+                    ControlMain.SingleSP2 = SingleSPCkBx2.Checked
+                End If
+                AddAudit.Controller(ControlMain, TempValue, SingleSPCkBx2.Checked.ToString, "Single Setpoint CheckBox " & SetupInfoTemp.ZoneName2, SetupInfoTemp, DataLogSettingsTemp)
+                Login1.Dispose()
+            Else
+                MessageBox.Show("Invalid Login Attempt, Parameter will not be changed!")
+                Login1.Dispose()
+            End If
+        Catch
+        End Try
+    End Sub
+
     ''' <summary>
     ''' TempValue is one shared field, so whichever dropdown opened last sets the old value that the
     ''' next audit will use.

@@ -644,8 +644,8 @@ Partial Public Class MCT4Setup
         Dim b As Boolean = False
         Dim x() As Object
         Dim y() As Object
-        x = IP1.Split(".", StringSplitOptions.None)
-        y = IP2.Split(".", StringSplitOptions.None)
+        x = IP1.Split({"."}, StringSplitOptions.None)
+        y = IP2.Split({"."}, StringSplitOptions.None)
         If x(0) = y(0) And x(1) = y(1) And x(2) = y(2) Then
             b = True
         End If

@@ -447,7 +447,7 @@ Partial Public Class PM_Setup
 
         ' Splitting on the same comma used for joining gives back each kept address as one
         ' element, in the order the adapters returned them.
-        Return strIPs.Split(",", StringSplitOptions.None)
+        Return strIPs.Split({","}, StringSplitOptions.None)
     End Function
 
 End Class

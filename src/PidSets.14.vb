@@ -688,6 +688,100 @@ Partial Public Class PidSets
             End If
         End If
     End Sub
+    ''' <summary>
+    ''' Commits the fourth crossover (4-5), with cache slot 3 and register offset 6.
+    ''' </summary>
+    Private Sub Crossover4TxBx_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Crossover4TxBx.Validating
+        If IsLoaded = True Then
+            Dim CrossOverValue As Double
+            Dim ParameterLength As Integer = 160
+            Dim ChangeHolder As Double = 0
+            Dim PIDSet As Integer = 0
+            Dim PIDSetCrsvrAddr As Integer = ControlMain.PIDSetCrsOvrAddr
+
+            If ZoneCmBx.SelectedItem.ToString.Contains("PID 1") = True Then
+                PIDSet = 0
+            End If
+            If ZoneCmBx.SelectedItem.ToString.Contains("PID 2") = True Then
+                PIDSet = 1
+            End If
+            If ZoneCmBx.SelectedItem.ToString.Contains("PID 3") = True Then
+                PIDSet = 2
+            End If
+            If ZoneCmBx.SelectedItem.ToString.Contains("PID 4") = True Then
+                PIDSet = 3
+            End If
+            If ZoneCmBx.SelectedItem.ToString.Contains("Cascade") = True Then
+                PIDSet = 4
+                PIDSetCrsvrAddr = 4118
+            End If
+
+            If Double.TryParse(Crossover4TxBx.Text, CrossOverValue) Then
+                If CrossOverValue >= 0 And CrossOverValue < 100000 Then
+                    Select Case PIDSet                                 'Since this is only one parameter they can all get updated with the same update
+                        Case 0
+                            ChangeHolder = ControlMain.PIDSetCrsOverValue1(3)
+                            ControlMain.PIDSetCrsOverValue1(3) = CrossOverValue
+                        Case 1
+                            ChangeHolder = ControlMain.PIDSetCrsOverValue2(3)
+                            ControlMain.PIDSetCrsOverValue2(3) = CrossOverValue
+                        Case 2
+                            ChangeHolder = ControlMain.PIDSetCrsOverValue3(3)
+                            ControlMain.PIDSetCrsOverValue3(3) = CrossOverValue
+                        Case 3
+                            ChangeHolder = ControlMain.PIDSetCrsOverValue4(3)
+                            ControlMain.PIDSetCrsOverValue4(3) = CrossOverValue
+                        Case 4
+                            ChangeHolder = ControlMain.CasWELVIMEXPidSetsOut1(3)
+                            ControlMain.CasWELVIMEXPidSetsOut1(3) = CrossOverValue
+                            PIDSet = 0
+                    End Select
+                    ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, PIDSetCrsvrAddr + 6 + (PIDSet * ParameterLength), 2, MainStartup.UpdateRate0)
+                    ComPort.Float(0, 0) = CrossOverValue
+                    ComPort.UpdateOnce(0)
+
+                    If MainStartup.Menus.AuditEnableCkBx = True Then
+                        AddAudit.Controller(ControlMain, ChangeHolder.ToString, CrossOverValue.ToString, "Changed Crossover 4-5 " & ZoneCmBx.SelectedItem.ToString.ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    End If
+                Else
+                    MessageBox.Show("Enter a Crossover Value between 0-99,999 F")
+                    e.Cancel = True
+                End If
+            Else
+                MessageBox.Show("Not a valid number, please enter a valid number!")
+                e.Cancel = True
+            End If
+        End If
+    End Sub
+    ''' <summary>
+    ''' Writes the crossover type of the loop chosen in ZoneCmBx: "Process Value" is code 241 (the
+    ''' code the display maps to index 0) and "Set point" is 85, the set point code of the ramp
+    ''' action list. Cascade writes CascadeCrossOvrTypeAddr.
+    ''' </summary>
+    Private Sub CrossOvrTypeCmBx_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CrossOvrTypeCmBx.SelectedIndexChanged
+        If IsLoaded = True And CrossOvrTypeCmBx.SelectedIndex >= 0 And ZoneCmBx.SelectedItem IsNot Nothing Then
+            Dim PIDSet As Integer = 0
+            Dim Addr As Integer = ControlMain.PIDSetCrsOvrTypeAddr
+            For n = 1 To 4
+                If ZoneCmBx.SelectedItem.ToString.Contains("PID " & n) Then PIDSet = n - 1
+            Next
+            If ZoneCmBx.SelectedItem.ToString.Contains("Cascade") = True Then
+                PIDSet = 0
+                Addr = ControlMain.CascadeCrossOvrTypeAddr
+            End If
+            Dim Code As Integer = If(CrossOvrTypeCmBx.SelectedIndex = 0, 241, 85)
+            ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, Addr + PIDSet * 160, MainStartup.UpdateRate0)
+            ComPort.Register(0, 0) = Code
+            ComPort.UpdateOnce(0)
+            If WaitFor.F4CommOK(ComPort) = True And Addr = ControlMain.PIDSetCrsOvrTypeAddr Then
+                ControlMain.CrossOvrType1(PIDSet) = Code
+            End If
+            If MainStartup.Menus.AuditEnableCkBx = True Then
+                AddAudit.Controller(ControlMain, "", CrossOvrTypeCmBx.SelectedItem.ToString, "Changed Crossover Type " & ZoneCmBx.SelectedItem.ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+            End If
+        End If
+    End Sub
+
 #End Region
 #End Region
 End Class

@@ -135,4 +135,80 @@ Partial Class SoftAlarms
         End Get
     End Property
 
+    ' Stands for each alarm's former GroupBox: a tab page of AlarmTabControl and its panel.
+    Friend Class GroupBoxShim
+        Private ReadOnly _tabPage As TabPage
+        Private ReadOnly _panel As RoundedPanel
+        Private ReadOnly _tabControl As TabControl
+
+        Public Sub New(tabPage As TabPage, panel As RoundedPanel, tabControl As TabControl)
+            _tabPage = tabPage
+            _panel = panel
+            _tabControl = tabControl
+        End Sub
+
+        Public ReadOnly Property Panel As RoundedPanel
+            Get
+                Return _panel
+            End Get
+        End Property
+
+        Public Shared Widening Operator CType(shim As GroupBoxShim) As System.Windows.Forms.Control
+            Return If(shim Is Nothing, Nothing, shim._panel)
+        End Operator
+
+        Public Property Visible As Boolean
+            Get
+                Return _tabControl.TabPages.Contains(_tabPage)
+            End Get
+            Set(value As Boolean)
+                If value Then
+                    If Not _tabControl.TabPages.Contains(_tabPage) Then
+                        _tabControl.TabPages.Add(_tabPage)
+                    End If
+                Else
+                    If _tabControl.TabPages.Contains(_tabPage) Then
+                        _tabControl.TabPages.Remove(_tabPage)
+                    End If
+                End If
+            End Set
+        End Property
+
+        Public Property Text As String
+            Get
+                Return _tabPage.Text
+            End Get
+            Set(value As String)
+                _tabPage.Text = value
+                _panel.TitleText = value
+            End Set
+        End Property
+
+        Public Property BackColor As Color
+            Get
+                Return _panel.BackColor
+            End Get
+            Set(value As Color)
+                _panel.BackColor = value
+            End Set
+        End Property
+
+        Public Property ForeColor As Color
+            Get
+                Return _panel.ForeColor
+            End Get
+            Set(value As Color)
+                _panel.ForeColor = value
+            End Set
+        End Property
+
+        Public Property Enabled As Boolean
+            Get
+                Return _panel.Enabled
+            End Get
+            Set(value As Boolean)
+                _panel.Enabled = value
+            End Set
+        End Property
+    End Class
 End Class

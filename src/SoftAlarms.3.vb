@@ -439,80 +439,39 @@ Partial Public Class SoftAlarms
         End If
     End Sub
 
-    ' Stands for each alarm's former GroupBox: a tab page of AlarmTabControl and its panel.
-    Friend Class GroupBoxShim
-        Private ReadOnly _tabPage As TabPage
-        Private ReadOnly _panel As RoundedPanel
-        Private ReadOnly _tabControl As TabControl
+    Private Sub AlmResetBtn7_Click(sender As Object, e As EventArgs) Handles AlmResetBtn7.Click
+        SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22,
+    FileName, Me.Tune, Me.DataLogSetup, Me.Limit, Me.ViewData, Me.SetupEdit, Me.F4SetupEdit,
+        Me, Me.ProfileEditor, Me.SetupGraph, Me.PMSetupEdit, DataLogSettingsTemp, Me.Variables, Me.Analog,
+        Me.Database, ReportSettingsTemp, Me.Tolerance, Me.PidSets)
 
-        Public Sub New(tabPage As TabPage, panel As RoundedPanel, tabControl As TabControl)
-            _tabPage = tabPage
-            _panel = panel
-            _tabControl = tabControl
-        End Sub
+        If (Menus.ReAuthenticationCkBx = True) Then
+            Login1.ShowDialog()
+        End If
+        If ((Login1.DialogResult = (System.Windows.Forms.DialogResult.OK) And (LoginFlag = True)) Or (Menus.ReAuthenticationCkBx = False)) Then
+            AddAudit.Controller(ControlMain, "NA", "NA", "Reset Soft Alarm 7", SetupInfoTemp, DataLogSettingsTemp)
+            ControlMain.HighAlarmClearFlg7 = True
+            ControlMain.LowAlarmClearFlg7 = True
+        End If
+    End Sub
 
-        Public ReadOnly Property Panel As RoundedPanel
-            Get
-                Return _panel
-            End Get
-        End Property
+    Private Sub AlmResetBtn8_Click(sender As Object, e As EventArgs) Handles AlmResetBtn8.Click
+        SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22,
+    FileName, Me.Tune, Me.DataLogSetup, Me.Limit, Me.ViewData, Me.SetupEdit, Me.F4SetupEdit,
+        Me, Me.ProfileEditor, Me.SetupGraph, Me.PMSetupEdit, DataLogSettingsTemp, Me.Variables, Me.Analog,
+        Me.Database, ReportSettingsTemp, Me.Tolerance, Me.PidSets)
 
-        Public Shared Widening Operator CType(shim As GroupBoxShim) As System.Windows.Forms.Control
-            Return If(shim Is Nothing, Nothing, shim._panel)
-        End Operator
+        If (Menus.ReAuthenticationCkBx = True) Then
+            Login1.ShowDialog()
+        End If
+        If ((Login1.DialogResult = (System.Windows.Forms.DialogResult.OK) And (LoginFlag = True)) Or (Menus.ReAuthenticationCkBx = False)) Then
+            AddAudit.Controller(ControlMain, "NA", "NA", "Reset Soft Alarm 8", SetupInfoTemp, DataLogSettingsTemp)
+            ControlMain.HighAlarmClearFlg8 = True
+            ControlMain.LowAlarmClearFlg8 = True
+        End If
+    End Sub
 
-        Public Property Visible As Boolean
-            Get
-                Return _tabControl.TabPages.Contains(_tabPage)
-            End Get
-            Set(value As Boolean)
-                If value Then
-                    If Not _tabControl.TabPages.Contains(_tabPage) Then
-                        _tabControl.TabPages.Add(_tabPage)
-                    End If
-                Else
-                    If _tabControl.TabPages.Contains(_tabPage) Then
-                        _tabControl.TabPages.Remove(_tabPage)
-                    End If
-                End If
-            End Set
-        End Property
-
-        Public Property Text As String
-            Get
-                Return _tabPage.Text
-            End Get
-            Set(value As String)
-                _tabPage.Text = value
-                _panel.TitleText = value
-            End Set
-        End Property
-
-        Public Property BackColor As Color
-            Get
-                Return _panel.BackColor
-            End Get
-            Set(value As Color)
-                _panel.BackColor = value
-            End Set
-        End Property
-
-        Public Property ForeColor As Color
-            Get
-                Return _panel.ForeColor
-            End Get
-            Set(value As Color)
-                _panel.ForeColor = value
-            End Set
-        End Property
-
-        Public Property Enabled As Boolean
-            Get
-                Return _panel.Enabled
-            End Get
-            Set(value As Boolean)
-                _panel.Enabled = value
-            End Set
-        End Property
-    End Class
+    ' The label's text is written by Main.dm's CheckHighAlarm; nothing more happens on a change.
+    Private Sub HighAlmLbl1_TextChanged(sender As Object, e As EventArgs) Handles HighAlmLbl1.TextChanged
+    End Sub
 End Class

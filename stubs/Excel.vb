@@ -77,7 +77,7 @@ Namespace Microsoft.Office.Interop.Excel
             doc.Save(CStr(Filename))
         End Sub
 
-        Public Sub Close()
+        Public Sub Close(Optional SaveChanges As Object = Nothing)
         End Sub
     End Class
 
