@@ -207,7 +207,7 @@ Public Class InsertStepCommand
 
     Public Sub Undo() Implements IProfileCommand.Undo
         ' Remove the inserted row
-        If _insertedRow IsNot Nothing AndAlso _table.Rows.Contains(_insertedRow) Then
+        If _insertedRow IsNot Nothing AndAlso _table.Rows.IndexOf(_insertedRow) >= 0 Then
             ' Removing the exact row object is preferred because other edits may have moved it
             ' away from _insertIndex.
             _table.Rows.Remove(_insertedRow)
