@@ -499,7 +499,7 @@ Public Class DataTableProgramManager
             Dim program As AutomaticProgram = DataTableProgramConverter.LoadProgramFromDataTable(dataTable)
             Dim errors As List(Of String) = program.Validate()
             If errors.Count > 0 Then
-                For Each err In errors
+                For Each err As String In errors
                 Next
                 Return False
             End If

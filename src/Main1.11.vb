@@ -38,7 +38,7 @@ Partial Public Class Main1
     Private Sub Main1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Chart.setLicenseCode("YOUR-CHARTDIRECTOR-LICENSE-CODE")
-            Dim avaliableColors As ThemeColors = ThemeManager.Colors
+            Dim avaliableColors As ThemeManager.ThemeColors = ThemeManager.Colors
             ' If the selected tab on the startup form is disabled, the load stops here and nothing
             ' below runs, including the toggle array, timers and the logging service.
             If My.Forms.MainStartup.MainTab.SelectedTab.Enabled = False Then

@@ -556,7 +556,7 @@ Partial Public Class Main1
             Try
                 Dim formFound As Boolean = False
 
-                For Each form As Form In My.Application.OpenForms
+                For Each form As Form In Application.OpenForms
                     If form.Name = Database.Name Then
                         formFound = True
                         Exit For

@@ -109,25 +109,25 @@ Partial Public Class Main1
     ''' An upper bound of 99 gives 100 Integer slots, indices 0 through 99, all zero until filled;
     ''' index 100 is out of range.
     ''' </summary>
-    Dim MCT4Data(99) As Integer
+    Friend MCT4Data(99) As Integer
     ''' <summary>
     ''' Created by its field initializer once per Main1 instance, before the constructor body runs.
     ''' Nothing here replaces it, so whatever state it keeps lasts for the life of the control.
     ''' </summary>
-    Private modbusProcessor As MCT4ModbusProcessor = New MCT4ModbusProcessor()
+    Friend modbusProcessor As MCT4ModbusProcessor = New MCT4ModbusProcessor()
     Private HeaderCnt As Integer = 0
     Private _chartInitialized As Boolean = False
     ''' <summary>
     ''' Instantiated with New here, whereas ProgramTiming further down is only declared.
     ''' </summary>
-    Private _ProfileTime As New ProfileTimes
+    Friend _ProfileTime As New ProfileTimes
     ''' <summary>
     ''' Three pairs of current and previous values, all starting at 0.0. Because both members of
     ''' each pair are equal at start, comparing MaxTime with MaxTimeOld finds no change until one of
     ''' them is set.
     ''' </summary>
     Dim MaxTimeOld As Double = 0.0
-    Dim MaxTime As Double = 0.0
+    Friend MaxTime As Double = 0.0
     Dim MaxTimeOld2 As Double = 0.0
     Dim MaxTime2 As Double = 0.0
     Dim MaxTimeOld3 As Double = 0.0
@@ -148,10 +148,10 @@ Partial Public Class Main1
     Public IsChartFrozen = False
     Public IsChartStopped = False ' Variable to track chart state
 
-    Dim MCT4RampUnit As Integer = 0
-    Dim MCT4DwellUnit As Integer = 0
-    Dim InitialPV1 As String = ""
-    Dim InitialPV2 As String = ""
+    Friend MCT4RampUnit As Integer = 0
+    Friend MCT4DwellUnit As Integer = 0
+    Friend InitialPV1 As String = ""
+    Friend InitialPV2 As String = ""
 
     ''' <summary>
     ''' StartNew both creates and starts the watch, so these four have been running since the field
@@ -165,8 +165,8 @@ Partial Public Class Main1
     ''' Created with New rather than StartNew, so it stays stopped and Elapsed reads zero until
     ''' Start or Restart is called.
     ''' </summary>
-    Private StopWatch4 As New Stopwatch()
-    Private StopWatch7 As Stopwatch = Stopwatch.StartNew()
+    Friend StopWatch4 As New Stopwatch()
+    Friend StopWatch7 As Stopwatch = Stopwatch.StartNew()
 
 
     ''' <summary>
@@ -197,12 +197,12 @@ Partial Public Class Main1
     ''' <summary>
     ''' Like DataBuffer, this starts as an empty DataTable with no columns or rows.
     ''' </summary>
-    Dim StoreDataTable As New DataTable
+    Friend StoreDataTable As New DataTable
     Dim DTest1 As Integer = 0
     Dim EvenFlag As Boolean = False
 
     ' Auto save Data log setup
-    Dim AutoSaveElapsedTime As Double = 0
+    Friend AutoSaveElapsedTime As Double = 0
 
     'Summary variables
     Public SummarySaveFlag As Boolean = False
@@ -253,7 +253,7 @@ Partial Public Class Main1
 
     Private _annotationMode As Boolean = False
 
-    Dim _processDataStore As New ProcessDataStore
+    Friend _processDataStore As New ProcessDataStore
 
     ''' <summary>
     ''' Declared without New. If ProfileTimes is a class this stays Nothing until assigned; if it is
@@ -263,19 +263,19 @@ Partial Public Class Main1
 
     Dim RunEndTime As String = ""               'time program ended and print to report
     Dim RunStartTime As String = ""             'time program was started and print to report
-    Dim ProfileCompleted As Integer = 0              'checks if current profile has completed running
-    Dim ProfileName As String = ""              'current profile name loaded and running
-    Dim DataFile As String = ""
+    Friend ProfileCompleted As Integer = 0              'checks if current profile has completed running
+    Friend ProfileName As String = ""              'current profile name loaded and running
+    Friend DataFile As String = ""
     Dim ProfileModified As String = ""
-    Dim OperatorName As String = ""
+    Friend OperatorName As String = ""
     Dim Batch As String = ""
 
     'SQL
     Dim Product1 As String = ""
     Dim Product2 As String = ""
-    Dim ProfileDate As String = ""
+    Friend ProfileDate As String = ""
     Dim OldProfileDate As String = ""
-    Dim ChangeFlag As Boolean = False
+    Friend ChangeFlag As Boolean = False
     Dim LogResetFlag As Boolean = False
 
     'Graphing
@@ -287,8 +287,8 @@ Partial Public Class Main1
     ''' <summary>
     ''' Both axis limits start at 0, so a range built from them before they are set has zero width.
     ''' </summary>
-    Dim MaxYAxisValue As Double = 0d
-    Dim MinYAxisValue As Double = 0d
+    Friend MaxYAxisValue As Double = 0d
+    Friend MinYAxisValue As Double = 0d
 
     ' Constant track of previous maxY and minY (for event log writing on axis rescale)
     Dim OldMaxy As Double = 0d
@@ -300,58 +300,58 @@ Partial Public Class Main1
     Dim IsMouseOverControl As Boolean
     Dim IsMouseOverControl2 As Boolean
     Public FileReadError As Integer = 0
-    Dim NetworkError As Boolean = False
-    Dim CommError As Boolean = False
+    Friend NetworkError As Boolean = False
+    Friend CommError As Boolean = False
 
     ''' <summary>
     ''' Its two comma-separated names line up with the two fields that DataRow starts with. Any
     ''' column added to one needs a matching field in the other, or the CSV columns drift apart.
     ''' </summary>
-    Dim HeaderRow As String = "Date,Time"
+    Friend HeaderRow As String = "Date,Time"
     ''' <summary>
     ''' Evaluated once when the control is constructed, not per reading. Uppercase MM is the month
     ''' and lowercase mm the minutes, so the first field is eight digits, month first, with no
     ''' separators, followed by a comma and a 24-hour time. DateAndTime.TimeOfDay returns a
     ''' DateTime, which is why it accepts a format string.
     ''' </summary>
-    Dim DataRow As String = DateTime.Now.ToString("MMddyyyy") & "," & DateAndTime.TimeOfDay.ToString("HH:mm:ss")
+    Friend DataRow As String = DateTime.Now.ToString("MMddyyyy") & "," & DateAndTime.TimeOfDay.ToString("HH:mm:ss")
     ''' <summary>
     ''' Chr(176) is U+00B0, the degree sign in both Latin-1 and Windows-1252, so both fields read as
     ''' degrees C. Units0 is Public and Units is private; they are separate strings and change
     ''' independently.
     ''' </summary>
     Public Units0 As String = Chr(176) & "C"
-    Dim Units As String = Chr(176) & "C"
+    Friend Units As String = Chr(176) & "C"
 
     Public PauseFlg As Boolean = False      'Used In Data history
     Public BatchOverideFlg As Boolean = False
 
     Public BatchRowCount As Integer = 0
 
-    Dim CommErrorCount As Integer = 0
+    Friend CommErrorCount As Integer = 0
 
     ''' <summary>
     ''' 2768 and 2928 differ by 160, the same stride that separates each loop's register block, as
     ''' with SetPoint1Addr 2782 and SetPoint2Addr 2942.
     ''' </summary>
-    Dim OpenLoopAddr1 As Integer = 2768
-    Dim OpenLoopAddr2 As Integer = 2928
-    Dim OpenLoopAddr3 As Integer = 3038       'replaces 3038 for output 1 & 2
-    Dim OpenLoopAddr4 As Integer = 3248       'replaces 3038 for output 1 & 2
+    Friend OpenLoopAddr1 As Integer = 2768
+    Friend OpenLoopAddr2 As Integer = 2928
+    Friend OpenLoopAddr3 As Integer = 3038       'replaces 3038 for output 1 & 2
+    Friend OpenLoopAddr4 As Integer = 3248       'replaces 3038 for output 1 & 2
 
-    Dim OpenLoopAlarm1 As Boolean = False     '634
-    Dim OpenLoopAlarm2 As Boolean = False     '644
-    Dim OpenLoopAlarm3 As Boolean = False     '654
-    Dim OpenLoopAlarm4 As Boolean = False     '674
+    Friend OpenLoopAlarm1 As Boolean = False     '634
+    Friend OpenLoopAlarm2 As Boolean = False     '644
+    Friend OpenLoopAlarm3 As Boolean = False     '654
+    Friend OpenLoopAlarm4 As Boolean = False     '674
 
-    Dim OpenLoopAlarmEnable1 As Boolean = False     '636
-    Dim OpenLoopAlarmEnable2 As Boolean = False     '646
-    Dim OpenLoopAlarmEnable3 As Boolean = False     '656
-    Dim OpenLoopAlarmEnable4 As Boolean = False     '676
+    Friend OpenLoopAlarmEnable1 As Boolean = False     '636
+    Friend OpenLoopAlarmEnable2 As Boolean = False     '646
+    Friend OpenLoopAlarmEnable3 As Boolean = False     '656
+    Friend OpenLoopAlarmEnable4 As Boolean = False     '676
 
-    Dim ProfileUsed As Boolean = False
-    Dim SetpointTemperature As String = ""
-    Dim SetpointTemperature2 As String = ""
+    Friend ProfileUsed As Boolean = False
+    Friend SetpointTemperature As String = ""
+    Friend SetpointTemperature2 As String = ""
     Dim Length10 As String = ""
     Dim TempHeatPwr As String = ""
     Dim Length11 As String = ""
@@ -385,9 +385,9 @@ Partial Public Class Main1
     ''' BandHigh and BandLow, like BandHigh2 and BandLow2 below, start at 1.0 rather than 0, while
     ''' their text forms start empty. Nothing here keeps the numeric and text fields in step.
     ''' </summary>
-    Dim BandLow As Double = 1.0
+    Friend BandLow As Double = 1.0
     Dim TempSPTemp As Double = 0.0
-    Dim BandHighTxt As String = ""
+    Friend BandHighTxt As String = ""
     Dim BandLowTxt As String = ""
 
     Dim MaxXAxisIndex As Integer = 0
@@ -395,13 +395,13 @@ Partial Public Class Main1
 
     ' Used for Cascade
     Dim BandHigh2 As Double = 1.0
-    Dim BandLow2 As Double = 1.0
+    Friend BandLow2 As Double = 1.0
     Dim TempSPTemp2 As Double = 0.0
-    Dim BandHighTxt2 As String = ""
+    Friend BandHighTxt2 As String = ""
     Dim BandLowTxt2 As String = ""
 
-    Dim Cascade1Used As Boolean = False
-    Dim Cascade2Used As Boolean = False
+    Friend Cascade1Used As Boolean = False
+    Friend Cascade2Used As Boolean = False
 
     ''' <summary>
     ''' Twenty-four readings named by group 1 to 6 and input 1 to 4, the same naming as
@@ -440,21 +440,21 @@ Partial Public Class Main1
     ''' so a row count compared with 50000.0 is compared exactly.
     ''' </summary>
     Dim MaxPoints As Single = 50000.0           'Number Of data lines to start new log file
-    Dim HighAlarmClearFlg1 As Boolean = False
-    Dim HighAlarmClearFlg2 As Boolean = False
-    Dim HighAlarmClearFlg3 As Boolean = False
-    Dim HighAlarmClearFlg4 As Boolean = False
-    Dim HighAlarmClearFlg5 As Boolean = False
-    Dim HighAlarmClearFlg6 As Boolean = False
+    Friend HighAlarmClearFlg1 As Boolean = False
+    Friend HighAlarmClearFlg2 As Boolean = False
+    Friend HighAlarmClearFlg3 As Boolean = False
+    Friend HighAlarmClearFlg4 As Boolean = False
+    Friend HighAlarmClearFlg5 As Boolean = False
+    Friend HighAlarmClearFlg6 As Boolean = False
     Dim HighAlarmClearFlg7 As Boolean = False
     Dim HighAlarmClearFlg8 As Boolean = False
 
-    Dim LowAlarmClearFlg1 As Boolean = False
-    Dim LowAlarmClearFlg2 As Boolean = False
-    Dim LowAlarmClearFlg3 As Boolean = False
-    Dim LowAlarmClearFlg4 As Boolean = False
-    Dim LowAlarmClearFlg5 As Boolean = False
-    Dim LowAlarmClearFlg6 As Boolean = False
+    Friend LowAlarmClearFlg1 As Boolean = False
+    Friend LowAlarmClearFlg2 As Boolean = False
+    Friend LowAlarmClearFlg3 As Boolean = False
+    Friend LowAlarmClearFlg4 As Boolean = False
+    Friend LowAlarmClearFlg5 As Boolean = False
+    Friend LowAlarmClearFlg6 As Boolean = False
     Dim LowAlarmClearFlg7 As Boolean = False
     Dim LowAlarmClearFlg8 As Boolean = False
 
@@ -481,7 +481,7 @@ Partial Public Class Main1
     ''' Like the clear and log flags above, all eight silence flags start False and are numbered 1
     ''' to 8. Being separate fields, they cannot be indexed in a loop the way AlarmName can.
     ''' </summary>
-    Dim AlarmSilence1 As Boolean = False
+    Friend AlarmSilence1 As Boolean = False
     Dim AlarmSilence2 As Boolean = False
     Dim AlarmSilence3 As Boolean = False
     Dim AlarmSilence4 As Boolean = False
@@ -494,30 +494,30 @@ Partial Public Class Main1
     Dim ChartInterval As Integer = 500          'Chart read data interval in milliseconds
 
     'Profile Join
-    Dim JoinProfileStart As Boolean = False     'Check if First Join Profile running
-    Dim NextProfile As String = ""              'File name of next profile to run
+    Friend JoinProfileStart As Boolean = False     'Check if First Join Profile running
+    Friend NextProfile As String = ""              'File name of next profile to run
 
 
-    Dim Filename As String = ""
+    Friend Filename As String = ""
     ''' <summary>
     ''' Both paths are built once at construction from Application.StartupPath, the folder holding
     ''' the executable. StartupPath carries no trailing separator, which is why the backslash is
     ''' written here, and the two names differ only in their ending.
     ''' </summary>
-    Dim strFileToEncrypt As String = Application.StartupPath & "\DataLog1.csv"
-    Dim strFileToDecrypt As String = Application.StartupPath & "\DataLog1_csv.encrypt"
+    Friend strFileToEncrypt As String = Application.StartupPath & "\DataLog1.csv"
+    Friend strFileToDecrypt As String = Application.StartupPath & "\DataLog1_csv.encrypt"
     ''Used in DataLog
-    Dim DataLogFile As String = ""
+    Friend DataLogFile As String = ""
     Dim DataLogFileAuto As String = ""
     Public UserValueFlag As Boolean = False
 
-    Dim FolderPath As String = ""
-    Dim FileName2 As String = ""
-    Dim FullPath As String = ""
-    Dim BackupPath As String = ""
+    Friend FolderPath As String = ""
+    Friend FileName2 As String = ""
+    Friend FullPath As String = ""
+    Friend BackupPath As String = ""
 
     'Summary variables
-    Dim PVMax1 As Double = -100000.0
+    Friend PVMax1 As Double = -100000.0
     ''' <summary>
     ''' All eight maxima start at -100000.0 and all eight minima at 1000000.0. A first reading of
     ''' 25.0 is above the first seed and below the second, so it would take both places. The minima
@@ -525,17 +525,17 @@ Partial Public Class Main1
     ''' </summary>
     Dim PVMax2 As Double = -100000.0
     Dim PVMax3 As Double = -100000.0
-    Dim PVMax4 As Double = -100000.0
+    Friend PVMax4 As Double = -100000.0
     Dim PVMax5 As Double = -100000.0
-    Dim PVMax6 As Double = -100000.0
+    Friend PVMax6 As Double = -100000.0
     Dim PVMax7 As Double = -100000.0
     Dim PVMax8 As Double = -100000.0
-    Dim PVMin1 As Double = 1000000.0
+    Friend PVMin1 As Double = 1000000.0
     Dim PVMin2 As Double = 1000000.0
     Dim PVMin3 As Double = 1000000.0
-    Dim PVMin4 As Double = 1000000.0
+    Friend PVMin4 As Double = 1000000.0
     Dim PVMin5 As Double = 1000000.0
-    Dim PVMin6 As Double = 1000000.0
+    Friend PVMin6 As Double = 1000000.0
     Dim PVMin7 As Double = 1000000.0
     Dim PVMin8 As Double = 1000000.0
 
@@ -575,13 +575,13 @@ Partial Public Class Main1
 
     'Reporting 
     Dim TempStep As String = "0"
-    Dim EventFlag As Boolean = False
+    Friend EventFlag As Boolean = False
     Dim TimeFlag As Boolean = False
-    Dim LastStep As Boolean = False
+    Friend LastStep As Boolean = False
     Dim ResetFlag As Boolean = False
-    Dim ResetFlag2 As Boolean = False
+    Friend ResetFlag2 As Boolean = False
     Dim FalseStepCount As Integer = 0
-    Dim AxisRecalcFlag As Boolean = False
+    Friend AxisRecalcFlag As Boolean = False
     ''' <summary>
     ''' Profile-wide extremes for outer and inner PV, seeded like the per-step ones: maxima at
     ''' -100000.0 and minima at 100000.0.
@@ -600,7 +600,7 @@ Partial Public Class Main1
     ''' <summary>
     ''' An empty DataTable with no columns, like the other tables created with New here.
     ''' </summary>
-    Dim SummaryStepData As New DataTable
+    Friend SummaryStepData As New DataTable
 
     Dim StepDataPts As Integer = 0
     ''' <summary>
@@ -610,16 +610,16 @@ Partial Public Class Main1
     Dim StepCurrentNum As String = "1"
     Dim StepCurrentType As String = ""
     Dim StepEventTrigger As Integer = 0
-    Dim ToleranceUsed As Boolean = False
-    Dim ToleranceAlarm As Integer = 0
-    Dim ToleranceAlarm2 As Integer = 0
+    Friend ToleranceUsed As Boolean = False
+    Friend ToleranceAlarm As Integer = 0
+    Friend ToleranceAlarm2 As Integer = 0
     Dim ToleranceAlmHigh1 As Double = 0.0
     Dim ToleranceAlmLow1 As Double = 0.0
     Dim ToleranceAlmHigh2 As Double = 0.0
     Dim ToleranceAlmLow2 As Double = 0.0
     Dim ProfileStartFlag As Boolean = False
-    Dim ProfileRunFlag As Boolean = False
-    Dim BatchTrendFlag As Boolean = False
+    Friend ProfileRunFlag As Boolean = False
+    Friend BatchTrendFlag As Boolean = False
     Dim AutoStartStep As Boolean = False
 
     ''' <summary>
@@ -627,71 +627,71 @@ Partial Public Class Main1
     ''' strings, all Nothing until filled. StepsEvent2 is 51 by 19 and StepsTime 51 by 13, both
     ''' strings, while StepsRate is 51 by 11 Doubles starting at 0.0.
     ''' </summary>
-    Dim StepsEvent(50, 16) As String
+    Friend StepsEvent(50, 16) As String
     Dim StepsEvent2(50, 18) As String    'Cascade Event Array
-    Dim StepsRate(50, 10) As Double
-    Dim StepsTime(50, 12) As String
+    Friend StepsRate(50, 10) As Double
+    Friend StepsTime(50, 12) As String
 
-    Dim ProfileStepNumber As Integer = 1                    'current step information
-    Dim ProfileStepNumber2 As Integer = 0                   'portion of filled step data
+    Friend ProfileStepNumber As Integer = 1                    'current step information
+    Friend ProfileStepNumber2 As Integer = 0                   'portion of filled step data
     ''' <summary>
     ''' ProfileCount starts at 1 and ProfileEndCount at 100; both are plain Integers with no link to
     ''' the array bounds above.
     ''' </summary>
     Dim ProfileCount As Integer = 1
-    Dim ProfileEndCount As Integer = 100
-    Dim FillArrayFlag As Boolean = False
+    Friend ProfileEndCount As Integer = 100
+    Friend FillArrayFlag As Boolean = False
     Dim StepFilledFlag As Boolean = False
-    Dim FillArrayFlag2 As Boolean = False
+    Friend FillArrayFlag2 As Boolean = False
     Dim StepFilledFlag2 As Boolean = False
-    Dim ShowGraphFlag As Boolean = False
-    Dim ShowGraphFlag2 As Boolean = False
-    Dim ShowGraphFlag3 As Boolean = False
+    Friend ShowGraphFlag As Boolean = False
+    Friend ShowGraphFlag2 As Boolean = False
+    Friend ShowGraphFlag3 As Boolean = False
 
     'Analog		
     Dim ActiveProfile As Integer = 0                        'Current profile that is currently or is next being run (4Tw get active profile)
-    Dim ActiveStepNum As Integer = 0                        '4Tw step  profile is currently about to run or running (500, current step is not valid yet)
+    Friend ActiveStepNum As Integer = 0                        '4Tw step  profile is currently about to run or running (500, current step is not valid yet)
     Dim ProfileStepCount As Integer = 0                     'Current number of 4Tw steps in profile (script Or Commander)
 
     ' Old Temp storage 1 and 2 variables
-    Dim LastTempRead As Double = 0d
+    Friend LastTempRead As Double = 0d
     ''' <summary>
     ''' These and their F4LastTempRead counterparts start at 0.0, so a difference taken against any
     ''' of them before it is set equals the new reading itself.
     ''' </summary>
-    Dim LastTempRead2 As Double = 0d
+    Friend LastTempRead2 As Double = 0d
 
-    Dim F4LastTempRead As Double = 0d
-    Dim F4LastTempRead2 As Double = 0d
+    Friend F4LastTempRead As Double = 0d
+    Friend F4LastTempRead2 As Double = 0d
 
-    Dim ActiveProfileName As String = ""
+    Friend ActiveProfileName As String = ""
 
-    Dim F4Channels As Integer = 0
-    Dim ControlMode1 As String = ""
-    Dim ControlMode2 As String = ""
-    Dim ControlMode3 As String = ""
-    Dim ControlMode4 As String = ""
+    Friend F4Channels As Integer = 0
+    Friend ControlMode1 As String = ""
+    Friend ControlMode2 As String = ""
+    Friend ControlMode3 As String = ""
+    Friend ControlMode4 As String = ""
 
-    Dim SingleSP1 As Boolean = False
-    Dim SingleSP2 As Boolean = False
+    Friend SingleSP1 As Boolean = False
+    Friend SingleSP2 As Boolean = False
     ''' <summary>
     ''' Inclusive bounds give 51 rows by 64 columns, 3264 strings. PMStepsAll below is 40 by 22, 880
     ''' strings.
     ''' </summary>
-    Dim F4StepsAll(50, 63) As String
-    Dim PMStepsAll(39, 21) As String
+    Friend F4StepsAll(50, 63) As String
+    Friend PMStepsAll(39, 21) As String
 
     Public PMProfileError As Boolean = False
     Dim PMProfileNumber As Integer = 0
-    Dim DataLogHaltFlag As Boolean = False
+    Friend DataLogHaltFlag As Boolean = False
     ''' <summary>
     ''' Forty slots, 0 to 39, the same count as ProfileTable1 through ProfileTable40 and as the
     ''' forty ProfileNameAddr fields.
     ''' </summary>
-    Dim ProfileNameArray(39) As String
+    Friend ProfileNameArray(39) As String
 
-    Dim F4ProfileIsZero As Boolean = False
-    Dim F4ProfileLoaded As Boolean = False
+    Friend F4ProfileIsZero As Boolean = False
+    Friend F4ProfileLoaded As Boolean = False
 
     Public OperaterID As String = ""
     Public ProductID As String = ""
@@ -712,13 +712,13 @@ Partial Public Class Main1
     Public ProductMapFlag As Boolean = False
 
     'Tolerance Alarms
-    Dim HighTol1 As String = "0"        'range 0-50000   '20:2210
+    Friend HighTol1 As String = "0"        'range 0-50000   '20:2210
     ''' <summary>
     ''' Stored as text, so a check against the 0 to 50000 range needs a numeric conversion first.
     ''' </summary>
-    Dim LowTol1 As String = "0"         'range 0-50000   '20:2212
-    Dim HighTol2 As String = "0"        'range 0-50000   '20:2234
-    Dim LowTol2 As String = "0"         'range 0-50000   '20:2236
+    Friend LowTol1 As String = "0"         'range 0-50000   '20:2212
+    Friend HighTol2 As String = "0"        'range 0-50000   '20:2234
+    Friend LowTol2 As String = "0"         'range 0-50000   '20:2236
 
     ''' <summary>
     ''' Each of the six arrays holds 13 Doubles, indices 0 to 12, and each has its own AnalogError
@@ -731,12 +731,12 @@ Partial Public Class Main1
     Dim Analog5(12) As Double
     Dim Analog6(12) As Double
 
-    Dim AnalogError1 As Integer = 0
-    Dim AnalogError2 As Integer = 0
-    Dim AnalogError3 As Integer = 0
-    Dim AnalogError4 As Integer = 0
-    Dim AnalogError5 As Integer = 0
-    Dim AnalogError6 As Integer = 0
+    Friend AnalogError1 As Integer = 0
+    Friend AnalogError2 As Integer = 0
+    Friend AnalogError3 As Integer = 0
+    Friend AnalogError4 As Integer = 0
+    Friend AnalogError5 As Integer = 0
+    Friend AnalogError6 As Integer = 0
 
     ''' <summary>
     ''' One index shared by all six Analog arrays. With an upper bound of 12 its valid values are 0
@@ -781,10 +781,10 @@ Partial Public Class Main1
     ''' </summary>
     Dim VarTimeArray(12) As DateTime
 
-    Dim LowToleranceAlarm1 As Boolean = False
-    Dim HighToleranceAlarm1 As Boolean = False
-    Dim LowToleranceAlarm2 As Boolean = False
-    Dim HighToleranceAlarm2 As Boolean = False
+    Friend LowToleranceAlarm1 As Boolean = False
+    Friend HighToleranceAlarm1 As Boolean = False
+    Friend LowToleranceAlarm2 As Boolean = False
+    Friend HighToleranceAlarm2 As Boolean = False
 
     Dim LowToleranceMsg1 As String = ""
     Dim HighToleranceMsg1 As String = ""
@@ -798,32 +798,28 @@ Partial Public Class Main1
     ''' The divisors start at 1 rather than 0, so a value divided by one before it is read from the
     ''' controller comes out unchanged.
     ''' </summary>
-    Dim F4Divisor1 As Integer = 1
-    Dim F4Divisor2 As Integer = 1
-    Dim F4Divisor3 As Integer = 1
+    Friend F4Divisor1 As Integer = 1
+    Friend F4Divisor2 As Integer = 1
+    Friend F4Divisor3 As Integer = 1
 
-    Dim F4AlarmDivisor1 As Integer = 1
-    Dim F4AlarmDivisor2 As Integer = 1
+    Friend F4AlarmDivisor1 As Integer = 1
+    Friend F4AlarmDivisor2 As Integer = 1
 
-    Dim F4Alarm1Source As Integer = 0
-    Dim F4Alarm2Source As Integer = 0
+    Friend F4Alarm1Source As Integer = 0
+    Friend F4Alarm2Source As Integer = 0
 
-    Dim SQLFlag As Boolean = False
+    Friend SQLFlag As Boolean = False
 
     '4T
-    Dim SingleSetpointEnabled1 As Boolean = False
-    Dim SingleSetpointEnabled2 As Boolean = False
-    Dim RampEnabled1 As Boolean = False
-    Dim RampEnabled2 As Boolean = False
-    Dim RampEnabled3 As Boolean = False
-    Dim RampEnabled4 As Boolean = False
+    Friend SingleSetpointEnabled1 As Boolean = False
+    Friend SingleSetpointEnabled2 As Boolean = False
+    Friend RampEnabled1 As Boolean = False
+    Friend RampEnabled2 As Boolean = False
+    Friend RampEnabled3 As Boolean = False
+    Friend RampEnabled4 As Boolean = False
 
-    Dim EventNotFound As Boolean = True
-    ''' <summary>
-    ''' Declared without As, so the field is typed Object, though it holds a DataTable; members
-    ''' reached through it are late bound.
-    ''' </summary>
-    Public SQLDataTable = New DataTable   'Rows retrieved from SQL
+    Friend EventNotFound As Boolean = True
+    Public SQLDataTable As DataTable = New DataTable   'Rows retrieved from SQL
 
     Dim MCT4Config As Integer = 0
 
@@ -840,68 +836,68 @@ Partial Public Class Main1
     ''' forty calls run before InitializeComponent. Because the tables are separate numbered fields,
     ''' code that walks all forty has to name each one.
     ''' </summary>
-    Dim ProfileTable1 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable2 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable3 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable4 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable5 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable6 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable7 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable8 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable9 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable10 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable11 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable12 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable13 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable14 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable15 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable16 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable1 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable2 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable3 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable4 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable5 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable6 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable7 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable8 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable9 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable10 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable11 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable12 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable13 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable14 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable15 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable16 As DataTable = CreateProfile.DataTable()
 
-    Dim ProfileTable17 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable18 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable19 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable20 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable21 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable22 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable23 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable24 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable25 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable26 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable27 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable28 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable29 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable30 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable31 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable32 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable33 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable34 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable35 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable36 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable37 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable38 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable39 As DataTable = CreateProfile.DataTable()
-    Dim ProfileTable40 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable17 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable18 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable19 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable20 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable21 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable22 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable23 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable24 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable25 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable26 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable27 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable28 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable29 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable30 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable31 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable32 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable33 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable34 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable35 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable36 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable37 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable38 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable39 As DataTable = CreateProfile.DataTable()
+    Friend ProfileTable40 As DataTable = CreateProfile.DataTable()
 
-    Dim PIDSetCrsOvrTypeAddr As Integer = 2826    '20:2842
-    Dim PIDSetCrsOvrAddr As Integer = 2828        '20:2844
-    Dim PIDSetActiveAddr As Integer = 2836        '20:2860    readonly
+    Friend PIDSetCrsOvrTypeAddr As Integer = 2826    '20:2842
+    Friend PIDSetCrsOvrAddr As Integer = 2828        '20:2844
+    Friend PIDSetActiveAddr As Integer = 2836        '20:2860    readonly
     ''' <summary>
     ''' Holds the same number as IntAddr1 below. They are separate fields, so changing one leaves
     ''' the other at 2736.
     ''' </summary>
-    Dim Int1Addr As Integer = 2736
-    Dim HPB2Addr As Integer = 2838     '20:2862 for setting up integrator, derivative, heat power b for pid sets 2-4
-    Dim PidSetNumAddr As Integer = 2870      'Pidset number for page 20
+    Friend Int1Addr As Integer = 2736
+    Friend HPB2Addr As Integer = 2838     '20:2862 for setting up integrator, derivative, heat power b for pid sets 2-4
+    Friend PidSetNumAddr As Integer = 2870      'Pidset number for page 20
 
     ''' <summary>
     ''' Holds 4066, the same number as CascadeInnerCtrAddr1 further down; the two fields are
     ''' independent.
     ''' </summary>
-    Dim Cascade1InnerAddr As Integer = 4066       'Cascade 1 inner pid control mode
-    Dim Cascade1OuterAddr As Integer = 4118       'Cascade 1 outer pid control mode
-    Dim CascadeCrossOvrTypeAddr As Integer = 4116   '20:3516 for setting up cross over method for cascade outer
-    Dim CascadePidSetNumAddr As Integer = 4172     'Pidset number for page 21
-    Dim CascadeActiveAddr As Integer = 4202     '20:3558          20:3628
+    Friend Cascade1InnerAddr As Integer = 4066       'Cascade 1 inner pid control mode
+    Friend Cascade1OuterAddr As Integer = 4118       'Cascade 1 outer pid control mode
+    Friend CascadeCrossOvrTypeAddr As Integer = 4116   '20:3516 for setting up cross over method for cascade outer
+    Friend CascadePidSetNumAddr As Integer = 4172     'Pidset number for page 21
+    Friend CascadeActiveAddr As Integer = 4202     '20:3558          20:3628
 
     'PID and Cascade WELVIMEX Variables
     Public WELVIMEXPidSets1(19) As Double
@@ -932,17 +928,17 @@ Partial Public Class Main1
     ''' <summary>
     ''' Each B address sits 50 above its A address: 500 to 550, 2500 to 2550, and 2600 to 2650.
     ''' </summary>
-    Dim PB1AAddr1 As Integer = 500              'HEAT PB  SET A SET 1
-    Dim PB1BAddr1 As Integer = 550              'HEAT PB TEMP SET B SET 1
-    Dim PB1AAddr2 As Integer = 2500             'HEAT PB SET A SET 2
-    Dim PB1BAddr2 As Integer = 2550             'HEAT PB SET B SET 2
-    Dim PB1AAddr3 As Integer = 2600             'HEAT PB SET A SET 3
-    Dim PB1BAddr3 As Integer = 2650             'HEAT PB SET B SET 3
-    Dim PIDUnitsAddr As Integer = 900             'PID UNITS, TEMP, % OR PRESSURE UNITS 79 or 82 IF PRESSURE
+    Friend PB1AAddr1 As Integer = 500              'HEAT PB  SET A SET 1
+    Friend PB1BAddr1 As Integer = 550              'HEAT PB TEMP SET B SET 1
+    Friend PB1AAddr2 As Integer = 2500             'HEAT PB SET A SET 2
+    Friend PB1BAddr2 As Integer = 2550             'HEAT PB SET B SET 2
+    Friend PB1AAddr3 As Integer = 2600             'HEAT PB SET A SET 3
+    Friend PB1BAddr3 As Integer = 2650             'HEAT PB SET B SET 3
+    Friend PIDUnitsAddr As Integer = 900             'PID UNITS, TEMP, % OR PRESSURE UNITS 79 or 82 IF PRESSURE
     ''' <summary>
     ''' Holds 1328, the same number as UnitsAddr further down.
     ''' </summary>
-    Dim PIDF4TUnitsAddr As Integer = 1328
+    Friend PIDF4TUnitsAddr As Integer = 1328
     Public PIDUnits As Integer = 0
     Public TempUnits As Integer = 0
     'Temp 4 Decimals
@@ -1022,121 +1018,121 @@ Partial Public Class Main1
     ''' heat and cool power, mode, active mode, Int, Der, PB, dead band, autotune and Integral3x
     ''' addresses. For example, RampRateAddr3 = 2798 + 320 = 3118.
     ''' </summary>
-    Dim SetPoint1Addr As Integer = 2782
-    Dim SetPoint2Addr As Integer = 2942
+    Friend SetPoint1Addr As Integer = 2782
+    Friend SetPoint2Addr As Integer = 2942
     '4Tw do not read from 2942...it is not correct
-    Dim SetPoint3Addr As Integer = 3102         'Old Addr 3062
-    Dim SetPoint4Addr As Integer = 3262         'Old Addr 3022
+    Friend SetPoint3Addr As Integer = 3102         'Old Addr 3062
+    Friend SetPoint4Addr As Integer = 3262         'Old Addr 3022
     ''' <summary>
     ''' Loop 1's block runs from Mode1Addr at 2730 up to CurrentSP1Addr at 2880, just below loop 2's
     ''' first register at 2890, which is 2730 + 160.
     ''' </summary>
-    Dim CurrentSP1Addr As Integer = 2880        ' chD PV Output sub 0 for step 1 not active
-    Dim CurrentSP2Addr As Integer = 3040        '4Tw current Setpoint in profile
-    Dim CurrentSP3Addr As Integer = 3200         'chD PV Output sub 0 for step 1 not active
-    Dim CurrentSP4Addr As Integer = 3360         'chD PV Output sub 0 for step 1 not active
-    Dim ManualPwrAddr1 As Integer = 2784        '3036
-    Dim ManualPwrAddr2 As Integer = 2944     '  3066
-    Dim ManualPwrAddr3 As Integer = 3104      '  3096   (x  4024 pid ctr 1)
-    Dim ManualPwrAddr4 As Integer = 3264      '  3126
-    Dim ControlActionAddr1 As Integer = 2816    '20:1888,  100xx is render address, b actual modbus address where modbus address =2816, which is ctrl action 1. 
-    Dim ControlActionAddr2 As Integer = 2976    '4104 resides on page 21   '3304               '20:0512
-    Dim ControlActionAddr3 As Integer = 3136    '21:0706                      active on
-    Dim ControlActionAddr4 As Integer = 3296    '21:0848                      active on
+    Friend CurrentSP1Addr As Integer = 2880        ' chD PV Output sub 0 for step 1 not active
+    Friend CurrentSP2Addr As Integer = 3040        '4Tw current Setpoint in profile
+    Friend CurrentSP3Addr As Integer = 3200         'chD PV Output sub 0 for step 1 not active
+    Friend CurrentSP4Addr As Integer = 3360         'chD PV Output sub 0 for step 1 not active
+    Friend ManualPwrAddr1 As Integer = 2784        '3036
+    Friend ManualPwrAddr2 As Integer = 2944     '  3066
+    Friend ManualPwrAddr3 As Integer = 3104      '  3096   (x  4024 pid ctr 1)
+    Friend ManualPwrAddr4 As Integer = 3264      '  3126
+    Friend ControlActionAddr1 As Integer = 2816    '20:1888,  100xx is render address, b actual modbus address where modbus address =2816, which is ctrl action 1. 
+    Friend ControlActionAddr2 As Integer = 2976    '4104 resides on page 21   '3304               '20:0512
+    Friend ControlActionAddr3 As Integer = 3136    '21:0706                      active on
+    Friend ControlActionAddr4 As Integer = 3296    '21:0848                      active on
     '01/30/2020 Control mode reads horribly...pressing page next 20 different modes shows up
     'Apparently these values are not updated when switching the control mode and exiting to the previous menu.
-    Dim CascadeControlActionAddr1 As Integer = 4014     ' 21:3488'4014  'int
+    Friend CascadeControlActionAddr1 As Integer = 4014     ' 21:3488'4014  'int
     ''' <summary>
     ''' 4214 is 4014 + 200, the same stride that separates every first-cascade address from its
     ''' second-cascade twin.
     ''' </summary>
-    Dim CascadeControlActionAddr2 As Integer = 4214
-    Dim RampActionAddr1 As Integer = 2794       '20:1890
-    Dim RampActionAddr2 As Integer = 2954       '20:2530        active rate if
-    Dim RampActionAddr3 As Integer = 3114       '21:0674        
-    Dim RampActionAddr4 As Integer = 3274       '21:0816
-    Dim RampScaleAddr1 As Integer = 2796        '20:1892
-    Dim RampScaleAddr2 As Integer = 2956        '20:2532
-    Dim RampScaleAddr3 As Integer = 3116        '21:0676
-    Dim RampScaleAddr4 As Integer = 3276        '21:0818
-    Dim RampRateAddr1 As Integer = 2798         '20:1894
-    Dim RampRateAddr2 As Integer = 2958         '20:2534
-    Dim RampRateAddr3 As Integer = 3118         '21:0678
-    Dim RampRateAddr4 As Integer = 3278         '21:0820
+    Friend CascadeControlActionAddr2 As Integer = 4214
+    Friend RampActionAddr1 As Integer = 2794       '20:1890
+    Friend RampActionAddr2 As Integer = 2954       '20:2530        active rate if
+    Friend RampActionAddr3 As Integer = 3114       '21:0674        
+    Friend RampActionAddr4 As Integer = 3274       '21:0816
+    Friend RampScaleAddr1 As Integer = 2796        '20:1892
+    Friend RampScaleAddr2 As Integer = 2956        '20:2532
+    Friend RampScaleAddr3 As Integer = 3116        '21:0676
+    Friend RampScaleAddr4 As Integer = 3276        '21:0818
+    Friend RampRateAddr1 As Integer = 2798         '20:1894
+    Friend RampRateAddr2 As Integer = 2958         '20:2534
+    Friend RampRateAddr3 As Integer = 3118         '21:0678
+    Friend RampRateAddr4 As Integer = 3278         '21:0820
     Dim RampRatesAddr As Integer = 16760       ' used for all four zones at 22:1320.
     ''' <summary>
     ''' The digital addresses step by 12: 201, 213, 225 and 237.
     ''' </summary>
-    Dim DigitalAddr1 As Integer = 201           '100+
-    Dim DigitalAddr2 As Integer = 213
-    Dim DigitalAddr3 As Integer = 225
-    Dim DigitalAddr4 As Integer = 237
-    Dim HeatPower1Addr As Integer = 2804          'PUT AFTER ENGAGING AUTOTUNE, sp BEFORE autotune OR LOOP
-    Dim HeatPower2Addr As Integer = 2964
-    Dim HeatPower3Addr As Integer = 3124
-    Dim HeatPower4Addr As Integer = 3284
-    Dim CoolPower1Addr As Integer = 2806
-    Dim CoolPower2Addr As Integer = 2966
-    Dim CoolPower3Addr As Integer = 3126
-    Dim CoolPower4Addr As Integer = 3286
-    Dim Mode1Addr As Integer = 2730      '20:2730    'third page                                   EVERY PWR CHANGE, MODE CHANGE TO PR  MORE INFO FROM TOP, HEAT RAMP RATE AND COOL RAMP RATE FOR MORE RESPONSIVE
+    Friend DigitalAddr1 As Integer = 201           '100+
+    Friend DigitalAddr2 As Integer = 213
+    Friend DigitalAddr3 As Integer = 225
+    Friend DigitalAddr4 As Integer = 237
+    Friend HeatPower1Addr As Integer = 2804          'PUT AFTER ENGAGING AUTOTUNE, sp BEFORE autotune OR LOOP
+    Friend HeatPower2Addr As Integer = 2964
+    Friend HeatPower3Addr As Integer = 3124
+    Friend HeatPower4Addr As Integer = 3284
+    Friend CoolPower1Addr As Integer = 2806
+    Friend CoolPower2Addr As Integer = 2966
+    Friend CoolPower3Addr As Integer = 3126
+    Friend CoolPower4Addr As Integer = 3286
+    Friend Mode1Addr As Integer = 2730      '20:2730    'third page                                   EVERY PWR CHANGE, MODE CHANGE TO PR  MORE INFO FROM TOP, HEAT RAMP RATE AND COOL RAMP RATE FOR MORE RESPONSIVE
     'then AT,A,MAN,PR
-    Dim Mode2Addr As Integer = 2890
-    Dim Mode3Addr As Integer = 3050
-    Dim Mode4Addr As Integer = 3210
-    Dim Integral31 As Integer = 2850    '20:2850 of integrator....must be before second or third pass of pid auto tune
-    Dim Integral32 As Integer = 3010    '20:3010 or integrator....must be before second or third pass of pid auto tune
+    Friend Mode2Addr As Integer = 2890
+    Friend Mode3Addr As Integer = 3050
+    Friend Mode4Addr As Integer = 3210
+    Friend Integral31 As Integer = 2850    '20:2850 of integrator....must be before second or third pass of pid auto tune
+    Friend Integral32 As Integer = 3010    '20:3010 or integrator....must be before second or third pass of pid auto tune
     Dim Integral33 As Integer = 3170    '20:3170 or integrator....must be before second or third pass of pid auto tune
     Dim Integral34 As Integer = 3330    '20:3330 or integrator....must be before second or third pass of pid auto tune
 
-    Dim Mode1ActiveAddr As Integer = 2814  ' Active Control  Mode  1 21:3420 3418. 3484...21:3628. 100xx is rndr address. b actual modbus address
-    Dim Mode2ActiveAddr As Integer = 2974
-    Dim Mode3ActiveAddr As Integer = 3134
-    Dim Mode4ActiveAddr As Integer = 3294
+    Friend Mode1ActiveAddr As Integer = 2814  ' Active Control  Mode  1 21:3420 3418. 3484...21:3628. 100xx is rndr address. b actual modbus address
+    Friend Mode2ActiveAddr As Integer = 2974
+    Friend Mode3ActiveAddr As Integer = 3134
+    Friend Mode4ActiveAddr As Integer = 3294
     ''' <summary>
     ''' Low limit at 11544, high at 11546, status at 11550 and clear at 11566. The loop-2 fields
     ''' below hold these same four numbers.
     ''' </summary>
-    Dim HiLimitTempAddr As Integer = 11546
-    Dim LowLimitTempAddr As Integer = 11544
-    Dim ClearLimitAddr As Integer = 11566
-    Dim LimitStatusAddr As Integer = 11550
+    Friend HiLimitTempAddr As Integer = 11546
+    Friend LowLimitTempAddr As Integer = 11544
+    Friend ClearLimitAddr As Integer = 11566
+    Friend LimitStatusAddr As Integer = 11550
     'Page 19 Control Loop 2
-    Dim HiLimitTempAddr2 As Integer = 11546
-    Dim LowLimitTempAddr2 As Integer = 11544
-    Dim ClearLimitAddr2 As Integer = 11566
-    Dim LimitStatusAddr2 As Integer = 11550
+    Friend HiLimitTempAddr2 As Integer = 11546
+    Friend LowLimitTempAddr2 As Integer = 11544
+    Friend ClearLimitAddr2 As Integer = 11566
+    Friend LimitStatusAddr2 As Integer = 11550
 
     ''' <summary>
     ''' Each alarm's registers repeat every 100. Within one alarm, type is at the base, high at +4,
     ''' low at +6 and status at +26, so alarm 3 has type 1530, high 1534, low 1536 and status 1556.
     ''' </summary>
-    Dim AlarmStatus1Addr As Integer = 1356
-    Dim AlarmStatus2Addr As Integer = 1456    '16:0112
-    Dim AlarmStatus3Addr As Integer = 1556    '16:0212
-    Dim AlarmStatus4Addr As Integer = 1656    '16:0312
-    Dim AlarmStatus5Addr As Integer = 1756    '16:0412
-    Dim AlarmStatus6Addr As Integer = 1856    '16:0512
-    Dim AlarmStatus7Addr As Integer = 1956    '16:0612
-    Dim AlarmStatus8Addr As Integer = 2056    '16:0712
+    Friend AlarmStatus1Addr As Integer = 1356
+    Friend AlarmStatus2Addr As Integer = 1456    '16:0112
+    Friend AlarmStatus3Addr As Integer = 1556    '16:0212
+    Friend AlarmStatus4Addr As Integer = 1656    '16:0312
+    Friend AlarmStatus5Addr As Integer = 1756    '16:0412
+    Friend AlarmStatus6Addr As Integer = 1856    '16:0512
+    Friend AlarmStatus7Addr As Integer = 1956    '16:0612
+    Friend AlarmStatus8Addr As Integer = 2056    '16:0712
 
     'alarm addresses
-    Dim LowAlarm1Addr As Integer = 1336       '16:0012 and 18:1012
-    Dim LowAlarm2Addr As Integer = 1436       '16:0112 and 18:1111
-    Dim LowAlarm3Addr As Integer = 1536       '16:0212 and 18:1210
-    Dim LowAlarm4Addr As Integer = 1636       '16:0312 and 18:1310
+    Friend LowAlarm1Addr As Integer = 1336       '16:0012 and 18:1012
+    Friend LowAlarm2Addr As Integer = 1436       '16:0112 and 18:1111
+    Friend LowAlarm3Addr As Integer = 1536       '16:0212 and 18:1210
+    Friend LowAlarm4Addr As Integer = 1636       '16:0312 and 18:1310
     Dim LowAlarm5Addr As Integer = 1736       '16:0412 and 18:1410
     Dim LowAlarm6Addr As Integer = 1836       '16:0512 and 18:1510
     Dim LowAlarm7Addr As Integer = 1936       '16:0612 and 18:1610
     Dim LowAlarm8Addr As Integer = 2036       '16:0712 and 18:1710
-    Dim HighAlarm1Addr As Integer = 1334      '16:0012 and 18:1011
-    Dim HighAlarm2Addr As Integer = 1434      '16:0112 and 18:1110
-    Dim HighAlarm3Addr As Integer = 1534      '16:0212 and 18:1210
-    Dim HighAlarm4Addr As Integer = 1634      '16:0312 and 18:1310
-    Dim HighAlarm5Addr As Integer = 1734      '16:0412 and 18:1410
-    Dim HighAlarm6Addr As Integer = 1834      '16:0512 and 18:1510
-    Dim HighAlarm7Addr As Integer = 1934      '16:0612 and 18:1610
-    Dim HighAlarm8Addr As Integer = 2034      '16:0712 and 18:1710
+    Friend HighAlarm1Addr As Integer = 1334      '16:0012 and 18:1011
+    Friend HighAlarm2Addr As Integer = 1434      '16:0112 and 18:1110
+    Friend HighAlarm3Addr As Integer = 1534      '16:0212 and 18:1210
+    Friend HighAlarm4Addr As Integer = 1634      '16:0312 and 18:1310
+    Friend HighAlarm5Addr As Integer = 1734      '16:0412 and 18:1410
+    Friend HighAlarm6Addr As Integer = 1834      '16:0512 and 18:1510
+    Friend HighAlarm7Addr As Integer = 1934      '16:0612 and 18:1610
+    Friend HighAlarm8Addr As Integer = 2034      '16:0712 and 18:1710
     Dim AlarmType1Addr As Integer = 1330      '16:0012 and 18:1012
     Dim AlarmType2Addr As Integer = 1430      '16:0112 and 18:1111
     Dim AlarmType3Addr As Integer = 1530      '16:0212 and 18:1210
@@ -1146,37 +1142,37 @@ Partial Public Class Main1
     Dim AlarmType7Addr As Integer = 1930      '16:0612 and 18:1610
     Dim AlarmType8Addr As Integer = 2030      '16:0712 and 18:1710
     'profile addresses
-    Dim Event1Addr As Integer = 16594       '22:1106
+    Friend Event1Addr As Integer = 16594       '22:1106
     ''' <summary>
     ''' Events 1 to 4 sit 2 apart from 16594 to 16600, and events 5 to 8 sit 2 apart from 16822 to
     ''' 16828. Event n is therefore not a fixed offset from Event1Addr across the two groups.
     ''' </summary>
-    Dim Event2Addr As Integer = 16596       '22:1107
-    Dim Event3Addr As Integer = 16598       '22:1108 
-    Dim Event4Addr As Integer = 16600       '22:1109
-    Dim Event5Addr As Integer = 16822       '23:0189
-    Dim Event6Addr As Integer = 16824       '23:0190
-    Dim Event7Addr As Integer = 16826       '23:0191
-    Dim Event8Addr As Integer = 16828       '23:0192
+    Friend Event2Addr As Integer = 16596       '22:1107
+    Friend Event3Addr As Integer = 16598       '22:1108 
+    Friend Event4Addr As Integer = 16600       '22:1109
+    Friend Event5Addr As Integer = 16822       '23:0189
+    Friend Event6Addr As Integer = 16824       '23:0190
+    Friend Event7Addr As Integer = 16826       '23:0191
+    Friend Event8Addr As Integer = 16828       '23:0192
     'F4 Input Fault addresses
-    Dim ProfileNameAddr1 As Integer = 16886   '23:0286 24:1304
+    Friend ProfileNameAddr1 As Integer = 16886   '23:0286 24:1304
     ''' <summary>
     ''' The first fourteen name addresses are 120 apart, 16886 + 120 × (n − 1), so name 14 is 16886
     ''' + 1560 = 18446.
     ''' </summary>
-    Dim ProfileNameAddr2 As Integer = 17006   '23:0336 24:1354
-    Dim ProfileNameAddr3 As Integer = 17126   '23:0386 
-    Dim ProfileNameAddr4 As Integer = 17246   '23:0436 
-    Dim ProfileNameAddr5 As Integer = 17366   '23:0486 
-    Dim ProfileNameAddr6 As Integer = 17486   '23:0536 
-    Dim ProfileNameAddr7 As Integer = 17606   '23:0586 
-    Dim ProfileNameAddr8 As Integer = 17726   '23:0636 
-    Dim ProfileNameAddr9 As Integer = 17846   '23:0686 
-    Dim ProfileNameAddr10 As Integer = 17966  '23:0736 
-    Dim ProfileNameAddr11 As Integer = 18086  '23:0786 
-    Dim ProfileNameAddr12 As Integer = 18206  '23:0836  12/01/2016
-    Dim ProfileNameAddr13 As Integer = 18326  '23:0886 
-    Dim ProfileNameAddr14 As Integer = 18446  '23:0936 
+    Friend ProfileNameAddr2 As Integer = 17006   '23:0336 24:1354
+    Friend ProfileNameAddr3 As Integer = 17126   '23:0386 
+    Friend ProfileNameAddr4 As Integer = 17246   '23:0436 
+    Friend ProfileNameAddr5 As Integer = 17366   '23:0486 
+    Friend ProfileNameAddr6 As Integer = 17486   '23:0536 
+    Friend ProfileNameAddr7 As Integer = 17606   '23:0586 
+    Friend ProfileNameAddr8 As Integer = 17726   '23:0636 
+    Friend ProfileNameAddr9 As Integer = 17846   '23:0686 
+    Friend ProfileNameAddr10 As Integer = 17966  '23:0736 
+    Friend ProfileNameAddr11 As Integer = 18086  '23:0786 
+    Friend ProfileNameAddr12 As Integer = 18206  '23:0836  12/01/2016
+    Friend ProfileNameAddr13 As Integer = 18326  '23:0886 
+    Friend ProfileNameAddr14 As Integer = 18446  '23:0936 
     'TwinProfileNames
     Dim ProfileNameAddr15 As Integer = 17446   '23:0436 
     ''' <summary>
@@ -1185,17 +1181,17 @@ Partial Public Class Main1
     ''' </summary>
     Dim ProfileNameAddr16 As Integer = 17486   '23:0536 
     Dim ProfileNameAddr17 As Integer = 17526   '23:0586 
-    Dim ProfileNameAddr18 As Integer = 17566   '23:0636 
-    Dim ProfileNameAddr19 As Integer = 17606   '23:0586 
-    Dim ProfileNameAddr20 As Integer = 17646   '23:0636 
-    Dim ProfileNameAddr21 As Integer = 17686   '23:0586 
-    Dim ProfileNameAddr22 As Integer = 17726   '23:0636 
-    Dim ProfileNameAddr23 As Integer = 17766   '23:0586 
-    Dim ProfileNameAddr24 As Integer = 17806   '23:0636 
-    Dim ProfileNameAddr25 As Integer = 17846   '23:0436 
-    Dim ProfileNameAddr26 As Integer = 17886   '23:0536 
-    Dim ProfileNameAddr27 As Integer = 17926   '23:0586 
-    Dim ProfileNameAddr28 As Integer = 17966   '23:0636 
+    Friend ProfileNameAddr18 As Integer = 17566   '23:0636 
+    Friend ProfileNameAddr19 As Integer = 17606   '23:0586 
+    Friend ProfileNameAddr20 As Integer = 17646   '23:0636 
+    Friend ProfileNameAddr21 As Integer = 17686   '23:0586 
+    Friend ProfileNameAddr22 As Integer = 17726   '23:0636 
+    Friend ProfileNameAddr23 As Integer = 17766   '23:0586 
+    Friend ProfileNameAddr24 As Integer = 17806   '23:0636 
+    Friend ProfileNameAddr25 As Integer = 17846   '23:0436 
+    Friend ProfileNameAddr26 As Integer = 17886   '23:0536 
+    Friend ProfileNameAddr27 As Integer = 17926   '23:0586 
+    Friend ProfileNameAddr28 As Integer = 17966   '23:0636 
     Dim ProfileNameAddr29 As Integer = 18006   '23:0586 
     Dim ProfileNameAddr30 As Integer = 18046   '23:0636 
     Dim ProfileNameAddr31 As Integer = 18086   '23:0786 
@@ -1209,25 +1205,25 @@ Partial Public Class Main1
     Dim ProfileNameAddr39 As Integer = 18406   '23:0636 
     Dim ProfileNameAddr40 As Integer = 18446   '23:0936 
     'Variables Addresses
-    Dim VarAddr1 As Integer = 15818  '24:0810   ,24:0910  (V1)
+    Friend VarAddr1 As Integer = 15818  '24:0810   ,24:0910  (V1)
     ''' <summary>
     ''' VarAddr n is 15818 + 30 × (n − 1), so VarAddr16 = 15818 + 450 = 16268.
     ''' </summary>
-    Dim VarAddr2 As Integer = 15848   '24:1010  (V2)
-    Dim VarAddr3 As Integer = 15878    '24:1110  24:0941
-    Dim VarAddr4 As Integer = 15908    '24:0842      24:0742
-    Dim VarAddr5 As Integer = 15938    '24:0842      24:0742
-    Dim VarAddr6 As Integer = 15968    '24:0842      24:0742
-    Dim VarAddr7 As Integer = 15998    '24:0842      24:0742
-    Dim VarAddr8 As Integer = 16028    '24:0842      24:0742
-    Dim VarAddr9 As Integer = 16058    '24:0842      24:0742
-    Dim VarAddr10 As Integer = 16088    '24:0842      24:0742
-    Dim VarAddr11 As Integer = 16118    '24:0842      24:0742
-    Dim VarAddr12 As Integer = 16148    '24:0842      24:0742
-    Dim VarAddr13 As Integer = 16178    '24:0842      24:0742
-    Dim VarAddr14 As Integer = 16208    '24:0842      24:0742
-    Dim VarAddr15 As Integer = 16238    '24:0842      24:0742
-    Dim VarAddr16 As Integer = 16268    '24:0842      24:0742
+    Friend VarAddr2 As Integer = 15848   '24:1010  (V2)
+    Friend VarAddr3 As Integer = 15878    '24:1110  24:0941
+    Friend VarAddr4 As Integer = 15908    '24:0842      24:0742
+    Friend VarAddr5 As Integer = 15938    '24:0842      24:0742
+    Friend VarAddr6 As Integer = 15968    '24:0842      24:0742
+    Friend VarAddr7 As Integer = 15998    '24:0842      24:0742
+    Friend VarAddr8 As Integer = 16028    '24:0842      24:0742
+    Friend VarAddr9 As Integer = 16058    '24:0842      24:0742
+    Friend VarAddr10 As Integer = 16088    '24:0842      24:0742
+    Friend VarAddr11 As Integer = 16118    '24:0842      24:0742
+    Friend VarAddr12 As Integer = 16148    '24:0842      24:0742
+    Friend VarAddr13 As Integer = 16178    '24:0842      24:0742
+    Friend VarAddr14 As Integer = 16208    '24:0842      24:0742
+    Friend VarAddr15 As Integer = 16238    '24:0842      24:0742
+    Friend VarAddr16 As Integer = 16268    '24:0842      24:0742
 
     ''' <summary>
     ''' The first six error addresses step by 440 from 27588, and each sits 4 below the first analog
@@ -1245,74 +1241,74 @@ Partial Public Class Main1
     ''' <summary>
     ''' Holds 1328, the same number as PIDF4TUnitsAddr; the two are independent fields.
     ''' </summary>
-    Dim UnitsAddr As Integer = 1328           '20:1328
-    Dim ModbusUnitsAddr As Integer = 6730     '20:4125
+    Friend UnitsAddr As Integer = 1328           '20:1328
+    Friend ModbusUnitsAddr As Integer = 6730     '20:4125
 
     'Next 4 Analog Add = 110
-    Dim AnalogInAddr11 As Integer = 27592   '32:1048
+    Friend AnalogInAddr11 As Integer = 27592   '32:1048
     ''' <summary>
     ''' All twenty-four analog input addresses form one run 110 apart, continuing across group
     ''' boundaries: AnalogInAddr14 at 27922 + 110 gives AnalogInAddr21 at 28032. Input j of group g
     ''' is 27592 + 110 × (4 × (g − 1) + j − 1), so AnalogInAddr64 = 27592 + 2530 = 30122, and a
     ''' group of four spans 440.
     ''' </summary>
-    Dim AnalogInAddr12 As Integer = 27702   '32:1058
-    Dim AnalogInAddr13 As Integer = 27812   '32sub068
-    Dim AnalogInAddr14 As Integer = 27922   '32:1078
+    Friend AnalogInAddr12 As Integer = 27702   '32:1058
+    Friend AnalogInAddr13 As Integer = 27812   '32sub068
+    Friend AnalogInAddr14 As Integer = 27922   '32:1078
 
-    Dim AnalogInAddr21 As Integer = 28032   '32:1071  32
-    Dim AnalogInAddr22 As Integer = 28142   '32:1072
-    Dim AnalogInAddr23 As Integer = 28252   '32:1072
-    Dim AnalogInAddr24 As Integer = 28362   '32:1072
+    Friend AnalogInAddr21 As Integer = 28032   '32:1071  32
+    Friend AnalogInAddr22 As Integer = 28142   '32:1072
+    Friend AnalogInAddr23 As Integer = 28252   '32:1072
+    Friend AnalogInAddr24 As Integer = 28362   '32:1072
 
-    Dim AnalogInAddr31 As Integer = 28472   '32:1096
-    Dim AnalogInAddr32 As Integer = 28582   '32:1106
-    Dim AnalogInAddr33 As Integer = 28692   '32:1106
-    Dim AnalogInAddr34 As Integer = 28802   '32:1106
-    Dim AnalogInAddr41 As Integer = 28912   '32:1096
-    Dim AnalogInAddr42 As Integer = 29022   '32:1106
-    Dim AnalogInAddr43 As Integer = 29132   '32:1106
-    Dim AnalogInAddr44 As Integer = 29242   '32:1106
-    Dim AnalogInAddr51 As Integer = 29352   '32:1096
-    Dim AnalogInAddr52 As Integer = 29462   '32:1106
-    Dim AnalogInAddr53 As Integer = 29572   '32:1106
-    Dim AnalogInAddr54 As Integer = 29682   '32:1106
-    Dim AnalogInAddr61 As Integer = 29792   '32:1096
-    Dim AnalogInAddr62 As Integer = 29902   '32:1106
-    Dim AnalogInAddr63 As Integer = 30012   '32:1106
-    Dim AnalogInAddr64 As Integer = 30122   '32:1106
+    Friend AnalogInAddr31 As Integer = 28472   '32:1096
+    Friend AnalogInAddr32 As Integer = 28582   '32:1106
+    Friend AnalogInAddr33 As Integer = 28692   '32:1106
+    Friend AnalogInAddr34 As Integer = 28802   '32:1106
+    Friend AnalogInAddr41 As Integer = 28912   '32:1096
+    Friend AnalogInAddr42 As Integer = 29022   '32:1106
+    Friend AnalogInAddr43 As Integer = 29132   '32:1106
+    Friend AnalogInAddr44 As Integer = 29242   '32:1106
+    Friend AnalogInAddr51 As Integer = 29352   '32:1096
+    Friend AnalogInAddr52 As Integer = 29462   '32:1106
+    Friend AnalogInAddr53 As Integer = 29572   '32:1106
+    Friend AnalogInAddr54 As Integer = 29682   '32:1106
+    Friend AnalogInAddr61 As Integer = 29792   '32:1096
+    Friend AnalogInAddr62 As Integer = 29902   '32:1106
+    Friend AnalogInAddr63 As Integer = 30012   '32:1106
+    Friend AnalogInAddr64 As Integer = 30122   '32:1106
 
 
-    Dim VariableType1 As Integer = 15816    'Modbus sub1 for V1, prev value 15810         ',15810 24:0810   'sub2 range 0-50000
-    Dim VariableType2 As Integer = 15846    '24:1010  sub2 range 0-50000
-    Dim VariableType3 As Integer = 15876    '24:1010  sub2 range 0-50000
-    Dim VariableType4 As Integer = 15906    '24:1010  sub2 range 0-50000
-    Dim VariableType5 As Integer = 15936    '24:1010  sub2 range 0-50000
-    Dim VariableType6 As Integer = 15966    '24:1010  sub2 range 0-50000
+    Friend VariableType1 As Integer = 15816    'Modbus sub1 for V1, prev value 15810         ',15810 24:0810   'sub2 range 0-50000
+    Friend VariableType2 As Integer = 15846    '24:1010  sub2 range 0-50000
+    Friend VariableType3 As Integer = 15876    '24:1010  sub2 range 0-50000
+    Friend VariableType4 As Integer = 15906    '24:1010  sub2 range 0-50000
+    Friend VariableType5 As Integer = 15936    '24:1010  sub2 range 0-50000
+    Friend VariableType6 As Integer = 15966    '24:1010  sub2 range 0-50000
     ''' <summary>
     ''' Type, value and analog-variable addresses share a 30-register stride with fixed offsets.
     ''' VariableType n is 15816 + 30 × (n − 1), VarAddr n is two above it and AnaVarAddr n four
     ''' above, so n = 24 gives 16506 for the type and 16510 for the analog variable. VarAddr stops
     ''' at 16 while the other two go to 24.
     ''' </summary>
-    Dim VariableType7 As Integer = 15996
-    Dim VariableType8 As Integer = 16026
-    Dim VariableType9 As Integer = 16056
-    Dim VariableType10 As Integer = 16086
-    Dim VariableType11 As Integer = 16116
-    Dim VariableType12 As Integer = 16146
-    Dim VariableType13 As Integer = 16176
-    Dim VariableType14 As Integer = 16206
-    Dim VariableType15 As Integer = 16236
-    Dim VariableType16 As Integer = 16266
-    Dim VariableType17 As Integer = 16296
-    Dim VariableType18 As Integer = 16326
-    Dim VariableType19 As Integer = 16356
-    Dim VariableType20 As Integer = 16386
-    Dim VariableType21 As Integer = 16416
-    Dim VariableType22 As Integer = 16446
-    Dim VariableType23 As Integer = 16476
-    Dim VariableType24 As Integer = 16506
+    Friend VariableType7 As Integer = 15996
+    Friend VariableType8 As Integer = 16026
+    Friend VariableType9 As Integer = 16056
+    Friend VariableType10 As Integer = 16086
+    Friend VariableType11 As Integer = 16116
+    Friend VariableType12 As Integer = 16146
+    Friend VariableType13 As Integer = 16176
+    Friend VariableType14 As Integer = 16206
+    Friend VariableType15 As Integer = 16236
+    Friend VariableType16 As Integer = 16266
+    Friend VariableType17 As Integer = 16296
+    Friend VariableType18 As Integer = 16326
+    Friend VariableType19 As Integer = 16356
+    Friend VariableType20 As Integer = 16386
+    Friend VariableType21 As Integer = 16416
+    Friend VariableType22 As Integer = 16446
+    Friend VariableType23 As Integer = 16476
+    Friend VariableType24 As Integer = 16506
 
     'Add WELVIMEX
     Dim AnaVarAddr1 As Integer = 15820                    '24:0810   ,24:0910 SI
@@ -1341,86 +1337,86 @@ Partial Public Class Main1
     Dim AnaVarAddr24 As Integer = 16510                    '24:0841
 
     '01/23/2020
-    Dim IntAddr1 As Integer = 2736
-    Dim IntAddr2 As Integer = 2896
-    Dim IntAddr3 As Integer = 3056
-    Dim IntAddr4 As Integer = 3216
-    Dim DerAddr1 As Integer = 2738
-    Dim DerAddr2 As Integer = 2898
-    Dim DerAddr3 As Integer = 3058
-    Dim DerAddr4 As Integer = 3218
-    Dim HeatPBAddr1 As Integer = 2742
-    Dim HeatPBAddr2 As Integer = 2902
-    Dim HeatPBAddr3 As Integer = 3062
-    Dim HeatPBAddr4 As Integer = 3222
-    Dim CoolPBAddr1 As Integer = 2746
-    Dim CoolPBAddr2 As Integer = 2906
-    Dim CoolPBAddr3 As Integer = 3066
-    Dim CoolPBAddr4 As Integer = 3226
-    Dim DeadBandAddr1 As Integer = 2740
-    Dim DeadBandAddr2 As Integer = 2900
-    Dim DeadBandAddr3 As Integer = 3060
-    Dim DeadBandAddr4 As Integer = 3220
+    Friend IntAddr1 As Integer = 2736
+    Friend IntAddr2 As Integer = 2896
+    Friend IntAddr3 As Integer = 3056
+    Friend IntAddr4 As Integer = 3216
+    Friend DerAddr1 As Integer = 2738
+    Friend DerAddr2 As Integer = 2898
+    Friend DerAddr3 As Integer = 3058
+    Friend DerAddr4 As Integer = 3218
+    Friend HeatPBAddr1 As Integer = 2742
+    Friend HeatPBAddr2 As Integer = 2902
+    Friend HeatPBAddr3 As Integer = 3062
+    Friend HeatPBAddr4 As Integer = 3222
+    Friend CoolPBAddr1 As Integer = 2746
+    Friend CoolPBAddr2 As Integer = 2906
+    Friend CoolPBAddr3 As Integer = 3066
+    Friend CoolPBAddr4 As Integer = 3226
+    Friend DeadBandAddr1 As Integer = 2740
+    Friend DeadBandAddr2 As Integer = 2900
+    Friend DeadBandAddr3 As Integer = 3060
+    Friend DeadBandAddr4 As Integer = 3220
 
-    Dim AutoSPAddr1 As Integer = 2752
-    Dim AutoSPAddr2 As Integer = 2912
-    Dim AutoSPAddr3 As Integer = 3072
-    Dim AutoSPAddr4 As Integer = 3232
-    Dim AutoAgAddr1 As Integer = 2750
-    Dim AutoAgAddr2 As Integer = 2910
-    Dim AutoAgAddr3 As Integer = 3070
-    Dim AutoAgAddr4 As Integer = 3230
-    Dim AutotuneAddr1 As Integer = 2754
-    Dim AutotuneAddr2 As Integer = 2914
-    Dim AutotuneAddr3 As Integer = 3074
-    Dim AutotuneAddr4 As Integer = 3234
-    Dim AutoStatusAddr1 As Integer = 2818
-    Dim AutoStatusAddr2 As Integer = 2978
-    Dim AutoStatusAddr3 As Integer = 3138
-    Dim AutoStatusAddr4 As Integer = 3298
+    Friend AutoSPAddr1 As Integer = 2752
+    Friend AutoSPAddr2 As Integer = 2912
+    Friend AutoSPAddr3 As Integer = 3072
+    Friend AutoSPAddr4 As Integer = 3232
+    Friend AutoAgAddr1 As Integer = 2750
+    Friend AutoAgAddr2 As Integer = 2910
+    Friend AutoAgAddr3 As Integer = 3070
+    Friend AutoAgAddr4 As Integer = 3230
+    Friend AutotuneAddr1 As Integer = 2754
+    Friend AutotuneAddr2 As Integer = 2914
+    Friend AutotuneAddr3 As Integer = 3074
+    Friend AutotuneAddr4 As Integer = 3234
+    Friend AutoStatusAddr1 As Integer = 2818
+    Friend AutoStatusAddr2 As Integer = 2978
+    Friend AutoStatusAddr3 As Integer = 3138
+    Friend AutoStatusAddr4 As Integer = 3298
 
     ''' <summary>
     ''' Second-cascade registers sit 200 above the first: OuterHeatPB 4126 to 4326, CascadeRangeHigh
     ''' 4170 to 4370, CascadeSingleSP 4200 to 4400. The same offset holds for every numbered 1 and 2
     ''' pair through CascadeOuterAddrPV, 4180 to 4380.
     ''' </summary>
-    Dim OuterHeatPBAddr1 As Integer = 4126
-    Dim OuterHeatPBAddr2 As Integer = 4326
-    Dim OuterCoolPBAddr1 As Integer = 4128
-    Dim OuterCoolPBAddr2 As Integer = 4328
-    Dim OuterIntAddr1 As Integer = 4130
-    Dim OuterIntAddr2 As Integer = 4330
-    Dim OuterDerAddr1 As Integer = 4132
-    Dim OuterDerAddr2 As Integer = 4332
-    Dim OuterDeadBandAddr1 As Integer = 4166
-    Dim OuterDeadBandAddr2 As Integer = 4366
-    Dim CascadeRangeHighAddr1 As Integer = 4170
-    Dim CascadeRangeLowAddr1 As Integer = 4168
-    Dim CascadeRangeHighAddr2 As Integer = 4370
-    Dim CascadeRangeLowAddr2 As Integer = 4368
-    Dim CascadeFunctionAddr1 As Integer = 4194
-    Dim CascadeFunctionAddr2 As Integer = 4394
-    Dim CascadeSingleSPAddr1 As Integer = 4200
-    Dim CascadeSingleSPAddr2 As Integer = 4400
+    Friend OuterHeatPBAddr1 As Integer = 4126
+    Friend OuterHeatPBAddr2 As Integer = 4326
+    Friend OuterCoolPBAddr1 As Integer = 4128
+    Friend OuterCoolPBAddr2 As Integer = 4328
+    Friend OuterIntAddr1 As Integer = 4130
+    Friend OuterIntAddr2 As Integer = 4330
+    Friend OuterDerAddr1 As Integer = 4132
+    Friend OuterDerAddr2 As Integer = 4332
+    Friend OuterDeadBandAddr1 As Integer = 4166
+    Friend OuterDeadBandAddr2 As Integer = 4366
+    Friend CascadeRangeHighAddr1 As Integer = 4170
+    Friend CascadeRangeLowAddr1 As Integer = 4168
+    Friend CascadeRangeHighAddr2 As Integer = 4370
+    Friend CascadeRangeLowAddr2 As Integer = 4368
+    Friend CascadeFunctionAddr1 As Integer = 4194
+    Friend CascadeFunctionAddr2 As Integer = 4394
+    Friend CascadeSingleSPAddr1 As Integer = 4200
+    Friend CascadeSingleSPAddr2 As Integer = 4400
 
     ''' <summary>
     ''' Some of these repeat numbers held by other fields: CascadeInnerCtrAddr1 equals
     ''' Cascade1InnerAddr, CascadeOuterCtrAddr1 equals OuterHeatPBAddr1, and CascadeMode1Addr equals
     ''' CascadeControlModeAddr1. Each is an independent field.
     ''' </summary>
-    Dim CascadeInnerCtrAddr1 As Integer = 4066
-    Dim CascadeOuterCtrAddr1 As Integer = 4126
-    Dim CascadeInnerCtrAddr2 As Integer = 4266
-    Dim CascadeOuterCtrAddr2 As Integer = 4326
-    Dim CascadeInnerDeadBDAddr1 As Integer = 4106
-    Dim CascadeInnerDeadBDAddr2 As Integer = 4306
+    Friend CascadeInnerCtrAddr1 As Integer = 4066
+    Friend CascadeOuterCtrAddr1 As Integer = 4126
+    Friend CascadeInnerCtrAddr2 As Integer = 4266
+    Friend CascadeOuterCtrAddr2 As Integer = 4326
+    Friend CascadeInnerDeadBDAddr1 As Integer = 4106
+    Friend CascadeInnerDeadBDAddr2 As Integer = 4306
     Dim CascadeOuterDeadBdAddr1 As Integer = 4166
     Dim CascadeOuterDeadBdAddr2 As Integer = 4366
     Dim CascadeControlModeAddr1 As Integer = 4010
     Dim CascadeControlModeAddr2 As Integer = 4210
-    Dim CascadeMode1Addr As Integer = 4010
-    Dim CascadeMode2Addr As Integer = 4210
-    Dim CascadeHeatPwrAddr1 As Integer = 4174
+    Friend CascadeMode1Addr As Integer = 4010
+    Friend CascadeMode2Addr As Integer = 4210
+    Friend CascadeHeatPwrAddr1 As Integer = 4174
     Dim CascadeHeatPwrAddr2 As Integer = 4374
     Dim CascadeInnerAddrPV1 As Integer = 4182
     Dim CascadeOuterAddrPV1 As Integer = 4180
@@ -1431,16 +1427,16 @@ Partial Public Class Main1
     ''' Offsets from the step type at 4500 are: target SP1 +2, time +4, rate +10, event +12, wait
     ''' process +20, jump step +22, wait instance +28, target SP2 +54 and day of week +80.
     ''' </summary>
-    Dim ProfileStepTypeAddr As Integer = 4500
-    Dim ProfileTarget1SPAddr As Integer = 4502
-    Dim ProfileTimeAddr As Integer = 4504
-    Dim ProfileRateAddr As Integer = 4510
-    Dim ProfileEvent1Addr As Integer = 4512
-    Dim ProfileWaitProcessAddr As Integer = 4520
-    Dim ProfileWaitProcessInstAddr As Integer = 4528
-    Dim ProfileJumpStepAddr As Integer = 4522
-    Dim ProfileTargetSP2Addr As Integer = 4554
-    Dim ProfileDayOfWeekAddr As Integer = 4580
+    Friend ProfileStepTypeAddr As Integer = 4500
+    Friend ProfileTarget1SPAddr As Integer = 4502
+    Friend ProfileTimeAddr As Integer = 4504
+    Friend ProfileRateAddr As Integer = 4510
+    Friend ProfileEvent1Addr As Integer = 4512
+    Friend ProfileWaitProcessAddr As Integer = 4520
+    Friend ProfileWaitProcessInstAddr As Integer = 4528
+    Friend ProfileJumpStepAddr As Integer = 4522
+    Friend ProfileTargetSP2Addr As Integer = 4554
+    Friend ProfileDayOfWeekAddr As Integer = 4580
     Dim ProfileStartAddr As Integer = 4340      'ramp from start if temp is 1000 or over value
     ''' <summary>
     ''' Holds a register number like its neighbours, even though its name lacks the Addr suffix.
@@ -1453,69 +1449,69 @@ Partial Public Class Main1
     ''' ProfileTimeAddr1 through ProfileEventAddr2 below repeat these four numbers exactly: 19094,
     ''' 19106, 19138 and 19162. The two sets are independent fields.
     ''' </summary>
-    Dim ProfileStepTimeDataAddr As Integer = 19094                      'F4 Time
-    Dim ProfileStepRateTempAddr As Integer = 19106                      'F4 SP1/rate
-    Dim ProfileStepEventAddr As Integer = 19138                         'F4 Event
-    Dim ProfileStepEventAddr2 As Integer = 19162                         'F4 Event
-    Dim ProfileTimeAddr1 As Integer = 19094                             'F4 Time
-    Dim ProfileRateAddr1 As Integer = 19106                             'F4 SP1/rate
-    Dim ProfileEventAddr1 As Integer = 19138                            'F4 Event
-    Dim ProfileEventAddr2 As Integer = 19162                            'F4 Event
-    Dim ProfileEditNumber As Integer = 18888
-    Dim ProfileStepCountAddr As Integer = 18920
+    Friend ProfileStepTimeDataAddr As Integer = 19094                      'F4 Time
+    Friend ProfileStepRateTempAddr As Integer = 19106                      'F4 SP1/rate
+    Friend ProfileStepEventAddr As Integer = 19138                         'F4 Event
+    Friend ProfileStepEventAddr2 As Integer = 19162                         'F4 Event
+    Friend ProfileTimeAddr1 As Integer = 19094                             'F4 Time
+    Friend ProfileRateAddr1 As Integer = 19106                             'F4 SP1/rate
+    Friend ProfileEventAddr1 As Integer = 19138                            'F4 Event
+    Friend ProfileEventAddr2 As Integer = 19162                            'F4 Event
+    Friend ProfileEditNumber As Integer = 18888
+    Friend ProfileStepCountAddr As Integer = 18920
 
     'Analog
-    Dim TargetSetpointAddr As Integer = 16602
+    Friend TargetSetpointAddr As Integer = 16602
     ''' <summary>
     ''' Together with ActiveProfileAddr and the step and event fields, this forms one run of even
     ''' addresses 2 apart. The run is active profile 16588, step number 16590, step type 16592,
     ''' events 1 to 4 at 16594 to 16600, target setpoints at 16602 to 16608 and current setpoints at
     ''' 16610 to 16616.
     ''' </summary>
-    Dim TargetSetpointAddr2 As Integer = 16604
-    Dim TargetSetpointAddr3 As Integer = 16606
+    Friend TargetSetpointAddr2 As Integer = 16604
+    Friend TargetSetpointAddr3 As Integer = 16606
     Dim TargetSetpointAddr4 As Integer = 16608
-    Dim CurrentSetpointAddr As Integer = 16610
-    Dim CurrentSetpointAddr2 As Integer = 16612
-    Dim CurrentSetpointAddr3 As Integer = 16614
+    Friend CurrentSetpointAddr As Integer = 16610
+    Friend CurrentSetpointAddr2 As Integer = 16612
+    Friend CurrentSetpointAddr3 As Integer = 16614
     Dim CurrentSetpointAddr4 As Integer = 16616
-    Dim ProfileStatusAddr As Integer = 16568       '22:0295
-    Dim StepTypeAddr As Integer = 16592            '22:1103  19160
-    Dim StepNumberAddr As Integer = 16590          '22:1102  19158
+    Friend ProfileStatusAddr As Integer = 16568       '22:0295
+    Friend StepTypeAddr As Integer = 16592            '22:1103  19160
+    Friend StepNumberAddr As Integer = 16590          '22:1102  19158
 
     ''' <summary>
     ''' Seconds, minutes and hours run upward at 16622, 16624 and 16626, the reverse of the field
     ''' order here. Total time likewise puts minutes at 16570, below hours at 16572.
     ''' </summary>
-    Dim StepTimeHrAddr As Integer = 16626         'Analog SPAN StepTimeAddr + 17 for hours   19:1075         16596
-    Dim StepTimeMinAddr As Integer = 16624        'Analog SPAN StepTimeAddr + 18 for minutes 19:1076        16598
-    Dim StepTimeSecAddr As Integer = 16622       'Analog SPAN StepTimeAddr + 19 for 6time   19:1077        16600
+    Friend StepTimeHrAddr As Integer = 16626         'Analog SPAN StepTimeAddr + 17 for hours   19:1075         16596
+    Friend StepTimeMinAddr As Integer = 16624        'Analog SPAN StepTimeAddr + 18 for minutes 19:1076        16598
+    Friend StepTimeSecAddr As Integer = 16622       'Analog SPAN StepTimeAddr + 19 for 6time   19:1077        16600
 
-    Dim TotalTimeHrAddr As Integer = 16572        'p19:3085 same as profilestatus address , hours used to be 16562
-    Dim TotalTimeMinAddr As Integer = 16570        'p19:3086, all 4 zones should have same step, same time
+    Friend TotalTimeHrAddr As Integer = 16572        'p19:3085 same as profilestatus address , hours used to be 16562
+    Friend TotalTimeMinAddr As Integer = 16570        'p19:3086, all 4 zones should have same step, same time
     ' inputs is sub 5 and temps follow p-30-43 to variables a1-8
     '(30-43)   43 sub# is just units, low range ,high range
     '32:1073  = low range.  32:1074=high range. Error Codes = 27588,28028,28468,28908,29348,29788   (1000,1860,2720 etc)
-    Dim NumberFileStepsAddr As Integer = 16820      ' p 23:0101 used to set the number of steps in program
+    Friend NumberFileStepsAddr As Integer = 16820      ' p 23:0101 used to set the number of steps in program
 
     ''' <summary>
     ''' Holds 16588, the same number stored in the Object-typed ProfileDataStartAddr.
     ''' </summary>
-    Dim ActiveProfileAddr As Integer = 16588        'p 22  1105
-    Dim MathSourceEAddr As Integer = 3038           'page 20-848
+    Friend ActiveProfileAddr As Integer = 16588        'p 22  1105
+    Friend MathSourceEAddr As Integer = 3038           'page 20-848
 
-    Dim F4ProfileNumberAddr As Integer = 4100       'page 21-3408
+    Friend F4ProfileNumberAddr As Integer = 4100       'page 21-3408
     Dim F4ProfileDataAddr As Integer = 4001         'page 21-
     ''' <summary>
     ''' The three divisor addresses step by 10: 606, 616 and 626.
     ''' </summary>
-    Dim F4DivisorAddr1 As Integer = 606             '21:0206
-    Dim F4DivisorAddr2 As Integer = 616
-    Dim F4DivisorAddr3 As Integer = 626
+    Friend F4DivisorAddr1 As Integer = 606             '21:0206
+    Friend F4DivisorAddr2 As Integer = 616
+    Friend F4DivisorAddr3 As Integer = 626
 
-    Dim F4AlarmDivAddr1 As Integer = 716
-    Dim F4AlarmDivAddr2 As Integer = 733
-    Dim F4WaitAddr As Integer = 4104                '21:3530    4104  
+    Friend F4AlarmDivAddr1 As Integer = 716
+    Friend F4AlarmDivAddr2 As Integer = 733
+    Friend F4WaitAddr As Integer = 4104                '21:3530    4104  
     Public StartAddr1 As Integer = 1
 
     Public EOPTrendRunFlag As Boolean = False
@@ -1556,8 +1552,8 @@ Partial Public Class Main1
     ''' The index starts at 0 and the time list starts empty rather than Nothing, so its Count is 0
     ''' before any sample is recorded.
     ''' </summary>
-    Private DataPointIndex As Integer = 0
-    Private DataPointTimes As New List(Of DateTime)
+    Friend DataPointIndex As Integer = 0
+    Friend DataPointTimes As New List(Of DateTime)
 
     ''' <summary>
     ''' If each point is one sample taken every ChartSampleRate of 4000 ms, 450 points cover 450 × 4

@@ -4,6 +4,7 @@ Imports ChartDirector
 Imports MQTTnet
 Imports System.Net.Http
 Imports Profile.Utility.Main1
+Imports Profile.Utility.SelectForm
 Imports System.Data.SQLite
 Imports System.Net.Mail
 Imports System.Net.Security

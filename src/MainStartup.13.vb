@@ -1,6 +1,9 @@
 Imports Profile.Utility.Compression
 Imports AxMBAXPLib
 Imports Profile.Utility.SharedData
+Imports Profile.Utility.SelectForm
+Imports Profile.Utility.ProfileSerialGUI
+Imports Profile.Utility.UpdateGUI
 
 Partial Public Class MainStartup
     Inherits System.Windows.Forms.Form
@@ -76,7 +79,7 @@ Partial Public Class MainStartup
                     Offset = SetupInfoTemp.RuiOffset
                     ' Address has to follow the Offset assignment because it is given the new
                     ' value.
-                    Address(ComPort, ControlMain, SetupInfoTemp, Offset)
+                    ChangeMain.Address(ComPort, ControlMain, SetupInfoTemp, Offset)
                     ' The reset stops this reply from triggering a second advance. A later reply
                     ' advances only if the flag reads -1 again after its update calls.
                     SerialComsFinished33 = 0
@@ -114,7 +117,7 @@ Partial Public Class MainStartup
                     Used(LastSerialComs34.ToString, ControlMain, ComPort, SetupInfoTemp, Control, Alarm12, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit,
                          F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
                     Offset = SetupInfoTemp.RuiOffset
-                    Address(ComPort, ControlMain, SetupInfoTemp, Offset)
+                    ChangeMain.Address(ComPort, ControlMain, SetupInfoTemp, Offset)
                     SerialComsFinished34 = 0
                     If AddNewWELVIMEX = True Then
                         AddNewWELVIMEX = False
@@ -148,7 +151,7 @@ Partial Public Class MainStartup
                     Used(LastSerialComs35.ToString, ControlMain, ComPort, SetupInfoTemp, Control, Alarm12, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit,
                          F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
                     Offset = SetupInfoTemp.RuiOffset
-                    Address(ComPort, ControlMain, SetupInfoTemp, Offset)
+                    ChangeMain.Address(ComPort, ControlMain, SetupInfoTemp, Offset)
                     SerialComsFinished35 = 0
                     If AddNewWELVIMEX = True Then
                         AddNewWELVIMEX = False
@@ -179,7 +182,7 @@ Partial Public Class MainStartup
                     Used(LastSerialComs36.ToString, ControlMain, ComPort, SetupInfoTemp, Control, Alarm12, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit,
                          F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
                     Offset = SetupInfoTemp.RuiOffset
-                    Address(ComPort, ControlMain, SetupInfoTemp, Offset)
+                    ChangeMain.Address(ComPort, ControlMain, SetupInfoTemp, Offset)
                     ' Zeroing SerialComsFinished36 affects only this link; the other links' flags
                     ' keep their values.
                     SerialComsFinished36 = 0
@@ -212,7 +215,7 @@ Partial Public Class MainStartup
                     Used(LastSerialComs37.ToString, ControlMain, ComPort, SetupInfoTemp, Control, Alarm12, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit,
                          F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
                     Offset = SetupInfoTemp.RuiOffset
-                    Address(ComPort, ControlMain, SetupInfoTemp, Offset)
+                    ChangeMain.Address(ComPort, ControlMain, SetupInfoTemp, Offset)
                     SerialComsFinished37 = 0
                     If AddNewWELVIMEX = True Then
                         AddNewWELVIMEX = False
@@ -243,7 +246,7 @@ Partial Public Class MainStartup
                     Used(LastSerialComs38.ToString, ControlMain, ComPort, SetupInfoTemp, Control, Alarm12, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit,
                          F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
                     Offset = SetupInfoTemp.RuiOffset
-                    Address(ComPort, ControlMain, SetupInfoTemp, Offset)
+                    ChangeMain.Address(ComPort, ControlMain, SetupInfoTemp, Offset)
                     SerialComsFinished38 = 0
                     If AddNewWELVIMEX = True Then
                         AddNewWELVIMEX = False
@@ -274,7 +277,7 @@ Partial Public Class MainStartup
                     Used(LastSerialComs39.ToString, ControlMain, ComPort, SetupInfoTemp, Control, Alarm12, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit,
                          F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
                     Offset = SetupInfoTemp.RuiOffset
-                    Address(ComPort, ControlMain, SetupInfoTemp, Offset)
+                    ChangeMain.Address(ComPort, ControlMain, SetupInfoTemp, Offset)
                     SerialComsFinished39 = 0
                     If AddNewWELVIMEX = True Then
                         AddNewWELVIMEX = False
@@ -305,7 +308,7 @@ Partial Public Class MainStartup
                     Used(LastSerialComs40.ToString, ControlMain, ComPort, SetupInfoTemp, Control, Alarm12, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit,
                          F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
                     Offset = SetupInfoTemp.RuiOffset
-                    Address(ComPort, ControlMain, SetupInfoTemp, Offset)
+                    ChangeMain.Address(ComPort, ControlMain, SetupInfoTemp, Offset)
                     SerialComsFinished40 = 0
                     If AddNewWELVIMEX = True Then
                         AddNewWELVIMEX = False
@@ -337,7 +340,7 @@ Partial Public Class MainStartup
                     Used(LastSerialComs41.ToString, ControlMain, ComPort, SetupInfoTemp, Control, Alarm12, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit,
                          F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
                     Offset = SetupInfoTemp.RuiOffset
-                    Address(ComPort, ControlMain, SetupInfoTemp, Offset)
+                    ChangeMain.Address(ComPort, ControlMain, SetupInfoTemp, Offset)
                     ' If GotoNextControl, Used or Address throws, this reset is skipped and the
                     ' flag stays -1, so the next accepted reply on link 41 tries the advance
                     ' again.

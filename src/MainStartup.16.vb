@@ -1014,4 +1014,27 @@ Partial Public Class MainStartup
         End Select
     End Function
 
+    ''' <summary>
+    ''' The SetupInfo, port list and existence flag of controller controllerNum (1 to 50), the
+    ''' same numbering as GetControlMain2. A number with no slot gives Nothing, or changes nothing.
+    ''' </summary>
+    Private Function GetSetupInfo2(ByVal controllerNum As Integer) As SetupInfo
+        Return CType(GetType(MainStartup).GetField("SetupInfo" & controllerNum)?.GetValue(Nothing), SetupInfo)
+    End Function
+
+    Private Function GetComPortArray2(ByVal controllerNum As Integer) As Array
+        Return CType(GetType(MainStartup).GetField("ComPortArray" & controllerNum)?.GetValue(Nothing), Array)
+    End Function
+
+    Private Sub SetControllerExists2(ByVal controllerNum As Integer, ByVal Exists As Boolean)
+        GetType(MainStartup).GetField("ControllerExists" & controllerNum)?.SetValue(Nothing, Exists)
+    End Sub
+
+    ''' <summary>The time stamp that starts each communication error message.</summary>
+    Private Shared ReadOnly Property Date1 As Date
+        Get
+            Return DateTime.Now
+        End Get
+    End Property
+
 End Class

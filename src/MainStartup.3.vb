@@ -1285,4 +1285,85 @@ Partial Public Class MainStartup
 
 #Enable Warning BC42105 ' Function does not return a value on all code paths
 #Enable Warning BC42105 ' Function does not return a value on all code paths
+#Region " Shell State "
+    ''' <summary>
+    ''' The users (FullName, UserName, Password, Role, CreateTime, Pin, each encrypted with
+    ''' User.Encrypt), read from and written to Users_sh.xml and Users_dt.xml in the settings folder.
+    ''' </summary>
+    Public Shared UserTable As New DataTable("Users")
+    ''' <summary>Name of the logged-in user, written to the audit trail when the user logs out.</summary>
+    Public Shared UserName As String = ""
+    ''' <summary>Set once the Modbus control's licence key has been applied in this run.</summary>
+    Public Shared LicenseFlag As Boolean = False
+    ''' <summary>ProgramTimer ticks (minutes) since the start; the demo ends at GlobalVariables.Timeout.</summary>
+    Public Shared Time1 As Integer = 0
+    ''' <summary>Delay between polls and reply timeout, in milliseconds, given to the Modbus controls.</summary>
+    Public Shared PollDelay As Integer = 200
+    Public Shared ComTimeout As Integer = 1000
+    ''' <summary>Log folders: the communication error logs, the in-memory log dumps and the fallback.</summary>
+    Public Shared publicDocs As String
+    Public Shared ReadOnly Property BaseLogDir As String
+        Get
+            Return Path.Combine(publicDocs, "ProcessView", "Logs")
+        End Get
+    End Property
+    Public Shared ReadOnly Property InMemoryLogDir As String
+        Get
+            Return Path.Combine(BaseLogDir, "InMemory")
+        End Get
+    End Property
+    Public Shared ReadOnly Property FallbackLogDir As String
+        Get
+            Return Path.Combine(Path.GetTempPath(), "ProcessView", "Logs")
+        End Get
+    End Property
+    Private components As System.ComponentModel.IContainer
+    Private locObj1 As New Object()
+    Private locObj2 As New Object()
+    Private locObj3 As New Object()
+    Private locObj4 As New Object()
+    Public Shared DataLogConfigManager As DataLogConfigurationManager
+    Public Shared AppSettingsManager As ApplicationSettingsManager
+    Public Shared WELVIMEXSettingsManager As WELVIMEXSettingsManager
+    Public Shared IParray() As String
+    Public Shared ScannedArray() As String
+    ''' <summary>Controllers polled over TCP by ProgramTimer: IP address to controller name.</summary>
+    Public Shared SavedIPs As New Dictionary(Of String, String)
+    Public Shared AlarmNumber As Integer = 0
+    Public Shared AlertNumber As Integer = 0
+    Public Shared FirstTimeFlag2 As Integer = 0
+    Public Shared RemoteProfileFlag As Boolean = False
+    Public Shared ControlMainNum As String = ""
+    Public Shared AccessPW As String = ""
+    Public Shared FTPSite As String = ""
+    Public Shared FTPUserName As String = ""
+    Public Shared FTPPassword As String = ""
+    Public Shared FTPPort As String = ""
+    Public Shared AcceptReport As Boolean = False
+    Public Shared UserSignature As String = ""
+    Public Shared MeanofChange As String = ""
+    Public Shared UserNotes2 As String = ""
+    Public Shared ManualDataView As Boolean = False
+    Public Shared AuditFileName As String = ""
+    Public Shared D4TDisplayUnits As String = ""
+    Public Shared MaxDataPoints As Integer = 10000
+    Public Shared MonitorTempAddr1 As Integer = 0
+    Public Shared ProductMapCkBx As Boolean = False
+    Public Shared ProfileName As String = ""
+    Public Shared ScanEnabled As Boolean = False
+    Public Shared ScanInput1, ScanInput2, ScanInput3, ScanInput4, ScanInput5 As String
+    Public Shared ScanInputLbl1, ScanInputLbl2, ScanInputLbl3, ScanInputLbl4, ScanInputLbl5 As String
+    Public Shared TempIPAddress As String = ""
+    Public Shared TestScale As Single = 1.0
+    Public Shared YAxisName, YAxisName2 As String
+    Public Shared YaxisScaleHigh, YaxisScaleLow, Y1ScaleMax, Y1ScaleMin, Y2ScaleMax, Y2ScaleMin As Double
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+#End Region
 End Class

@@ -40,6 +40,21 @@ Partial Public Class MainStartup
     Private Enum PROCESS_INFORMATION_CLASS
         ProcessBreakOnTermination = 29
     End Enum
+    Private Declare Auto Function GetVolumeInformation Lib "kernel32.dll" (ByVal lpRootPathName As String, ByVal lpVolumeNameBuffer As System.Text.StringBuilder, ByVal nVolumeNameSize As Integer, ByRef lpVolumeSerialNumber As UInteger, ByVal lpMaximumComponentLength As Integer, ByVal lpFileSystemFlags As Integer, ByVal lpFileSystemNameBuffer As System.Text.StringBuilder, ByVal nFileSystemNameSize As Integer) As Boolean
+    Private Declare Function GetDeviceCaps Lib "gdi32.dll" (ByVal hdc As IntPtr, ByVal nIndex As Integer) As Integer
+    Private Declare Function GetCurrentThreadId Lib "kernel32.dll" () As UInteger
+    <DllImport("kernel32.dll", SetLastError:=True)>
+    Private Shared Function SetProcessInformation(ByVal hProcess As IntPtr, ByVal ProcessInformationClass As PROCESS_INFORMATION_CLASS, ByRef ProcessInformation As Integer, ByVal ProcessInformationSize As Integer) As Boolean
+    End Function
+    <DllImport("dbghelp.dll", SetLastError:=True)>
+    Private Shared Function MiniDumpWriteDump(ByVal hProcess As IntPtr, ByVal ProcessId As UInteger, ByVal hFile As IntPtr, ByVal DumpType As Integer, ByRef ExceptionParam As MINIDUMP_EXCEPTION_INFORMATION, ByVal UserStreamParam As IntPtr, ByVal CallbackParam As IntPtr) As Boolean
+    End Function
+    <DllImport("netapi32.dll", CharSet:=CharSet.Unicode)>
+    Private Shared Function NetFileEnum(ByVal servername As String, ByVal basepath As String, ByVal username As String, ByVal level As Integer, ByRef bufptr As IntPtr, ByVal prefmaxlen As Integer, ByRef entriesread As Integer, ByRef totalentries As Integer, ByRef resume_handle As IntPtr) As Integer
+    End Function
+    <DllImport("netapi32.dll")>
+    Private Shared Function NetApiBufferFree(ByVal Buffer As IntPtr) As Integer
+    End Function
 #End Region
 
 

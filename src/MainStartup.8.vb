@@ -443,6 +443,52 @@ Partial Public Class MainStartup
         MemoryCleanupUtility.PerformStartupCleanup()
     End Sub
 
+    ''' <summary>
+    ''' The licence state: CodeTable holds the registration rows, and nothing here writes any, so
+    ''' without a registration the program is the demo version. ConfigureDemoMode starts
+    ''' ProgramTimer, which also ends a demo session after GlobalVariables.Timeout minutes.
+    ''' </summary>
+    Private Sub SetupEncryptionAndSecurity()
+        If CodeTable Is Nothing Then CodeTable = New DataTable("Code")
+        ConfigureDemoMode()
+    End Sub
+
+    ''' <summary>
+    ''' Reads the user store (Users_sh.xml and Users_dt.xml in the settings folder), or writes an
+    ''' empty one with its six columns, then sets the main menus for the auto-login role, or the
+    ''' logged-out menus when there is none.
+    ''' </summary>
+    Private Sub InitializeUserManagementAndAuth()
+        Dim settingsPath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
+        UserTable.Clear()
+        If File.Exists(settingsPath & "\Users_sh.xml") AndAlso File.Exists(settingsPath & "\Users_dt.xml") Then
+            UserTable.ReadXmlSchema(settingsPath & "\Users_sh.xml")
+            UserTable.ReadXml(settingsPath & "\Users_dt.xml")
+        ElseIf UserTable.Columns.Count = 0 Then
+            For Each column In {"FullName", "UserName", "Password", "Role", "CreateTime", "Pin"}
+                UserTable.Columns.Add(column, GetType(String))
+            Next
+            UserTable.WriteXmlSchema(settingsPath & "\Users_sh.xml")
+            UserTable.WriteXml(settingsPath & "\Users_dt.xml")
+        End If
+
+        Select Case Menus.AutoLoginCmbBx
+            Case "Operator" : Display.StartUpOpMenus()
+            Case "Technician" : Display.StartUpTechMenus()
+            Case "Supervisor" : Display.StartUpSupMenus()
+            Case Else : Display.StartUpMenus()
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Creates the shared data folders, then loads each configured slot's controller and data-log
+    ''' settings from the settings folder.
+    ''' </summary>
+    Private Sub LoadConfigurationFilesAndSettings()
+        CreateFolders(True)
+        InitSetupInfoData(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings"))
+    End Sub
+
     Private Sub CreateDirectoryIfNotExists(directoryPath As String)
         If Not Directory.Exists(directoryPath) Then Directory.CreateDirectory(directoryPath)
     End Sub
@@ -667,6 +713,26 @@ Partial Public Class MainStartup
         AxMbaxp49.Connection = MBAXPLib.enumConnection.com
         AxMbaxp50.Connection = MBAXPLib.enumConnection.com
     End Sub
+    ''' <summary>
+    ''' Shows or hides every Modbus control of the form; they do their work unseen.
+    ''' </summary>
+    Private Sub SetPortVisibility(ByVal Visible As Boolean)
+        For n = 1 To 50
+            CType(CallByName(Me, "AxMbaxp" & n, CallType.Get), Control).Visible = Visible
+        Next
+        AxMbaxp51Serial.Visible = Visible
+        AxMbaxpRUI1.Visible = Visible
+    End Sub
+
+    ''' <summary>
+    ''' The serial-line controls, which ConfigureStandardPorts leaves out, also start on the COM
+    ''' connection type.
+    ''' </summary>
+    Private Sub SetFinalPortConnections()
+        AxMbaxp51Serial.Connection = MBAXPLib.enumConnection.com
+        AxMbaxpRUI1.Connection = MBAXPLib.enumConnection.com
+    End Sub
+
     Private Sub ConfigureEthernetTimeouts()
         ' Initialize Ethernet timeouts for AxMbaxp controls
         AxMbaxp1.DelayBetweenPoll = 200

@@ -56,6 +56,9 @@ Partial Public Class MainStartup
     ''' and 30000 chosen by the row count of DataGridView1.
     ''' </summary>
     Public UpdateRate1
+    ' UpdateRate0 is never set and stays 0. The others are the update rates of the
+    ' further request handles, set with UpdateRate1 by Main1's ConfigureUpdateRates.
+    Public UpdateRate0, UpdateRate2, UpdateRate3, UpdateRate4, UpdateRate5, UpdateRate6, UpdateRate7, UpdateRate8, UpdateRate9, UpdateRate10 As Integer
 
     Public CodeTable As DataTable
     Private RowNum As Short
@@ -175,6 +178,25 @@ Partial Public Class MainStartup
     Private Sub ShowInvalidCommandError()
         MessageBox.Show("Incorrect Command Line Argument! Command Line execution was aborted! Commands supported are f4ss, f4sp, f4ep, ftss, ftsp, ftep, pmss, pmsp, pmep.")
         Close()
+    End Sub
+
+    ''' <summary>
+    ''' Runs one command-line command on the controller whose settings ProcessControllerCommands
+    ''' has read into SetupInfoTemp: "ss" writes value Z as loop Y's static setpoint, "sp" starts
+    ''' profile Y and "ep" ends the running profile. The prefix names the controller family
+    ''' (f4, ft, pm); all three go through the same routines. An unknown command ends the start.
+    ''' </summary>
+    Private Sub ExecuteControllerCommand(command As String, loopNumber As String, setValue As String)
+        Select Case command.ToLower()
+            Case "f4ss", "ftss", "pmss"
+                ValidateAndExecute(loopNumber, setValue, command & "X Y Z", "Static Setpoint", Sub() WELVIMEXSetStatic.Setpoint(SetupInfoTemp, loopNumber, setValue))
+            Case "f4sp", "ftsp", "pmsp"
+                ValidateAndExecute(loopNumber, Nothing, command & "X Y", "Start Profile", Sub() WELVIMEXStart.Profile(SetupInfoTemp, loopNumber))
+            Case "f4ep", "ftep", "pmep"
+                ValidateAndExecute(loopNumber, Nothing, command & "X Y", "End Profile", Sub() WELVIMEXStop.Profile(SetupInfoTemp))
+            Case Else
+                ShowInvalidCommandError()
+        End Select
     End Sub
 
     Private Sub ProcessNormalStartup()

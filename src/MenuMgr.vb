@@ -254,7 +254,7 @@ Public Class MenuMgr
     Public Property OpEditWELVIMEXBtn As Boolean
     Public Property OpEmailBtn As Boolean
     Public Property OpF4Btn As Boolean
-    Public Property OpFileBtn As Boolean
+    Public Property OpFileBtn As Boolean?
     Public Property OpGraphBtn As Boolean
     Public Property OpLimitBtn As Boolean
     Public Property OpMain As Boolean
@@ -377,7 +377,7 @@ Public Class MenuMgr
     Public Property SupEditWELVIMEXBtn As Boolean
     Public Property SupEmailBtn As Boolean
     Public Property SupF4Btn As Boolean
-    Public Property SupFileBtn As Boolean
+    Public Property SupFileBtn As Boolean?
     Public Property SupGraphBtn As Boolean
     Public Property SupLimitBtn As Boolean
     Public Property SupMain As Boolean
@@ -425,7 +425,7 @@ Public Class MenuMgr
     Public Property TechEditWELVIMEXBtn As Boolean
     Public Property TechEmailBtn As Boolean
     Public Property TechF4Btn As Boolean
-    Public Property TechFileBtn As Boolean
+    Public Property TechFileBtn As Boolean?
     Public Property TechGraphBtn As Boolean
     Public Property TechLimitBtn As Boolean
     Public Property TechMain As Boolean
