@@ -239,7 +239,7 @@ Partial Public Class Main1
         Dim statusInfo As New ControllerStatusInfo
         statusInfo.ProfileStatus = 0
         statusInfo.CommunicationOK = True
-        statusInfo.StepType = stepInfo.StepID.StepType  ' Default to Manual if unavailable
+        statusInfo.StepType = 0  ' Default to Manual if unavailable
 
         If SetupInfoTemp.F4ChannelNumber <> 0 And SetupInfoTemp.F4ChannelNumber < 9 Then
             Try

@@ -638,4 +638,11 @@ Partial Public Class Main1
     Private Sub PrintBtn_Click(sender As Object, e As EventArgs)
     End Sub
 
+    ''' <summary>
+    ''' Redraws the chart's view port, which refreshes DurationLabel with the span now shown.
+    ''' </summary>
+    Private Sub UpdateDurationDisplay()
+        ChartManager?.ChartViewer?.updateViewPort(True, False)
+    End Sub
+
 End Class

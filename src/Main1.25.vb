@@ -842,4 +842,21 @@ Partial Public Class Main1
     End Function
 
 
+    ''' <summary>
+    ''' With AutoSave on, writes the step summary (SummaryStepData) to a CSV file named after the
+    ''' controller and the time, in the Reports folder beside the settings.
+    ''' </summary>
+    Private Sub AutoSaveReport()
+        Try
+            Dim Folder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView", "Reports")
+            IO.Directory.CreateDirectory(Folder)
+            Dim Lines As New List(Of String) From {String.Join(",", SummaryStepData.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName))}
+            For Each row As DataRow In SummaryStepData.Rows
+                Lines.Add(String.Join(",", row.ItemArray.Select(Function(v) Convert.ToString(v))))
+            Next
+            IO.File.WriteAllLines(IO.Path.Combine(Folder, $"{SetupInfoTemp.WelvimexName}_{DateTime.Now:yyyyMMdd_HHmmss}.csv"), Lines)
+        Catch ex As Exception
+        End Try
+    End Sub
+
 End Class

@@ -578,4 +578,13 @@ Partial Public Class Main1
         End Try
 
     End Sub
+    ''' <summary>
+    ''' Plots a value that arrives as text, such as a setpoint read from the controller. Text that
+    ''' is not a number is not plotted.
+    ''' </summary>
+    Private Sub AddDataPointToChart(seriesName As String, xValue As Integer, yValue As String)
+        Dim value As Double
+        If Double.TryParse(yValue, value) Then AddNumericDataPointToChart(seriesName, xValue, value)
+    End Sub
+
 End Class

@@ -450,4 +450,15 @@ Partial Public Class Main1
         Return Math.Sqrt(sum_squares / (data.Length - 1))
     End Function
 
+    ''' <summary>
+    ''' The chart's time stamps at two data indexes. False when there is no chart or no sample at
+    ''' StartIndex.
+    ''' </summary>
+    Private Function GetDateTimeFromIndex(ByVal StartIndex As Integer, ByVal EndIndex As Integer, ByRef StartTime As DateTime, ByRef EndTime As DateTime) As Boolean
+        If ChartManager Is Nothing Then Return False
+        StartTime = ChartManager.GetTimestampAtIndex(StartIndex)
+        EndTime = ChartManager.GetTimestampAtIndex(EndIndex)
+        Return StartTime <> DateTime.MinValue
+    End Function
+
 End Class

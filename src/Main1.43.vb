@@ -489,4 +489,21 @@ Partial Public Class Main1
         Catch ex As Exception
         End Try
     End Sub
+    ''' <summary>
+    ''' Writes Count registers from StartAddress with one Preset Multiple Registers request and
+    ''' waits for the reply. True when the controller accepted the write.
+    ''' </summary>
+    Private Function WriteRegisterBatch(ByVal StartAddress As Integer, ByVal Count As Integer, ByVal Data() As Short) As Boolean
+        ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), StartAddress, Count, MainStartup.UpdateRate0)
+        For i = 0 To Count - 1
+            ComPort.Register(0, i) = Data(i)
+        Next
+        ComPort.UpdateOnce(0)
+        Dim Waited As Integer = 0
+        While ComPort.IsBusy(0) And Waited < MainStartup.TimeoutCount
+            Waited += 1
+        End While
+        Return Not ComPort.IsBusy(0) AndAlso ComPort.GetResult(0) = 0
+    End Function
+
 End Class

@@ -581,7 +581,7 @@ Partial Public Class SettingsMigrationTool
             LogError($"  Stack Trace:")
             ' Uses the string-separator overload of Split, which breaks only on the full CR LF
             ' pair.
-            For Each line In ex.StackTrace.Split(vbCrLf, StringSplitOptions.None)
+            For Each line In ex.StackTrace.Split({vbCrLf}, StringSplitOptions.None)
                 LogError($"    {line}")
             Next
 

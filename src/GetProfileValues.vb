@@ -1,0 +1,26 @@
+''' <summary>
+''' Brings a newly added or edited controller on line: ReadAllParameters.StartPolling defines the
+''' controller family's read blocks and opens the connection, and the result tells the caller
+''' whether the controller can be reached. D4TReadMonitor does the same for a D4T monitor, which
+''' has no profile blocks.
+''' </summary>
+Public Class GetProfileValues
+    Public Shared Function StartPolling(ByVal ComPort As AxMBAXPLib.AxMbaxp, ByVal SetupInfoTemp As SetupInfo, ByVal ControlMain As Main1, ByVal Control As Object, ByVal SetupGraph As Object, ByVal DataLogSetup As Object, ByVal ProfileEditor As Object, ByVal OnlineMode As Boolean) As Boolean
+        Try
+            ReadAllParameters.StartPolling(ComPort, SetupInfoTemp, ControlMain)
+            If Not ComPort.IsConnected() Then ComPort.OpenConnection()
+            Return ComPort.IsConnected()
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    Public Shared Function D4TReadMonitor(ByVal ComPort As AxMBAXPLib.AxMbaxp, ByVal Menus As MenuMgr, ByVal ControlMain As Main1, ByVal SetupInfoTemp As SetupInfo) As Boolean
+        Try
+            If Not ComPort.IsConnected() Then ComPort.OpenConnection()
+            Return ComPort.IsConnected()
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+End Class
