@@ -11,8 +11,8 @@ Public Class About
             End If
             Version.Text = GlobalVariables.Version
             ' Column 1 of the first CodeTable row must decrypt to exactly "True" for the licensed
-            ' view. Any other value shows the demo notice, and an empty table throws.
-            If User.Decrypt(MainStartup.CodeTable.Rows(0).Item(1)) = "True" Then
+            ' view. Any other value, or an empty table, shows the demo notice.
+            If MainStartup.CodeTable.Rows.Count > 0 AndAlso User.Decrypt(MainStartup.CodeTable.Rows(0).Item(1)) = "True" Then
                 Name1.Visible = True
                 Company1.Visible = True
                 Paid.Visible = True

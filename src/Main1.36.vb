@@ -12,7 +12,7 @@ Partial Public Class Main1
     ''' Set Point 1
     ''' </summary>
 
-    Private Sub SPBtn1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) 'Set Point 1
+    Private Sub SPBtn1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SPBtn1.Click 'Set Point 1
         ' Any exception below, such as an OverflowException from CShort, lands in the empty Catch.
         ' The handler then ends silently, with no audit entry and Keyboard1 not disposed.
         Try
@@ -273,7 +273,7 @@ Partial Public Class Main1
     ''' </summary>
     ''' <param name="sender">set point # 2</param>
 
-    Private Sub SPBtn2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) 'Set Point 2
+    Private Sub SPBtn2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SPBtn2.Click 'Set Point 2
         ' Same flow as the loop 1 handler, using Cmode2Label, Auto2Btn, Unit2, F4Divisor2 and the
         ' loop 2 addresses.
         Try

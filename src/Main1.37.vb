@@ -12,7 +12,7 @@ Partial Public Class Main1
     ''' register back to refresh the displayed setpoint and logs an audit entry. Any exception is
     ''' caught with no message, leaving the screen as it was.
     ''' </summary>
-    Private Sub SPBtn3_Click(sender As Object, e As EventArgs)
+    Private Sub SPBtn3_Click(sender As Object, e As EventArgs) Handles SPBtn3.Click
         Try
             Dim value As Single
 
@@ -145,7 +145,7 @@ Partial Public Class Main1
     ''' SetPoint4Addr or ManualPwrAddr4, and uses error codes 101 to 104. It reads back into
     ''' ClosedLoopSP4 with Unit4 and logs "Changed Setpoint 4".
     ''' </summary>
-    Private Sub SPBtn4_Click(sender As Object, e As EventArgs)
+    Private Sub SPBtn4_Click(sender As Object, e As EventArgs) Handles SPBtn4.Click
         Try
             Dim value As Single
 

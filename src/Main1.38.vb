@@ -396,4 +396,17 @@ Partial Public Class Main1
 
     End Function
 
+    ''' <summary>
+    ''' Opens this panel's tolerance window, ITolerance1 to ITolerance20 by the panel's number,
+    ''' titled like the one SelectForm.Used picks, e.g. "Tolerance 12" for ControlMain12.
+    ''' </summary>
+    Private Sub ToleranceMenuItem_Click(sender As Object, e As EventArgs) Handles ToleranceMenuItem.Click
+        Dim Number As String = Me.Name.Replace("ControlMain", "")
+        Dim Slot = My.Forms.GetType().GetProperty("ITolerance" & Number)
+        If Slot Is Nothing Then Exit Sub
+        Dim ToleranceForm = CType(Slot.GetValue(My.Forms), Form)
+        ToleranceForm.Text = "Tolerance " & Number
+        ToleranceForm.Show()
+    End Sub
+
 End Class

@@ -1090,4 +1090,61 @@ Partial Public Class MainStartup
         PCDiagnostics.Show()
     End Sub
 
+    ''' <summary>
+    ''' Opens the log-in dialog; Login1 sets the current user and the menus of the user's role.
+    ''' </summary>
+    Private Sub LoginMenuItem1_Click(sender As Object, e As EventArgs) Handles LoginMenuItem1.Click
+        Login1.ShowDialog()
+        Login1.Dispose()
+    End Sub
+
+    ''' <summary>Opens the user and role settings.</summary>
+    Private Sub SecurityMenuItem_Click(sender As Object, e As EventArgs) Handles SecurityMenuItem.Click
+        Security1.Show()
+    End Sub
+
+    ''' <summary>File > Exit closes the main window, which ends the program (MainStartup_FormClosing may refuse).</summary>
+    Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Once the close is allowed, the timers stop and every controller connection is closed.
+    ''' </summary>
+    Private Sub MainStartup_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        If FileMenuItem.Enabled = False Then Exit Sub
+        ProgramTimer.Enabled = False
+        Try
+            KillComs.Now()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>Help > Help opens the help file named by HelpProvider1.</summary>
+    Private Sub HelpToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles HelpToolStripMenuItem1.Click
+        Try
+            Help.ShowHelp(Me, HelpProvider1.HelpNamespace)
+        Catch ex As Exception
+            MessageBox.Show("The help file could not be opened: " & HelpProvider1.HelpNamespace)
+        End Try
+    End Sub
+
+    ''' <summary>Help > About shows the version and the licence state (About_Load).</summary>
+    Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutToolStripMenuItem.Click
+        About.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' Help > Registration shows whether this copy is registered and the machine's serial number,
+    ''' which a registration is issued for.
+    ''' </summary>
+    Private Sub RegistrationToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegistrationToolStripMenuItem.Click
+        Dim Registered As Boolean = False
+        Try
+            Registered = CodeTable IsNot Nothing AndAlso CodeTable.Rows.Count > 0 AndAlso String.Equals(User.Decrypt(CStr(CodeTable.Rows(0)(1))), "True")
+        Catch ex As Exception
+        End Try
+        MessageBox.Show(If(Registered, "This copy is registered.", "This copy is not registered: Demo Version.") & vbCrLf & "Serial Number: " & GenerateSerialNumber(), "Registration")
+    End Sub
+
 End Class

@@ -25,10 +25,10 @@ Partial Public Class MainStartup
 
         Try
             ' Time1 counts ticks. The demo ends only on the tick where it equals
-            ' GlobalVariables.Timeout exactly, and only when the decrypted first-row,
-            ' second-column value of CodeTable is not the string "True".
+            ' GlobalVariables.Timeout exactly, and only when CodeTable is empty or its decrypted
+            ' first-row, second-column value is not the string "True".
             Time1 += 1
-            If (Time1 = GlobalVariables.Timeout) And Not String.Equals(User.Decrypt(CodeTable.Rows(0).Item(1)), "True") Then
+            If (Time1 = GlobalVariables.Timeout) AndAlso (CodeTable.Rows.Count = 0 OrElse Not String.Equals(User.Decrypt(CodeTable.Rows(0).Item(1)), "True")) Then
                 ' Communications are stopped before the modal message, so nothing keeps running
                 ' while the box waits for the user.
                 KillComs.Now()
