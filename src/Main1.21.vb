@@ -556,7 +556,7 @@ Partial Public Class Main1
             Try
                 Dim formFound As Boolean = False
 
-                For Each form As Form In My.Application.OpenForms
+                For Each form As Form In Application.OpenForms
                     If form.Name = Database.Name Then
                         formFound = True
                         Exit For
@@ -636,6 +636,13 @@ Partial Public Class Main1
     End Sub
 
     Private Sub PrintBtn_Click(sender As Object, e As EventArgs)
+    End Sub
+
+    ''' <summary>
+    ''' Redraws the chart's view port, which refreshes DurationLabel with the span now shown.
+    ''' </summary>
+    Private Sub UpdateDurationDisplay()
+        ChartManager?.ChartViewer?.updateViewPort(True, False)
     End Sub
 
 End Class
