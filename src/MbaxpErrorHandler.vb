@@ -21,7 +21,7 @@ Public Class MbaxpErrorHandler
             Try
                 Await Task.Run(Sub() File.AppendAllText(logPath, line))
             Catch ex As Exception
-                MainStartup.Instance.AddToInMemoryLog(line.TrimEnd())
+                ' An unwritable log leaves the red label as the only sign of the error.
             End Try
         End If
         Return True
