@@ -1,3 +1,5 @@
+Imports System.Drawing
+Imports System.Windows.Forms
 Imports AxMBAXPLib
 Imports ControllerStandIn
 
@@ -30,6 +32,33 @@ Public Class CommsTests
             Assert.False(client.TestCommunication())
             controller.Start()
             Assert.True(client.TestCommunication())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ControllerErrorTurnsItsStatusRedAndIsLoggedOnce()
+        Using comPort = ControlFor("127.0.0.45")
+            comPort.Name = "AxMbaxp1"
+            Dim errors As New List(Of _DMbaxpEvents_ResultErrorEvent)
+            AddHandler comPort.ResultError, Sub(sender, e) errors.Add(e)
+            comPort.ReadHoldingRegisters(1, 1, 100, 1, 1000)
+            comPort.UpdateOnce(1)
+            Dim deadline = DateTime.Now.AddSeconds(5)
+            Do While errors.Count = 0 AndAlso DateTime.Now < deadline
+                Application.DoEvents()
+            Loop
+            Dim label As New ToolStripStatusLabel("127 OK")
+            Dim logPath = IO.Path.GetTempFileName()
+            Dim paths As New Dictionary(Of String, String) From {{"AxMbaxp1", logPath}}
+            Dim handle As Func(Of _DMbaxpEvents_ResultErrorEvent, Boolean, Boolean) =
+                Function(e, comError) Task.Run(Function() MbaxpErrorHandler.HandleMbaxpResultError(e, comPort, comError, label, paths, New SetupInfo())).Result
+            Assert.False(handle(New _DMbaxpEvents_ResultErrorEvent(0, 31), False))
+            Assert.Equal("127 OK", label.Text)
+            Assert.True(handle(errors(0), False))
+            Assert.Equal(Color.Red, label.ForeColor)
+            Assert.True(handle(errors(0), True))
+            Assert.Single(IO.File.ReadAllLines(logPath))
+            IO.File.Delete(logPath)
         End Using
     End Sub
 
