@@ -3,9 +3,6 @@ Imports System.Net
 Imports System.Net.Sockets
 Imports System.Xml.Serialization
 
-' Windows Forms is not thread-safe: test classes that create forms must not run side by side.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 Public Class DataTests
     Private Shared Function TempPath(name As String) As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), "DataTests")
