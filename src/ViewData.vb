@@ -76,7 +76,7 @@ Public Class ViewData
             ' In VB, And binds tighter than Or, so scaling is skipped when the OS version is
             ' exactly 6.1 or when DisplayScale is set.
             If Not (osVersion.Major = 6 And osVersion.Minor = 1 Or MainStartup.Menus.DisplayScale = True) Then
-                ScaleForm(Me)
+                FormScaler.ScaleForm(Me)
             End If
             If DataViewerDGV.DataSource IsNot Nothing Then
                 DataViewerDGV.Columns.Clear()
@@ -439,11 +439,11 @@ Public Class ViewData
                         DecisionInfo = "Acceptance: Document Rejected "
                     End If
 
-                    GetCsvData(DataLogSettingsTemp.DataFileFolderPath, ControlMain.FileName2, ControlMain.NetworkError)
+                    ReadData.GetCsvData(DataLogSettingsTemp.DataFileFolderPath, ControlMain.FileName2, ControlMain.NetworkError)
                     ControlMain.DataRow = ""
                     ' Reloads the table from the target file, so that the rows appended next
                     ' extend what is on disk.
-                    DataLogTable = GetCsvData(ControlMain.FolderPath, ControlMain.FileName2, ControlMain.NetworkError)
+                    DataLogTable = ReadData.GetCsvData(ControlMain.FolderPath, ControlMain.FileName2, ControlMain.NetworkError)
                     WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
                     If ControlMain.NetworkError = False Then
                         DataLogTable = ControlMain.StoreDataTable
@@ -692,10 +692,10 @@ Public Class ViewData
                     Dim filetaken = strOutputDecryptFile.Replace("_csv.encrypt", ".csv")
                     ' Reads the decrypted copy by folder and file name. The network-error flag is
                     ' set by the read.
-                    ControlMain.DataLogTable = GetCsvData(OutputDirectory, filetaken, ControlMain.NetworkError)
+                    ControlMain.DataLogTable = ReadData.GetCsvData(OutputDirectory, filetaken, ControlMain.NetworkError)
                 Else
                     ' A plain CSV is read straight from where it was picked.
-                    ControlMain.DataLogTable = GetCsvData(Path.GetDirectoryName(FileLbl.Text.ToString),
+                    ControlMain.DataLogTable = ReadData.GetCsvData(Path.GetDirectoryName(FileLbl.Text.ToString),
                                                         Path.GetFileName(FileLbl.Text.ToString), ControlMain.NetworkError)
                 End If
 
