@@ -29,4 +29,13 @@ Partial Public Class MainStartup
     Public Shared AuditfsInput As FileStream
     Public Shared AuditfsOutput As FileStream
     Public Shared AuditDataTable As DataTable
+    ''' <summary>
+    ''' Name of this month's encrypted audit file in AuditFolderPath, set by AuditTrail_Load and
+    ''' AddAudit.Controller.
+    ''' </summary>
+    Public Shared AuditFileName As String = ""
+    ''' <summary>
+    ''' User name of the last electronic signature, written into signed logs and reports.
+    ''' </summary>
+    Public Shared UserSignature As String = ""
 End Class
