@@ -10,6 +10,10 @@ Public Class DataTests
         Return Path.Combine(folder, name)
     End Function
 
+    Private Shared Function AllControls(parent As Windows.Forms.Control) As IEnumerable(Of Windows.Forms.Control)
+        Return parent.Controls.Cast(Of Windows.Forms.Control)().SelectMany(Function(c) AllControls(c).Prepend(c))
+    End Function
+
     ' Job 1: a controller's data log set-up is kept in ProcessData.db and in DataLogSettings{N}.XML.
     <Fact>
     Public Sub DataLogSettingsSurviveTheDatabaseAndTheXmlFile()
@@ -24,6 +28,16 @@ Public Class DataTests
         Assert.Equal(CShort(1), loaded.UnitsCmboBx)
         Assert.Equal("10.0", loaded.LogIntervalValue)
         Assert.Null(manager.LoadConfiguration(4))
+
+        ' The database inspector lists the stored settings of controller 3.
+        Using inspector As New DatabaseInspectorTool(dbPath)
+            Dim boxes = AllControls(inspector).OfType(Of Windows.Forms.ComboBox)().ToList()
+            boxes(0).SelectedItem = "DataLog"
+            boxes(1).SelectedIndex = 2
+            Dim grid = AllControls(inspector).OfType(Of Windows.Forms.DataGridView)().First()
+            Dim row = grid.Rows.Cast(Of Windows.Forms.DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "VarCkBx3")
+            Assert.Equal("True", row.Cells(2).Value)
+        End Using
 
         Dim settingsFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
         Directory.CreateDirectory(settingsFolder)
