@@ -1340,11 +1340,9 @@ Partial Public Class MainStartup
     Public Shared FTPPassword As String = ""
     Public Shared FTPPort As String = ""
     Public Shared AcceptReport As Boolean = False
-    Public Shared UserSignature As String = ""
     Public Shared MeanofChange As String = ""
     Public Shared UserNotes2 As String = ""
     Public Shared ManualDataView As Boolean = False
-    Public Shared AuditFileName As String = ""
     Public Shared D4TDisplayUnits As String = ""
     Public Shared MaxDataPoints As Integer = 10000
     Public Shared MonitorTempAddr1 As Integer = 0
