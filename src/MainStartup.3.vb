@@ -1345,7 +1345,6 @@ Partial Public Class MainStartup
     Public Shared ManualDataView As Boolean = False
     Public Shared D4TDisplayUnits As String = ""
     Public Shared MaxDataPoints As Integer = 10000
-    Public Shared MonitorTempAddr1 As Integer = 0
     Public Shared ProductMapCkBx As Boolean = False
     Public Shared ProfileName As String = ""
     Public Shared ScanEnabled As Boolean = False

@@ -1,26 +1,35 @@
-' Stand-in for the WMI scripting service that GetObject("winmgmts:...") binds to on Windows; there
-' is no COM here. This module's GetObject sits in the global namespace, so the program's calls
-' reach it before Microsoft.VisualBasic's. A "winmgmts:" moniker gives a service whose ExecQuery
-' answers the one query the program makes, Win32_NetworkAdapterConfiguration WHERE IPEnabled =
-' True, with this machine's loopback adapter (127.0.0.1), so that the controller scans built on
-' these addresses stay on this machine; any other path goes on to the VB runtime.
+' Stand-in for the Windows Management Instrumentation moniker "winmgmts:" that the setup forms
+' open with GetObject to list this PC's IP addresses (there is no COM here). GetObject answers
+' that moniker with a small query object: ExecQuery over Win32_NetworkAdapterConfiguration gives
+' one entry per network adapter that is up, with its IPAddress list (IPv4 and IPv6), as read
+' from System.Net.NetworkInformation. Any other path goes to Visual Basic's own GetObject.
+Imports System.Net.NetworkInformation
 
 Public Module WmiMoniker
     Public Function GetObject(Optional PathName As String = Nothing, Optional [Class] As String = Nothing) As Object
-        If PathName IsNot Nothing AndAlso PathName.StartsWith("winmgmts:", StringComparison.OrdinalIgnoreCase) Then Return New WmiService()
-        Return Microsoft.VisualBasic.Interaction.GetObject(PathName, [Class])
+        If PathName IsNot Nothing AndAlso PathName.StartsWith("winmgmts:", StringComparison.OrdinalIgnoreCase) Then
+            Return New WmiService()
+        End If
+        Return Interaction.GetObject(PathName, [Class])
     End Function
 End Module
 
 Public Class WmiService
-    Public Function ExecQuery(query As String) As List(Of WmiNetworkAdapterConfiguration)
-        Dim adapters As New List(Of WmiNetworkAdapterConfiguration)
-        If query.IndexOf("Win32_NetworkAdapterConfiguration", StringComparison.OrdinalIgnoreCase) < 0 Then Return adapters
-        adapters.Add(New WmiNetworkAdapterConfiguration With {.IPAddress = {Net.IPAddress.Loopback.ToString()}})
-        Return adapters
+    Public Function ExecQuery(query As String) As List(Of WmiAdapterConfiguration)
+        If query.IndexOf("Win32_NetworkAdapterConfiguration", StringComparison.OrdinalIgnoreCase) < 0 Then
+            Throw New NotSupportedException(query)
+        End If
+        Return NetworkInterface.GetAllNetworkInterfaces().
+            Where(Function(n) n.OperationalStatus = OperationalStatus.Up).
+            Select(Function(n) New WmiAdapterConfiguration With {
+                .Description = n.Description,
+                .IPAddress = n.GetIPProperties().UnicastAddresses.Select(Function(a) a.Address.ToString()).ToArray()}).
+            Where(Function(c) c.IPAddress.Length > 0).ToList()
     End Function
 End Class
 
-Public Class WmiNetworkAdapterConfiguration
+Public Class WmiAdapterConfiguration
+    Public Property Description As String
+    Public Property IPEnabled As Boolean = True
     Public Property IPAddress As String()
 End Class
