@@ -2,7 +2,7 @@
 ' was written against. There is no COM here, so this is a small working replacement written from the
 ' program's calls, with only the members it calls:
 ' - Modbus TCP (port 502, IPAddr1-4, Connection = 0) and Modbus RTU over System.IO.Ports.SerialPort
-'   (Connection = n is COM n; on Linux /dev/ttyS(n-1)).
+'   (Connection = n is COM n; on Linux /dev/ttyS(n-1)). Connection is a number, as CommOK reads its digits.
 ' - Each handle (0-251) holds one request (read holding registers, preset single register, preset
 '   multiple registers) and its data buffer: Register(handle, i), and Float(handle, i) over registers
 '   2i (low word) and 2i+1 (high word). Reads are sign-extended, writes masked to 16 bits.
@@ -158,7 +158,7 @@ Namespace AxMBAXPLib
         Public Event ResultOk As _DMbaxpEvents_ResultOkEventHandler
         Public Event ResultError As _DMbaxpEvents_ResultErrorEventHandler
 
-        Public Property Connection As MBAXPLib.enumConnection = MBAXPLib.enumConnection.ctTCPIP
+        Public Property Connection As Integer = MBAXPLib.enumConnection.ctTCPIP
         Public Property IPAddr1 As Integer = 127
         Public Property IPAddr2 As Integer = 0
         Public Property IPAddr3 As Integer = 0
