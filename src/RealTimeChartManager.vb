@@ -36,7 +36,7 @@ Public Class RealTimeChartManager
     Private _isUpdatingChart As Boolean = False  'Flag to prevent recursive calls
 
     ' Optional: Explicit chart size for export (avoids issues when control is hidden)
-    Private _explicitChartSize As Size = Size.Empty
+    Private _explicitChartSize As Size = System.Drawing.Size.Empty
 
     ''' <summary>
     ''' When this is not Size.Empty, DrawMainChart sizes the main chart from it instead of the
@@ -1392,7 +1392,7 @@ Public Class RealTimeChartManager
         Dim height As Integer
 
         ' The explicit size is for drawing while the viewer is hidden or has no usable size.
-        If _explicitChartSize <> Size.Empty Then
+        If _explicitChartSize <> System.Drawing.Size.Empty Then
             width = _explicitChartSize.Width
             height = _explicitChartSize.Height
         Else
@@ -2982,7 +2982,7 @@ Public Class RealTimeChartManager
                 End Sub, controlMain, setupInfo)
             ' Only OK applies the dialog's final settings. The method returns True in that
             ' case and False otherwise.
-            If dialog.ShowDialog(owner) = DialogResult.OK Then
+            If dialog.ShowDialog(owner) = System.Windows.Forms.DialogResult.OK Then
                 ' Apply final settings
                 Dim newSettings = dialog.GetSettings()
                 ' ApplyAppearanceSettings stores its own clone right after, so the stored
