@@ -248,7 +248,7 @@ Public Class DataLogger
         For Each columnDef As String In newColumns
             Try
                 ' Try to extract column name for checking
-                Dim colName As String = columnDef.Split(" "c, StringSplitOptions.None)(0).ToLower()
+                Dim colName As String = columnDef.Split(New Char() {" "c}, StringSplitOptions.None)(0).ToLower()
 
                 ' Add the column
                 Using cmd As New SQLiteCommand($"ALTER TABLE Statistics ADD COLUMN {columnDef}", conn)
