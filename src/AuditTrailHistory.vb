@@ -27,7 +27,7 @@ Public Class AuditTrailHistory
         Dim osVersion As Version = Environment.OSVersion.Version
         ' In VB, And binds tighter than Or, so scaling is skipped when the OS version is exactly
         ' 6.1 or when Menus.DisplayScale is True, and it runs otherwise.
-        If Not (osVersion.Major = 6 And osVersion.Minor = 1 Or MainStartup.Menus.DisplayScale = True) Then
+        If Not (osVersion.Major = 6 And osVersion.Minor = 1 Or Menus.DisplayScale = True) Then
             FormScaler.ScaleForm(Me)
         End If
 
@@ -60,7 +60,7 @@ Public Class AuditTrailHistory
 
             'Dispose of the OpenFileDialog object
             OpenAuditFileDialog.Dispose()
-            OpenAuditFileDialog.InitialDirectory = MainStartup.AuditFolderPath
+            OpenAuditFileDialog.InitialDirectory = AuditFolderPath
             OpenAuditFileDialog.Title = "Open Encrypted Audit Trail Log File"
             OpenAuditFileDialog.Filter = "ENCRYPT Files|*.encrypt"
 
@@ -87,15 +87,15 @@ Public Class AuditTrailHistory
                 End If
 
                 'Decrypt the Log file with the key of audit password.
-                Dim encryptKey() As Byte = Key.CreateKey(CStr(MainStartup.Menus.AuditPassword))
+                Dim encryptKey() As Byte = Key.CreateKey(CStr(Menus.AuditPassword))
                 ' Key and IV both come from Menus.AuditPassword, built the same way as in
                 ' ExportBtn_Click, so viewing and exporting decrypt a given file identically.
-                Dim encryptIV() As Byte = IVector.CreateIV(CStr(MainStartup.Menus.AuditPassword))
-                Security.AuditEncryptOrDecryptFile(filename, System.IO.Path.GetFullPath(TempFileName), encryptKey, encryptIV, Security.CryptoAction.ActionDecrypt, MainStartup.AuditfsInput, MainStartup.AuditfsOutput)
+                Dim encryptIV() As Byte = IVector.CreateIV(CStr(Menus.AuditPassword))
+                Security.AuditEncryptOrDecryptFile(filename, System.IO.Path.GetFullPath(TempFileName), encryptKey, encryptIV, Security.CryptoAction.ActionDecrypt, AuditfsInput, AuditfsOutput)
 
                 Dim Header As Boolean = False
                 'Get the Decrypted Audit CSV log
-                MainStartup.AuditDataTable = ReadData.GetCsvData(TempPath, baseFileName, Header)
+                AuditDataTable = ReadData.GetCsvData(TempPath, baseFileName, Header)
 
                 'Clear out the table
                 AuditHistoryGridView.Rows.Clear()
@@ -103,7 +103,7 @@ Public Class AuditTrailHistory
                 ' generate one column per table column, in table order.
                 AuditHistoryGridView.Columns.Clear()
                 'Display the decrypted Audit log in the table. 
-                AuditHistoryGridView.DataSource = MainStartup.AuditDataTable
+                AuditHistoryGridView.DataSource = AuditDataTable
                 ' Indexes 0 through 8 assume the table has at least nine columns; with fewer,
                 ' Columns(n) throws and the Catch discards it, leaving the grid cleared and the
                 ' buttons unchanged.
@@ -145,7 +145,7 @@ Public Class AuditTrailHistory
     Private Sub ExportBtn_Click(sender As Object, e As EventArgs) Handles ExportBtn.Click
 
         OpenAuditFileDialog.Dispose()
-        OpenAuditFileDialog.InitialDirectory = MainStartup.AuditFolderPath
+        OpenAuditFileDialog.InitialDirectory = AuditFolderPath
         OpenAuditFileDialog.Title = "Open Encrypted Audit Trail Log File"
         OpenAuditFileDialog.Filter = "ENCRYPT Files|*.encrypt"
 
@@ -157,7 +157,7 @@ Public Class AuditTrailHistory
 
             ' The folder created comes from AuditFolderPath, not from the chosen file, so it
             ' matches the export target only when the file was picked from under AuditFolderPath.
-            Dim AuditPath As String = MainStartup.AuditFolderPath.Replace("Audit Trails", "CSV Audit Trails")
+            Dim AuditPath As String = AuditFolderPath.Replace("Audit Trails", "CSV Audit Trails")
 
             OpenAuditFileDialog.Dispose()
 
@@ -167,10 +167,10 @@ Public Class AuditTrailHistory
             End If
 
             ' First you need to decrypt the Log file with the key of audit password. 
-            Dim encryptKey() As Byte = Key.CreateKey(CStr(MainStartup.Menus.AuditPassword))
-            Dim encryptIV() As Byte = IVector.CreateIV(CStr(MainStartup.Menus.AuditPassword))
+            Dim encryptKey() As Byte = Key.CreateKey(CStr(Menus.AuditPassword))
+            Dim encryptIV() As Byte = IVector.CreateIV(CStr(Menus.AuditPassword))
 
-            Security.AuditEncryptOrDecryptFile(filename, System.IO.Path.GetFullPath(exportFilename), encryptKey, encryptIV, Security.CryptoAction.ActionDecrypt, MainStartup.AuditfsInput, MainStartup.AuditfsOutput)
+            Security.AuditEncryptOrDecryptFile(filename, System.IO.Path.GetFullPath(exportFilename), encryptKey, encryptIV, Security.CryptoAction.ActionDecrypt, AuditfsInput, AuditfsOutput)
 
             MessageBox.Show("Encrypted Audit Trail file exported as a CSV file!")
 
@@ -490,7 +490,7 @@ Public Class AuditTrailHistory
         AuditHistoryGridView.Columns(8).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
 
         'Create a search for that column name and value text box, then add to the load the table with values
-        For Each row As DataRow In MainStartup.AuditDataTable.Rows
+        For Each row As DataRow In AuditDataTable.Rows
 
             If row("Time Stamp").ToString().Contains(SearchTxBx.Text) Then
                 ' ItemArray fills cells by position, so the table's column order must match the

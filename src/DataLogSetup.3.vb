@@ -38,7 +38,7 @@ Partial Public Class DataLogSetup
             Dim osVersion As Version = Environment.OSVersion.Version
 
             ' Scale for OS versions 6.1 (Win 7) or Win 10 or greater
-            If osVersion.Major = 6 And osVersion.Minor = 1 Or (MainStartup.Menus.DisplayScale = True) Then
+            If osVersion.Major = 6 And osVersion.Minor = 1 Or (Menus.DisplayScale = True) Then
                 ' Scale the form for Win 7
                 FormScaler.ScaleForm(Me)
             End If
@@ -225,153 +225,153 @@ Partial Public Class DataLogSetup
             ' The whole monitor group appears only when Menus.MonitorDevice is 3. Inside it, each
             ' of the 24 checkboxes is shown and labelled with its matching monitor name only when
             ' its enable flag is set.
-            If MainStartup.Menus.MonitorDevice <> 3 Then
+            If Menus.MonitorDevice <> 3 Then
                 D4TGrpBx1.Visible = False
             Else
                 D4TGrpBx1.Visible = True
-                If MainStartup.Menus.D4TEnable1 = True Then 'Create names for D4T1
+                If Menus.D4TEnable1 = True Then 'Create names for D4T1
                     RMSCkBx1.Visible = True
-                    RMSCkBx1.Text = MainStartup.Menus.MonitorName1
+                    RMSCkBx1.Text = Menus.MonitorName1
 
                 Else
                     RMSCkBx1.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable2 = True Then 'Create names for D4T2
+                If Menus.D4TEnable2 = True Then 'Create names for D4T2
                     RMSCkBx2.Visible = True
-                    RMSCkBx2.Text = MainStartup.Menus.MonitorName2
+                    RMSCkBx2.Text = Menus.MonitorName2
                 Else
                     RMSCkBx2.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable3 = True Then 'Create names for D4T3
+                If Menus.D4TEnable3 = True Then 'Create names for D4T3
                     RMSCkBx3.Visible = True
-                    RMSCkBx3.Text = MainStartup.Menus.MonitorName3
+                    RMSCkBx3.Text = Menus.MonitorName3
                 Else
                     RMSCkBx3.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable4 = True Then 'Create names for D4T4
+                If Menus.D4TEnable4 = True Then 'Create names for D4T4
                     RMSCkBx4.Visible = True
-                    RMSCkBx4.Text = MainStartup.Menus.MonitorName4
+                    RMSCkBx4.Text = Menus.MonitorName4
                 Else
                     RMSCkBx4.Visible = False
 
                 End If
-                If MainStartup.Menus.D4TEnable5 = True Then 'Create names for D4T5
+                If Menus.D4TEnable5 = True Then 'Create names for D4T5
                     RMSCkBx5.Visible = True
-                    RMSCkBx5.Text = MainStartup.Menus.MonitorName5
+                    RMSCkBx5.Text = Menus.MonitorName5
                 Else
                     RMSCkBx5.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable6 = True Then 'Create names for D4T6
+                If Menus.D4TEnable6 = True Then 'Create names for D4T6
                     RMSCkBx6.Visible = True
-                    RMSCkBx6.Text = MainStartup.Menus.MonitorName6
+                    RMSCkBx6.Text = Menus.MonitorName6
                 Else
                     RMSCkBx6.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable7 = True Then 'Create names for D4T7
+                If Menus.D4TEnable7 = True Then 'Create names for D4T7
                     RMSCkBx7.Visible = True
-                    RMSCkBx7.Text = MainStartup.Menus.MonitorName7
+                    RMSCkBx7.Text = Menus.MonitorName7
                 Else
                     RMSCkBx7.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable8 = True Then 'Create names for D4T8
+                If Menus.D4TEnable8 = True Then 'Create names for D4T8
                     RMSCkBx8.Visible = True
-                    RMSCkBx8.Text = MainStartup.Menus.MonitorName8
+                    RMSCkBx8.Text = Menus.MonitorName8
                 Else
                     RMSCkBx8.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable9 = True Then 'Create names for D4T9
+                If Menus.D4TEnable9 = True Then 'Create names for D4T9
                     RMSCkBx9.Visible = True
-                    RMSCkBx9.Text = MainStartup.Menus.MonitorName9
+                    RMSCkBx9.Text = Menus.MonitorName9
                 Else
                     RMSCkBx9.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable10 = True Then 'Create names for D4T10
+                If Menus.D4TEnable10 = True Then 'Create names for D4T10
                     RMSCkBx10.Visible = True
-                    RMSCkBx10.Text = MainStartup.Menus.MonitorName10
+                    RMSCkBx10.Text = Menus.MonitorName10
                 Else
                     RMSCkBx10.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable11 = True Then 'Create names for D4T11
+                If Menus.D4TEnable11 = True Then 'Create names for D4T11
                     RMSCkBx11.Visible = True
-                    RMSCkBx11.Text = MainStartup.Menus.MonitorName11
+                    RMSCkBx11.Text = Menus.MonitorName11
                 Else
                     RMSCkBx11.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable12 = True Then 'Create names for D4T12
+                If Menus.D4TEnable12 = True Then 'Create names for D4T12
                     RMSCkBx12.Visible = True
-                    RMSCkBx12.Text = MainStartup.Menus.MonitorName12
+                    RMSCkBx12.Text = Menus.MonitorName12
                 Else
                     RMSCkBx12.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable13 = True Then 'Create names for D4T13
+                If Menus.D4TEnable13 = True Then 'Create names for D4T13
                     RMSCkBx13.Visible = True
-                    RMSCkBx13.Text = MainStartup.Menus.MonitorName13
+                    RMSCkBx13.Text = Menus.MonitorName13
                 Else
                     RMSCkBx13.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable14 = True Then 'Create names for D4T14
+                If Menus.D4TEnable14 = True Then 'Create names for D4T14
                     RMSCkBx14.Visible = True
-                    RMSCkBx14.Text = MainStartup.Menus.MonitorName14
+                    RMSCkBx14.Text = Menus.MonitorName14
                 Else
                     RMSCkBx14.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable15 = True Then 'Create names for D4T15
+                If Menus.D4TEnable15 = True Then 'Create names for D4T15
                     RMSCkBx15.Visible = True
-                    RMSCkBx15.Text = MainStartup.Menus.MonitorName15
+                    RMSCkBx15.Text = Menus.MonitorName15
                 Else
                     RMSCkBx15.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable16 = True Then 'Create names for D4T16
+                If Menus.D4TEnable16 = True Then 'Create names for D4T16
                     RMSCkBx16.Visible = True
-                    RMSCkBx16.Text = MainStartup.Menus.MonitorName16
+                    RMSCkBx16.Text = Menus.MonitorName16
                 Else
                     RMSCkBx16.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable17 = True Then 'Create names for D4T17
+                If Menus.D4TEnable17 = True Then 'Create names for D4T17
                     RMSCkBx17.Visible = True
-                    RMSCkBx17.Text = MainStartup.Menus.MonitorName17
+                    RMSCkBx17.Text = Menus.MonitorName17
                 Else
                     RMSCkBx17.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable18 = True Then 'Create names for D4T18
+                If Menus.D4TEnable18 = True Then 'Create names for D4T18
                     RMSCkBx18.Visible = True
-                    RMSCkBx18.Text = MainStartup.Menus.MonitorName18
+                    RMSCkBx18.Text = Menus.MonitorName18
                 Else
                     RMSCkBx18.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable19 = True Then 'Create names for D4T19
+                If Menus.D4TEnable19 = True Then 'Create names for D4T19
                     RMSCkBx19.Visible = True
-                    RMSCkBx19.Text = MainStartup.Menus.MonitorName19
+                    RMSCkBx19.Text = Menus.MonitorName19
                 Else
                     RMSCkBx19.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable20 = True Then 'Create names for D4T20
+                If Menus.D4TEnable20 = True Then 'Create names for D4T20
                     RMSCkBx20.Visible = True
-                    RMSCkBx20.Text = MainStartup.Menus.MonitorName20
+                    RMSCkBx20.Text = Menus.MonitorName20
                 Else
                     RMSCkBx20.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable21 = True Then 'Create names for D4T21
+                If Menus.D4TEnable21 = True Then 'Create names for D4T21
                     RMSCkBx21.Visible = True
-                    RMSCkBx21.Text = MainStartup.Menus.MonitorName21
+                    RMSCkBx21.Text = Menus.MonitorName21
                 Else
                     RMSCkBx21.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable22 = True Then 'Create names for D4T22
+                If Menus.D4TEnable22 = True Then 'Create names for D4T22
                     RMSCkBx22.Visible = True
-                    RMSCkBx22.Text = MainStartup.Menus.MonitorName22
+                    RMSCkBx22.Text = Menus.MonitorName22
                 Else
                     RMSCkBx22.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable23 = True Then 'Create names for D4T23
+                If Menus.D4TEnable23 = True Then 'Create names for D4T23
                     RMSCkBx23.Visible = True
-                    RMSCkBx23.Text = MainStartup.Menus.MonitorName23
+                    RMSCkBx23.Text = Menus.MonitorName23
                 Else
                     RMSCkBx23.Visible = False
                 End If
-                If MainStartup.Menus.D4TEnable24 = True Then 'Create names for D4T24
+                If Menus.D4TEnable24 = True Then 'Create names for D4T24
                     RMSCkBx24.Visible = True
-                    RMSCkBx24.Text = MainStartup.Menus.MonitorName24
+                    RMSCkBx24.Text = Menus.MonitorName24
                 Else
                     RMSCkBx24.Visible = False
                 End If

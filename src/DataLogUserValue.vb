@@ -8,7 +8,7 @@ Partial Public Class DataLogUserValue
     Private Sub BtnOK_Click(sender As Object, e As EventArgs) Handles BtnOK.Click
         ' The text is stored before DialogResult is set. On a modal form, setting DialogResult
         ' closes it, so the caller reads UserValueText after ShowDialog returns OK.
-        MainStartup.UserValueText = UserTextTxBx.Text
+        UserValueText = UserTextTxBx.Text
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 

@@ -11,7 +11,7 @@
 Public Class EncryptPW
 
     ' Import Main1 from module
-    Dim ControlMain As Main1 = MainStartup.ControlMain1
+    Dim ControlMain As Main1 = ControlMain1
     ''' <summary>
     ''' Holds the setup object for the channel the title names. It is Nothing until one of the
     ''' handlers' Select Case blocks matches, and the Cancel handler writes through it.
@@ -33,154 +33,154 @@ Public Class EncryptPW
             ' and leaves both fields at their previous values.
             Select Case Text
                 Case "Password 1"
-                    ControlMain = MainStartup.ControlMain1
+                    ControlMain = ControlMain1
                     DataLogSetup = IDataLogSetup1
                 Case "Password 2"
-                    ControlMain = MainStartup.ControlMain2
+                    ControlMain = ControlMain2
                     DataLogSetup = IDataLogSetup2
                 Case "Password 3"
-                    ControlMain = MainStartup.ControlMain3
+                    ControlMain = ControlMain3
                     DataLogSetup = IDataLogSetup3
                 Case "Password 4"
-                    ControlMain = MainStartup.ControlMain4
+                    ControlMain = ControlMain4
                     DataLogSetup = IDataLogSetup4
                 Case "Password 5"
-                    ControlMain = MainStartup.ControlMain5
+                    ControlMain = ControlMain5
                     DataLogSetup = IDataLogSetup5
                 Case "Password 6"
-                    ControlMain = MainStartup.ControlMain6
+                    ControlMain = ControlMain6
                     DataLogSetup = IDataLogSetup6
                 Case "Password 7"
-                    ControlMain = MainStartup.ControlMain7
+                    ControlMain = ControlMain7
                     DataLogSetup = IDataLogSetup7
                 Case "Password 8"
-                    ControlMain = MainStartup.ControlMain8
+                    ControlMain = ControlMain8
                     DataLogSetup = IDataLogSetup8
                 Case "Password 9"
-                    ControlMain = MainStartup.ControlMain9
+                    ControlMain = ControlMain9
                     DataLogSetup = IDataLogSetup9
                 Case "Password 10"
-                    ControlMain = MainStartup.ControlMain10
+                    ControlMain = ControlMain10
                     DataLogSetup = IDataLogSetup10
                 Case "Password 11"
-                    ControlMain = MainStartup.ControlMain11
+                    ControlMain = ControlMain11
                     DataLogSetup = IDataLogSetup11
                 Case "Password 12"
-                    ControlMain = MainStartup.ControlMain12
+                    ControlMain = ControlMain12
                     DataLogSetup = IDataLogSetup12
                 Case "Password 13"
-                    ControlMain = MainStartup.ControlMain13
+                    ControlMain = ControlMain13
                     DataLogSetup = IDataLogSetup13
                 Case "Password 14"
-                    ControlMain = MainStartup.ControlMain14
+                    ControlMain = ControlMain14
                     DataLogSetup = IDataLogSetup14
                 Case "Password 15"
-                    ControlMain = MainStartup.ControlMain15
+                    ControlMain = ControlMain15
                     DataLogSetup = IDataLogSetup15
                 Case "Password 16"
-                    ControlMain = MainStartup.ControlMain16
+                    ControlMain = ControlMain16
                     DataLogSetup = IDataLogSetup16
                 Case "Password 17"
-                    ControlMain = MainStartup.ControlMain17
+                    ControlMain = ControlMain17
                     DataLogSetup = IDataLogSetup17
                 Case "Password 18"
-                    ControlMain = MainStartup.ControlMain18
+                    ControlMain = ControlMain18
                     DataLogSetup = IDataLogSetup18
                 Case "Password 19"
-                    ControlMain = MainStartup.ControlMain19
+                    ControlMain = ControlMain19
                     DataLogSetup = IDataLogSetup19
                 Case "Password 20"
-                    ControlMain = MainStartup.ControlMain20
+                    ControlMain = ControlMain20
                     DataLogSetup = IDataLogSetup20
                 Case "Password 21"
-                    ControlMain = MainStartup.ControlMain2
+                    ControlMain = ControlMain2
                     DataLogSetup = IDataLogSetup21
                 Case "Password 22"
-                    ControlMain = MainStartup.ControlMain22
+                    ControlMain = ControlMain22
                     DataLogSetup = IDataLogSetup22
                 Case "Password 23"
-                    ControlMain = MainStartup.ControlMain23
+                    ControlMain = ControlMain23
                     DataLogSetup = IDataLogSetup23
                 Case "Password 24"
-                    ControlMain = MainStartup.ControlMain24
+                    ControlMain = ControlMain24
                     DataLogSetup = IDataLogSetup24
                 Case "Password 25"
-                    ControlMain = MainStartup.ControlMain25
+                    ControlMain = ControlMain25
                     DataLogSetup = IDataLogSetup25
                 Case "Password 26"
-                    ControlMain = MainStartup.ControlMain26
+                    ControlMain = ControlMain26
                     DataLogSetup = IDataLogSetup26
                 Case "Password 27"
-                    ControlMain = MainStartup.ControlMain27
+                    ControlMain = ControlMain27
                     DataLogSetup = IDataLogSetup27
                 Case "Password 28"
-                    ControlMain = MainStartup.ControlMain28
+                    ControlMain = ControlMain28
                     DataLogSetup = IDataLogSetup28
                 Case "Password 29"
-                    ControlMain = MainStartup.ControlMain29
+                    ControlMain = ControlMain29
                     DataLogSetup = IDataLogSetup29
                 Case "Password 30"
-                    ControlMain = MainStartup.ControlMain30
+                    ControlMain = ControlMain30
                     DataLogSetup = IDataLogSetup30
                 Case "Password 31"
-                    ControlMain = MainStartup.ControlMain31
+                    ControlMain = ControlMain31
                     DataLogSetup = IDataLogSetup31
                 Case "Password 32"
-                    ControlMain = MainStartup.ControlMain32
+                    ControlMain = ControlMain32
                     DataLogSetup = IDataLogSetup32
                 Case "Password 33"
-                    ControlMain = MainStartup.ControlMain33
+                    ControlMain = ControlMain33
                     DataLogSetup = IDataLogSetup33
                 Case "Password 34"
-                    ControlMain = MainStartup.ControlMain34
+                    ControlMain = ControlMain34
                     DataLogSetup = IDataLogSetup34
                 Case "Password 35"
-                    ControlMain = MainStartup.ControlMain35
+                    ControlMain = ControlMain35
                     DataLogSetup = IDataLogSetup35
                 Case "Password 36"
-                    ControlMain = MainStartup.ControlMain36
+                    ControlMain = ControlMain36
                     DataLogSetup = IDataLogSetup36
                 Case "Password 37"
-                    ControlMain = MainStartup.ControlMain37
+                    ControlMain = ControlMain37
                     DataLogSetup = IDataLogSetup37
                 Case "Password 38"
-                    ControlMain = MainStartup.ControlMain38
+                    ControlMain = ControlMain38
                     DataLogSetup = IDataLogSetup38
                 Case "Password 39"
-                    ControlMain = MainStartup.ControlMain39
+                    ControlMain = ControlMain39
                     DataLogSetup = IDataLogSetup39
                 Case "Password 40"
-                    ControlMain = MainStartup.ControlMain40
+                    ControlMain = ControlMain40
                     DataLogSetup = IDataLogSetup40
                 Case "Password 41"
-                    ControlMain = MainStartup.ControlMain41
+                    ControlMain = ControlMain41
                     DataLogSetup = IDataLogSetup41
                 Case "Password 42"
-                    ControlMain = MainStartup.ControlMain42
+                    ControlMain = ControlMain42
                     DataLogSetup = IDataLogSetup42
                 Case "Password 43"
-                    ControlMain = MainStartup.ControlMain43
+                    ControlMain = ControlMain43
                     DataLogSetup = IDataLogSetup43
                 Case "Password 44"
-                    ControlMain = MainStartup.ControlMain44
+                    ControlMain = ControlMain44
                     DataLogSetup = IDataLogSetup44
                 Case "Password 45"
-                    ControlMain = MainStartup.ControlMain45
+                    ControlMain = ControlMain45
                     DataLogSetup = IDataLogSetup45
                 Case "Password 46"
-                    ControlMain = MainStartup.ControlMain46
+                    ControlMain = ControlMain46
                     DataLogSetup = IDataLogSetup46
                 Case "Password 47"
-                    ControlMain = MainStartup.ControlMain47
+                    ControlMain = ControlMain47
                     DataLogSetup = IDataLogSetup47
                 Case "Password 48"
-                    ControlMain = MainStartup.ControlMain48
+                    ControlMain = ControlMain48
                     DataLogSetup = IDataLogSetup48
                 Case "Password 49"
-                    ControlMain = MainStartup.ControlMain49
+                    ControlMain = ControlMain49
                     DataLogSetup = IDataLogSetup49
                 Case "Password 50"
-                    ControlMain = MainStartup.ControlMain50
+                    ControlMain = ControlMain50
                     ' "Password 50" is the highest title handled. A channel beyond fifty needs its
                     ' own case here and in the Cancel handler, or its dialog will match nothing.
                     DataLogSetup = IDataLogSetup50
@@ -189,7 +189,7 @@ Public Class EncryptPW
             ' AuditPassword is one value declared outside this class, not one per channel.
             ' Whichever dialog submits last decides what it holds, whatever title that dialog
             ' carried.
-            MainStartup.AuditPassword = Password.Text
+            AuditPassword = Password.Text
 
         End If
 
@@ -209,154 +209,154 @@ Public Class EncryptPW
         ' step when a channel is added or renumbered.
         Select Case Text
             Case "Password 1"
-                ControlMain = MainStartup.ControlMain1
+                ControlMain = ControlMain1
                 DataLogSetup = IDataLogSetup1
             Case "Password 2"
-                ControlMain = MainStartup.ControlMain2
+                ControlMain = ControlMain2
                 DataLogSetup = IDataLogSetup2
             Case "Password 3"
-                ControlMain = MainStartup.ControlMain3
+                ControlMain = ControlMain3
                 DataLogSetup = IDataLogSetup3
             Case "Password 4"
-                ControlMain = MainStartup.ControlMain4
+                ControlMain = ControlMain4
                 DataLogSetup = IDataLogSetup4
             Case "Password 5"
-                ControlMain = MainStartup.ControlMain5
+                ControlMain = ControlMain5
                 DataLogSetup = IDataLogSetup5
             Case "Password 6"
-                ControlMain = MainStartup.ControlMain6
+                ControlMain = ControlMain6
                 DataLogSetup = IDataLogSetup6
             Case "Password 7"
-                ControlMain = MainStartup.ControlMain7
+                ControlMain = ControlMain7
                 DataLogSetup = IDataLogSetup7
             Case "Password 8"
-                ControlMain = MainStartup.ControlMain8
+                ControlMain = ControlMain8
                 DataLogSetup = IDataLogSetup8
             Case "Password 9"
-                ControlMain = MainStartup.ControlMain9
+                ControlMain = ControlMain9
                 DataLogSetup = IDataLogSetup9
             Case "Password 10"
-                ControlMain = MainStartup.ControlMain10
+                ControlMain = ControlMain10
                 DataLogSetup = IDataLogSetup10
             Case "Password 11"
-                ControlMain = MainStartup.ControlMain11
+                ControlMain = ControlMain11
                 DataLogSetup = IDataLogSetup11
             Case "Password 12"
-                ControlMain = MainStartup.ControlMain12
+                ControlMain = ControlMain12
                 DataLogSetup = IDataLogSetup12
             Case "Password 13"
-                ControlMain = MainStartup.ControlMain13
+                ControlMain = ControlMain13
                 DataLogSetup = IDataLogSetup13
             Case "Password 14"
-                ControlMain = MainStartup.ControlMain14
+                ControlMain = ControlMain14
                 DataLogSetup = IDataLogSetup14
             Case "Password 15"
-                ControlMain = MainStartup.ControlMain15
+                ControlMain = ControlMain15
                 DataLogSetup = IDataLogSetup15
             Case "Password 16"
-                ControlMain = MainStartup.ControlMain16
+                ControlMain = ControlMain16
                 DataLogSetup = IDataLogSetup16
             Case "Password 17"
-                ControlMain = MainStartup.ControlMain17
+                ControlMain = ControlMain17
                 DataLogSetup = IDataLogSetup17
             Case "Password 18"
-                ControlMain = MainStartup.ControlMain18
+                ControlMain = ControlMain18
                 DataLogSetup = IDataLogSetup18
             Case "Password 19"
-                ControlMain = MainStartup.ControlMain19
+                ControlMain = ControlMain19
                 DataLogSetup = IDataLogSetup19
             Case "Password 20"
-                ControlMain = MainStartup.ControlMain20
+                ControlMain = ControlMain20
                 DataLogSetup = IDataLogSetup20
             Case "Password 21"
-                ControlMain = MainStartup.ControlMain2
+                ControlMain = ControlMain2
                 DataLogSetup = IDataLogSetup21
             Case "Password 22"
-                ControlMain = MainStartup.ControlMain22
+                ControlMain = ControlMain22
                 DataLogSetup = IDataLogSetup22
             Case "Password 23"
-                ControlMain = MainStartup.ControlMain23
+                ControlMain = ControlMain23
                 DataLogSetup = IDataLogSetup23
             Case "Password 24"
-                ControlMain = MainStartup.ControlMain24
+                ControlMain = ControlMain24
                 DataLogSetup = IDataLogSetup24
             Case "Password 25"
-                ControlMain = MainStartup.ControlMain25
+                ControlMain = ControlMain25
                 DataLogSetup = IDataLogSetup25
             Case "Password 26"
-                ControlMain = MainStartup.ControlMain26
+                ControlMain = ControlMain26
                 DataLogSetup = IDataLogSetup26
             Case "Password 27"
-                ControlMain = MainStartup.ControlMain27
+                ControlMain = ControlMain27
                 DataLogSetup = IDataLogSetup27
             Case "Password 28"
-                ControlMain = MainStartup.ControlMain28
+                ControlMain = ControlMain28
                 DataLogSetup = IDataLogSetup28
             Case "Password 29"
-                ControlMain = MainStartup.ControlMain29
+                ControlMain = ControlMain29
                 DataLogSetup = IDataLogSetup29
             Case "Password 30"
-                ControlMain = MainStartup.ControlMain30
+                ControlMain = ControlMain30
                 DataLogSetup = IDataLogSetup30
             Case "Password 31"
-                ControlMain = MainStartup.ControlMain31
+                ControlMain = ControlMain31
                 DataLogSetup = IDataLogSetup31
             Case "Password 32"
-                ControlMain = MainStartup.ControlMain32
+                ControlMain = ControlMain32
                 DataLogSetup = IDataLogSetup32
             Case "Password 33"
-                ControlMain = MainStartup.ControlMain33
+                ControlMain = ControlMain33
                 DataLogSetup = IDataLogSetup33
             Case "Password 34"
-                ControlMain = MainStartup.ControlMain34
+                ControlMain = ControlMain34
                 DataLogSetup = IDataLogSetup34
             Case "Password 35"
-                ControlMain = MainStartup.ControlMain35
+                ControlMain = ControlMain35
                 DataLogSetup = IDataLogSetup35
             Case "Password 36"
-                ControlMain = MainStartup.ControlMain36
+                ControlMain = ControlMain36
                 DataLogSetup = IDataLogSetup36
             Case "Password 37"
-                ControlMain = MainStartup.ControlMain37
+                ControlMain = ControlMain37
                 DataLogSetup = IDataLogSetup37
             Case "Password 38"
-                ControlMain = MainStartup.ControlMain38
+                ControlMain = ControlMain38
                 DataLogSetup = IDataLogSetup38
             Case "Password 39"
-                ControlMain = MainStartup.ControlMain39
+                ControlMain = ControlMain39
                 DataLogSetup = IDataLogSetup39
             Case "Password 40"
-                ControlMain = MainStartup.ControlMain40
+                ControlMain = ControlMain40
                 DataLogSetup = IDataLogSetup40
             Case "Password 41"
-                ControlMain = MainStartup.ControlMain41
+                ControlMain = ControlMain41
                 DataLogSetup = IDataLogSetup41
             Case "Password 42"
-                ControlMain = MainStartup.ControlMain42
+                ControlMain = ControlMain42
                 DataLogSetup = IDataLogSetup42
             Case "Password 43"
-                ControlMain = MainStartup.ControlMain43
+                ControlMain = ControlMain43
                 DataLogSetup = IDataLogSetup43
             Case "Password 44"
-                ControlMain = MainStartup.ControlMain44
+                ControlMain = ControlMain44
                 DataLogSetup = IDataLogSetup44
             Case "Password 45"
-                ControlMain = MainStartup.ControlMain45
+                ControlMain = ControlMain45
                 DataLogSetup = IDataLogSetup45
             Case "Password 46"
-                ControlMain = MainStartup.ControlMain46
+                ControlMain = ControlMain46
                 DataLogSetup = IDataLogSetup46
             Case "Password 47"
-                ControlMain = MainStartup.ControlMain47
+                ControlMain = ControlMain47
                 DataLogSetup = IDataLogSetup47
             Case "Password 48"
-                ControlMain = MainStartup.ControlMain48
+                ControlMain = ControlMain48
                 DataLogSetup = IDataLogSetup48
             Case "Password 49"
-                ControlMain = MainStartup.ControlMain49
+                ControlMain = ControlMain49
                 DataLogSetup = IDataLogSetup49
             Case "Password 50"
-                ControlMain = MainStartup.ControlMain50
+                ControlMain = ControlMain50
                 DataLogSetup = IDataLogSetup50
         End Select
 
