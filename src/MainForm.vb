@@ -1127,7 +1127,7 @@ Public Class MainForm
                                  gfx.DrawRectangle(New XSolidBrush(XColor.FromArgb(220, 220, 220)), tableX, yPos, tableWidth, 36)
                                  For i As Integer = 0 To columnHeaders.Length - 1
                                      textFormatter.DrawString(columnHeaders(i), columnHeaderFont, blackBrush,
-                             New XRect(xHeaders + 2, yPos + 2, columnWidths(i) - 4, 32))
+                             New XRect(xHeaders + 2, yPos + 2, columnWidths(i) - 4, 32), New TextFormatAlignment With {.Horizontal = textFormatter.Alignment, .Vertical = PdfSharpCore.Drawing.Layout.enums.XVerticalAlignment.Top})
                                      gfx.DrawLine(blackPen, xHeaders, yPos, xHeaders, yPos + 36)
                                      xHeaders += columnWidths(i)
                                  Next

@@ -15,6 +15,26 @@ Public Class IntegrationsTests
         End While
     End Sub
 
+    ''' <summary>
+    ''' Answers every message box the code under test opens, with the button given.
+    ''' </summary>
+    Private Shared Function AnswerMessageBoxes(answer As DialogResult, Optional seen As List(Of String) = Nothing) As Timer
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                       seen?.Add(box.Text)
+                                       box.DialogResult = answer
+                                       box.Close()
+                                   Next
+                               End Sub
+        timer.Start()
+        Return timer
+    End Function
+
+    Private Shared Function Find(Of T As Control)(parent As Control, name As String) As T
+        Return CType(parent.Controls.Find(name, True).Single(), T)
+    End Function
+
     Private Shared Sub Click(ctrl As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctrl, {EventArgs.Empty})
     End Sub
@@ -106,6 +126,50 @@ Public Class IntegrationsTests
             Pump(Function() heap.Text <> "XXX", 8000)
             Assert.Matches("^[0-9.,]+ (MB|GB)$", heap.Text)
             Assert.Matches("^[0-9.,]+ (MB|GB)$", form.Controls.Find("TotalPhLbl", True).Single().Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SoakTimerRunsPausesResumesCompletesAndIsReported()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "soak" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim setup As New SetupInfo With {.MonitorLabel1 = "Operator", .MonitorLabel2 = "Job", .MonitorLabel3 = "Part", .MonitorLabel4 = "Serial",
+            .MonitorPV = "Zone 1", .MonitorTempSP = "350", .MonitorDev = "5", .MonitorUnits = "F", .PDFTimerFolder = folder}
+        ' The oven's first zone as Main1 shows it, in range.
+        Dim parent As New Main1()
+        For Each pair In {({"Zone1Lbl", "Zone 1"}), ({"ZoneValue1", "351.0 F"})}
+            GetType(Main1).GetProperty(pair(0), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(parent, New Label With {.Text = pair(1)})
+        Next
+        Dim boxes As New List(Of String)
+        Using answers = AnswerMessageBoxes(DialogResult.No, boxes), form As New MainForm(parent, setup)
+            Dim completed As TimerCompletedEventArgs = Nothing
+            AddHandler form.TimerDataCompleted, Sub(sender, e) completed = e
+            form.Show()
+            Find(Of TextBox)(form, "txtOpID").Text = "op1"
+            Find(Of TextBox)(form, "txtJobNumber").Text = "J7"
+            Find(Of TextBox)(form, "txtPartNumber").Text = "Bracket"
+            Find(Of TextBox)(form, "txtSerNum").Text = "S9"
+            Find(Of TextBox)(form, "txtSeconds").Text = "3"
+            Find(Of Button)(form, "btnStart").PerformClick()
+            Dim panel = form.Controls.Find("pnlTimers", True).Single().Controls.OfType(Of TimerPanelControl)().Single()
+
+            Find(Of Button)(panel, "btnPause").PerformClick()
+            Assert.True(panel.PartTimer.IsPaused)
+            Pump(Function() False, 1500)
+            Assert.Equal(3.0, panel.PartTimer.RemainingSeconds)
+            Find(Of Button)(panel, "btnPause").PerformClick()
+            Pump(Function() completed IsNot Nothing, 8000)
+
+            Assert.Equal("Passed", completed.TimerStatus)
+            Assert.Equal("Bracket", completed.PartNumber)
+            Assert.Equal(3.0, completed.ActualRunTime.TotalSeconds, 1)
+            Assert.True(completed.TotalElapsedTime > completed.ActualRunTime)
+            Dim notification = Application.OpenForms.OfType(Of NotificationForm)().Single()
+            notification.Close()
+            Find(Of Button)(form, "btnExportPdf").PerformClick()
+            Dim report = IO.Directory.GetFiles(folder, "Soak_Timer_QA_Report_*.pdf").Single()
+            Assert.StartsWith("%PDF", IO.File.ReadAllText(report).Substring(0, 4))
+            Assert.DoesNotContain("Error", String.Join("|", boxes))
         End Using
     End Sub
 End Class
