@@ -40,7 +40,7 @@ Public Class MqttSetup
             FormScaler.ScaleForm(Me)
         End If
         ThemeManager.ApplyTheme(Me)
-        MainStartup.Menus.ServerPort = PortTxBx.Text
+        If MainStartup.Menus.ServerPort = "" Then MainStartup.Menus.ServerPort = PortTxBx.Text
 
         ' Saved values are loaded only when a server address exists; with an empty RemoteServer
         ' the designer placeholder and defaults stay in the boxes.
