@@ -6,7 +6,7 @@ Partial Public Class Control1
         Try
 
             ' Runs before the re-login check, so it runs even when the login later fails.
-            Used(Text, ControlMain, ComPort, SetupInfoTemp, Me,
+            SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Me,
                Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit,
                ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit,
                DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
@@ -126,7 +126,7 @@ Partial Public Class Control1
 
         Try
 
-            Used(Text, ControlMain, ComPort, SetupInfoTemp, Me,
+            SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Me,
                Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit,
                ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit,
                DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
@@ -225,7 +225,7 @@ Partial Public Class Control1
 
         Try
 
-            Used(Text, ControlMain, ComPort, SetupInfoTemp, Me,
+            SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Me,
                Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit,
                ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit,
                DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)

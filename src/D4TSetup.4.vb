@@ -25,6 +25,7 @@ Partial Public Class D4TSetup
     ''' </summary>
     Private Sub ExitButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitButton.Click
         Dim DataLog1 As DataLogSetup
+        Dim IPaddr As String
         Dim D4TName As String = "SettingsWELVIMEX4.XML"
         Dim D4TMName As String = "SettingsF4TM.XML"
         Dim WelvimexNum As Short
@@ -118,7 +119,7 @@ Partial Public Class D4TSetup
 
         SetupInfoTemp.WelvimexName = NameTxtBx.Text
 
-        SetupInfoTemp.SaveFlag = Version
+        SetupInfoTemp.SaveFlag = GlobalVariables.Version
         ' Recomputed from the row count alone, ignoring the first-row check above. With 3 rows it
         ' is 4, and this value places the new tab and appears in the save error message.
         WELVIMEXMax = MainStartup.DataGridView1.RowCount + 1
@@ -172,7 +173,7 @@ Partial Public Class D4TSetup
 
             MonitorAddress.D4TSaveValues(MainMenusTemp)
 
-            SaveD4T.Memory(MainMenusTemp)
+            MonitorAddress.SaveMemory(MainMenusTemp)
 
             MainStartup.Menus = MainMenusTemp
             SaveMenuPw.MenuItems()

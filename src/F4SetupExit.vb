@@ -1038,7 +1038,7 @@ Public Class F4SetupExit
             ' The log checkbox caption must stay on one line. Each line feed and each carriage
             ' return is replaced by a space, so "Door", CR, LF, "Open" becomes "Door  Open" with
             ' two spaces.
-            DataLogSetup.EventOutCkBx1.Text = SetupInfoTemp.EventText1.ToString.Replace(ControlChars.Lf, ControlChars.Space).Replace(ControlChars.Cr, ControlChars.Space).Replace(ControlChars.CrLf, ControlChars.Space) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
+            DataLogSetup.EventOutCkBx1.Text = SetupInfoTemp.EventText1.ToString.Replace(ControlChars.Lf, " "c).Replace(ControlChars.Cr, " "c).Replace(ControlChars.CrLf, " "c) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
             ProfileEditor.EventCmboBx1.Visible = True
             ProfileEditor.EventOutLbl1.Visible = True
             ProfileEditor.EventOutLbl1.Text = SetupInfoTemp.EventText1
@@ -1055,7 +1055,7 @@ Public Class F4SetupExit
             ControlMain.Toggle2.Visible = True
             DataLogSetup.EventGrpBx.Visible = True
             DataLogSetup.EventOutCkBx2.Visible = True
-            DataLogSetup.EventOutCkBx2.Text = SetupInfoTemp.EventText2.ToString.Replace(ControlChars.Lf, ControlChars.Space).Replace(ControlChars.Cr, ControlChars.Space).Replace(ControlChars.CrLf, ControlChars.Space) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
+            DataLogSetup.EventOutCkBx2.Text = SetupInfoTemp.EventText2.ToString.Replace(ControlChars.Lf, " "c).Replace(ControlChars.Cr, " "c).Replace(ControlChars.CrLf, " "c) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
             ProfileEditor.EventCmboBx2.Visible = True
             ProfileEditor.EventOutLbl2.Visible = True
             ProfileEditor.EventOutLbl2.Text = SetupInfoTemp.EventText2
@@ -1070,7 +1070,7 @@ Public Class F4SetupExit
             ControlMain.Toggle3.Visible = True
             DataLogSetup.EventGrpBx.Visible = True
             DataLogSetup.EventOutCkBx3.Visible = True
-            DataLogSetup.EventOutCkBx3.Text = SetupInfoTemp.EventText3.ToString.Replace(ControlChars.Lf, ControlChars.Space).Replace(ControlChars.Cr, ControlChars.Space).Replace(ControlChars.CrLf, ControlChars.Space) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
+            DataLogSetup.EventOutCkBx3.Text = SetupInfoTemp.EventText3.ToString.Replace(ControlChars.Lf, " "c).Replace(ControlChars.Cr, " "c).Replace(ControlChars.CrLf, " "c) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
             ProfileEditor.EventCmboBx3.Visible = True
             ProfileEditor.EventOutLbl3.Visible = True
             ProfileEditor.EventOutLbl3.Text = SetupInfoTemp.EventText3
@@ -1085,7 +1085,7 @@ Public Class F4SetupExit
             ControlMain.Toggle4.Visible = True
             DataLogSetup.EventGrpBx.Visible = True
             DataLogSetup.EventOutCkBx4.Visible = True
-            DataLogSetup.EventOutCkBx4.Text = SetupInfoTemp.EventText4.ToString.Replace(ControlChars.Lf, ControlChars.Space).Replace(ControlChars.Cr, ControlChars.Space).Replace(ControlChars.CrLf, ControlChars.Space) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
+            DataLogSetup.EventOutCkBx4.Text = SetupInfoTemp.EventText4.ToString.Replace(ControlChars.Lf, " "c).Replace(ControlChars.Cr, " "c).Replace(ControlChars.CrLf, " "c) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
             ProfileEditor.EventCmboBx4.Visible = True
             ProfileEditor.EventOutLbl4.Visible = True
             ProfileEditor.EventOutLbl4.Text = SetupInfoTemp.EventText4
@@ -1100,7 +1100,7 @@ Public Class F4SetupExit
             ControlMain.Toggle5.Visible = True
             DataLogSetup.EventGrpBx.Visible = True
             DataLogSetup.EventOutCkBx5.Visible = True
-            DataLogSetup.EventOutCkBx5.Text = SetupInfoTemp.EventText5.ToString.Replace(ControlChars.Lf, ControlChars.Space).Replace(ControlChars.Cr, ControlChars.Space).Replace(ControlChars.CrLf, ControlChars.Space) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
+            DataLogSetup.EventOutCkBx5.Text = SetupInfoTemp.EventText5.ToString.Replace(ControlChars.Lf, " "c).Replace(ControlChars.Cr, " "c).Replace(ControlChars.CrLf, " "c) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
             ProfileEditor.EventCmboBx5.Visible = True
             ProfileEditor.EventOutLbl5.Visible = True
             ProfileEditor.EventOutLbl5.Text = SetupInfoTemp.EventText5
@@ -1115,7 +1115,7 @@ Public Class F4SetupExit
             ControlMain.Toggle6.Visible = True
             DataLogSetup.EventGrpBx.Visible = True
             DataLogSetup.EventOutCkBx6.Visible = True
-            DataLogSetup.EventOutCkBx6.Text = SetupInfoTemp.EventText6.ToString.Replace(ControlChars.Lf, ControlChars.Space).Replace(ControlChars.Cr, ControlChars.Space).Replace(ControlChars.CrLf, ControlChars.Space) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
+            DataLogSetup.EventOutCkBx6.Text = SetupInfoTemp.EventText6.ToString.Replace(ControlChars.Lf, " "c).Replace(ControlChars.Cr, " "c).Replace(ControlChars.CrLf, " "c) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
             ProfileEditor.EventCmboBx6.Visible = True
             ProfileEditor.EventOutLbl6.Visible = True
             ProfileEditor.EventOutLbl6.Text = SetupInfoTemp.EventText6
@@ -1130,7 +1130,7 @@ Public Class F4SetupExit
             ControlMain.Toggle7.Visible = True
             DataLogSetup.EventGrpBx.Visible = True
             DataLogSetup.EventOutCkBx7.Visible = True
-            DataLogSetup.EventOutCkBx7.Text = SetupInfoTemp.EventText7.ToString.Replace(ControlChars.Lf, ControlChars.Space).Replace(ControlChars.Cr, ControlChars.Space).Replace(ControlChars.CrLf, ControlChars.Space) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
+            DataLogSetup.EventOutCkBx7.Text = SetupInfoTemp.EventText7.ToString.Replace(ControlChars.Lf, " "c).Replace(ControlChars.Cr, " "c).Replace(ControlChars.CrLf, " "c) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
             ProfileEditor.EventCmboBx7.Visible = True
             ProfileEditor.EventOutLbl7.Visible = True
             ProfileEditor.EventOutLbl7.Text = SetupInfoTemp.EventText7
@@ -1145,7 +1145,7 @@ Public Class F4SetupExit
             ControlMain.Toggle8.Visible = True
             DataLogSetup.EventGrpBx.Visible = True
             DataLogSetup.EventOutCkBx8.Visible = True
-            DataLogSetup.EventOutCkBx8.Text = SetupInfoTemp.EventText8.ToString.Replace(ControlChars.Lf, ControlChars.Space).Replace(ControlChars.Cr, ControlChars.Space).Replace(ControlChars.CrLf, ControlChars.Space) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
+            DataLogSetup.EventOutCkBx8.Text = SetupInfoTemp.EventText8.ToString.Replace(ControlChars.Lf, " "c).Replace(ControlChars.Cr, " "c).Replace(ControlChars.CrLf, " "c) 'this will make sure there are no carriage returns in the DataLogSetup.eventOutckbx(itterator) field that might have been caused due to a name change in the setup page
             ProfileEditor.EventCmboBx8.Visible = True
             ProfileEditor.EventOutLbl8.Visible = True
             ProfileEditor.EventOutLbl8.Text = SetupInfoTemp.EventText8
@@ -1160,12 +1160,12 @@ Public Class F4SetupExit
             ControlMain.EventOutPanel.Visible = True
         End If
         'do the same for alarms
-        ControlMain.AlarmLbl1.Text = SetupInfoTemp.AlarmText1.Replace(ControlChars.Lf, ControlChars.Space)
+        ControlMain.AlarmLbl1.Text = SetupInfoTemp.AlarmText1.Replace(ControlChars.Lf, " "c)
         ' The alarm window's label copies the main-form alarm text at this point. If the alarm is
         ' in use, AlarmLbl1 is later replaced by AlarmName1, but this copy keeps the
         ' line-feed-free AlarmText1.
         Alarm1.AlarmLabel1.Text = ControlMain.AlarmLbl1.Text
-        ControlMain.AlarmLbl2.Text = SetupInfoTemp.AlarmText2.Replace(ControlChars.Lf, ControlChars.Space)
+        ControlMain.AlarmLbl2.Text = SetupInfoTemp.AlarmText2.Replace(ControlChars.Lf, " "c)
         Alarm1.AlarmLabel2.Text = ControlMain.AlarmLbl2.Text
         'clear all that has to do with alarms first
         DataLogSetup.AlarmGrpBx1.Visible = False
@@ -1177,12 +1177,12 @@ Public Class F4SetupExit
         ' The alarm log captions deliberately put a line break between the alarm name and
         ' "Status", "High SP" or "Low SP". Only line feeds inside the alarm name itself are turned
         ' into spaces.
-        DataLogSetup.AlarmStatCkBx1.Text = SetupInfoTemp.AlarmText1.Replace(ControlChars.Lf, ControlChars.Space) + vbLf + "Status"
-        DataLogSetup.AlarmStatCkBx2.Text = SetupInfoTemp.AlarmText2.Replace(ControlChars.Lf, ControlChars.Space) + vbLf + "Status"
-        DataLogSetup.AlarmHighCkBx1.Text = SetupInfoTemp.AlarmText1.Replace(ControlChars.Lf, ControlChars.Space) + vbLf + " High SP"
-        DataLogSetup.AlarmLowCkBx1.Text = SetupInfoTemp.AlarmText1.Replace(ControlChars.Lf, ControlChars.Space) + vbLf + " Low SP"
-        DataLogSetup.AlarmHighCkBx2.Text = SetupInfoTemp.AlarmText2.Replace(ControlChars.Lf, ControlChars.Space) + vbLf + " High SP"
-        DataLogSetup.AlarmLowCkBx2.Text = SetupInfoTemp.AlarmText2.Replace(ControlChars.Lf, ControlChars.Space) + vbLf + " Low SP"
+        DataLogSetup.AlarmStatCkBx1.Text = SetupInfoTemp.AlarmText1.Replace(ControlChars.Lf, " "c) + vbLf + "Status"
+        DataLogSetup.AlarmStatCkBx2.Text = SetupInfoTemp.AlarmText2.Replace(ControlChars.Lf, " "c) + vbLf + "Status"
+        DataLogSetup.AlarmHighCkBx1.Text = SetupInfoTemp.AlarmText1.Replace(ControlChars.Lf, " "c) + vbLf + " High SP"
+        DataLogSetup.AlarmLowCkBx1.Text = SetupInfoTemp.AlarmText1.Replace(ControlChars.Lf, " "c) + vbLf + " Low SP"
+        DataLogSetup.AlarmHighCkBx2.Text = SetupInfoTemp.AlarmText2.Replace(ControlChars.Lf, " "c) + vbLf + " High SP"
+        DataLogSetup.AlarmLowCkBx2.Text = SetupInfoTemp.AlarmText2.Replace(ControlChars.Lf, " "c) + vbLf + " Low SP"
         'do changes based on what changed in setup
         If SetupInfoTemp.AlarmButton1 = "Not Used" Then
             ' An unused alarm hides its main-form label and status, its group on the alarm window

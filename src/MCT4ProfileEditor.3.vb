@@ -583,6 +583,8 @@ Partial Public Class MCT4ProfileEditor
     ''' failure or any exception is raised, so a failed read looks the same as a register that holds
     ''' 0.
     ''' </summary>
+    ' The request slot the read above uses.
+    Private Const MbaxProcessIDCode As Integer = 0
     Private Function ReadInputEventStatus(registerAddress As Integer) As Integer
         Try
             ' Queues a one-register read in request slot 0 for the controller at

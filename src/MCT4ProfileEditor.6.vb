@@ -511,7 +511,7 @@ Partial Public Class MCT4ProfileEditor
                     Directory.CreateDirectory(DirectoryPath)
                 End If
 
-                SaveXML(SettingsFilePath, SetupInfoTemp, GetType(SetupInfo))
+                File1.SaveXML(SettingsFilePath, SetupInfoTemp, GetType(SetupInfo))
             End If
 
             ' Reached only if the save succeeds; an exception from SaveXML skips the hide and the

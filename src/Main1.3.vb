@@ -444,8 +444,8 @@ Partial Public Class Main1
     Friend HighAlarmClearFlg4 As Boolean = False
     Friend HighAlarmClearFlg5 As Boolean = False
     Friend HighAlarmClearFlg6 As Boolean = False
-    Dim HighAlarmClearFlg7 As Boolean = False
-    Dim HighAlarmClearFlg8 As Boolean = False
+    Friend HighAlarmClearFlg7 As Boolean = False
+    Friend HighAlarmClearFlg8 As Boolean = False
 
     Friend LowAlarmClearFlg1 As Boolean = False
     Friend LowAlarmClearFlg2 As Boolean = False
@@ -453,8 +453,8 @@ Partial Public Class Main1
     Friend LowAlarmClearFlg4 As Boolean = False
     Friend LowAlarmClearFlg5 As Boolean = False
     Friend LowAlarmClearFlg6 As Boolean = False
-    Dim LowAlarmClearFlg7 As Boolean = False
-    Dim LowAlarmClearFlg8 As Boolean = False
+    Friend LowAlarmClearFlg7 As Boolean = False
+    Friend LowAlarmClearFlg8 As Boolean = False
 
     'DataLog error checking
     Dim LogHighAlarmFlg1 As Boolean = False

@@ -41,7 +41,7 @@ Public Class PMSetupEdit
     ''' to read the same file back.
     ''' </summary>
     Private FileName As String = ""
-    Private my As PMSetupEdit
+    Private myForm As PMSetupEdit
     Private DataLogSettingsTemp As DataLogSettings
     Private Variables As Variables
     Private PidSets As PidSets
@@ -364,7 +364,7 @@ Public Class PMSetupEdit
             If Not MainStartup.DataGridView1.Rows(WELVIMEXRowNumber).Cells("NetworkAddress").Value = "Off Line" Then
                 ' Save TCP/IP addresses
                 SaveSettings.PMSaveSetupEditValues(SetupInfoTemp, ControlMain, Me)
-                PMSetupExit.SaveAdresses(ComPort, ControlMain, SetupInfoTemp, Control, Alarm1, DataLogSetup, SetupGraph,
+                PMSetupExit.SaveAdresses(ComPort, ControlMain, SetupInfoTemp, Control, Alarm11, DataLogSetup, SetupGraph,
                                          ProfileEditor, Tune, SetupInfoTemp.RuiOffset)
             End If
 

@@ -655,7 +655,7 @@ Partial Public Class ProfileEditor
                         ' and EnableComs.Address and the unpause come after it. These calls
                         ' bracket whichever reader runs.
                         MainStartup.PauseSerialComPort = True
-                        Disable.Communications(SetupInfoTemp, ControlMain, ComPort)
+                        DisableComs.Address(ComPort, ControlMain, SetupInfoTemp)
 
                         ' ProfileBusy is set just before the read. It goes back to False only at
                         ' the end of this block, after the label and checkbox are updated.

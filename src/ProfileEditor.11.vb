@@ -3,6 +3,7 @@
 Imports System.IO.Ports
 Imports System.Math
 Imports System.Diagnostics
+Imports Profile.Utility.WaitFor
 Imports System.Data.SqlClient
 Imports System.Data.OleDb
 Imports System.Text

@@ -32,6 +32,7 @@ Partial Public Class ProfileEditor
     Private IsLoaded As Boolean = False
     Private NoString As String = String.Empty
     Dim ProfileBusy As Boolean = False
+    Dim StepBusy As Boolean = False
 
     Private ControlVisible1 As Boolean = False
     Private ControlVisible2 As Boolean = False

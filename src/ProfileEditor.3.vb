@@ -494,7 +494,7 @@ Partial Public Class ProfileEditor
     ''' No entries are added to ProfileLstBx here.
     ''' </summary>
     Private Sub LoadF4Profiles()
-        Disable.Communications(SetupInfoTemp, ControlMain, ComPort)
+        DisableComs.Address(ComPort, ControlMain, SetupInfoTemp)
         MainStartup.PauseSerialComPort = True ' Pause Main Com routine
         EnableComs.Address(ComPort, SetupInfoTemp)
         MainStartup.PauseSerialComPort = False ' Restart Communications 

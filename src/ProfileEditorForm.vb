@@ -777,7 +777,7 @@ Partial Public Class ProfileEditorForm
             ' Communication is paused and disabled before the read and restored right after it; on
             ' an exception the Catch restores only the pause flag and ProfileBusy.
             MainStartup.PauseSerialComPort = True
-            Disable.Communications(SetupInfoTemp, ControlMain, ComPort)
+            DisableComs.Address(ComPort, ControlMain, SetupInfoTemp)
 
             ProfileBusy = True
             ' Read the profile from the controller
@@ -1777,7 +1777,7 @@ Partial Public Class ProfileEditorForm
             Dim deleteError As Boolean = True
 
             MainStartup.PauseSerialComPort = True
-            Disable.Communications(SetupInfoTemp, ControlMain, ComPort)
+            DisableComs.Address(ComPort, ControlMain, SetupInfoTemp)
 
             If SetupInfoTemp.F4ChannelNumber = 0 Then
                 ' WELVIMEX Controller

@@ -131,7 +131,7 @@ Public Class ReadF4Profile
             WELVIMEXNames(ControlMain, ComPort, SetupInfoTemp, ProfileEditor)
 
         ElseIf SetupInfoTemp.F4ChannelNumber >= 1 AndAlso SetupInfoTemp.F4ChannelNumber <= 3 Then
-            Disable.Communications(SetupInfoTemp, ControlMain, ComPort)
+            DisableComs.Address(ComPort, ControlMain, SetupInfoTemp)
             MainStartup.PauseSerialComPort = True
             F4Names(ControlMain, ComPort, SetupInfoTemp, ProfileEditor)
             EnableComs.Address(ComPort, SetupInfoTemp)

@@ -1,3 +1,5 @@
+Imports System.Net
+Imports System.Net.Sockets
 Imports AxMBAXPLib
 Imports System.ComponentModel
 Imports System.IO

@@ -2,6 +2,9 @@ Imports Profile.Profiler
 Imports System.Threading
 Partial Public Class SetupEdit
     Inherits Form
+    ' The Profile Block input each cascade loop is linked to, as the LPnCkBx handlers choose it.
+    Private PV1Title, PV2Title, PV3Title, PV4Title As String
+    Private PV1Number, PV2Number As Integer
 
     ''' <summary>
     ''' Rewrites the labels for the control loops, slot inputs and event outputs to match the

@@ -1,3 +1,4 @@
+Imports Profile.Utility.MainStartup
 Imports System.IO
 Imports PdfSharpCore.Pdf
 
@@ -21,7 +22,7 @@ Partial Public Class SoftAlarms
     ''' </summary>
     Private Sub ReturnBtn_Click(sender As Object, e As EventArgs) Handles AlarmSettingsBtn.Click
         ' Folder and file name are rebuilt on every click rather than cached, so a change to
-        ' Profile.Utility.FileName between clicks takes effect on the next save.
+        ' FileName between clicks takes effect on the next save.
         Dim SettingsFolder As String
         Dim SettingsFile As String
 
@@ -100,7 +101,7 @@ Partial Public Class SoftAlarms
         SettingsFolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
         ' The file sits under ProcessView\Settings in the machine-wide common application data
         ' folder, so every user of the machine reads and writes the same copy.
-        SettingsFile = Path.Combine(SettingsFolder, Profile.Utility.FileName)
+        SettingsFile = Path.Combine(SettingsFolder, FileName)
 
         ' SaveXML gets the path, the structure and GetType(SetupInfo). A True result shows
         ' "Settings Saved", and anything else shows "Save Error". Either way, SetupInfoTemp keeps
@@ -143,7 +144,7 @@ Partial Public Class SoftAlarms
 
         ' save settings
         SettingsFolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
-        SettingsFile = Path.Combine(SettingsFolder, Profile.Utility.FileName)
+        SettingsFile = Path.Combine(SettingsFolder, FileName)
 
         ' Only a failed save is reported here; a successful save is silent, unlike the full save
         ' above. Because the whole SetupInfoTemp is written, anything other code has already
@@ -173,7 +174,7 @@ Partial Public Class SoftAlarms
 
         ' save settings
         SettingsFolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
-        SettingsFile = Path.Combine(SettingsFolder, Profile.Utility.FileName)
+        SettingsFile = Path.Combine(SettingsFolder, FileName)
 
         ' As with channel 2, a failed save leaves AudibleCkBx3 unchecked on screen and False in
         ' SetupInfoTemp, even though the file still holds the old flag.
@@ -201,7 +202,7 @@ Partial Public Class SoftAlarms
 
         ' save settings
         SettingsFolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
-        SettingsFile = Path.Combine(SettingsFolder, Profile.Utility.FileName)
+        SettingsFile = Path.Combine(SettingsFolder, FileName)
 
         If Not Profile.Utility.File1.SaveXML(SettingsFile, SetupInfoTemp, GetType(SetupInfo)) Then
             MessageBox.Show("Save Error")
@@ -227,7 +228,7 @@ Partial Public Class SoftAlarms
 
         ' save settings
         SettingsFolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
-        SettingsFile = Path.Combine(SettingsFolder, Profile.Utility.FileName)
+        SettingsFile = Path.Combine(SettingsFolder, FileName)
 
         If Not Profile.Utility.File1.SaveXML(SettingsFile, SetupInfoTemp, GetType(SetupInfo)) Then
             MessageBox.Show("Save Error")
@@ -253,7 +254,7 @@ Partial Public Class SoftAlarms
 
         ' save settings
         SettingsFolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
-        SettingsFile = Path.Combine(SettingsFolder, Profile.Utility.FileName)
+        SettingsFile = Path.Combine(SettingsFolder, FileName)
 
         If Not Profile.Utility.File1.SaveXML(SettingsFile, SetupInfoTemp, GetType(SetupInfo)) Then
             MessageBox.Show("Save Error")
@@ -279,7 +280,7 @@ Partial Public Class SoftAlarms
 
         ' save settings
         SettingsFolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
-        SettingsFile = Path.Combine(SettingsFolder, Profile.Utility.FileName)
+        SettingsFile = Path.Combine(SettingsFolder, FileName)
 
         If Not Profile.Utility.File1.SaveXML(SettingsFile, SetupInfoTemp, GetType(SetupInfo)) Then
             MessageBox.Show("Save Error")
@@ -306,7 +307,7 @@ Partial Public Class SoftAlarms
 
         ' save settings
         SettingsFolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
-        SettingsFile = Path.Combine(SettingsFolder, Profile.Utility.FileName)
+        SettingsFile = Path.Combine(SettingsFolder, FileName)
 
         If Not Profile.Utility.File1.SaveXML(SettingsFile, SetupInfoTemp, GetType(SetupInfo)) Then
             MessageBox.Show("Save Error")

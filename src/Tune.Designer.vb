@@ -9,7 +9,7 @@ Partial Class Tune
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Tune))
         Me.TuneTabControl = New System.Windows.Forms.TabControl()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
-        Me.PIDGrpBx1 = New Profile.RoundedPanel()
+        Me.PIDGrpBx1 = New Profile.Utility.RoundedPanel()
         Me.Zone1Lbl = New System.Windows.Forms.Label()
         Me.ZonePVLbl1 = New System.Windows.Forms.Label()
         Me.SetpointLbl1 = New System.Windows.Forms.Label()
@@ -21,7 +21,7 @@ Partial Class Tune
         Me.StartBtn1 = New System.Windows.Forms.Button()
         Me.AutoStatusLbl1 = New System.Windows.Forms.Label()
         Me.AutoStatusValue1 = New System.Windows.Forms.Label()
-        Me.InnerPIDGrpBx1 = New Profile.RoundedPanel()
+        Me.InnerPIDGrpBx1 = New Profile.Utility.RoundedPanel()
         Me.HeatPBBtn1 = New System.Windows.Forms.Button()
         Me.CoolPBBtn1 = New System.Windows.Forms.Button()
         Me.IntBtn1 = New System.Windows.Forms.Button()
@@ -32,7 +32,7 @@ Partial Class Tune
         Me.IntLbl1 = New System.Windows.Forms.Label()
         Me.DerLbl1 = New System.Windows.Forms.Label()
         Me.DeadBandLbl1 = New System.Windows.Forms.Label()
-        Me.OuterPIDGrpBx1 = New Profile.RoundedPanel()
+        Me.OuterPIDGrpBx1 = New Profile.Utility.RoundedPanel()
         Me.OuterHeatPBBtn1 = New System.Windows.Forms.Button()
         Me.OuterCoolPBBtn1 = New System.Windows.Forms.Button()
         Me.OuterIntBtn1 = New System.Windows.Forms.Button()
@@ -43,7 +43,7 @@ Partial Class Tune
         Me.OuterIntLbl1 = New System.Windows.Forms.Label()
         Me.OuterDerLbl1 = New System.Windows.Forms.Label()
         Me.OuterDBLbl1 = New System.Windows.Forms.Label()
-        Me.CascadeRangeGrpBx1 = New Profile.RoundedPanel()
+        Me.CascadeRangeGrpBx1 = New Profile.Utility.RoundedPanel()
         Me.CascadeLbl1 = New System.Windows.Forms.Label()
         Me.FunctionCmboBx1 = New System.Windows.Forms.ComboBox()
         Me.RangeLowLbl1 = New System.Windows.Forms.Label()
@@ -51,7 +51,7 @@ Partial Class Tune
         Me.RangeHighLbl1 = New System.Windows.Forms.Label()
         Me.RangeHighBtn1 = New System.Windows.Forms.Button()
         Me.TabPage2 = New System.Windows.Forms.TabPage()
-        Me.PIDGrpBx2 = New Profile.RoundedPanel()
+        Me.PIDGrpBx2 = New Profile.Utility.RoundedPanel()
         Me.Zone2Lbl = New System.Windows.Forms.Label()
         Me.ZonePVLbl2 = New System.Windows.Forms.Label()
         Me.SetpointLbl2 = New System.Windows.Forms.Label()
@@ -63,7 +63,7 @@ Partial Class Tune
         Me.StartBtn2 = New System.Windows.Forms.Button()
         Me.AutoStatusLbl2 = New System.Windows.Forms.Label()
         Me.AutoStatusValue2 = New System.Windows.Forms.Label()
-        Me.InnerPIDGrpBx2 = New Profile.RoundedPanel()
+        Me.InnerPIDGrpBx2 = New Profile.Utility.RoundedPanel()
         Me.HeatPBBtn2 = New System.Windows.Forms.Button()
         Me.CoolPBBtn2 = New System.Windows.Forms.Button()
         Me.IntBtn2 = New System.Windows.Forms.Button()
@@ -74,7 +74,7 @@ Partial Class Tune
         Me.IntLbl2 = New System.Windows.Forms.Label()
         Me.DerLbl2 = New System.Windows.Forms.Label()
         Me.DeadBandLbl2 = New System.Windows.Forms.Label()
-        Me.OuterPIDGrpBx2 = New Profile.RoundedPanel()
+        Me.OuterPIDGrpBx2 = New Profile.Utility.RoundedPanel()
         Me.OuterHeatPBBtn2 = New System.Windows.Forms.Button()
         Me.OuterCoolPBBtn2 = New System.Windows.Forms.Button()
         Me.OuterIntBtn2 = New System.Windows.Forms.Button()
@@ -85,7 +85,7 @@ Partial Class Tune
         Me.OuterIntLbl2 = New System.Windows.Forms.Label()
         Me.OuterDerLbl2 = New System.Windows.Forms.Label()
         Me.OuterDBLbl2 = New System.Windows.Forms.Label()
-        Me.CascadeRangeGrpBx2 = New Profile.RoundedPanel()
+        Me.CascadeRangeGrpBx2 = New Profile.Utility.RoundedPanel()
         Me.CascadeLbl2 = New System.Windows.Forms.Label()
         Me.FunctionCmboBx2 = New System.Windows.Forms.ComboBox()
         Me.RangeLowLbl2 = New System.Windows.Forms.Label()
@@ -93,7 +93,7 @@ Partial Class Tune
         Me.RangeHighLbl2 = New System.Windows.Forms.Label()
         Me.RangeHighBtn2 = New System.Windows.Forms.Button()
         Me.TabPage3 = New System.Windows.Forms.TabPage()
-        Me.PIDGrpBx3 = New Profile.RoundedPanel()
+        Me.PIDGrpBx3 = New Profile.Utility.RoundedPanel()
         Me.Zone3Lbl = New System.Windows.Forms.Label()
         Me.ZonePVLbl3 = New System.Windows.Forms.Label()
         Me.SetpointLbl3 = New System.Windows.Forms.Label()
@@ -116,7 +116,7 @@ Partial Class Tune
         Me.DerLbl3 = New System.Windows.Forms.Label()
         Me.DeadBandLbl3 = New System.Windows.Forms.Label()
         Me.TabPage4 = New System.Windows.Forms.TabPage()
-        Me.PIDGrpBx4 = New Profile.RoundedPanel()
+        Me.PIDGrpBx4 = New Profile.Utility.RoundedPanel()
         Me.Zone4Lbl = New System.Windows.Forms.Label()
         Me.ZonePVLbl4 = New System.Windows.Forms.Label()
         Me.SetpointLbl4 = New System.Windows.Forms.Label()
@@ -177,7 +177,7 @@ Partial Class Tune
         'PIDGrpBx1
         '
         Me.PIDGrpBx1.AccentBorderColor = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(246, Byte), Integer))
-        Me.PIDGrpBx1.AccentBorderPosition = Profile.RoundedPanel.AccentPosition.[Left]
+        Me.PIDGrpBx1.AccentBorderPosition = Profile.Utility.RoundedPanel.AccentPosition.[Left]
         Me.PIDGrpBx1.AccentBorderWidth = 4
         Me.PIDGrpBx1.BackColor = System.Drawing.Color.White
         Me.PIDGrpBx1.BorderColor = System.Drawing.Color.FromArgb(CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer))
@@ -211,7 +211,7 @@ Partial Class Tune
         Me.PIDGrpBx1.SparklineHeight = 24
         Me.PIDGrpBx1.SparklineLineWidth = CType(1.5!, Single)
         Me.PIDGrpBx1.SparklineMaxPoints = 30
-        Me.PIDGrpBx1.SparklinePositionMode = Profile.RoundedPanel.SparklinePosition.[TitleBarRight]
+        Me.PIDGrpBx1.SparklinePositionMode = Profile.Utility.RoundedPanel.SparklinePosition.[TitleBarRight]
         Me.PIDGrpBx1.SparklineRightMargin = 25
         Me.PIDGrpBx1.SparklineWidth = 80
         Me.PIDGrpBx1.TitleAlignment = System.Drawing.ContentAlignment.MiddleLeft
@@ -222,7 +222,7 @@ Partial Class Tune
         Me.PIDGrpBx1.TitleIcon = "None"
         Me.PIDGrpBx1.TitleIconColor = System.Drawing.Color.White
         Me.PIDGrpBx1.TitleIconSize = 18
-        Me.PIDGrpBx1.TitleIconStyle = Profile.RoundedPanel.TitleIconType.None
+        Me.PIDGrpBx1.TitleIconStyle = Profile.Utility.RoundedPanel.TitleIconType.None
         Me.PIDGrpBx1.TitleText = "Control Loop 1"
         Me.PIDGrpBx1.TitleTextColor = System.Drawing.Color.White
         '
@@ -311,7 +311,7 @@ Partial Class Tune
         'InnerPIDGrpBx1
         '
         Me.InnerPIDGrpBx1.AccentBorderColor = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(246, Byte), Integer))
-        Me.InnerPIDGrpBx1.AccentBorderPosition = Profile.RoundedPanel.AccentPosition.[Left]
+        Me.InnerPIDGrpBx1.AccentBorderPosition = Profile.Utility.RoundedPanel.AccentPosition.[Left]
         Me.InnerPIDGrpBx1.AccentBorderWidth = 4
         Me.InnerPIDGrpBx1.BackColor = System.Drawing.Color.White
         Me.InnerPIDGrpBx1.BorderColor = System.Drawing.Color.FromArgb(CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer))
@@ -342,7 +342,7 @@ Partial Class Tune
         Me.InnerPIDGrpBx1.SparklineHeight = 24
         Me.InnerPIDGrpBx1.SparklineLineWidth = CType(1.5!, Single)
         Me.InnerPIDGrpBx1.SparklineMaxPoints = 30
-        Me.InnerPIDGrpBx1.SparklinePositionMode = Profile.RoundedPanel.SparklinePosition.[TitleBarRight]
+        Me.InnerPIDGrpBx1.SparklinePositionMode = Profile.Utility.RoundedPanel.SparklinePosition.[TitleBarRight]
         Me.InnerPIDGrpBx1.SparklineRightMargin = 25
         Me.InnerPIDGrpBx1.SparklineWidth = 80
         Me.InnerPIDGrpBx1.TitleAlignment = System.Drawing.ContentAlignment.MiddleLeft
@@ -353,7 +353,7 @@ Partial Class Tune
         Me.InnerPIDGrpBx1.TitleIcon = "None"
         Me.InnerPIDGrpBx1.TitleIconColor = System.Drawing.Color.White
         Me.InnerPIDGrpBx1.TitleIconSize = 18
-        Me.InnerPIDGrpBx1.TitleIconStyle = Profile.RoundedPanel.TitleIconType.None
+        Me.InnerPIDGrpBx1.TitleIconStyle = Profile.Utility.RoundedPanel.TitleIconType.None
         Me.InnerPIDGrpBx1.TitleText = "Inner PID"
         Me.InnerPIDGrpBx1.TitleTextColor = System.Drawing.Color.White
         '
@@ -435,7 +435,7 @@ Partial Class Tune
         'OuterPIDGrpBx1
         '
         Me.OuterPIDGrpBx1.AccentBorderColor = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(246, Byte), Integer))
-        Me.OuterPIDGrpBx1.AccentBorderPosition = Profile.RoundedPanel.AccentPosition.[Left]
+        Me.OuterPIDGrpBx1.AccentBorderPosition = Profile.Utility.RoundedPanel.AccentPosition.[Left]
         Me.OuterPIDGrpBx1.AccentBorderWidth = 4
         Me.OuterPIDGrpBx1.BackColor = System.Drawing.Color.White
         Me.OuterPIDGrpBx1.BorderColor = System.Drawing.Color.FromArgb(CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer))
@@ -466,7 +466,7 @@ Partial Class Tune
         Me.OuterPIDGrpBx1.SparklineHeight = 24
         Me.OuterPIDGrpBx1.SparklineLineWidth = CType(1.5!, Single)
         Me.OuterPIDGrpBx1.SparklineMaxPoints = 30
-        Me.OuterPIDGrpBx1.SparklinePositionMode = Profile.RoundedPanel.SparklinePosition.[TitleBarRight]
+        Me.OuterPIDGrpBx1.SparklinePositionMode = Profile.Utility.RoundedPanel.SparklinePosition.[TitleBarRight]
         Me.OuterPIDGrpBx1.SparklineRightMargin = 25
         Me.OuterPIDGrpBx1.SparklineWidth = 80
         Me.OuterPIDGrpBx1.TitleAlignment = System.Drawing.ContentAlignment.MiddleLeft
@@ -477,7 +477,7 @@ Partial Class Tune
         Me.OuterPIDGrpBx1.TitleIcon = "None"
         Me.OuterPIDGrpBx1.TitleIconColor = System.Drawing.Color.White
         Me.OuterPIDGrpBx1.TitleIconSize = 18
-        Me.OuterPIDGrpBx1.TitleIconStyle = Profile.RoundedPanel.TitleIconType.None
+        Me.OuterPIDGrpBx1.TitleIconStyle = Profile.Utility.RoundedPanel.TitleIconType.None
         Me.OuterPIDGrpBx1.TitleText = "Outer PID"
         Me.OuterPIDGrpBx1.TitleTextColor = System.Drawing.Color.White
         '
@@ -559,7 +559,7 @@ Partial Class Tune
         'CascadeRangeGrpBx1
         '
         Me.CascadeRangeGrpBx1.AccentBorderColor = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(246, Byte), Integer))
-        Me.CascadeRangeGrpBx1.AccentBorderPosition = Profile.RoundedPanel.AccentPosition.[Left]
+        Me.CascadeRangeGrpBx1.AccentBorderPosition = Profile.Utility.RoundedPanel.AccentPosition.[Left]
         Me.CascadeRangeGrpBx1.AccentBorderWidth = 4
         Me.CascadeRangeGrpBx1.BackColor = System.Drawing.Color.White
         Me.CascadeRangeGrpBx1.BorderColor = System.Drawing.Color.FromArgb(CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer))
@@ -586,7 +586,7 @@ Partial Class Tune
         Me.CascadeRangeGrpBx1.SparklineHeight = 24
         Me.CascadeRangeGrpBx1.SparklineLineWidth = CType(1.5!, Single)
         Me.CascadeRangeGrpBx1.SparklineMaxPoints = 30
-        Me.CascadeRangeGrpBx1.SparklinePositionMode = Profile.RoundedPanel.SparklinePosition.[TitleBarRight]
+        Me.CascadeRangeGrpBx1.SparklinePositionMode = Profile.Utility.RoundedPanel.SparklinePosition.[TitleBarRight]
         Me.CascadeRangeGrpBx1.SparklineRightMargin = 25
         Me.CascadeRangeGrpBx1.SparklineWidth = 80
         Me.CascadeRangeGrpBx1.TitleAlignment = System.Drawing.ContentAlignment.MiddleLeft
@@ -597,7 +597,7 @@ Partial Class Tune
         Me.CascadeRangeGrpBx1.TitleIcon = "None"
         Me.CascadeRangeGrpBx1.TitleIconColor = System.Drawing.Color.White
         Me.CascadeRangeGrpBx1.TitleIconSize = 18
-        Me.CascadeRangeGrpBx1.TitleIconStyle = Profile.RoundedPanel.TitleIconType.None
+        Me.CascadeRangeGrpBx1.TitleIconStyle = Profile.Utility.RoundedPanel.TitleIconType.None
         Me.CascadeRangeGrpBx1.TitleText = "Cascade Range"
         Me.CascadeRangeGrpBx1.TitleTextColor = System.Drawing.Color.White
         '
@@ -657,7 +657,7 @@ Partial Class Tune
         'PIDGrpBx2
         '
         Me.PIDGrpBx2.AccentBorderColor = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(246, Byte), Integer))
-        Me.PIDGrpBx2.AccentBorderPosition = Profile.RoundedPanel.AccentPosition.[Left]
+        Me.PIDGrpBx2.AccentBorderPosition = Profile.Utility.RoundedPanel.AccentPosition.[Left]
         Me.PIDGrpBx2.AccentBorderWidth = 4
         Me.PIDGrpBx2.BackColor = System.Drawing.Color.White
         Me.PIDGrpBx2.BorderColor = System.Drawing.Color.FromArgb(CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer))
@@ -691,7 +691,7 @@ Partial Class Tune
         Me.PIDGrpBx2.SparklineHeight = 24
         Me.PIDGrpBx2.SparklineLineWidth = CType(1.5!, Single)
         Me.PIDGrpBx2.SparklineMaxPoints = 30
-        Me.PIDGrpBx2.SparklinePositionMode = Profile.RoundedPanel.SparklinePosition.[TitleBarRight]
+        Me.PIDGrpBx2.SparklinePositionMode = Profile.Utility.RoundedPanel.SparklinePosition.[TitleBarRight]
         Me.PIDGrpBx2.SparklineRightMargin = 25
         Me.PIDGrpBx2.SparklineWidth = 80
         Me.PIDGrpBx2.TitleAlignment = System.Drawing.ContentAlignment.MiddleLeft
@@ -702,7 +702,7 @@ Partial Class Tune
         Me.PIDGrpBx2.TitleIcon = "None"
         Me.PIDGrpBx2.TitleIconColor = System.Drawing.Color.White
         Me.PIDGrpBx2.TitleIconSize = 18
-        Me.PIDGrpBx2.TitleIconStyle = Profile.RoundedPanel.TitleIconType.None
+        Me.PIDGrpBx2.TitleIconStyle = Profile.Utility.RoundedPanel.TitleIconType.None
         Me.PIDGrpBx2.TitleText = "Control Loop 2"
         Me.PIDGrpBx2.TitleTextColor = System.Drawing.Color.White
         '
@@ -791,7 +791,7 @@ Partial Class Tune
         'InnerPIDGrpBx2
         '
         Me.InnerPIDGrpBx2.AccentBorderColor = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(246, Byte), Integer))
-        Me.InnerPIDGrpBx2.AccentBorderPosition = Profile.RoundedPanel.AccentPosition.[Left]
+        Me.InnerPIDGrpBx2.AccentBorderPosition = Profile.Utility.RoundedPanel.AccentPosition.[Left]
         Me.InnerPIDGrpBx2.AccentBorderWidth = 4
         Me.InnerPIDGrpBx2.BackColor = System.Drawing.Color.White
         Me.InnerPIDGrpBx2.BorderColor = System.Drawing.Color.FromArgb(CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer))
@@ -822,7 +822,7 @@ Partial Class Tune
         Me.InnerPIDGrpBx2.SparklineHeight = 24
         Me.InnerPIDGrpBx2.SparklineLineWidth = CType(1.5!, Single)
         Me.InnerPIDGrpBx2.SparklineMaxPoints = 30
-        Me.InnerPIDGrpBx2.SparklinePositionMode = Profile.RoundedPanel.SparklinePosition.[TitleBarRight]
+        Me.InnerPIDGrpBx2.SparklinePositionMode = Profile.Utility.RoundedPanel.SparklinePosition.[TitleBarRight]
         Me.InnerPIDGrpBx2.SparklineRightMargin = 25
         Me.InnerPIDGrpBx2.SparklineWidth = 80
         Me.InnerPIDGrpBx2.TitleAlignment = System.Drawing.ContentAlignment.MiddleLeft
@@ -833,7 +833,7 @@ Partial Class Tune
         Me.InnerPIDGrpBx2.TitleIcon = "None"
         Me.InnerPIDGrpBx2.TitleIconColor = System.Drawing.Color.White
         Me.InnerPIDGrpBx2.TitleIconSize = 18
-        Me.InnerPIDGrpBx2.TitleIconStyle = Profile.RoundedPanel.TitleIconType.None
+        Me.InnerPIDGrpBx2.TitleIconStyle = Profile.Utility.RoundedPanel.TitleIconType.None
         Me.InnerPIDGrpBx2.TitleText = "Inner PID"
         Me.InnerPIDGrpBx2.TitleTextColor = System.Drawing.Color.White
         '
@@ -915,7 +915,7 @@ Partial Class Tune
         'OuterPIDGrpBx2
         '
         Me.OuterPIDGrpBx2.AccentBorderColor = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(246, Byte), Integer))
-        Me.OuterPIDGrpBx2.AccentBorderPosition = Profile.RoundedPanel.AccentPosition.[Left]
+        Me.OuterPIDGrpBx2.AccentBorderPosition = Profile.Utility.RoundedPanel.AccentPosition.[Left]
         Me.OuterPIDGrpBx2.AccentBorderWidth = 4
         Me.OuterPIDGrpBx2.BackColor = System.Drawing.Color.White
         Me.OuterPIDGrpBx2.BorderColor = System.Drawing.Color.FromArgb(CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer))
@@ -946,7 +946,7 @@ Partial Class Tune
         Me.OuterPIDGrpBx2.SparklineHeight = 24
         Me.OuterPIDGrpBx2.SparklineLineWidth = CType(1.5!, Single)
         Me.OuterPIDGrpBx2.SparklineMaxPoints = 30
-        Me.OuterPIDGrpBx2.SparklinePositionMode = Profile.RoundedPanel.SparklinePosition.[TitleBarRight]
+        Me.OuterPIDGrpBx2.SparklinePositionMode = Profile.Utility.RoundedPanel.SparklinePosition.[TitleBarRight]
         Me.OuterPIDGrpBx2.SparklineRightMargin = 25
         Me.OuterPIDGrpBx2.SparklineWidth = 80
         Me.OuterPIDGrpBx2.TitleAlignment = System.Drawing.ContentAlignment.MiddleLeft
@@ -957,7 +957,7 @@ Partial Class Tune
         Me.OuterPIDGrpBx2.TitleIcon = "None"
         Me.OuterPIDGrpBx2.TitleIconColor = System.Drawing.Color.White
         Me.OuterPIDGrpBx2.TitleIconSize = 18
-        Me.OuterPIDGrpBx2.TitleIconStyle = Profile.RoundedPanel.TitleIconType.None
+        Me.OuterPIDGrpBx2.TitleIconStyle = Profile.Utility.RoundedPanel.TitleIconType.None
         Me.OuterPIDGrpBx2.TitleText = "Outer PID"
         Me.OuterPIDGrpBx2.TitleTextColor = System.Drawing.Color.White
         '
@@ -1039,7 +1039,7 @@ Partial Class Tune
         'CascadeRangeGrpBx2
         '
         Me.CascadeRangeGrpBx2.AccentBorderColor = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(246, Byte), Integer))
-        Me.CascadeRangeGrpBx2.AccentBorderPosition = Profile.RoundedPanel.AccentPosition.[Left]
+        Me.CascadeRangeGrpBx2.AccentBorderPosition = Profile.Utility.RoundedPanel.AccentPosition.[Left]
         Me.CascadeRangeGrpBx2.AccentBorderWidth = 4
         Me.CascadeRangeGrpBx2.BackColor = System.Drawing.Color.White
         Me.CascadeRangeGrpBx2.BorderColor = System.Drawing.Color.FromArgb(CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer))
@@ -1066,7 +1066,7 @@ Partial Class Tune
         Me.CascadeRangeGrpBx2.SparklineHeight = 24
         Me.CascadeRangeGrpBx2.SparklineLineWidth = CType(1.5!, Single)
         Me.CascadeRangeGrpBx2.SparklineMaxPoints = 30
-        Me.CascadeRangeGrpBx2.SparklinePositionMode = Profile.RoundedPanel.SparklinePosition.[TitleBarRight]
+        Me.CascadeRangeGrpBx2.SparklinePositionMode = Profile.Utility.RoundedPanel.SparklinePosition.[TitleBarRight]
         Me.CascadeRangeGrpBx2.SparklineRightMargin = 25
         Me.CascadeRangeGrpBx2.SparklineWidth = 80
         Me.CascadeRangeGrpBx2.TitleAlignment = System.Drawing.ContentAlignment.MiddleLeft
@@ -1077,7 +1077,7 @@ Partial Class Tune
         Me.CascadeRangeGrpBx2.TitleIcon = "None"
         Me.CascadeRangeGrpBx2.TitleIconColor = System.Drawing.Color.White
         Me.CascadeRangeGrpBx2.TitleIconSize = 18
-        Me.CascadeRangeGrpBx2.TitleIconStyle = Profile.RoundedPanel.TitleIconType.None
+        Me.CascadeRangeGrpBx2.TitleIconStyle = Profile.Utility.RoundedPanel.TitleIconType.None
         Me.CascadeRangeGrpBx2.TitleText = "Cascade Range"
         Me.CascadeRangeGrpBx2.TitleTextColor = System.Drawing.Color.White
         '
@@ -1137,7 +1137,7 @@ Partial Class Tune
         'PIDGrpBx3
         '
         Me.PIDGrpBx3.AccentBorderColor = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(246, Byte), Integer))
-        Me.PIDGrpBx3.AccentBorderPosition = Profile.RoundedPanel.AccentPosition.[Left]
+        Me.PIDGrpBx3.AccentBorderPosition = Profile.Utility.RoundedPanel.AccentPosition.[Left]
         Me.PIDGrpBx3.AccentBorderWidth = 4
         Me.PIDGrpBx3.BackColor = System.Drawing.Color.White
         Me.PIDGrpBx3.BorderColor = System.Drawing.Color.FromArgb(CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer))
@@ -1178,7 +1178,7 @@ Partial Class Tune
         Me.PIDGrpBx3.SparklineHeight = 24
         Me.PIDGrpBx3.SparklineLineWidth = CType(1.5!, Single)
         Me.PIDGrpBx3.SparklineMaxPoints = 30
-        Me.PIDGrpBx3.SparklinePositionMode = Profile.RoundedPanel.SparklinePosition.[TitleBarRight]
+        Me.PIDGrpBx3.SparklinePositionMode = Profile.Utility.RoundedPanel.SparklinePosition.[TitleBarRight]
         Me.PIDGrpBx3.SparklineRightMargin = 25
         Me.PIDGrpBx3.SparklineWidth = 80
         Me.PIDGrpBx3.TitleAlignment = System.Drawing.ContentAlignment.MiddleLeft
@@ -1189,7 +1189,7 @@ Partial Class Tune
         Me.PIDGrpBx3.TitleIcon = "None"
         Me.PIDGrpBx3.TitleIconColor = System.Drawing.Color.White
         Me.PIDGrpBx3.TitleIconSize = 18
-        Me.PIDGrpBx3.TitleIconStyle = Profile.RoundedPanel.TitleIconType.None
+        Me.PIDGrpBx3.TitleIconStyle = Profile.Utility.RoundedPanel.TitleIconType.None
         Me.PIDGrpBx3.TitleText = "Control Loop 3"
         Me.PIDGrpBx3.TitleTextColor = System.Drawing.Color.White
         '
@@ -1360,7 +1360,7 @@ Partial Class Tune
         'PIDGrpBx4
         '
         Me.PIDGrpBx4.AccentBorderColor = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(246, Byte), Integer))
-        Me.PIDGrpBx4.AccentBorderPosition = Profile.RoundedPanel.AccentPosition.[Left]
+        Me.PIDGrpBx4.AccentBorderPosition = Profile.Utility.RoundedPanel.AccentPosition.[Left]
         Me.PIDGrpBx4.AccentBorderWidth = 4
         Me.PIDGrpBx4.BackColor = System.Drawing.Color.White
         Me.PIDGrpBx4.BorderColor = System.Drawing.Color.FromArgb(CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(190, Byte), Integer))
@@ -1401,7 +1401,7 @@ Partial Class Tune
         Me.PIDGrpBx4.SparklineHeight = 24
         Me.PIDGrpBx4.SparklineLineWidth = CType(1.5!, Single)
         Me.PIDGrpBx4.SparklineMaxPoints = 30
-        Me.PIDGrpBx4.SparklinePositionMode = Profile.RoundedPanel.SparklinePosition.[TitleBarRight]
+        Me.PIDGrpBx4.SparklinePositionMode = Profile.Utility.RoundedPanel.SparklinePosition.[TitleBarRight]
         Me.PIDGrpBx4.SparklineRightMargin = 25
         Me.PIDGrpBx4.SparklineWidth = 80
         Me.PIDGrpBx4.TitleAlignment = System.Drawing.ContentAlignment.MiddleLeft
@@ -1412,7 +1412,7 @@ Partial Class Tune
         Me.PIDGrpBx4.TitleIcon = "None"
         Me.PIDGrpBx4.TitleIconColor = System.Drawing.Color.White
         Me.PIDGrpBx4.TitleIconSize = 18
-        Me.PIDGrpBx4.TitleIconStyle = Profile.RoundedPanel.TitleIconType.None
+        Me.PIDGrpBx4.TitleIconStyle = Profile.Utility.RoundedPanel.TitleIconType.None
         Me.PIDGrpBx4.TitleText = "Control Loop 4"
         Me.PIDGrpBx4.TitleTextColor = System.Drawing.Color.White
         '

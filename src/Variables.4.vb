@@ -1,3 +1,4 @@
+Imports Profile.Utility.MainStartup
 Partial Public Class Variables
     Inherits System.Windows.Forms.Form
 
