@@ -1,3 +1,4 @@
+Imports Profile.Utility.MainStartup
 Imports System.IO
 Imports System.Text.RegularExpressions
 
