@@ -1,4 +1,3 @@
-Imports Profile.Utility.MainStartup
 Imports System.IO
 Imports System.Text.RegularExpressions
 
