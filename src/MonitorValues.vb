@@ -36,7 +36,7 @@ Public Class MonitorValues
         MenuMgrTemp = MainStartup.Menus
         ' Keeps this window above other non-topmost windows, even when it loses focus.
         Me.TopMost = True
-        SaveD4T.Memory(MenuMgrTemp)
+        MonitorAddress.SaveMemory(MenuMgrTemp)
         ' A single Try wraps all 24 colour assignments with an empty Catch, so the first
         ' conversion that throws silently stops the rest. For example, if ColorM5 fails, channels
         ' 1–4 get their colours and channels 5–24 keep the designer's default fore colour.
