@@ -1,4 +1,5 @@
 Imports System.IO
+Imports Profile.Utility.MainStartup
 Imports System.Text.RegularExpressions
 
 ''' <summary>
