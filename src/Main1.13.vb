@@ -52,7 +52,7 @@ Partial Public Class Main1
         ' The pause flag stays set for the whole name read and is cleared only after the address
         ' is switched back. Communications are disabled before any profile names are read.
         MainStartup.PauseSerialComPort = True
-        DisableComs.Address(ComPort, Me, SetupInfoTemp)
+        Disable.Communications(SetupInfoTemp, Me, ComPort)
         ReadF4Profile.F4Names(Me, ComPort, SetupInfoTemp, ProfileEditor)
         ChangeMain.Address(ComPort, Me, SetupInfoTemp, 0)
         MainStartup.PauseSerialComPort = False

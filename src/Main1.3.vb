@@ -444,8 +444,8 @@ Partial Public Class Main1
     Friend HighAlarmClearFlg4 As Boolean = False
     Friend HighAlarmClearFlg5 As Boolean = False
     Friend HighAlarmClearFlg6 As Boolean = False
-    Dim HighAlarmClearFlg7 As Boolean = False
-    Dim HighAlarmClearFlg8 As Boolean = False
+    Friend HighAlarmClearFlg7 As Boolean = False
+    Friend HighAlarmClearFlg8 As Boolean = False
 
     Friend LowAlarmClearFlg1 As Boolean = False
     Friend LowAlarmClearFlg2 As Boolean = False
@@ -453,8 +453,8 @@ Partial Public Class Main1
     Friend LowAlarmClearFlg4 As Boolean = False
     Friend LowAlarmClearFlg5 As Boolean = False
     Friend LowAlarmClearFlg6 As Boolean = False
-    Dim LowAlarmClearFlg7 As Boolean = False
-    Dim LowAlarmClearFlg8 As Boolean = False
+    Friend LowAlarmClearFlg7 As Boolean = False
+    Friend LowAlarmClearFlg8 As Boolean = False
 
     'DataLog error checking
     Dim LogHighAlarmFlg1 As Boolean = False
@@ -1240,6 +1240,7 @@ Partial Public Class Main1
     ''' Holds 1328, the same number as PIDF4TUnitsAddr; the two are independent fields.
     ''' </summary>
     Friend UnitsAddr As Integer = 1328           '20:1328
+    Friend COMMSPort As Short = 0                'request handle of the one-off reads, such as the units read
     Friend ModbusUnitsAddr As Integer = 6730     '20:4125
 
     'Next 4 Analog Add = 110

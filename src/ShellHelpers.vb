@@ -104,3 +104,13 @@ Public Class PleaseWait
         Me.Controls.Add(New Label With {.Text = "Please wait . . .", .Font = New Font("Microsoft Sans Serif", 12.0!), .Bounds = New Rectangle(10, 25, 280, 30)})
     End Sub
 End Class
+
+''' <summary>
+''' Stops a controller's cyclic reads while a screen talks to it directly, the job of
+''' DisableComs.Address, under the name the profile screens call it by.
+''' </summary>
+Public Class Disable
+    Public Shared Sub Communications(ByVal SetupInfoTemp As SetupInfo, ByVal ControlMain As Main1, ByVal ComPort As AxMBAXPLib.AxMbaxp)
+        DisableComs.Address(ComPort, ControlMain, SetupInfoTemp)
+    End Sub
+End Class
