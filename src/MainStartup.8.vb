@@ -481,11 +481,9 @@ Partial Public Class MainStartup
     End Sub
 
     ''' <summary>
-    ''' Creates the shared data folders, then loads each configured slot's controller and data-log
-    ''' settings from the settings folder.
+    ''' Loads each configured slot's controller and data-log settings from the settings folder.
     ''' </summary>
     Private Sub LoadConfigurationFilesAndSettings()
-        CreateFolders(True)
         InitSetupInfoData(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings"))
     End Sub
 
@@ -718,7 +716,7 @@ Partial Public Class MainStartup
     ''' </summary>
     Private Sub SetPortVisibility(ByVal Visible As Boolean)
         For n = 1 To 50
-            CType(CallByName(Me, "AxMbaxp" & n, CallType.Get), Control).Visible = Visible
+            CType(Me.GetType().GetProperty("AxMbaxp" & n, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Me), Control).Visible = Visible
         Next
         AxMbaxp51Serial.Visible = Visible
         AxMbaxpRUI1.Visible = Visible
