@@ -582,10 +582,11 @@ Public Class AddNewRow
                 ' Set before polling starts, so StartPolling and anything it triggers can tell
                 ' that a controller is being added rather than refreshed.
                 MainStartup.AddNewWELVIMEX = True
-                ' WELVIMEXRowNumber is used directly as the row index into both overview grids. Those
-                ' grids must already hold a row at that position, or the writes below throw and
-                ' are skipped by the empty Catch.
+                ' WELVIMEXRowNumber is used directly as the row index into both overview grids, so
+                ' the controller's row is appended to each grid that does not reach it yet.
                 Dim Index As Short = SetupInfoTemp.WELVIMEXRowNumber
+                While MainStartup.DataGridView1.Rows.Count <= Index : MainStartup.DataGridView1.Rows.Add() : End While
+                While MainStartup.WebGridView2.Rows.Count <= Index : MainStartup.WebGridView2.Rows.Add() : End While
                 Dim MainOpen As Boolean = True
                 ' Both outcomes of StartPolling continue to set the controller up. The difference
                 ' lies in which extra steps run and how the last tab is left.
