@@ -8,4 +8,14 @@ Partial Public Class MainStartup
             Return ComFilePaths
         End Get
     End Property
+
+    ''' <summary>
+    ''' The first monitor address of the settings (Menus.MonitorAddr1, set on the monitor address
+    ''' form), under the name ReadAllParameters reads it by for poll block 164.
+    ''' </summary>
+    Public Shared ReadOnly Property MonitorTempAddr1 As Integer
+        Get
+            Return Menus.MonitorAddr1
+        End Get
+    End Property
 End Class
