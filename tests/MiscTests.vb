@@ -97,4 +97,16 @@ Public Class MiscTests
             Assert.Contains(row, CType(Slot("ComPortArray", info.ComPortNumber), Integer()))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub DataCollectorRecordsTheZoneTheLogSettingsSelect()
+        Using panel As New Main1()
+            panel.Controls.Find("ZoneValue1", True).Single().Text = "251.5"
+            Dim settings As New DataLogSettings With {.ZoneInnerCkBx1 = True}
+            Dim collector As New DataCollector(panel, New LoggingConfiguration("Oven 1", 1, 1), settings, New SetupInfo With {.Loop1 = "YES"})
+            Assert.Equal("251.5", collector.CollectAll()("Zone 1"))
+            settings.ZoneInnerCkBx1 = False
+            Assert.False(collector.CollectAll().ContainsKey("Zone 1"))
+        End Using
+    End Sub
 End Class
