@@ -1345,15 +1345,6 @@ Partial Public Class MainStartup
     Public Shared ManualDataView As Boolean = False
     Public Shared D4TDisplayUnits As String = ""
     Public Shared MaxDataPoints As Integer = 10000
-    ''' <summary>
-    ''' The first monitor address of the settings (Menus.MonitorAddr1, set on the monitor address
-    ''' form), under the name ReadAllParameters reads it by for poll block 164.
-    ''' </summary>
-    Public Shared ReadOnly Property MonitorTempAddr1 As Integer
-        Get
-            Return Menus.MonitorAddr1
-        End Get
-    End Property
     Public Shared ProductMapCkBx As Boolean = False
     Public Shared ProfileName As String = ""
     Public Shared ScanEnabled As Boolean = False
