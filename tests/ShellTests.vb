@@ -113,6 +113,22 @@ Public Class ShellTests
         End Using
     End Sub
 
+    ' Job 3: with no registration (an empty licence table), Help > About and Help > Registration
+    ' show the demo version.
+    <Fact>
+    Public Sub HelpShowsTheDemoState()
+        Using answers As New Dialogs()
+            Dim main = ShellTests.Main()
+            main.CodeTable = New DataTable("Code")
+            C(Of ToolStripMenuItem)(main, "AboutToolStripMenuItem").PerformClick()
+            Pump(0.5)
+            Assert.Contains("Demo Version", answers.Said)
+            C(Of ToolStripMenuItem)(main, "RegistrationToolStripMenuItem").PerformClick()
+            Pump(0.5)
+            Assert.Contains(answers.Said, Function(s) s.Contains("Demo Version") AndAlso s.Contains("Serial Number"))
+        End Using
+    End Sub
+
     ' Job 5: at start, a controller file written by an older version (VarButton5 saved as the text
     ' "Used") is migrated, and the controller's settings can then be read again.
     <Fact>
