@@ -10,7 +10,7 @@ Public Class Validate
         Dim FolderPath2 As String = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
         Dim IsIn2Array As Boolean = False
         For j As Integer = 0 To 49
-            If System.IO.File.Exists(FolderPath2 & "\SettingsWELVIMEX" & SetupInfoTemp.ComPortArray(j).ToString & ".xml") = False Then
+            If System.IO.File.Exists(FolderPath2 & "\SettingsWELVIMEX" & SetupInfoTemp.ComPortArray(j).ToString & ".XML") = False Then
                 If SetupInfoTemp.ComPortArray(j) = 0 Then
                     Exit For
                 Else

@@ -12,6 +12,8 @@ Public Class ShellTests
         Implements IDisposable
         Public ReadOnly Said As New List(Of String)
         Public Answer As DialogResult = DialogResult.OK
+        Public Heard As Action(Of String) = Sub(text)
+                                           End Sub
         Private WithEvents Poll As New Timer With {.Interval = 50}
         Public Sub New()
             Poll.Start()
@@ -23,6 +25,7 @@ Public Class ShellTests
                     f.Close()
                 ElseIf f.GetType().Name.Contains("MessageBox") Then
                     Said.Add(String.Join(" ", f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))))
+                    Heard(Said.Last())
                     f.DialogResult = Answer
                 End If
             Next
@@ -50,6 +53,33 @@ Public Class ShellTests
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         End While
+    End Sub
+
+    ' Job 1: the start reads the controllers configured in the settings folder; the network view
+    ' lists each one, and each gets its own tab holding its controller panel (Main1). The test
+    ' runner's own arguments would be taken as a controller command, so the window is kept open
+    ' through that refusal and the normal start's listing step (Populate.GridView) follows.
+    <Fact>
+    Public Sub StartListsConfiguredControllersWithTheirPanels()
+        Directory.CreateDirectory(SettingsFolder)
+        Dim info As New SetupInfo With {.WelvimexName = "Oven 3", .IPAddress = "127.0.0.43", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 3, .WELVIMEXRowNumber = 2, .NetworkAddr = 1}
+        info.ComPortArray(0) = 3
+        Assert.True(File1.SaveXML(Path.Combine(SettingsFolder, "SettingsWELVIMEX3.XML"), info, GetType(SetupInfo)))
+        Using answers As New Dialogs(), controller As New Global.ControllerStandIn.ModbusController("127.0.0.43", 502)
+            controller.Start()
+            Dim main = ShellTests.Main()
+            answers.Heard = Sub(text) If text.Contains("Incorrect Command Line Argument") Then C(Of ToolStripMenuItem)(main, "FileMenuItem").Enabled = False
+            main.Show()
+            Pump(3)
+            C(Of ToolStripMenuItem)(main, "FileMenuItem").Enabled = True
+            Assert.Contains(answers.Said, Function(s) s.Contains("DEMO Mode"))
+            Populate.GridView()
+            Pump(1)
+            Assert.Equal("Oven 3", CStr(C(Of DataGridView)(main, "DataGridView1").Rows(2).Cells("WelvimexName").Value))
+            Assert.Contains(MainStartup.WELVIMEX3, C(Of TabControl)(main, "MainTab").TabPages.Cast(Of TabPage))
+            Assert.Contains(MainStartup.ControlMain3, MainStartup.WELVIMEX3.Controls.Cast(Of Control))
+        End Using
+        File.Delete(Path.Combine(SettingsFolder, "SettingsWELVIMEX3.XML"))
     End Sub
 
     ' Job 2: a supervisor adds an operator; the operator logs in, gets the operator's menus,
@@ -147,5 +177,6 @@ Public Class ShellTests
         Assert.Equal("Oven 47", after.WelvimexName)
         Assert.True(CBool(after.VarButton5))
         File.Delete(file47)
+        File.Delete(file47 & ".bak")
     End Sub
 End Class
