@@ -47,6 +47,27 @@ Public Class ShellTests
         Return CType(owner.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(owner), T)
     End Function
 
+    ' Shows the main window as Program.Main does. The test runner's own arguments are taken as a
+    ' controller command, whose refusal closes the window; the File menu is greyed meanwhile so
+    ' that the window refuses to close and the start carries on.
+    Private Shared Function Started(answers As Dialogs) As MainStartup
+        Dim window = ShellTests.Main()
+        If Not window.Visible Then
+            answers.Heard = Sub(text) If text.Contains("Incorrect Command Line Argument") Then C(Of ToolStripMenuItem)(window, "FileMenuItem").Enabled = False
+            window.Show()
+            Pump(3)
+            C(Of ToolStripMenuItem)(window, "FileMenuItem").Enabled = True
+        End If
+        Return window
+    End Function
+
+    Private Shared Sub SaveController(slot As Integer, name As String, address As String)
+        Directory.CreateDirectory(SettingsFolder)
+        Dim info As New SetupInfo With {.WelvimexName = name, .IPAddress = address, .SaveFlag = GlobalVariables.Version, .WelvimexNumber = slot, .WELVIMEXRowNumber = CShort(slot - 1), .NetworkAddr = 1}
+        info.ComPortArray(0) = slot
+        Assert.True(File1.SaveXML(Path.Combine(SettingsFolder, $"SettingsWELVIMEX{slot}.XML"), info, GetType(SetupInfo)))
+    End Sub
+
     Private Shared Sub Pump(seconds As Double)
         Dim until = DateTime.Now.AddSeconds(seconds)
         While DateTime.Now < until
@@ -61,23 +82,22 @@ Public Class ShellTests
     ' through that refusal and the normal start's listing step (Populate.GridView) follows.
     <Fact>
     Public Sub StartListsConfiguredControllersWithTheirPanels()
-        Directory.CreateDirectory(SettingsFolder)
-        Dim info As New SetupInfo With {.WelvimexName = "Oven 3", .IPAddress = "127.0.0.43", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 3, .WELVIMEXRowNumber = 2, .NetworkAddr = 1}
-        info.ComPortArray(0) = 3
-        Assert.True(File1.SaveXML(Path.Combine(SettingsFolder, "SettingsWELVIMEX3.XML"), info, GetType(SetupInfo)))
+        SaveController(3, "Oven 3", "127.0.0.43")
         Using answers As New Dialogs(), controller As New Global.ControllerStandIn.ModbusController("127.0.0.43", 502)
             controller.Start()
-            Dim main = ShellTests.Main()
-            answers.Heard = Sub(text) If text.Contains("Incorrect Command Line Argument") Then C(Of ToolStripMenuItem)(main, "FileMenuItem").Enabled = False
-            main.Show()
-            Pump(3)
-            C(Of ToolStripMenuItem)(main, "FileMenuItem").Enabled = True
+            Dim main = Started(answers)
             Assert.Contains(answers.Said, Function(s) s.Contains("DEMO Mode"))
             Populate.GridView()
             Pump(1)
             Assert.Equal("Oven 3", CStr(C(Of DataGridView)(main, "DataGridView1").Rows(2).Cells("WelvimexName").Value))
             Assert.Contains(MainStartup.WELVIMEX3, C(Of TabControl)(main, "MainTab").TabPages.Cast(Of TabPage))
             Assert.Contains(MainStartup.ControlMain3, MainStartup.WELVIMEX3.Controls.Cast(Of Control))
+            ' The panel's timers stop and the connections close, as on removing a controller.
+            For Each name In {"ArrayTimer", "DataTimer", "ChartTimer", "AlarmTimer"}
+                C(Of Timer)(MainStartup.ControlMain3, name).Enabled = False
+            Next
+            KillComs.Now()
+            main.Hide()
         End Using
         File.Delete(Path.Combine(SettingsFolder, "SettingsWELVIMEX3.XML"))
     End Sub
