@@ -485,7 +485,7 @@ Partial Public Class Variables
                 ' Prepares a one-register write at the variable's address for the configured
                 ' network address. The register contents are set below, and UpdateOnce sends the
                 ' request.
-                ComPort.PresetMultipleRegisters(Val(Scrn1.CPRegs), Val(SetupInfoTemp.NetworkAddr), GetVarAddr(varNum), Val(1), Val(MainStartup.TimeoutCount))
+                ComPort.PresetMultipleRegisters(0, Val(SetupInfoTemp.NetworkAddr), GetVarAddr(varNum), Val(1), Val(MainStartup.TimeoutCount))
                 If ControlMain.DataTimer.Enabled = True Then
                     ' Log... if Logging is Enabled
                     Call AddUser.Note(GetVarText(varNum).Replace(Chr(10), " ") & " Changed by User", ControlMain, ViewData, DataLogSetup, DataLogSettingsTemp)
