@@ -1,5 +1,4 @@
 Imports System.Data
-Imports System.IO
 
 Public Class ScreensTests
     ' A controller's holding registers, as the MCT4 downloader reaches them through IModbusClient.
@@ -18,42 +17,57 @@ Public Class ScreensTests
         End Function
     End Class
 
-    Private Shared Function ProgramXml(lastStep As String) As String
-        Dim path = IO.Path.GetTempFileName()
-        File.WriteAllText(path,
-            "<AutomaticProgram><ProgramName>Cure</ProgramName><RampUnits>MinutesSeconds</RampUnits><HoldbackLimitLoop1>5</HoldbackLimitLoop1><Steps>" &
-            "<ProgramStep><StepType>Ramp</StepType><RampTargetSetpointLoop1>250</RampTargetSetpointLoop1><RampTime>1030</RampTime><Event2>true</Event2></ProgramStep>" &
-            "<ProgramStep><StepType>Soak</StepType><DwellTime>200</DwellTime></ProgramStep>" & lastStep & "</Steps></AutomaticProgram>")
-        Return path
+    ' The MCT4 editor's profile table, as its download button hands it on: one row per step.
+    Private Shared Function Profile(ParamArray steps As Object()()) As DataTable
+        Dim table As New DataTable()
+        For Each c In {"ProfileName", "RampUnits", "DwellUnits", "StepType", "TargetSP1", "Hours", "Minutes", "JumpStep", "JumpCount", "EventOut2"}
+            table.Columns.Add(c)
+        Next
+        For Each values In steps
+            Dim row = table.NewRow()
+            row("ProfileName") = "Cure"
+            row("RampUnits") = "HH:MM"
+            row("DwellUnits") = "HH:MM"
+            For i = 0 To values.Length - 1 Step 2
+                row(CStr(values(i))) = values(i + 1)
+            Next
+            table.Rows.Add(row)
+        Next
+        Return table
     End Function
 
     <Fact>
-    Public Sub Mct4ProgramDownloadsFromXmlThenStartsHoldsAndStops()
+    Public Sub Mct4ProgramDownloadsThenStartsHoldsAndStops()
         Dim controller As New RegisterMap()
-        Dim manager As New ProgramXmlManager(controller)
-        Assert.True(manager.LoadAndDownloadProgramAsync(ProgramXml("<ProgramStep><StepType>EndStep</StepType></ProgramStep>")).Result)
+        Dim manager As New DataTableProgramManager(controller)
+        Dim table = Profile({"StepType", "Ramp", "TargetSP1", "250", "Hours", "2", "Minutes", "30", "EventOut2", "On"},
+                            {"StepType", "Soak", "Hours", "1", "Minutes", "45"})
+        Assert.True(manager.LoadAndDownloadDataTableProgramAsync(table).Result)
         Dim r = controller.Registers
-        Assert.Equal({3, 1, 0, 5}, {r(MCT4ProgramDownloader.HeaderAddr), r(MCT4ProgramDownloader.HeaderAddr + 1), r(MCT4ProgramDownloader.HeaderAddr + 2), r(MCT4ProgramDownloader.HeaderAddr + 3)})
+        Dim header = MCT4ProgramDownloader.HeaderAddr
+        ' The converter closes the program with an End step.
+        Assert.Equal({3, 0, 0}, {r(header), r(header + 1), r(header + 2)})
         Dim step1 = MCT4ProgramDownloader.StepBase
-        Assert.Equal({CInt(StepType.Ramp), 250, 1030, 2}, {r(step1), r(step1 + 1), r(step1 + 5), r(step1 + 9)})
-        Assert.Equal({CInt(StepType.Soak), 200}, {r(step1 + 10), r(step1 + 16)})
+        Assert.Equal({CInt(StepType.Ramp), 250, 230, 2}, {r(step1), r(step1 + 1), r(step1 + 5), r(step1 + 9)})
+        Assert.Equal({CInt(StepType.Soak), 145}, {r(step1 + 10), r(step1 + 16)})
         Assert.Equal(CInt(StepType.EndStep), r(step1 + 20))
 
-        Dim downloader As New MCT4ProgramDownloader(controller)
-        Assert.True(downloader.StartProgram(2))
-        Assert.Equal({MCT4ProgramDownloader.CmdRun, 2}, {r(MCT4ProgramDownloader.ControlAddr), r(MCT4ProgramDownloader.ControlAddr + 1)})
-        downloader.HoldProgram()
+        Assert.True(manager.StartProgram(1))
+        Assert.Equal({MCT4ProgramDownloader.CmdRun, 1}, {r(MCT4ProgramDownloader.ControlAddr), r(MCT4ProgramDownloader.ControlAddr + 1)})
+        manager.HoldProgram()
         Assert.Equal(MCT4ProgramDownloader.CmdHold, r(MCT4ProgramDownloader.ControlAddr))
-        downloader.StopProgram()
+        manager.StopProgram()
         Assert.Equal(MCT4ProgramDownloader.CmdStop, r(MCT4ProgramDownloader.ControlAddr))
     End Sub
 
     <Fact>
     Public Sub Mct4ProgramThatFailsValidationIsNotSent()
         Dim controller As New RegisterMap()
-        Dim manager As New ProgramXmlManager(controller)
-        ' No End step, and a jump that goes forward.
-        Assert.False(manager.LoadAndDownloadProgramAsync(ProgramXml("<ProgramStep><StepType>Jump</StepType><JumpStep>5</JumpStep></ProgramStep>")).Result)
+        Dim manager As New DataTableProgramManager(controller)
+        ' A jump to a step that does not come before it.
+        Dim table = Profile({"StepType", "Soak", "Hours", "1"}, {"StepType", "Jump", "JumpStep", "5", "JumpCount", "2"})
+        Assert.NotEmpty(manager.ValidateDataTableProgram(table))
+        Assert.False(manager.ProcessDataTableProgram(table, True).Result)
         Assert.Empty(controller.Registers)
     End Sub
 
