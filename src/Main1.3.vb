@@ -1240,6 +1240,7 @@ Partial Public Class Main1
     ''' Holds 1328, the same number as PIDF4TUnitsAddr; the two are independent fields.
     ''' </summary>
     Friend UnitsAddr As Integer = 1328           '20:1328
+    Friend COMMSPort As Short = 0                'request handle of the one-off reads, such as the units read
     Friend ModbusUnitsAddr As Integer = 6730     '20:4125
 
     'Next 4 Analog Add = 110
