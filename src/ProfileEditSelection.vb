@@ -20,7 +20,7 @@ Public Class ProfileEditSelection
         osv = System.Environment.OSVersion.Version
         ' And binds tighter than Or, so scaling is skipped when the version is 6.1 or DisplayScale
         ' is True; version 10.0 with DisplayScale False scales.
-        If Not (osv.Major = 6 And osv.Minor = 1 Or MainStartup.Menus.DisplayScale = True) Then ScaleForm(Me)
+        If Not (osv.Major = 6 And osv.Minor = 1 Or MainStartup.Menus.DisplayScale = True) Then FormScaler.ScaleForm(Me)
 
         SetupInfoTemp = MainStartup.SetupInfoOffLine
         IsLoaded = True
