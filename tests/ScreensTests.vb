@@ -96,4 +96,39 @@ Public Class ScreensTests
         undo.ExecuteCommand(New InsertStepCommand(profile, 0, "Soak"))
         Assert.False(undo.CanRedo)
     End Sub
+    <Fact>
+    Public Sub ProfileEditorLoadsAWelvimexProfileFromTheController()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.51"),
+              comPort As New AxMBAXPLib.AxMbaxp With {.Connection = 0, .IPAddr1 = 127, .IPAddr2 = 0, .IPAddr3 = 0, .IPAddr4 = 51, .ConnectTimeout = 1000},
+              editor As New ProfileEditor()
+            controller.Start()
+            For i = 0 To 19
+                controller.Register(1, 18606 + i) = CUShort(AscW(If(i < 4, "Cure"(i), " "c)))
+            Next
+            ' Step 1: ramp 2:30:00 to 250; step 2: end.
+            controller.Register(1, 19094) = 1928
+            controller.Register(1, 19096) = 2
+            controller.Register(1, 19098) = 30
+            Dim sp = BitConverter.GetBytes(250.0F)
+            controller.Register(1, 19114) = BitConverter.ToUInt16(sp, 0)
+            controller.Register(1, 19115) = BitConverter.ToUInt16(sp, 2)
+            controller.Register(1, 19146) = 63
+            controller.Register(1, 19094 + 170) = 27
+            controller.Register(1, 19170 + 170) = 47
+            Dim view As IProfileEditor = editor
+            view.TempProfile = view.GetProfile()
+            view.ProfileLstBx.Items.Add("3:Cure")
+            view.ProfileLstBx.SelectedIndex = 0
+            ReadProfile.FromWELVIMEX(Nothing, comPort, New SetupInfo With {.NetworkAddr = 1}, view)
+
+            Assert.Equal(3US, controller.Register(1, 18888))
+            Assert.Equal("Cure", view.ProfileNameTxBx.Text)
+            Assert.Equal({"Ramp Time", "End"}, view.StepLstBx.Items.Cast(Of String)())
+            Dim ramp = view.TempProfile.Rows(0)
+            Assert.Equal({2, 30, 0}, {ramp("Hours"), ramp("Minutes"), ramp("Seconds")})
+            Assert.Equal(250.0, ramp("TargetSP1"))
+            Assert.Equal("On", ramp("EventOut1"))
+            Assert.Equal("Hold", view.TempProfile.Rows(1)("EndStep1"))
+        End Using
+    End Sub
 End Class
