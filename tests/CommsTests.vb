@@ -83,6 +83,30 @@ Public Class CommsTests
     End Sub
 
     <Fact>
+    Public Sub F4PollingShowsTheZoneTemperatureOnTheMainPanel()
+        Using controller As New ModbusController("127.0.0.46"), comPort = ControlFor("127.0.0.46")
+            controller.Start()
+            controller.Register(1, 100) = 253US
+            Dim main As New Main1() With {.ZoneTempAddr1 = 100}
+            Dim setup As New SetupInfo With {.F4ChannelNumber = 1, .NetworkAddr = 1, .ZoneButton1 = "YES", .Unit1 = " F"}
+            GetType(Main1).GetField("F4Divisor1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(main, 10)
+            Dim zone = CType(GetType(Main1).GetProperty("ZoneValue1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(main), Label)
+            ' Block 1 as StartPolling_F4 defines and enables it.
+            comPort.ReadHoldingRegisters(1, setup.NetworkAddr, main.ZoneTempAddr1, 1, 50)
+            comPort.UpdateEnable(1)
+            For Each expected In {"25.3 F", "26.0 F"}
+                Dim deadline = DateTime.Now.AddSeconds(5)
+                Do
+                    UpdateGUI_F4.HandleEvents(comPort, 1, setup, main, Nothing, Nothing, Nothing, Nothing, Nothing, 0, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, 0, "{0:0.0}", "{0:0.0}", "{0:0.00}", 1)
+                    Threading.Thread.Sleep(20)
+                Loop Until zone.Text = expected OrElse DateTime.Now > deadline
+                Assert.Equal(expected, zone.Text)
+                controller.Register(1, 100) = 260US
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Mct4PollBlockDecodesIntoTheDataModel()
         Using controller As New ModbusController("127.0.0.43"), comPort = ControlFor("127.0.0.43")
             controller.Start()
