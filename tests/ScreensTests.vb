@@ -1,4 +1,5 @@
 Imports System.Data
+Imports System.Windows.Forms
 
 Public Class ScreensTests
     ' A controller's holding registers, as the MCT4 downloader reaches them through IModbusClient.
@@ -129,6 +130,19 @@ Public Class ScreensTests
             Assert.Equal(250.0, ramp("TargetSP1"))
             Assert.Equal("On", ramp("EventOut1"))
             Assert.Equal("Hold", view.TempProfile.Rows(1)("EndStep1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SoftAlarmResetSevenClearsThatChannelsFlags()
+        Using f As New SoftAlarms()
+            f.Text = "Soft Alarms 1"
+            Dim button = f.Controls.Find("AlmResetBtn7", True).Single()
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(button, {EventArgs.Empty})
+            Dim flag = Function(n As String) CBool(GetType(Main1).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(MainStartup.ControlMain1))
+            Assert.True(flag("HighAlarmClearFlg7"))
+            Assert.True(flag("LowAlarmClearFlg7"))
+            Assert.False(flag("HighAlarmClearFlg8"))
         End Using
     End Sub
 End Class
