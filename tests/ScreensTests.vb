@@ -145,4 +145,22 @@ Public Class ScreensTests
             Assert.False(flag("HighAlarmClearFlg8"))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub LoopRampScaleAndActionGoToTheirZoneRegisters()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.52"),
+              comPort As New AxMBAXPLib.AxMbaxp With {.Connection = 0, .IPAddr1 = 127, .IPAddr2 = 0, .IPAddr3 = 0, .IPAddr4 = 52, .ConnectTimeout = 1000},
+              panel As New Main1(), form As New Control1()
+            controller.Start()
+            Dim setField = Sub(name As String, value As Object) GetType(Control1).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(form, value)
+            setField("ComPort", comPort)
+            setField("ControlMain", panel)
+            setField("SetupInfoTemp", New SetupInfo With {.NetworkAddr = 1})
+            setField("IsLoaded", True)
+            CType(form.Controls.Find("RampScaleCmboBx2", True).Single(), ComboBox).SelectedIndex = 1
+            CType(form.Controls.Find("RampActionCmboBx3", True).Single(), ComboBox).SelectedIndex = 2
+            Assert.Equal(57US, controller.Register(1, 2956))
+            Assert.Equal(85US, controller.Register(1, 3114))
+        End Using
+    End Sub
 End Class
