@@ -163,4 +163,31 @@ Public Class ScreensTests
             Assert.Equal(85US, controller.Register(1, 3114))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub PidCrossoverFourAndCrossoverTypeGoToTheLoopsRegisters()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.53"),
+              comPort As New AxMBAXPLib.AxMbaxp With {.Connection = 0, .IPAddr1 = 127, .IPAddr2 = 0, .IPAddr3 = 0, .IPAddr4 = 53, .ConnectTimeout = 1000},
+              panel As New Main1(), form As New PidSets()
+            controller.Start()
+            Dim setField = Sub(name As String, value As Object) GetType(PidSets).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(form, value)
+            setField("ComPort", comPort)
+            setField("ControlMain", panel)
+            setField("SetupInfoTemp", New SetupInfo With {.NetworkAddr = 1})
+            Dim zone = CType(form.Controls.Find("ZoneCmBx", True).Single(), ComboBox)
+            zone.Items.Add("Oven PID 2")
+            zone.SelectedIndex = zone.Items.Count - 1
+            setField("IsLoaded", True)
+            Dim crossover = form.Controls.Find("Crossover4TxBx", True).Single()
+            crossover.Text = "123.5"
+            Dim validating As New System.ComponentModel.CancelEventArgs()
+            GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(crossover, {validating})
+            Assert.False(validating.Cancel)
+            ' Loop 2 is 160 registers on; crossover 4-5 is the fourth float of the loop's crossovers.
+            Dim bytes = BitConverter.GetBytes(123.5F)
+            Assert.Equal({BitConverter.ToUInt16(bytes, 0), BitConverter.ToUInt16(bytes, 2)}, {controller.Register(1, 2828 + 160 + 6), controller.Register(1, 2828 + 160 + 7)})
+            CType(form.Controls.Find("CrossOvrTypeCmBx", True).Single(), ComboBox).SelectedIndex = 0
+            Assert.Equal(241US, controller.Register(1, 2826 + 160))
+        End Using
+    End Sub
 End Class
