@@ -190,4 +190,24 @@ Public Class ScreensTests
             Assert.Equal(241US, controller.Register(1, 2826 + 160))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ScannedProfileNameMakesThatProfileActiveOnTheController()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.54"),
+              comPort As New AxMBAXPLib.AxMbaxp With {.Connection = 0, .IPAddr1 = 127, .IPAddr2 = 0, .IPAddr3 = 0, .IPAddr4 = 54, .ConnectTimeout = 1000},
+              panel As New Main1(), form As New ScanInput()
+            controller.Start()
+            Dim names = CType(GetType(Main1).GetField("ProfileNameArray", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(panel), String())
+            names(0) = "1:Anneal"
+            names(1) = "2:Cure"
+            Dim setField = Sub(name As String, value As Object) GetType(ScanInput).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(form, value)
+            setField("ComPort", comPort)
+            setField("ControlMain", panel)
+            form.SetupInfoTemp = New SetupInfo With {.NetworkAddr = 1}
+            Dim box = form.Controls.Find("ProfileTxBx", True).Single()
+            box.Text = "Cure"
+            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal(2US, controller.Register(1, 16558))
+        End Using
+    End Sub
 End Class
