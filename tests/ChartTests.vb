@@ -1,4 +1,132 @@
+Imports System.Collections
+Imports System.Drawing
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+
 Public Class ChartTests
+    Private Shared Function Field(o As Object, name As String) As Object
+        Return o.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(o)
+    End Function
+
+    Private Shared Function Invoke(o As Object, name As String, ParamArray args As Object()) As Object
+        Return o.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, args)
+    End Function
+
+    ' Closes every message box the code under test opens, so that no test waits on one.
+    Private Shared Function CloseMessageBoxes() As Timer
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name.Contains("MessageBox")).ToList()
+                                   f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Function NewDatabase(sessions As Integer, trend As Boolean) As String
+        Dim db = Path.Combine(Path.GetTempPath(), "charts" & Guid.NewGuid().ToString("N") & ".db")
+        Dim dm As New DatabaseManager(db)
+        For s = 0 To sessions - 1
+            Dim sid = If(trend, dm.CreateTrendSession(1, "Oven", "Run " & s), dm.CreateSession("Run " & s, "Oven", 1, 1))
+            Dim points As New List(Of LoggedDataPoint)
+            For i = 0 To 9
+                Dim p As New LoggedDataPoint With {.SessionId = sid, .Timestamp = Date.Now.AddMinutes(i - 10).AddHours(-s), .FrequencyType = "Chart"}
+                p.Parameters("Zone 1") = (100 + i + 5 * s).ToString()
+                points.Add(p)
+            Next
+            dm.LogDataPoints(points)
+            dm.SaveSessionParameterConfig(sid, New List(Of SessionParameterConfigItem) From {
+                New SessionParameterConfigItem With {.ParameterId = dm.GetParameterId("Zone 1").Value, .DisplayName = "Zone 1", .IsEnabledChart = True, .IsEnabledDataLog = True}})
+            If trend Then dm.FinalizeTrendSession(sid)
+        Next
+        Return db
+    End Function
+
+    Private Shared Function NewChartManager() As RealTimeChartManager
+        Dim host As New Form With {.Size = New Size(1200, 800)}
+        Dim m As New RealTimeChartManager(host, New Point(0, 0), New Size(1000, 500), New Point(0, 510), New Size(1000, 80))
+        m.RegisterSeries("Zone 1", &HFF0000, 0, "")
+        m.SetSeriesEnabled("Zone 1", True)
+        Return m
+    End Function
+
+    <Fact>
+    Public Sub LiveTrendBuffersPlotsAndZooms()
+        Dim m = NewChartManager()
+        For i = 1 To 20
+            m.AddDataPoint("Zone 1", 20 + i)
+            m.IncrementDataPointIndex()
+        Next
+        m.ForceUpdateChart()
+        Dim c = CType(m.ChartViewer.Chart, ChartDirector.XYChart)
+        Dim ds = c.getLayerByZ(0).getDataSet(0)
+        Assert.Equal(21.0, ds.getValue(0))
+        Assert.Equal(40.0, ds.getValue(19))
+
+        m.ZoomIn()
+        Assert.Equal(0.5, m.ChartViewer.ViewPortWidth)
+        Assert.NotSame(c, m.ChartViewer.Chart)
+
+        m.IsFrozen = True
+        m.AddDataPoint("Zone 1", 99)
+        m.IncrementDataPointIndex()
+        Assert.Equal(20, m.DataPointIndex)
+    End Sub
+
+    <Fact>
+    Public Sub CustomizedAppearanceIsDrawnAndSavedWithTheSetup()
+        Dim m = NewChartManager()
+        m.AddDataPoint("Zone 1", 50) : m.IncrementDataPointIndex()
+        Dim s = m.GetAppearanceSettings()
+        s.ChartTitle = "Oven 3"
+        s.BackgroundColor = Color.FromArgb(10, 20, 30)
+        s.LeftAutoScale = False : s.LeftAxisMin = 0 : s.LeftAxisMax = 200
+        m.ApplyAppearanceSettings(s)
+        m.ForceUpdateChart()
+        Assert.Equal(200.0, CType(m.ChartViewer.Chart, ChartDirector.XYChart).yAxis().getMaxValue())
+
+        Dim setup As New SetupInfo()
+        s.SaveToSetupInfo(setup)
+        Dim saved = ChartAppearanceSettings.FromSetupInfo(setup)
+        Assert.Equal("Oven 3", saved.ChartTitle)
+        Assert.Equal(Color.FromArgb(10, 20, 30).ToArgb(), saved.BackgroundColor.ToArgb())
+        Assert.Equal(200.0, saved.LeftAxisMax)
+    End Sub
+
+    <Fact>
+    Public Sub HistoricalViewerListsSessionsAndRoundTripsCsv()
+        Dim db = NewDatabase(1, False)
+        Using closer = CloseMessageBoxes(), f As New HistoricalViewerForm(db)
+            f.Show()
+            Dim sessions = CType(Field(f, "_lstSessions"), ListBox)
+            Assert.Equal(2, sessions.Items.Count)
+            sessions.SelectedIndex = 1
+            CType(Field(f, "_btnLoadData"), Button).PerformClick()
+            Assert.NotNull(CType(Field(f, "_WinChartViewer1"), ChartDirector.WinChartViewer).Chart)
+
+            Dim csv = Path.ChangeExtension(db, ".csv")
+            Invoke(f, "ExportToCustomCSV", csv)
+            Invoke(f, "ImportCsvFile", csv)
+            Dim data = CType(Field(f, "currentData"), IDictionary)
+            Assert.Equal(10, CType(data("Zone 1"), ICollection).Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TrendComparisonOverlaysTheSelectedSessions()
+        Dim db = NewDatabase(2, True)
+        Dim ids As New List(Of Integer) From {1, 2}
+        Using closer = CloseMessageBoxes(), f As New TrendComparisonForm(db, ids)
+            f.Show()
+            CType(Field(f, "_btnLoadData"), Button).PerformClick()
+            CType(Field(f, "_btnDrawChart"), Button).PerformClick()
+            Dim c = CType(CType(Field(f, "_chartViewer"), ChartDirector.WinChartViewer).Chart, ChartDirector.XYChart)
+            Assert.Equal(2, c.getLayerCount())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CircularBufferKeepsNewestValuesOldestFirst()
         Dim buffer As New CircularBuffer(3)
