@@ -13,11 +13,12 @@ Public Class ChartTests
         Return o.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, args)
     End Function
 
-    ' Closes every message box the code under test opens, so that no test waits on one.
-    Private Shared Function CloseMessageBoxes() As Timer
+    ' Closes the message box with this caption that the code under test opens, so that the test
+    ' does not wait on it; other tests' message boxes are left alone.
+    Private Shared Function CloseMessageBox(caption As String) As Timer
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name.Contains("MessageBox")).ToList()
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Text = caption).ToList()
                                    f.Close()
                                Next
                            End Sub
@@ -98,7 +99,7 @@ Public Class ChartTests
     <Fact>
     Public Sub HistoricalViewerListsSessionsAndRoundTripsCsv()
         Dim db = NewDatabase(1, False)
-        Using closer = CloseMessageBoxes(), f As New HistoricalViewerForm(db)
+        Using closer = CloseMessageBox("CSV Import Complete"), f As New HistoricalViewerForm(db)
             f.Show()
             Dim sessions = CType(Field(f, "_lstSessions"), ListBox)
             Assert.Equal(2, sessions.Items.Count)
@@ -118,7 +119,7 @@ Public Class ChartTests
     Public Sub TrendComparisonOverlaysTheSelectedSessions()
         Dim db = NewDatabase(2, True)
         Dim ids As New List(Of Integer) From {1, 2}
-        Using closer = CloseMessageBoxes(), f As New TrendComparisonForm(db, ids)
+        Using f As New TrendComparisonForm(db, ids)
             f.Show()
             CType(Field(f, "_btnLoadData"), Button).PerformClick()
             CType(Field(f, "_btnDrawChart"), Button).PerformClick()
