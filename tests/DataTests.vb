@@ -111,7 +111,13 @@ Public Class DataTests
         SaveSetting("EmailContacts", "Local", "PassWord", "")
         SaveSetting("EmailContacts", "Local", "Port", CType(listener.LocalEndpoint, IPEndPoint).Port.ToString())
         SaveSetting("EmailContacts", "Email1", "To", "operator@localhost; shift@localhost")
-        Assert.True(Email.Send("Chamber 1 Alarm Status: High"))
+        Try
+            Assert.True(Email.Send("Chamber 1 Alarm Status: High"))
+        Finally
+            DeleteSetting("EmailContacts", "Selected")
+            DeleteSetting("EmailContacts", "Local")
+            DeleteSetting("EmailContacts", "Email1")
+        End Try
         server.Wait(5000)
         listener.Stop()
         Assert.Contains("Chamber 1 Alarm Status: High", received)
