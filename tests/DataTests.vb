@@ -51,6 +51,44 @@ Public Class DataTests
         Assert.Same(missing, GetDataLogSettings.Readfile(missing, "DataLogSettings48.XML"))
     End Sub
 
+    ' Jobs 2 and 4: a change is recorded in the audit trail, encrypted with the audit password, and the
+    ' history view decrypts it back into rows; a data log file is encrypted and decrypted the same way.
+    <Fact>
+    Public Sub AuditTrailIsRecordedEncryptedAndReadBack()
+        Dim folder As String = TempPath("Audit Trails")
+        If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        MainStartup.AuditFolderPath = folder
+        MainStartup.Menus.AuditEnableCkBx = True
+        MainStartup.Menus.AuditCommentCkBx = False
+        MainStartup.Menus.AuditPassword = "audit"
+        Dim main As New Main1()
+        Dim setup As New SetupInfo With {.WelvimexName = "Oven 2"}
+        AddAudit.Controller(main, "5.0", "10.0", "Changed Data Log Interval", setup, New DataLogSettings())
+        AddAudit.Controller(main, "", "", "Data Logging Started to File: " & vbCrLf & "/tmp/a, b.csv", setup, New DataLogSettings())
+
+        Dim auditFile As String = Directory.GetFiles(folder, "*Audit Trail_csv.encrypt").Single()
+        Assert.DoesNotContain("Changed Data Log Interval", File.ReadAllText(auditFile))
+        Dim plain As String = TempPath("audit.csv")
+        Security.AuditEncryptOrDecryptFile(auditFile, plain, Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionDecrypt, MainStartup.AuditfsInput, MainStartup.AuditfsOutput)
+        Dim table As DataTable = ReadData.GetCsvData(Path.GetDirectoryName(plain), Path.GetFileName(plain), False)
+        Assert.Equal(2, table.Rows.Count)
+        Assert.Equal("Changed Data Log Interval", table.Rows(0)("Description"))
+        Assert.Equal("10.0", table.Rows(0)("New Value"))
+        Assert.Equal("Oven 2", table.Rows(1)("WELVIMEX Name"))
+        Assert.EndsWith("/tmp/a, b.csv", CStr(table.Rows(1)("Description")))
+
+        MainStartup.Menus.AuditEnableCkBx = False
+        AddAudit.Controller(main, "", "", "Not recorded", setup, New DataLogSettings())
+        Security.AuditEncryptOrDecryptFile(auditFile, plain, Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionDecrypt, MainStartup.AuditfsInput, MainStartup.AuditfsOutput)
+        Assert.DoesNotContain("Not recorded", File.ReadAllText(plain))
+
+        Dim log As String = TempPath("Run2.csv")
+        File.WriteAllText(log, "Date,Time,Zone 1" & vbCrLf & "12182026,0501:00,150.0" & vbCrLf)
+        Security.EncryptOrDecryptFile(log, TempPath("Run2_csv.encrypt"), Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionEncrypt, main, False)
+        Security.EncryptOrDecryptFile(TempPath("Run2_csv.encrypt"), TempPath("Run2 decrypted.csv"), Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionDecrypt, main, False)
+        Assert.Equal(File.ReadAllText(log), File.ReadAllText(TempPath("Run2 decrypted.csv")))
+    End Sub
+
     ' Job 5: a data log is turned into XML, signed, and the signature verifies until the file changes.
     <Fact>
     Public Sub SignedDataLogVerifiesAndDetectsChanges()
