@@ -53,7 +53,7 @@ Public Class DataTests
 
     ' Jobs 2 and 4: a change is recorded in the audit trail, encrypted with the audit password, and the
     ' history view decrypts it back into rows; a data log file is encrypted and decrypted the same way.
-    <Fact(Skip:="Touching MainStartup registers CodePagesEncodingProvider, after which the soak-timer PDF export (IntegrationsTests) fails on Mono: GetEncoding(0) calls the Windows-only GetCPInfoExW. Unskip once that is mended.")>
+    <Fact>
     Public Sub AuditTrailIsRecordedEncryptedAndReadBack()
         Dim folder As String = TempPath("Audit Trails")
         If Directory.Exists(folder) Then Directory.Delete(folder, True)
