@@ -51,8 +51,8 @@ Public Class DataTests
         Assert.Same(missing, GetDataLogSettings.Readfile(missing, "DataLogSettings48.XML"))
     End Sub
 
-    ' Jobs 2 and 4: a change is recorded in the audit trail, encrypted with the audit password, and the
-    ' history view decrypts it back into rows; a data log file is encrypted and decrypted the same way.
+    ' Job 4: a change is recorded in the audit trail, encrypted with the audit password, and the
+    ' history view decrypts it back into rows.
     <Fact>
     Public Sub AuditTrailIsRecordedEncryptedAndReadBack()
         Dim folder As String = TempPath("Audit Trails")
@@ -81,13 +81,33 @@ Public Class DataTests
         AddAudit.Controller(main, "", "", "Not recorded", setup, New DataLogSettings())
         Security.AuditEncryptOrDecryptFile(auditFile, plain, Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionDecrypt, MainStartup.AuditfsInput, MainStartup.AuditfsOutput)
         Assert.DoesNotContain("Not recorded", File.ReadAllText(plain))
-
-        Dim log As String = TempPath("Run2.csv")
-        File.WriteAllText(log, "Date,Time,Zone 1" & vbCrLf & "12182026,0501:00,150.0" & vbCrLf)
-        Security.EncryptOrDecryptFile(log, TempPath("Run2_csv.encrypt"), Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionEncrypt, main, False)
-        Security.EncryptOrDecryptFile(TempPath("Run2_csv.encrypt"), TempPath("Run2 decrypted.csv"), Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionDecrypt, main, False)
-        Assert.Equal(File.ReadAllText(log), File.ReadAllText(TempPath("Run2 decrypted.csv")))
         End Using
+    End Sub
+
+    ' Job 2: a CSV data log gets its header once and one line a tick without the IsSummary field, is
+    ' read back for viewing, and is encrypted and decrypted with the audit password.
+    <Fact>
+    Public Sub CsvDataLogIsWrittenReadAndEncrypted()
+        Dim log As String = TempPath("Run2.csv")
+        File.Delete(log)
+        Dim settings As New DataLogSettings With {.DateFormat = "MM/dd/yyyy"}
+        Dim store As New DataTable
+        For Each name In {"Date", "Time", "Zone 1", "Data_Log_Notes"}
+            store.Columns.Add(name)
+        Next
+        Dim header As String = "Date,Time,Zone 1,Data_Log_Notes,IsSummary"
+        WriteData.CreateCSVfile("None", log, header, "12182026,0501:00,150.0,,0", settings, store, Nothing)
+        WriteData.CreateCSVfile("None", log, header, "12182026,0501:10,151.5,Event Note Door Open,0", settings, store, Nothing)
+        Assert.Equal({"Date,Time,Zone 1,Data_Log_Notes", "12182026,0501:00,150.0,", "12182026,0501:10,151.5,Event Note Door Open"}, File.ReadAllLines(log))
+        Assert.Equal("12-18-2026", store.Rows(1)("Date"))
+        Dim view As DataTable = ReadData.GetCsvData(Path.GetDirectoryName(log), Path.GetFileName(log), False)
+        Assert.Equal("151.5", view.Rows(1)("Zone 1"))
+
+        Using main As New Main1()
+            Security.EncryptOrDecryptFile(log, TempPath("Run2_csv.encrypt"), Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionEncrypt, main, False)
+            Security.EncryptOrDecryptFile(TempPath("Run2_csv.encrypt"), TempPath("Run2 decrypted.csv"), Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionDecrypt, main, False)
+        End Using
+        Assert.Equal(File.ReadAllText(log), File.ReadAllText(TempPath("Run2 decrypted.csv")))
     End Sub
 
     ' Job 5: a data log is turned into XML, signed, and the signature verifies until the file changes.
