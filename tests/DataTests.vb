@@ -51,6 +51,65 @@ Public Class DataTests
         Assert.Same(missing, GetDataLogSettings.Readfile(missing, "DataLogSettings48.XML"))
     End Sub
 
+    ' Job 4: a change is recorded in the audit trail, encrypted with the audit password, and the
+    ' history view decrypts it back into rows.
+    <Fact>
+    Public Sub AuditTrailIsRecordedEncryptedAndReadBack()
+        Dim folder As String = TempPath("Audit Trails")
+        If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        MainStartup.AuditFolderPath = folder
+        MainStartup.Menus.AuditEnableCkBx = True
+        MainStartup.Menus.AuditCommentCkBx = False
+        MainStartup.Menus.AuditPassword = "audit"
+        Dim setup As New SetupInfo With {.WelvimexName = "Oven 2"}
+        Using main As New Main1()
+        AddAudit.Controller(main, "5.0", "10.0", "Changed Data Log Interval", setup, New DataLogSettings())
+        AddAudit.Controller(main, "", "", "Data Logging Started to File: " & vbCrLf & "/tmp/a, b.csv", setup, New DataLogSettings())
+
+        Dim auditFile As String = Directory.GetFiles(folder, "*Audit Trail_csv.encrypt").Single()
+        Assert.DoesNotContain("Changed Data Log Interval", File.ReadAllText(auditFile))
+        Dim plain As String = TempPath("audit.csv")
+        Security.AuditEncryptOrDecryptFile(auditFile, plain, Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionDecrypt, MainStartup.AuditfsInput, MainStartup.AuditfsOutput)
+        Dim table As DataTable = ReadData.GetCsvData(Path.GetDirectoryName(plain), Path.GetFileName(plain), False)
+        Assert.Equal(2, table.Rows.Count)
+        Assert.Equal("Changed Data Log Interval", table.Rows(0)("Description"))
+        Assert.Equal("10.0", table.Rows(0)("New Value"))
+        Assert.Equal("Oven 2", table.Rows(1)("WELVIMEX Name"))
+        Assert.EndsWith("/tmp/a, b.csv", CStr(table.Rows(1)("Description")))
+
+        MainStartup.Menus.AuditEnableCkBx = False
+        AddAudit.Controller(main, "", "", "Not recorded", setup, New DataLogSettings())
+        Security.AuditEncryptOrDecryptFile(auditFile, plain, Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionDecrypt, MainStartup.AuditfsInput, MainStartup.AuditfsOutput)
+        Assert.DoesNotContain("Not recorded", File.ReadAllText(plain))
+        End Using
+    End Sub
+
+    ' Job 2: a CSV data log gets its header once and one line a tick without the IsSummary field, is
+    ' read back for viewing, and is encrypted and decrypted with the audit password.
+    <Fact>
+    Public Sub CsvDataLogIsWrittenReadAndEncrypted()
+        Dim log As String = TempPath("Run2.csv")
+        File.Delete(log)
+        Dim settings As New DataLogSettings With {.DateFormat = "MM/dd/yyyy"}
+        Dim store As New DataTable
+        For Each name In {"Date", "Time", "Zone 1", "Data_Log_Notes"}
+            store.Columns.Add(name)
+        Next
+        Dim header As String = "Date,Time,Zone 1,Data_Log_Notes,IsSummary"
+        WriteData.CreateCSVfile("None", log, header, "12182026,0501:00,150.0,,0", settings, store, Nothing)
+        WriteData.CreateCSVfile("None", log, header, "12182026,0501:10,151.5,Event Note Door Open,0", settings, store, Nothing)
+        Assert.Equal({"Date,Time,Zone 1,Data_Log_Notes", "12182026,0501:00,150.0,", "12182026,0501:10,151.5,Event Note Door Open"}, File.ReadAllLines(log))
+        Assert.Equal("12-18-2026", store.Rows(1)("Date"))
+        Dim view As DataTable = ReadData.GetCsvData(Path.GetDirectoryName(log), Path.GetFileName(log), False)
+        Assert.Equal("151.5", view.Rows(1)("Zone 1"))
+
+        Using main As New Main1()
+            Security.EncryptOrDecryptFile(log, TempPath("Run2_csv.encrypt"), Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionEncrypt, main, False)
+            Security.EncryptOrDecryptFile(TempPath("Run2_csv.encrypt"), TempPath("Run2 decrypted.csv"), Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionDecrypt, main, False)
+        End Using
+        Assert.Equal(File.ReadAllText(log), File.ReadAllText(TempPath("Run2 decrypted.csv")))
+    End Sub
+
     ' Job 5: a data log is turned into XML, signed, and the signature verifies until the file changes.
     <Fact>
     Public Sub SignedDataLogVerifiesAndDetectsChanges()
@@ -111,7 +170,13 @@ Public Class DataTests
         SaveSetting("EmailContacts", "Local", "PassWord", "")
         SaveSetting("EmailContacts", "Local", "Port", CType(listener.LocalEndpoint, IPEndPoint).Port.ToString())
         SaveSetting("EmailContacts", "Email1", "To", "operator@localhost; shift@localhost")
-        Assert.True(Email.Send("Chamber 1 Alarm Status: High"))
+        Try
+            Assert.True(Email.Send("Chamber 1 Alarm Status: High"))
+        Finally
+            DeleteSetting("EmailContacts", "Selected")
+            DeleteSetting("EmailContacts", "Local")
+            DeleteSetting("EmailContacts", "Email1")
+        End Try
         server.Wait(5000)
         listener.Stop()
         Assert.Contains("Chamber 1 Alarm Status: High", received)
