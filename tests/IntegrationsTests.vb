@@ -172,4 +172,55 @@ Public Class IntegrationsTests
             Assert.DoesNotContain("Error", String.Join("|", boxes))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub WebServerDialogServesTheControllerAndProcessPages()
+        Using main As New MainStartup()
+            Find(Of DataGridView)(main, "DataGridView1").Rows.Add("Oven A", "No Alarm", "Cure", "Running", "Soak", "2", "00:10:00", "01:00:00", "127.0.0.1", True)
+            Find(Of DataGridView)(main, "WebGridView2").Rows.Add("Oven A", "SP=350", "TSP=350", "PV=349.5", "", "", "", "")
+            Using answers = AnswerMessageBoxes(DialogResult.OK), dialog As New WebServer()
+                dialog.Show()
+                Find(Of Button)(dialog, "ExitButton").PerformClick()
+            End Using
+            Assert.True(HostingAPI.WebEnabled)
+            Using client As New Net.WebClient()
+                Dim overview = client.DownloadStringTaskAsync("http://localhost:50001/")
+                Pump(Function() overview.IsCompleted, 20000)
+                Assert.Contains("<td>Oven A</td><td>No Alarm</td><td>Cure</td>", overview.Result)
+                Dim values = client.DownloadStringTaskAsync("http://localhost:50001/data")
+                Pump(Function() values.IsCompleted, 20000)
+                Assert.Contains("<td>PV=349.5</td>", values.Result)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RemoteClientPublishesTheOvensAndTakesCommandsFromTheBroker()
+        Using main As New MainStartup()
+            Find(Of DataGridView)(main, "DataGridView1").Rows.Add("Oven A", "No Alarm", "Cure", "Running", "Soak", "2", "00:10:00", "01:00:00", "127.0.0.1", True)
+            Find(Of TabControl)(main, "MainTab").TabPages.Insert(0, New TabPage("Oven A"))
+            MainStartup.Menus.RemoteServer = "127.0.0.1"
+            MainStartup.Menus.ServerPort = "1883"
+            MainStartup.MessageRXFlag = False
+            Using answers = AnswerMessageBoxes(DialogResult.OK)
+                main.mmqt_start()
+                Pump(Function() MainStartup.ServerEnableFlag, 10000)
+            End Using
+            Assert.True(MainStartup.mqClient.IsConnected)
+            ' A remote PC on the same broker.
+            Dim remote = New MQTTnet.MqttFactory().CreateMqttClient()
+            Dim names As New Concurrent.ConcurrentQueue(Of String)
+            remote.UseApplicationMessageReceivedHandler(Sub(e) names.Enqueue(e.ApplicationMessage.Topic & "=" & System.Text.Encoding.UTF8.GetString(e.ApplicationMessage.Payload)))
+            remote.ConnectAsync(New MQTTnet.Client.Options.MqttClientOptionsBuilder().WithTcpServer("127.0.0.1", 1883).WithClientId("remote" & Guid.NewGuid().ToString("N")).Build()).Wait()
+            remote.SubscribeAsync("WELVIMEX/C1/NM").Wait()
+            Pump(Function() names.Contains("WELVIMEX/C1/NM=Oven A"))
+            Assert.Contains("WELVIMEX/C1/NM=Oven A", names)
+            remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/Start").WithPayload("True").WithAtLeastOnceQoS().Build()).Wait()
+            Pump(Function() MainStartup.MessageRXFlag)
+            Assert.True(MainStartup.MessageRXFlag)
+            remote.DisconnectAsync().Wait()
+            Disconnect.MqttClient()
+            Assert.False(MainStartup.mqClient.IsConnected)
+        End Using
+    End Sub
 End Class
