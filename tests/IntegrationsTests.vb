@@ -98,21 +98,23 @@ Public Class IntegrationsTests
     End Sub
 
     <Fact>
-    Public Sub ThemeToggleRecoloursOpenForms()
-        Using form As New Form()
+    Public Sub ThemeButtonRecoloursOpenForms()
+        Using main As New MainStartup(), form As New Form()
             Dim panel As New Panel With {.Dock = DockStyle.Fill}
             Dim toggle As New ModernToggleSwitch()
             panel.Controls.Add(toggle)
             form.Controls.Add(panel)
             form.Show()
+            Dim button = Find(Of Button)(main, "btnToggleTheme")
             Dim wasDark = ThemeManager.IsDarkMode
             Try
-                ThemeManager.ToggleTheme()
+                Click(button)
                 Assert.NotEqual(wasDark, ThemeManager.IsDarkMode)
+                Assert.Equal(If(wasDark, "🌙 Dark Mode", "☀️ Light Mode"), button.Text)
                 Assert.Equal(ThemeManager.Colors.Background, form.BackColor)
                 Assert.Equal(panel.BackColor, toggle.BackColor)
             Finally
-                ThemeManager.ToggleTheme()
+                Click(button)
             End Try
             Assert.Equal(wasDark, ThemeManager.IsDarkMode)
         End Using
@@ -137,9 +139,8 @@ Public Class IntegrationsTests
             .MonitorPV = "Zone 1", .MonitorTempSP = "350", .MonitorDev = "5", .MonitorUnits = "F", .PDFTimerFolder = folder}
         ' The oven's first zone as Main1 shows it, in range.
         Dim parent As New Main1()
-        For Each pair In {({"Zone1Lbl", "Zone 1"}), ({"ZoneValue1", "351.0 F"})}
-            GetType(Main1).GetProperty(pair(0), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(parent, New Label With {.Text = pair(1)})
-        Next
+        Find(Of Label)(parent, "Zone1Lbl").Text = "Zone 1"
+        Find(Of Label)(parent, "ZoneValue1").Text = "351.0 F"
         Dim boxes As New List(Of String)
         Using answers = AnswerMessageBoxes(DialogResult.No, boxes), form As New MainForm(parent, setup)
             Dim completed As TimerCompletedEventArgs = Nothing
