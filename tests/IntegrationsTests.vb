@@ -196,7 +196,7 @@ Public Class IntegrationsTests
     End Sub
 
     <Fact>
-    Public Sub RemoteClientPublishesTheOvensAndTakesCommandsFromTheBroker()
+    Public Sub RemoteClientPublishesOvenNamesAndLoopModesAndHearsCommands()
         Using main As New MainStartup()
             Find(Of DataGridView)(main, "DataGridView1").Rows.Add("Oven A", "No Alarm", "Cure", "Running", "Soak", "2", "00:10:00", "01:00:00", "127.0.0.1", True)
             Find(Of TabControl)(main, "MainTab").TabPages.Insert(0, New TabPage("Oven A"))
@@ -219,6 +219,13 @@ Public Class IntegrationsTests
             remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/Start").WithPayload("True").WithAtLeastOnceQoS().Build()).Wait()
             Pump(Function() MainStartup.MessageRXFlag)
             Assert.True(MainStartup.MessageRXFlag)
+            ' Controller 1's loop 1 reads back Manual.
+            Using oven As New Main1() With {.SetupInfoTemp = New SetupInfo With {.WelvimexNumber = 1}, .Isloaded = True}
+                remote.SubscribeAsync("WELVIMEX/C1/RCMode1").Wait()
+                Find(Of TextBox)(oven, "ControlModeTxBx1").Text = "Manual"
+                Pump(Function() names.Contains("WELVIMEX/C1/RCMode1=Man"))
+                Assert.Contains("WELVIMEX/C1/RCMode1=Man", names)
+            End Using
             remote.DisconnectAsync().Wait()
             Disconnect.MqttClient()
             Assert.False(MainStartup.mqClient.IsConnected)
