@@ -98,21 +98,23 @@ Public Class IntegrationsTests
     End Sub
 
     <Fact>
-    Public Sub ThemeToggleRecoloursOpenForms()
-        Using form As New Form()
+    Public Sub ThemeButtonRecoloursOpenForms()
+        Using main As New MainStartup(), form As New Form()
             Dim panel As New Panel With {.Dock = DockStyle.Fill}
             Dim toggle As New ModernToggleSwitch()
             panel.Controls.Add(toggle)
             form.Controls.Add(panel)
             form.Show()
+            Dim button = Find(Of Button)(main, "btnToggleTheme")
             Dim wasDark = ThemeManager.IsDarkMode
             Try
-                ThemeManager.ToggleTheme()
+                Click(button)
                 Assert.NotEqual(wasDark, ThemeManager.IsDarkMode)
+                Assert.Equal(If(wasDark, "🌙 Dark Mode", "☀️ Light Mode"), button.Text)
                 Assert.Equal(ThemeManager.Colors.Background, form.BackColor)
                 Assert.Equal(panel.BackColor, toggle.BackColor)
             Finally
-                ThemeManager.ToggleTheme()
+                Click(button)
             End Try
             Assert.Equal(wasDark, ThemeManager.IsDarkMode)
         End Using
@@ -137,9 +139,8 @@ Public Class IntegrationsTests
             .MonitorPV = "Zone 1", .MonitorTempSP = "350", .MonitorDev = "5", .MonitorUnits = "F", .PDFTimerFolder = folder}
         ' The oven's first zone as Main1 shows it, in range.
         Dim parent As New Main1()
-        For Each pair In {({"Zone1Lbl", "Zone 1"}), ({"ZoneValue1", "351.0 F"})}
-            GetType(Main1).GetProperty(pair(0), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(parent, New Label With {.Text = pair(1)})
-        Next
+        Find(Of Label)(parent, "Zone1Lbl").Text = "Zone 1"
+        Find(Of Label)(parent, "ZoneValue1").Text = "351.0 F"
         Dim boxes As New List(Of String)
         Using answers = AnswerMessageBoxes(DialogResult.No, boxes), form As New MainForm(parent, setup)
             Dim completed As TimerCompletedEventArgs = Nothing
@@ -170,6 +171,64 @@ Public Class IntegrationsTests
             Dim report = IO.Directory.GetFiles(folder, "Soak_Timer_QA_Report_*.pdf").Single()
             Assert.StartsWith("%PDF", IO.File.ReadAllText(report).Substring(0, 4))
             Assert.DoesNotContain("Error", String.Join("|", boxes))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WebServerDialogServesTheControllerAndProcessPages()
+        Using main As New MainStartup()
+            Find(Of DataGridView)(main, "DataGridView1").Rows.Add("Oven A", "No Alarm", "Cure", "Running", "Soak", "2", "00:10:00", "01:00:00", "127.0.0.1", True)
+            Find(Of DataGridView)(main, "WebGridView2").Rows.Add("Oven A", "SP=350", "TSP=350", "PV=349.5", "", "", "", "")
+            Using answers = AnswerMessageBoxes(DialogResult.OK), dialog As New WebServer()
+                dialog.Show()
+                Find(Of Button)(dialog, "ExitButton").PerformClick()
+            End Using
+            Assert.True(HostingAPI.WebEnabled)
+            Using client As New Net.WebClient()
+                Dim overview = client.DownloadStringTaskAsync("http://localhost:50001/")
+                Pump(Function() overview.IsCompleted, 20000)
+                Assert.Contains("<td>Oven A</td><td>No Alarm</td><td>Cure</td>", overview.Result)
+                Dim values = client.DownloadStringTaskAsync("http://localhost:50001/data")
+                Pump(Function() values.IsCompleted, 20000)
+                Assert.Contains("<td>PV=349.5</td>", values.Result)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RemoteClientPublishesOvenNamesAndLoopModesAndHearsCommands()
+        Using main As New MainStartup()
+            Find(Of DataGridView)(main, "DataGridView1").Rows.Add("Oven A", "No Alarm", "Cure", "Running", "Soak", "2", "00:10:00", "01:00:00", "127.0.0.1", True)
+            Find(Of TabControl)(main, "MainTab").TabPages.Insert(0, New TabPage("Oven A"))
+            MainStartup.Menus.RemoteServer = "127.0.0.1"
+            MainStartup.Menus.ServerPort = "1883"
+            MainStartup.MessageRXFlag = False
+            Using answers = AnswerMessageBoxes(DialogResult.OK)
+                main.mmqt_start()
+                Pump(Function() MainStartup.ServerEnableFlag, 10000)
+            End Using
+            Assert.True(MainStartup.mqClient.IsConnected)
+            ' A remote PC on the same broker.
+            Dim remote = New MQTTnet.MqttFactory().CreateMqttClient()
+            Dim names As New Concurrent.ConcurrentQueue(Of String)
+            remote.UseApplicationMessageReceivedHandler(Sub(e) names.Enqueue(e.ApplicationMessage.Topic & "=" & System.Text.Encoding.UTF8.GetString(e.ApplicationMessage.Payload)))
+            remote.ConnectAsync(New MQTTnet.Client.Options.MqttClientOptionsBuilder().WithTcpServer("127.0.0.1", 1883).WithClientId("remote" & Guid.NewGuid().ToString("N")).Build()).Wait()
+            remote.SubscribeAsync("WELVIMEX/C1/NM").Wait()
+            Pump(Function() names.Contains("WELVIMEX/C1/NM=Oven A"))
+            Assert.Contains("WELVIMEX/C1/NM=Oven A", names)
+            remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/Start").WithPayload("True").WithAtLeastOnceQoS().Build()).Wait()
+            Pump(Function() MainStartup.MessageRXFlag)
+            Assert.True(MainStartup.MessageRXFlag)
+            ' Controller 1's loop 1 reads back Manual.
+            Using oven As New Main1() With {.SetupInfoTemp = New SetupInfo With {.WelvimexNumber = 1}, .Isloaded = True}
+                remote.SubscribeAsync("WELVIMEX/C1/RCMode1").Wait()
+                Find(Of TextBox)(oven, "ControlModeTxBx1").Text = "Manual"
+                Pump(Function() names.Contains("WELVIMEX/C1/RCMode1=Man"))
+                Assert.Contains("WELVIMEX/C1/RCMode1=Man", names)
+            End Using
+            remote.DisconnectAsync().Wait()
+            Disconnect.MqttClient()
+            Assert.False(MainStartup.mqClient.IsConnected)
         End Using
     End Sub
 End Class
