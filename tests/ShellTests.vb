@@ -112,6 +112,7 @@ Public Class ShellTests
             For Each column In {"FullName", "UserName", "Password", "Role", "CreateTime", "Pin"}
                 MainStartup.UserTable.Columns.Add(column, GetType(String))
             Next
+            Directory.CreateDirectory(SettingsFolder)
             MainStartup.UserTable.WriteXmlSchema(Path.Combine(SettingsFolder, "Users_sh.xml"))
             MainStartup.UserTable.WriteXml(Path.Combine(SettingsFolder, "Users_dt.xml"))
 
