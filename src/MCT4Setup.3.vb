@@ -14,6 +14,14 @@ Partial Public Class MCT4Setup
     ''' hidden. For example, three addresses show IPLbl1F to IPLbl3F and hide IPLbl4F to IPLbl6F.
     ''' </summary>
     Public Sub PopulateIPAddresses()
+        PopulateIPAddresses(ScannedArray, ScanErrorFlag, IPLbl1F, IPLbl2F, IPLbl3F, IPLbl4F, IPLbl5F, IPLbl6F, IpInfoLbl, IPNoteLblF, IPLabelGrpBx, OrLbl)
+    End Sub
+
+    ''' <summary>
+    ''' The labels of a setup form (this one or Setup), as the instance method above hands them on.
+    ''' </summary>
+    Public Shared Sub PopulateIPAddresses(ScannedArray As String(), ByRef ScanErrorFlag As Boolean, IPLbl1F As Control, IPLbl2F As Control, IPLbl3F As Control,
+                                          IPLbl4F As Control, IPLbl5F As Control, IPLbl6F As Control, IpInfoLbl As Control, IPNoteLblF As Control, IPLabelGrpBx As Control, OrLbl As Control)
         If ScanErrorFlag = False Then
             Try
                 ' If ScannedArray is Nothing, reading Length throws, and the Catch block below
@@ -130,7 +138,7 @@ Partial Public Class MCT4Setup
     ''' Runs a WMI query for adapters that have IP enabled. It joins their addresses into one
     ''' comma-separated string and then splits that string back into an array.
     ''' </summary>
-    Public Function LocalIPs() As String()
+    Public Shared Function LocalIPs() As String()
         Dim IPObjects As Object = GetObject("winmgmts:{impersonationLevel=impersonate}!\\.\root\cimv2")
         Dim Adapters As Object = IPObjects.ExecQuery("SELECT * FROM Win32_NetworkAdapterConfiguration WHERE IPEnabled = True")
         Dim IPString As String = ""

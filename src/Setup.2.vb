@@ -37,7 +37,7 @@ Partial Public Class Setup
     ''' <summary>
     ''' LocalIPs runs once per Setup instance, during construction.
     ''' </summary>
-    Public IParray() As String = LocalIPs()
+    Public IParray() As String = MCT4Setup.LocalIPs()
     Public ListBoxFlag As Boolean = False
     Public ControllerExists As Boolean = True
     Public ScanErrorFlag As Boolean = True
@@ -79,38 +79,4 @@ Partial Public Class Setup
         End Try
     End Sub
 
-
-
-
-    ''' <summary>
-    ''' Runs a WMI query for adapters that have IP enabled. It joins their addresses into one
-    ''' comma-separated string and then splits that string back into an array.
-    ''' </summary>
-    Public Function LocalIPs() As String()
-        Dim IPObjects As Object = GetObject("winmgmts:{impersonationLevel=impersonate}!\\.\root\cimv2")
-        Dim Adapters As Object = IPObjects.ExecQuery("SELECT * FROM Win32_NetworkAdapterConfiguration WHERE IPEnabled = True")
-        Dim IPString As String = ""
-        Dim IPAddress As String = ""
-        Dim Item As Object = Nothing
-
-        ' IPObjects is reused as the loop variable, because the WMI service object is not needed
-        ' once the query has returned its adapters.
-        For Each IPObjects In Adapters
-            ' Each adapter's IPAddress property is an array, so one adapter can give several
-            ' addresses, IPv4 and IPv6 alike.
-            For Each Item In IPObjects.IPAddress
-                IPAddress = Item
-                ' An address is added only if its text is not already in the joined string, so an
-                ' address reported by two adapters is listed once.
-                If IPString.IndexOf(IPAddress) < 0 Then
-                    If IPString <> "" Then IPString &= ","
-                    IPString &= IPAddress
-                End If
-            Next
-        Next
-
-        ' A comma separates the entries, which is why the same character is used to split them
-        ' apart here.
-        Return IPString.Split(",")
-    End Function
 End Class
