@@ -210,4 +210,173 @@ Public Class ScreensTests
             Assert.Equal(2US, controller.Register(1, 16558))
         End Using
     End Sub
+    ' Slot n as the start wires it (SelectForm.Used hands these to each form of the slot): its
+    ' settings, its panel named ControlMainN, and MainStartup's connection N pointed at a
+    ' controller stand-in on 127.0.0.(60+n).
+    Private Shared Function Slot(n As Integer, controller As ControllerStandIn.ModbusController) As Main1
+        Dim project = GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MyProject")
+        Dim forms = project.GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        Dim window = forms.GetType().GetProperty("MainStartup").GetValue(forms)
+        Dim port = CType(window.GetType().GetProperty("AxMbaxp" & n, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(window), AxMBAXPLib.AxMbaxp)
+        ' The poll rates the start sets.
+        window.GetType().GetMethod("ConfigureUpdateRates", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(window, Nothing)
+        port.Connection = 0 : port.IPAddr1 = 127 : port.IPAddr2 = 0 : port.IPAddr3 = 0 : port.IPAddr4 = CShort(60 + n) : port.ConnectTimeout = 1000
+        GetType(MainStartup).GetField("SetupInfo" & n).SetValue(Nothing, New SetupInfo With {.NetworkAddr = 1, .WelvimexNumber = n})
+        controller.Start()
+        Dim panel = CType(GetType(MainStartup).GetField("ControlMain" & n).GetValue(Nothing), Main1)
+        panel.Name = "ControlMain" & n
+        Return panel
+    End Function
+
+    ' A designer control (a Friend WithEvents field) of a form or panel.
+    Private Shared Function Find(Of T)(owner As Object, name As String) As T
+        Return CType(owner.GetType().GetProperty(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(owner), T)
+    End Function
+
+    ' The form of this slot that the program opened.
+    Private Shared Function Opened(Of T As Form)(title As String) As T
+        Return Application.OpenForms.OfType(Of T)().Single(Function(f) f.Text = title)
+    End Function
+
+    <Fact>
+    Public Sub LoopSingleSetpointTurnsTheCascadeSingleSetpointOnAndOff()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.71")
+            Dim panel = Slot(11, controller)
+            Click(Find(Of ToolStripMenuItem)(panel, "ControlMenuItem"))
+            Using form = Opened(Of Control1)("Static Setpoint 11")
+                Find(Of CheckBox)(form, "SingleSPCkBx1").Checked = True
+                Assert.Equal(63US, controller.Register(1, 4200))
+                Find(Of CheckBox)(form, "SingleSPCkBx1").Checked = False
+                Assert.Equal(62US, controller.Register(1, 4200))
+                Find(Of CheckBox)(form, "SingleSPCkBx2").Checked = True
+                Assert.Equal(63US, controller.Register(1, 4400))
+            End Using
+        End Using
+    End Sub
+    Private Shared Sub Click(item As Object)
+        If TypeOf item Is ToolStripItem Then
+            CType(item, ToolStripItem).PerformClick()
+            Return
+        End If
+        item.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(item, {EventArgs.Empty})
+    End Sub
+
+    ' The operator at the program's dialogs while a job runs: message boxes are answered Yes, the
+    ' on-screen keyboard gets the next of the given entries.
+    Private Class User
+        Implements IDisposable
+        Private ReadOnly Entries As New Queue(Of String)
+        Private WithEvents Poll As New Timer With {.Interval = 50}
+        Public Sub New(ParamArray typed As String())
+            Array.ForEach(typed, AddressOf Entries.Enqueue)
+            Poll.Start()
+        End Sub
+        Private Sub Poll_Tick(sender As Object, e As EventArgs) Handles Poll.Tick
+            For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+                If f.GetType().Name = "MessageBoxForm" Then f.DialogResult = DialogResult.Yes
+                If TypeOf f Is Keyboard1 AndAlso f.Visible AndAlso Entries.Count > 0 Then
+                    Find(Of TextBox)(f, "Display1").Text = Entries.Dequeue()
+                    f.DialogResult = DialogResult.OK
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Poll.Dispose()
+        End Sub
+    End Class
+
+    ' A float as the program writes it: low word first.
+    Private Shared Function Float(controller As ControllerStandIn.ModbusController, address As Integer) As Single
+        Return BitConverter.ToSingle(BitConverter.GetBytes(controller.Register(1, address)).Concat(BitConverter.GetBytes(controller.Register(1, address + 1))).ToArray(), 0)
+    End Function
+
+    <Fact>
+    Public Sub PanelStartsPausesResumesAndStopsAProfile()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.72"), user As New User()
+            Dim panel = Slot(12, controller)
+            Dim status = Find(Of Label)(panel, "ProfileStatusValue1")
+            status.Text = "Idle"
+            Dim profiles = Find(Of ComboBox)(panel, "ProfileCmBx")
+            profiles.Items.Add("1:Cure")
+            profiles.SelectedIndex = 0
+            Find(Of TextBox)(panel, "StartStepTxBx").Text = "2"
+            Click(Find(Of Button)(panel, "ButtonStartProfile"))
+            Assert.Equal({2US, 1782US}, {controller.Register(1, 16560), controller.Register(1, 16562)})
+            Assert.Equal("Running", status.Text)
+            Click(Find(Of Button)(panel, "ButtonPauseProfile"))
+            Assert.Equal(146US, controller.Register(1, 16566))
+            ' The poll's read-back of the paused controller turns the pause button into resume.
+            panel.Isloaded = True
+            status.Text = "Paused"
+            Click(Find(Of Button)(panel, "ButtonPauseProfile"))
+            Assert.Equal(147US, controller.Register(1, 16564))
+            status.Text = "Running"
+            Click(Find(Of Button)(panel, "ButtonStartProfile"))
+            Assert.Equal(148US, controller.Register(1, 16566))
+            Assert.Equal("Terminated", status.Text)
+            panel.Isloaded = False
+        End Using
+    End Sub
+    <Fact>
+    Public Sub ControllerAlarmSetpointsOneToEightGoToTheController()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.73"), user As New User("25.5", "300")
+            Dim panel = Slot(13, controller)
+            Click(Find(Of ToolStripMenuItem)(panel, "Alarms14MenuItem"))
+            Using alarms = Opened(Of Alarm1)("Alarm 13")
+                Click(Find(Of Control)(alarms, "LowAlarm1"))
+                Assert.Equal(25.5F, Float(controller, 1336))
+                Assert.Equal("25.5", Find(Of Control)(alarms, "LowAlarmLabel1").Text)
+            End Using
+            Click(Find(Of ToolStripMenuItem)(panel, "Alarms58MenuItem"))
+            Using alarms = Opened(Of Alarm2)("Alarm 13")
+                Click(Find(Of Control)(alarms, "HighAlarm5"))
+                Assert.Equal(300.0F, Float(controller, 1734))
+            End Using
+        End Using
+    End Sub
+    ' What the program saved in the settings file of slot n.
+    Private Shared Function Saved(n As Integer) As SetupInfo
+        Dim file = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings", $"SettingsWELVIMEX{n}.XML")
+        Using reader = IO.File.OpenRead(file)
+            Return CType(New Xml.Serialization.XmlSerializer(GetType(SetupInfo)).Deserialize(reader), SetupInfo)
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub SoftAlarmSettingsAreSavedAndSilencingTurnsTheHornOff()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.74"), user As New User()
+            Dim panel = Slot(14, controller)
+            Click(Find(Of ToolStripMenuItem)(panel, "SoftwareAlarmsMenuItem"))
+            Using alarms = Opened(Of SoftAlarms)("Software Alarms 14")
+                Find(Of Control)(alarms, "HighAlmValue2").Text = "350"
+                Find(Of CheckBox)(alarms, "HighAlarmCkBx2").Checked = True
+                Find(Of CheckBox)(alarms, "AudibleCkBx2").Checked = True
+                Click(Find(Of Control)(alarms, "AlarmSettingsBtn"))
+                Assert.Equal({"350", "True", "True"}, {CStr(Saved(14).AlarmHigh2), CStr(Saved(14).AlarmHighCkBx2), CStr(Saved(14).AudibleCkBx2)})
+                Click(Find(Of Control)(alarms, "AlmSilBtn2"))
+                Assert.Equal("False", CStr(Saved(14).AudibleCkBx2))
+                Assert.Equal("True", CStr(Saved(14).AlarmHighCkBx2))
+            End Using
+        End Using
+    End Sub
+    <Fact>
+    Public Sub OpenLoopDetectionIsEnabledAndItsBandWritten()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.75"), user As New User()
+            Dim panel = Slot(15, controller)
+            MainStartup.SetupInfo15.WELVIMEXConfig = "2"
+            MainStartup.SetupInfo15.Loop2 = "YES"
+            controller.Register(1, 2922) = 59
+            Click(Find(Of ToolStripMenuItem)(panel, "OpenLoopDetectAlarmsMenuItem"))
+            Dim form = Opened(Of OpenLoop)("Open Loop Detect Alarm 15")
+            Assert.Equal("Open Loop Detect Disabled", Find(Of Control)(form, "OpenLoopStatusLbl2").Text)
+            Find(Of CheckBox)(form, "OpenLoopEnableCkBx2").Checked = True
+            Assert.Equal(106US, controller.Register(1, 2922))
+            Find(Of Control)(form, "LoopTimeTxBx2").Text = "120"
+            Find(Of Control)(form, "LoopDevTxBx2").Text = "15"
+            Click(Find(Of Control)(form, "ReturnBtn"))
+            Assert.Equal(120US, controller.Register(1, 2924))
+            Assert.Equal(15.0F, Float(controller, 2926))
+            Assert.True(form.IsDisposed)
+        End Using
+    End Sub
 End Class
