@@ -379,4 +379,51 @@ Public Class ScreensTests
             Assert.True(form.IsDisposed)
         End Using
     End Sub
+    <Fact>
+    Public Sub ToleranceBandsAreSavedWithTheControllersSettings()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.76"), user As New User()
+            Dim panel = Slot(16, controller)
+            Click(Find(Of ToolStripMenuItem)(panel, "ToleranceMenuItem"))
+            Dim form = Opened(Of Tolerance)("Tolerance 16")
+            Find(Of CheckBox)(form, "HighTolCkBx1").Checked = True
+            Find(Of Control)(form, "BandHighTxtBx1").Text = "5"
+            Find(Of Control)(form, "BandLowTxtBx1").Text = "3"
+            Click(Find(Of Control)(form, "ReturnBtn"))
+            Assert.True(form.IsDisposed)
+            Dim settings = Saved(16)
+            Assert.Equal({"5", "3", "True", "False"}, {CStr(settings.BandHigh), CStr(settings.BandLow), CStr(settings.HighBandTolCkBx1), CStr(settings.LowBandTolCkBx1)})
+        End Using
+    End Sub
+    <Fact>
+    Public Sub TuningWritesTheGainAndStartsThenCancelsAutotune()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.77"), user As New User("12.5")
+            Dim panel = Slot(17, controller)
+            Click(Find(Of ToolStripMenuItem)(panel, "TuningMenuItem"))
+            Using form = Opened(Of Tune)("Tuning 17")
+                Click(Find(Of Control)(form, "HeatPBBtn1"))
+                Assert.Equal(12.5F, Float(controller, 2742))
+                Dim autotune = Find(Of Control)(form, "StartBtn1")
+                Click(autotune)
+                Assert.Equal({106US, "Cancel Autotune"}, {controller.Register(1, 2754), autotune.Text})
+                Click(autotune)
+                Assert.Equal({59US, "Start Autotune"}, {controller.Register(1, 2754), autotune.Text})
+            End Using
+        End Using
+    End Sub
+    <Fact>
+    Public Sub AnalogInputLayoutIsEditedAndSaved()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.78"), user As New User()
+            Dim panel = Slot(18, controller)
+            ' The panel's load hands it the slot's settings.
+            GetType(Main1).GetMethod("InitializeChartAndCommunication", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel, Nothing)
+            Click(Find(Of ToolStripMenuItem)(panel, "AnalogInputsMenuItem"))
+            Using form = Application.OpenForms.OfType(Of Analog)().Single()
+                Dim menu = Find(Of ContextMenuStrip)(form, "ContextMenuStrip1")
+                menu.Items("EditMenu").PerformClick()
+                Find(Of Control)(form, "AInLbl11").Left = 123
+                menu.Items("SaveMenu").PerformClick()
+                Assert.Equal(123, CInt(Saved(18).AInLeftPos11))
+            End Using
+        End Using
+    End Sub
 End Class
