@@ -41,7 +41,7 @@ Public Class ProfileSerialGUI
         ' displays be redrawn. Its starting value of 0 matters there. When the reading simply
         ' equals the accepted status, no case assigns it, so the redraw goes ahead.
         Dim Step1 As Short = 0
-        Dim intunits As Boolean = ControlMain.Units 'true is F, false is C
+        Dim intunits As Boolean = ControlMain.Units.EndsWith("F") 'true is F, false is C
 
         ' Grid and parse failures are mostly absorbed by inner Try blocks with empty Catch
         ' clauses, so they change nothing visible. Anything outside those blocks ends here and is
@@ -93,7 +93,7 @@ Public Class ProfileSerialGUI
                         ' Allow processing if the read is OK (0) or if it was successfull, but had to wait for the instrument (23).
                         If result = 0 OrElse result = 23 Then
                             'V8.0m Add variable to hold last device to communicate
-                            If ControlMain.ComPort.Connection <> 0 Then MainStartup.LastSerialComs = RowNum + 1
+                            If CommPort.Connection <> 0 Then MainStartup.LastSerialComs = RowNum + 1
 
                             ' Every Register call inside a case passes that case's own handle as
                             ' its first argument and an offset within its data as the second, so

@@ -133,4 +133,106 @@ Public Class CommsTests
             Assert.Empty(changed)
         End Using
     End Sub
+
+    ' The program's own default instances (Program.Main shows MainStartup's) and their Friend controls.
+    Private Shared Function Forms(Of T)(name As String) As T
+        Dim project = GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MyProject")
+        Dim all = project.GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        Return CType(all.GetType().GetProperty(name).GetValue(all), T)
+    End Function
+
+    Private Shared Function C(Of T)(owner As Object, name As String) As T
+        Return CType(owner.GetType().GetProperty(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(owner), T)
+    End Function
+
+    Private Shared Sub Pump(seconds As Double)
+        Dim until = DateTime.Now.AddSeconds(seconds)
+        While DateTime.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    ' Types the queued entries into the program's keypad and answers its message boxes. The test
+    ' runner's arguments are taken as a controller command whose refusal closes the main window:
+    ' the File menu is greyed meanwhile, so the window refuses to close and the start carries on.
+    Private Class Operator1
+        Implements IDisposable
+        Public ReadOnly Typed As New Queue(Of String)
+        Public ReadOnly Said As New List(Of String)
+        Private WithEvents Poll As New Timer With {.Interval = 50}
+        Public Sub New()
+            Poll.Start()
+        End Sub
+        Private Sub Poll_Tick(sender As Object, e As EventArgs) Handles Poll.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If TypeOf f Is Keyboard1 AndAlso f.Visible AndAlso Typed.Count > 0 Then
+                    C(Of TextBox)(f, "Display1").Text = Typed.Dequeue()
+                    f.DialogResult = DialogResult.OK
+                ElseIf f.GetType().Name.Contains("MessageBox") Then
+                    Said.Add(String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))))
+                    If Said.Last().Contains("Incorrect Command Line") Then C(Of ToolStripMenuItem)(Forms(Of MainStartup)("MainStartup"), "FileMenuItem").Enabled = False
+                    f.DialogResult = DialogResult.OK
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Poll.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Function Started() As MainStartup
+        Dim main = Forms(Of MainStartup)("MainStartup")
+        If Not main.Visible Then
+            main.Show()
+            Pump(3)
+            C(Of ToolStripMenuItem)(main, "FileMenuItem").Enabled = True
+        End If
+        Return main
+    End Function
+
+    ' Job: in the started program a supervisor (auto-login, default rights) opens a controller's
+    ' Control window from its panel's menu, puts loop 1 in Auto, types a setpoint on the keypad
+    ' and picks the ramp scale and action; each reaches the controller's registers.
+    <Fact>
+    Public Sub ControlWindowWritesModeSetpointAndRampToTheController()
+        Dim file = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings\SettingsWELVIMEX5.XML")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
+        Dim info As New SetupInfo With {.WelvimexName = "Oven 5", .IPAddress = "127.0.0.75", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 5, .WELVIMEXRowNumber = 4, .NetworkAddr = 1, .ComPortNumber = 5, .WELVIMEXConfig = "1", .Loop1 = "YES", .ZoneName1 = "Air"}
+        info.ComPortArray(0) = 5
+        Assert.True(File1.SaveXML(file, info, GetType(SetupInfo)))
+        Using controller As New ModbusController("127.0.0.75"), user As New Operator1()
+            controller.Start()
+            Dim main = Started()
+            MainStartup.Menus.AutoLoginCmbBx = "Supervisor"
+            SaveMenuPw.MenuItems()
+            Populate.GridView()
+            C(Of TabControl)(main, "MainTab").SelectedTab = MainStartup.WELVIMEX5
+            Pump(1)
+            C(Of ToolStripMenuItem)(MainStartup.ControlMain5, "ControlMenuItem").PerformClick()
+            Dim control = Forms(Of Control1)("IControl5")
+            Assert.True(control.Visible)
+            controller.Register(1, 2814) = 10US ' the loop's active mode, as the controller reports it
+            C(Of Button)(control, "Auto1Btn").PerformClick()
+            Assert.Equal(10US, controller.Register(1, 2730))
+            Assert.Equal("Auto", C(Of Label)(control, "Cmode1Label").Text)
+            user.Typed.Enqueue("123.5")
+            C(Of Button)(control, "SPBtn1").PerformClick()
+            Dim bytes = BitConverter.GetBytes(123.5F)
+            Assert.Equal({BitConverter.ToUInt16(bytes, 0), BitConverter.ToUInt16(bytes, 2)}, {controller.Register(1, 2782), controller.Register(1, 2783)})
+            C(Of ComboBox)(control, "RampScaleCmboBx1").SelectedIndex = 1
+            C(Of ComboBox)(control, "RampActionCmboBx1").SelectedIndex = 2
+            Assert.Equal(57US, controller.Register(1, 2796))
+            Assert.Equal(85US, controller.Register(1, 2794))
+            Assert.DoesNotContain(user.Said, Function(s) s.Contains("Object reference") OrElse s.Contains("Conversion from"))
+            control.Hide()
+            For Each name In {"ArrayTimer", "DataTimer", "ChartTimer", "AlarmTimer"}
+                C(Of Timer)(MainStartup.ControlMain5, name).Enabled = False
+            Next
+            KillComs.Now()
+            MainStartup.Menus.AutoLoginCmbBx = "None"
+            main.Hide()
+        End Using
+        IO.File.Delete(file)
+    End Sub
 End Class
