@@ -127,6 +127,12 @@ Partial Public Class MainStartup
                                 StartNumber = 3
                             End If
                         End If
+                    Case "WELVIMEX/C4/Start"
+                        If Encoding.UTF8.GetString(e.ApplicationMessage.Payload).Contains("True") Then
+                            If FirstTime Then
+                                StartNumber = 4
+                            End If
+                        End If
                     ' Controller 5 start. The Case strings name each controller literally, so
                     ' adding a controller means adding a Case with its own topic and number.
                     Case "WELVIMEX/C5/Start"
@@ -1767,6 +1773,13 @@ Partial Public Class MainStartup
                                 End If
                         End Select
                 End Select
+                ' A start, pause, resume or stop request goes on to controller n's panel as its
+                ' RunState (1, 3, 4, 5), which the panel's chart timer acts on. StopNumber stays set:
+                ' the stop reads it and clears it (Main1.10).
+                For Each request In {({StartNumber, 1}), ({PauseNumber, 3}), ({ResumeNumber, 4}), ({If(e.ApplicationMessage.Topic.EndsWith("/Stop"), StopNumber, 0), 5})}
+                    If request(0) <> 0 Then CType(GetType(MainStartup).GetField("ControlMain" & request(0)).GetValue(Nothing), Main1).RunState = request(1)
+                Next
+                StartNumber = 0 : PauseNumber = 0 : ResumeNumber = 0
             End If
         Catch ex As Exception
             ' The exception text is shown in a modal box, and this call blocks until the user

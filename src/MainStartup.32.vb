@@ -6,6 +6,8 @@ Partial Public Class MainStartup
 
     Public Async Function Subscribe(Topic As String) As Task
         Await mqClient.SubscribeAsync(Topic).ConfigureAwait(False)
+        ' Commands are taken once the subscribe step has run; a connect or a reset turns them off.
+        FirstTime = True
     End Function
 
     Private Async Sub PublishTimer_Tick(sender As Object, e As EventArgs) Handles PublishTimer.Tick

@@ -195,17 +195,25 @@ Public Class IntegrationsTests
         End Using
     End Sub
 
+    ' The program's own main window, which the forms it opens reach through My.Forms.
+    Private Shared Function DefaultMain() As MainStartup
+        Dim forms = GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty("MainStartup").GetValue(forms), MainStartup)
+    End Function
+
     <Fact>
-    Public Sub RemoteClientPublishesOvenNamesAndLoopModesAndHearsCommands()
-        Using main As New MainStartup()
-            Find(Of DataGridView)(main, "DataGridView1").Rows.Add("Oven A", "No Alarm", "Cure", "Running", "Soak", "2", "00:10:00", "01:00:00", "127.0.0.1", True)
-            Find(Of TabControl)(main, "MainTab").TabPages.Insert(0, New TabPage("Oven A"))
-            MainStartup.Menus.RemoteServer = "127.0.0.1"
-            MainStartup.Menus.ServerPort = "1883"
-            MainStartup.MessageRXFlag = False
-            Using answers = AnswerMessageBoxes(DialogResult.OK)
-                main.mmqt_start()
-                Pump(Function() MainStartup.ServerEnableFlag, 10000)
+    Public Sub RemotePcDialogConnectsPublishesNamesAndLoopModesAndRunsCommands()
+        Dim main = DefaultMain()
+        Dim grid = Find(Of DataGridView)(main, "DataGridView1"), tabs = Find(Of TabControl)(main, "MainTab")
+        grid.Rows.Insert(0, "Oven A", "No Alarm", "Cure", "Running", "Soak", "2", "00:10:00", "01:00:00", "127.0.0.1", True)
+        tabs.TabPages.Insert(0, New TabPage("Oven A"))
+        MainStartup.Menus.RemoteServer = "127.0.0.1"
+        MainStartup.Menus.ServerPort = "1883"
+        Try
+            Using answers = AnswerMessageBoxes(DialogResult.OK), dialog As New MqttSetup()
+                dialog.Show()
+                Find(Of Button)(dialog, "TestBtn").PerformClick()
+                Pump(Function() MainStartup.FirstTime, 10000)
             End Using
             Assert.True(MainStartup.mqClient.IsConnected)
             ' A remote PC on the same broker.
@@ -216,9 +224,10 @@ Public Class IntegrationsTests
             remote.SubscribeAsync("WELVIMEX/C1/NM").Wait()
             Pump(Function() names.Contains("WELVIMEX/C1/NM=Oven A"))
             Assert.Contains("WELVIMEX/C1/NM=Oven A", names)
+            ' A start for controller 1 becomes its panel's run state 1, which its chart timer acts on.
             remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/Start").WithPayload("True").WithAtLeastOnceQoS().Build()).Wait()
-            Pump(Function() MainStartup.MessageRXFlag)
-            Assert.True(MainStartup.MessageRXFlag)
+            Pump(Function() MainStartup.ControlMain1.RunState = 1)
+            Assert.Equal(1, MainStartup.ControlMain1.RunState)
             ' Controller 1's loop 1 reads back Manual.
             Using oven As New Main1() With {.SetupInfoTemp = New SetupInfo With {.WelvimexNumber = 1}, .Isloaded = True}
                 remote.SubscribeAsync("WELVIMEX/C1/RCMode1").Wait()
@@ -229,6 +238,34 @@ Public Class IntegrationsTests
             remote.DisconnectAsync().Wait()
             Disconnect.MqttClient()
             Assert.False(MainStartup.mqClient.IsConnected)
-        End Using
+        Finally
+            MainStartup.ControlMain1.RunState = 0
+            grid.Rows.RemoveAt(0)
+            tabs.TabPages.RemoveAt(0)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DialogsFitTheScreenUnlessDisplayScalingIsTurnedOff()
+        MainStartup.Menus.DisplayScale = False
+        Dim shownWidth = Function()
+                             Using dialog As New MqttSetup()
+                                 dialog.Show()
+                                 Return dialog.Width
+                             End Using
+                         End Function
+        Try
+            Dim designed = New MqttSetup().Width
+            ' The test screen (1280 wide) is smaller than the 1920 the forms are designed for.
+            Assert.InRange(shownWidth(), designed * 0.6, designed * 0.7)
+            Using setting As New DisplayScaling()
+                setting.Show()
+                Find(Of CheckBox)(setting, "DisplayCkBx").Checked = True
+                Find(Of Button)(setting, "ReturnBtn").PerformClick()
+            End Using
+            Assert.Equal(designed, shownWidth())
+        Finally
+            MainStartup.Menus.DisplayScale = False
+        End Try
     End Sub
 End Class
