@@ -49,7 +49,9 @@ Public Class ShellTests
 
     ' Shows the main window as Program.Main does. The test runner's own arguments are taken as a
     ' controller command, whose refusal closes the window; the File menu is greyed meanwhile so
-    ' that the window refuses to close and the start carries on.
+    ' that the window refuses to close and the start carries on. What the starts said is kept,
+    ' whichever test showed the window first.
+    Private Shared ReadOnly StartSaid As New List(Of String)
     Private Shared Function Started(answers As Dialogs) As MainStartup
         Dim window = ShellTests.Main()
         If Not window.Visible Then
@@ -57,6 +59,7 @@ Public Class ShellTests
             window.Show()
             Pump(3)
             C(Of ToolStripMenuItem)(window, "FileMenuItem").Enabled = True
+            StartSaid.AddRange(answers.Said)
         End If
         Return window
     End Function
@@ -86,7 +89,7 @@ Public Class ShellTests
         Using answers As New Dialogs(), controller As New Global.ControllerStandIn.ModbusController("127.0.0.43", 502)
             controller.Start()
             Dim main = Started(answers)
-            Assert.Contains(answers.Said, Function(s) s.Contains("DEMO Mode"))
+            Assert.Contains(StartSaid, Function(s) s.Contains("DEMO Mode"))
             Populate.GridView()
             Pump(1)
             Assert.Equal("Oven 3", CStr(C(Of DataGridView)(main, "DataGridView1").Rows(2).Cells("WelvimexName").Value))
@@ -100,6 +103,7 @@ Public Class ShellTests
             main.Hide()
         End Using
         File.Delete(Path.Combine(SettingsFolder, "SettingsWELVIMEX3.XML"))
+        MainStartup.SetupInfo3 = New SetupInfo()
     End Sub
 
     ' Job 2: a supervisor adds an operator; the operator logs in, gets the operator's menus,
@@ -178,6 +182,48 @@ Public Class ShellTests
             Pump(0.5)
             Assert.Contains(answers.Said, Function(s) s.Contains("Demo Version") AndAlso s.Contains("Serial Number"))
         End Using
+    End Sub
+
+    ' Job 3: a supervisor removes a controller from the network (its tab and settings file go),
+    ' then File > Exit stops the program's timers and connections and closes the main window.
+    <Fact>
+    Public Sub ControllerIsRemovedAndExitCloses()
+        SaveController(4, "Oven 4", "127.0.0.44")
+        Dim allowed = {MainStartup.Menus.SupRemoveWELVIMEXBtn, MainStartup.Menus.SupFileBtn}
+        Using answers As New Dialogs With {.Answer = DialogResult.Yes}, controller As New Global.ControllerStandIn.ModbusController("127.0.0.44", 502)
+            controller.Start()
+            Dim main = Started(answers)
+            C(Of Button)(main, "RefreshBtn").PerformClick()
+            Dim grid = C(Of DataGridView)(main, "DataGridView1")
+            Assert.Equal("Oven 4", CStr(grid.Rows(3).Cells("WelvimexName").Value))
+            grid.CurrentCell = grid.Rows(3).Cells("WelvimexName")
+            MainStartup.Menus.SupRemoveWELVIMEXBtn = True
+            MainStartup.Menus.SupFileBtn = True
+            Display.StartUpSupMenus()
+            C(Of ToolStripMenuItem)(main, "RemoveWELVIMEXMenuItem").PerformClick()
+            Assert.False(File.Exists(Path.Combine(SettingsFolder, "SettingsWELVIMEX4.XML")))
+            Assert.DoesNotContain(C(Of TabControl)(main, "MainTab").TabPages.Cast(Of TabPage), Function(p) p.Text = "Oven 4")
+
+            C(Of ToolStripMenuItem)(main, "ExitToolStripMenuItem").PerformClick()
+            Pump(0.5)
+            Assert.True(main.IsDisposed)
+        End Using
+        MainStartup.Menus.SupRemoveWELVIMEXBtn = allowed(0)
+        MainStartup.Menus.SupFileBtn = allowed(1)
+    End Sub
+
+    ' Job 4: a command-line command ("f4ss8 1 75": controller 8, loop 1, static setpoint 75) is
+    ' read as the start reads the program's arguments and written to the controller named.
+    <Fact>
+    Public Sub CommandLineSetsTheStaticSetpointOnTheNamedController()
+        SaveController(8, "Oven 8", "127.0.0.48")
+        Using answers As New Dialogs(), controller As New Global.ControllerStandIn.ModbusController("127.0.0.48", 502)
+            controller.Start()
+            GetType(MainStartup).GetMethod("ProcessControllerCommands", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ShellTests.Main(), {New String() {"ProfileUtility.exe", "f4ss8", "1", "75"}})
+            Dim bits = CInt(controller.Register(1, 2783)) << 16 Or controller.Register(1, 2782)
+            Assert.Equal(75.0F, BitConverter.ToSingle(BitConverter.GetBytes(bits), 0))
+        End Using
+        File.Delete(Path.Combine(SettingsFolder, "SettingsWELVIMEX8.XML"))
     End Sub
 
     ' Job 5: at start, a controller file written by an older version (VarButton5 saved as the text
