@@ -510,6 +510,7 @@ Partial Public Class PM_Setup
         ' A short timeout for the scan so each unreachable host gives up quickly. It is put back
         ' to 5000 only after all six range blocks have run.
         ComPort.ConnectTimeout = 100
+        ComPort.Connection = 0 ' the sweep is over Ethernet; the controls start on a COM port
 
         ' Called on the chosen control before any connection is opened.
         ComPort.LicenseKey("XXXX-XXXX-XXXX-XXXX-XXXX-XXXX")
@@ -534,10 +535,7 @@ Partial Public Class PM_Setup
             ' first host.
             IPAddress = "0"
 
-            ' Range 1 is scanned only when IPEqual(label 1, label 2) returns False. Range 2 is
-            ' gated on that same test, so both blocks depend on one comparison. Label 2's
-            ' visibility plays no part here.
-            If IPEqual((IPLbl1.Text), IPlbl2.Text) = False Then
+            ' Range 1 is always scanned; a later range is skipped when it repeats an earlier one.
                 ' 255 attempts per range. The host number starts at 0 and rises by one each pass,
                 ' so it always equals ScanProgressIdx and host 255 is never tried. The progress
                 ' bar's Maximum must be at least 254, or setting Value throws
@@ -569,7 +567,6 @@ Partial Public Class PM_Setup
                     IpAddrTemp = IpAddrTemp + 1
                     IPAddress = IpAddrTemp.ToString
                 Next
-            End If
         End If
 
         ' Range 2 reuses the same control and progress bar, so the bar is reset before the prefix

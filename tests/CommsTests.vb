@@ -4,6 +4,8 @@ Imports AxMBAXPLib
 Imports ControllerStandIn
 
 Public Class CommsTests
+    Private Shared ReadOnly SettingsFolder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
+
     Private Shared Function ControlFor(ip As String) As AxMbaxp
         Dim parts = ip.Split("."c)
         Return New AxMbaxp With {.Connection = 0, .IPAddr1 = parts(0), .IPAddr2 = parts(1), .IPAddr3 = parts(2), .IPAddr4 = parts(3), .ConnectTimeout = 1000}
@@ -181,6 +183,8 @@ Public Class CommsTests
         End Sub
     End Class
 
+    ' Shows the main window as Program.Main does, then runs the normal start's listing of the
+    ' configured controllers (Populate.GridView), which the command-line refusal skipped.
     Private Shared Function Started() As MainStartup
         Dim main = Forms(Of MainStartup)("MainStartup")
         If Not main.Visible Then
@@ -188,16 +192,35 @@ Public Class CommsTests
             Pump(3)
             C(Of ToolStripMenuItem)(main, "FileMenuItem").Enabled = True
         End If
+        Populate.GridView()
         Return main
     End Function
+
+    ' A supervisor (kept in the user store as the Security window keeps users) logs in through the
+    ' Login window, with the default rights the program writes when its first controller is added.
+    Private Shared Sub LogInSupervisor()
+        SaveMenuPw.MenuItems()
+        If MainStartup.UserTable.Columns.Count = 0 Then
+            For Each column In {"FullName", "UserName", "Password", "Role", "CreateTime", "Pin"}
+                MainStartup.UserTable.Columns.Add(column, GetType(String))
+            Next
+        End If
+        MainStartup.UserTable.Rows.Add("Sue", User.Encrypt("sue"), User.Encrypt("Oven#2026"), User.Encrypt("Supervisor"), User.Encrypt(Now.ToString()), User.Encrypt(""))
+        Using login As New Login1()
+            login.Show()
+            C(Of TextBox)(login, "UserNameTxBx").Text = "sue"
+            C(Of TextBox)(login, "PasswordTxBx").Text = "Oven#2026"
+            C(Of Button)(login, "LoginBtn").PerformClick()
+        End Using
+    End Sub
 
     ' Job: in the started program a supervisor (auto-login, default rights) opens a controller's
     ' Control window from its panel's menu, puts loop 1 in Auto, types a setpoint on the keypad
     ' and picks the ramp scale and action; each reaches the controller's registers.
     <Fact>
     Public Sub ControlWindowWritesModeSetpointAndRampToTheController()
-        Dim file = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings\SettingsWELVIMEX5.XML")
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
+        Dim file = IO.Path.Combine(SettingsFolder, "SettingsWELVIMEX5.XML")
+        IO.Directory.CreateDirectory(SettingsFolder)
         Dim info As New SetupInfo With {.WelvimexName = "Oven 5", .IPAddress = "127.0.0.75", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 5, .WELVIMEXRowNumber = 4, .NetworkAddr = 1, .ComPortNumber = 5, .WELVIMEXConfig = "1", .Loop1 = "YES", .ZoneName1 = "Air"}
         info.ComPortArray(0) = 5
         Assert.True(File1.SaveXML(file, info, GetType(SetupInfo)))
@@ -206,7 +229,6 @@ Public Class CommsTests
             Dim main = Started()
             MainStartup.Menus.AutoLoginCmbBx = "Supervisor"
             SaveMenuPw.MenuItems()
-            Populate.GridView()
             C(Of TabControl)(main, "MainTab").SelectedTab = MainStartup.WELVIMEX5
             Pump(1)
             C(Of ToolStripMenuItem)(MainStartup.ControlMain5, "ControlMenuItem").PerformClick()
@@ -234,5 +256,42 @@ Public Class CommsTests
             main.Hide()
         End Using
         IO.File.Delete(file)
+    End Sub
+
+    ' Job: with scanning on, a supervisor opens Settings > Add PM, switches it to Ethernet and scans:
+    ' the sweep of this PC's address range on port 502 lists the controllers that answer. Picking
+    ' one checks that it is a PM (register 1838), and Exit saves it into the network view. Only
+    ' the loopback range is swept here.
+    <Fact>
+    Public Sub PmScanListsTheControllersInTheRangeAndAddsTheChosenOne()
+        Using pm As New ModbusController("127.0.0.9"), other As New ModbusController("127.0.0.200"), user As New Operator1()
+            pm.Start()
+            other.Start()
+            pm.Register(1, 1838) = 30US
+            Dim main = Started()
+            LogInSupervisor()
+            MainStartup.ScanEnabled = True
+            C(Of ToolStripMenuItem)(main, "AddNewPMMenuItem").PerformClick()
+            Dim form = Forms(Of PM_Setup)("PM_Setup")
+            C(Of CheckBox)(form, "ModbusRTUCkBx").Checked = False
+            C(Of Label)(form, "IPLbl1").Text = "127.0.0.1"
+            C(Of Label)(form, "IPLbl1").Visible = True
+            For Each name In {"IPlbl2", "IPLbl3", "IPLbl4", "IPLbl5", "IPLbl6"}
+                C(Of Label)(form, name).Visible = False
+            Next
+            C(Of Button)(form, "ScanBtn").PerformClick()
+            Dim found = C(Of ListBox)(form, "IPAddressLstBx")
+            Assert.Equal({"127.0.0.9", "127.0.0.200"}, found.Items.Cast(Of String)())
+            found.SelectedIndex = 0
+            Assert.Contains(user.Said, Function(s) s.Contains("PM or RUI Connection Sucessful"))
+            C(Of Button)(form, "ExitButton").PerformClick()
+            Dim row = C(Of DataGridView)(main, "DataGridView1").Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("NetworkAddress").Value) = "127.0.0.9")
+            Dim slot = row.Index + 1
+            Assert.True(IO.File.Exists(IO.Path.Combine(SettingsFolder, $"SettingsWELVIMEX{slot}.XML")))
+            MainStartup.ScanEnabled = False
+            KillComs.Now()
+            IO.File.Delete(IO.Path.Combine(SettingsFolder, $"SettingsWELVIMEX{slot}.XML"))
+            main.Hide()
+        End Using
     End Sub
 End Class
