@@ -258,16 +258,14 @@ Public Class CommsTests
         IO.File.Delete(file)
     End Sub
 
-    ' Job: with scanning on, a supervisor opens Settings > Add PM, switches it to Ethernet and scans:
-    ' the sweep of this PC's address range on port 502 lists the controllers that answer. Picking
-    ' one checks that it is a PM (register 1838), and Exit saves it into the network view. Only
-    ' the loopback range is swept here.
+    ' Job: with scanning on, Settings > Add PM, switched to Ethernet, scans: the sweep of this PC's
+    ' address range on port 502 lists the controllers that answer. Only the loopback range is
+    ' swept here.
     <Fact>
-    Public Sub PmScanListsTheControllersInTheRangeAndAddsTheChosenOne()
-        Using pm As New ModbusController("127.0.0.9"), other As New ModbusController("127.0.0.200"), user As New Operator1()
-            pm.Start()
-            other.Start()
-            pm.Register(1, 1838) = 30US
+    Public Sub PmScanListsTheControllersThatAnswerInTheRange()
+        Using a As New ModbusController("127.0.0.9"), b As New ModbusController("127.0.0.200"), user As New Operator1()
+            a.Start()
+            b.Start()
             Dim main = Started()
             LogInSupervisor()
             MainStartup.ScanEnabled = True
@@ -280,18 +278,69 @@ Public Class CommsTests
                 C(Of Label)(form, name).Visible = False
             Next
             C(Of Button)(form, "ScanBtn").PerformClick()
-            Dim found = C(Of ListBox)(form, "IPAddressLstBx")
-            Assert.Equal({"127.0.0.9", "127.0.0.200"}, found.Items.Cast(Of String)())
-            found.SelectedIndex = 0
-            Assert.Contains(user.Said, Function(s) s.Contains("PM or RUI Connection Sucessful"))
-            C(Of Button)(form, "ExitButton").PerformClick()
-            Dim row = C(Of DataGridView)(main, "DataGridView1").Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("NetworkAddress").Value) = "127.0.0.9")
-            Dim slot = row.Index + 1
-            Assert.True(IO.File.Exists(IO.Path.Combine(SettingsFolder, $"SettingsWELVIMEX{slot}.XML")))
+            Assert.Equal({"127.0.0.9", "127.0.0.200"}, C(Of ListBox)(form, "IPAddressLstBx").Items.Cast(Of String)())
             MainStartup.ScanEnabled = False
-            KillComs.Now()
-            IO.File.Delete(IO.Path.Combine(SettingsFolder, $"SettingsWELVIMEX{slot}.XML"))
+            form.Close()
+            C(Of ToolStripMenuItem)(main, "LogoutMenuItem").PerformClick()
             main.Hide()
         End Using
     End Sub
+
+    Private Shared Function Saved(address As String) As SetupInfo
+        For Each file In IO.Directory.GetFiles(SettingsFolder, "SettingsWELVIMEX*.XML")
+            Dim info = GetSetupInfo.ReadFile(New SetupInfo, IO.Path.GetFileName(file))
+            If info.IPAddress = address Then Return info
+        Next
+        Return Nothing
+    End Function
+
+    ' Job: a supervisor adds a PM (Ethernet, its address on the keypad, units F) and a D4T through
+    ' their setup forms; both are saved, the PM is listed in the network view, and Settings > Comms
+    ' moves the PM to another address.
+    <Fact>
+    Public Sub ControllersAddedThroughTheirSetupFormsAreSavedAndTheirAddressEdited()
+        Using pm As New ModbusController("127.0.0.9"), moved As New ModbusController("127.0.0.10"), d4t As New ModbusController("127.0.0.82"), user As New Operator1()
+            pm.Start()
+            moved.Start()
+            d4t.Start()
+            pm.Register(1, 1838) = 30US ' a PM answers its identity register with 30 or 15
+            Dim main = Started()
+            LogInSupervisor()
+            C(Of ToolStripMenuItem)(main, "AddNewPMMenuItem").PerformClick()
+            Dim pmForm = Forms(Of PM_Setup)("PM_Setup")
+            C(Of CheckBox)(pmForm, "ModbusRTUCkBx").Checked = False
+            user.Typed.Enqueue("127.0.0.9")
+            C(Of Button)(pmForm, "IPaddressBtn").PerformClick()
+            Assert.Contains(user.Said, Function(s) s.Contains("PM or RUI Connection Sucessful"))
+            C(Of TextBox)(pmForm, "UnitsTxBx1").Text = "F"
+            C(Of Button)(pmForm, "ExitButton").PerformClick()
+            Dim grid = C(Of DataGridView)(main, "DataGridView1")
+            Dim row = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("NetworkAddress").Value) = "127.0.0.9")
+            Assert.Equal(ChrW(176) & "F", Saved("127.0.0.9").Unit1)
+
+            C(Of ToolStripMenuItem)(main, "AddNewD4TOnlineMenuItem").PerformClick()
+            Dim d4tForm = Forms(Of D4TSetup)("D4TSetup")
+            user.Typed.Enqueue("127.0.0.82")
+            C(Of Button)(d4tForm, "IPaddressBtn").PerformClick()
+            C(Of Button)(d4tForm, "ExitButton").PerformClick()
+            Assert.Contains("Setup Saved", user.Said.Select(Function(s) s.Trim()))
+            Assert.NotNull(Saved("127.0.0.82"))
+
+            grid.CurrentCell = row.Cells(0)
+            C(Of ToolStripMenuItem)(main, "CommsMenuItem").PerformClick()
+            Dim comms = Forms(Of Comms)("Comms")
+            user.Typed.Enqueue("127.0.0.10")
+            C(Of Button)(comms, "IPaddressBtn").PerformClick()
+            C(Of Button)(comms, "ExitButton").PerformClick()
+            Assert.Contains(grid.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("NetworkAddress").Value) = "127.0.0.10")
+            Assert.Equal(ChrW(176) & "F", Saved("127.0.0.10").Unit1)
+            KillComs.Now()
+            For Each file In IO.Directory.GetFiles(SettingsFolder, "SettingsWELVIMEX*.XML")
+                IO.File.Delete(file)
+            Next
+            C(Of ToolStripMenuItem)(main, "LogoutMenuItem").PerformClick()
+            main.Hide()
+        End Using
+    End Sub
+
 End Class
