@@ -40,7 +40,7 @@ Partial Public Class QAReportForm
             nameParts.Add(sanitizedProfileName)
             ' The result label text becomes part of the name, so PASS or FAIL shows in a folder
             ' listing.
-            nameParts.Add(PassLbl1.Text)
+            nameParts.Add(SanitizeFileName(PassLbl1.Text))
             nameParts.Add(safeDate)
             Dim fileName As String = String.Join("_", nameParts) & ".pdf"
 

@@ -129,6 +129,37 @@ Public Class ChartTests
     End Sub
 
     <Fact>
+    Public Sub QAReportIsSignedAndSavedAsPdfWithTheSessionChartAndStatistics()
+        Dim db = NewDatabase(1, True)
+        Dim folder = Path.Combine(Path.GetTempPath(), "qa" & Guid.NewGuid().ToString("N"))
+        MainStartup.UserTable = New Data.DataTable("Users")
+        For Each column In {"FullName", "UserName", "Password", "Role", "CreateTime", "Pin"}
+            MainStartup.UserTable.Columns.Add(column)
+        Next
+        MainStartup.UserTable.Rows.Add("QA Lead", User.Encrypt("qa1"), User.Encrypt("pw"), User.Encrypt("Admin"), "", User.Encrypt(""))
+        MainStartup.Menus.DigitalSigCkBx = True
+        Using main As New Main1() With {.ReportFlag = True}, f As New QAReportForm(), closer = CloseMessageBox("Signature Added"), errors = CloseMessageBox("Error"),
+              sign As New Timer With {.Interval = 50}
+            AddHandler sign.Tick, Sub()
+                                      Dim d = Application.OpenForms.OfType(Of ElectronicSignature)().FirstOrDefault()
+                                      If d Is Nothing OrElse Not d.Visible Then Return
+                                      d.Controls.Find("UserNameTxBx", True)(0).Text = "qa1"
+                                      d.Controls.Find("PasswordTxBx", True)(0).Text = "pw"
+                                      CType(d.Controls.Find("SignBtn", True)(0), Button).PerformClick()
+                                  End Sub
+            sign.Start()
+            f.Initialize(main, New SetupInfo(), New ReportMgr With {.ReportCkBx = True, .PDFReportFolder = folder}, New DataLogSettings(), db)
+            f.Show()
+            Application.DoEvents()
+            CType(Field(f, "_DigitalSigBtn"), Button).PerformClick()
+            Assert.Contains("User: qa1", CType(Field(f, "_DigitalSigTxBx"), RichTextBox).Text)
+            CType(Field(f, "_PDFBtn"), Button).PerformClick()
+            ' The cover, the session's trend chart and its statistics table.
+            Assert.Contains("/Count 3", File.ReadAllText(Directory.GetFiles(folder, "QA_Report_*.pdf").Single()))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CircularBufferKeepsNewestValuesOldestFirst()
         Dim buffer As New CircularBuffer(3)
         For Each v In {1.0, 2.0, 3.0, 4.0, 5.0}
