@@ -4,6 +4,8 @@ Imports AxMBAXPLib
 Imports ControllerStandIn
 
 Public Class CommsTests
+    Private Shared ReadOnly SettingsFolder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
+
     Private Shared Function ControlFor(ip As String) As AxMbaxp
         Dim parts = ip.Split("."c)
         Return New AxMbaxp With {.Connection = 0, .IPAddr1 = parts(0), .IPAddr2 = parts(1), .IPAddr3 = parts(2), .IPAddr4 = parts(3), .ConnectTimeout = 1000}
@@ -181,6 +183,8 @@ Public Class CommsTests
         End Sub
     End Class
 
+    ' Shows the main window as Program.Main does, then runs the normal start's listing of the
+    ' configured controllers (Populate.GridView), which the command-line refusal skipped.
     Private Shared Function Started() As MainStartup
         Dim main = Forms(Of MainStartup)("MainStartup")
         If Not main.Visible Then
@@ -188,16 +192,35 @@ Public Class CommsTests
             Pump(3)
             C(Of ToolStripMenuItem)(main, "FileMenuItem").Enabled = True
         End If
+        Populate.GridView()
         Return main
     End Function
+
+    ' A supervisor (kept in the user store as the Security window keeps users) logs in through the
+    ' Login window, with the default rights the program writes when its first controller is added.
+    Private Shared Sub LogInSupervisor()
+        SaveMenuPw.MenuItems()
+        If MainStartup.UserTable.Columns.Count = 0 Then
+            For Each column In {"FullName", "UserName", "Password", "Role", "CreateTime", "Pin"}
+                MainStartup.UserTable.Columns.Add(column, GetType(String))
+            Next
+        End If
+        MainStartup.UserTable.Rows.Add("Sue", User.Encrypt("sue"), User.Encrypt("Oven#2026"), User.Encrypt("Supervisor"), User.Encrypt(Now.ToString()), User.Encrypt(""))
+        Using login As New Login1()
+            login.Show()
+            C(Of TextBox)(login, "UserNameTxBx").Text = "sue"
+            C(Of TextBox)(login, "PasswordTxBx").Text = "Oven#2026"
+            C(Of Button)(login, "LoginBtn").PerformClick()
+        End Using
+    End Sub
 
     ' Job: in the started program a supervisor (auto-login, default rights) opens a controller's
     ' Control window from its panel's menu, puts loop 1 in Auto, types a setpoint on the keypad
     ' and picks the ramp scale and action; each reaches the controller's registers.
     <Fact>
     Public Sub ControlWindowWritesModeSetpointAndRampToTheController()
-        Dim file = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings\SettingsWELVIMEX5.XML")
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
+        Dim file = IO.Path.Combine(SettingsFolder, "SettingsWELVIMEX5.XML")
+        IO.Directory.CreateDirectory(SettingsFolder)
         Dim info As New SetupInfo With {.WelvimexName = "Oven 5", .IPAddress = "127.0.0.75", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 5, .WELVIMEXRowNumber = 4, .NetworkAddr = 1, .ComPortNumber = 5, .WELVIMEXConfig = "1", .Loop1 = "YES", .ZoneName1 = "Air"}
         info.ComPortArray(0) = 5
         Assert.True(File1.SaveXML(file, info, GetType(SetupInfo)))
@@ -206,7 +229,6 @@ Public Class CommsTests
             Dim main = Started()
             MainStartup.Menus.AutoLoginCmbBx = "Supervisor"
             SaveMenuPw.MenuItems()
-            Populate.GridView()
             C(Of TabControl)(main, "MainTab").SelectedTab = MainStartup.WELVIMEX5
             Pump(1)
             C(Of ToolStripMenuItem)(MainStartup.ControlMain5, "ControlMenuItem").PerformClick()
@@ -235,4 +257,90 @@ Public Class CommsTests
         End Using
         IO.File.Delete(file)
     End Sub
+
+    ' Job: with scanning on, Settings > Add PM, switched to Ethernet, scans: the sweep of this PC's
+    ' address range on port 502 lists the controllers that answer. Only the loopback range is
+    ' swept here.
+    <Fact>
+    Public Sub PmScanListsTheControllersThatAnswerInTheRange()
+        Using a As New ModbusController("127.0.0.9"), b As New ModbusController("127.0.0.200"), user As New Operator1()
+            a.Start()
+            b.Start()
+            Dim main = Started()
+            LogInSupervisor()
+            MainStartup.ScanEnabled = True
+            C(Of ToolStripMenuItem)(main, "AddNewPMMenuItem").PerformClick()
+            Dim form = Forms(Of PM_Setup)("PM_Setup")
+            C(Of CheckBox)(form, "ModbusRTUCkBx").Checked = False
+            C(Of Label)(form, "IPLbl1").Text = "127.0.0.1"
+            C(Of Label)(form, "IPLbl1").Visible = True
+            For Each name In {"IPlbl2", "IPLbl3", "IPLbl4", "IPLbl5", "IPLbl6"}
+                C(Of Label)(form, name).Visible = False
+            Next
+            C(Of Button)(form, "ScanBtn").PerformClick()
+            Assert.Equal({"127.0.0.9", "127.0.0.200"}, C(Of ListBox)(form, "IPAddressLstBx").Items.Cast(Of String)())
+            MainStartup.ScanEnabled = False
+            form.Close()
+            C(Of ToolStripMenuItem)(main, "LogoutMenuItem").PerformClick()
+            main.Hide()
+        End Using
+    End Sub
+
+    Private Shared Function Saved(address As String) As SetupInfo
+        For Each file In IO.Directory.GetFiles(SettingsFolder, "SettingsWELVIMEX*.XML")
+            Dim info = GetSetupInfo.ReadFile(New SetupInfo, IO.Path.GetFileName(file))
+            If info.IPAddress = address Then Return info
+        Next
+        Return Nothing
+    End Function
+
+    ' Job: a supervisor adds a PM (Ethernet, its address on the keypad, units F) and a D4T through
+    ' their setup forms; both are saved, the PM is listed in the network view, and Settings > Comms
+    ' moves the PM to another address.
+    <Fact>
+    Public Sub ControllersAddedThroughTheirSetupFormsAreSavedAndTheirAddressEdited()
+        Using pm As New ModbusController("127.0.0.9"), moved As New ModbusController("127.0.0.10"), d4t As New ModbusController("127.0.0.82"), user As New Operator1()
+            pm.Start()
+            moved.Start()
+            d4t.Start()
+            pm.Register(1, 1838) = 30US ' a PM answers its identity register with 30 or 15
+            Dim main = Started()
+            LogInSupervisor()
+            C(Of ToolStripMenuItem)(main, "AddNewPMMenuItem").PerformClick()
+            Dim pmForm = Forms(Of PM_Setup)("PM_Setup")
+            C(Of CheckBox)(pmForm, "ModbusRTUCkBx").Checked = False
+            user.Typed.Enqueue("127.0.0.9")
+            C(Of Button)(pmForm, "IPaddressBtn").PerformClick()
+            Assert.Contains(user.Said, Function(s) s.Contains("PM or RUI Connection Sucessful"))
+            C(Of TextBox)(pmForm, "UnitsTxBx1").Text = "F"
+            C(Of Button)(pmForm, "ExitButton").PerformClick()
+            Dim grid = C(Of DataGridView)(main, "DataGridView1")
+            Dim row = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("NetworkAddress").Value) = "127.0.0.9")
+            Assert.Equal(ChrW(176) & "F", Saved("127.0.0.9").Unit1)
+
+            C(Of ToolStripMenuItem)(main, "AddNewD4TOnlineMenuItem").PerformClick()
+            Dim d4tForm = Forms(Of D4TSetup)("D4TSetup")
+            user.Typed.Enqueue("127.0.0.82")
+            C(Of Button)(d4tForm, "IPaddressBtn").PerformClick()
+            C(Of Button)(d4tForm, "ExitButton").PerformClick()
+            Assert.Contains("Setup Saved", user.Said.Select(Function(s) s.Trim()))
+            Assert.NotNull(Saved("127.0.0.82"))
+
+            grid.CurrentCell = row.Cells(0)
+            C(Of ToolStripMenuItem)(main, "CommsMenuItem").PerformClick()
+            Dim comms = Forms(Of Comms)("Comms")
+            user.Typed.Enqueue("127.0.0.10")
+            C(Of Button)(comms, "IPaddressBtn").PerformClick()
+            C(Of Button)(comms, "ExitButton").PerformClick()
+            Assert.Contains(grid.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("NetworkAddress").Value) = "127.0.0.10")
+            Assert.Equal(ChrW(176) & "F", Saved("127.0.0.10").Unit1)
+            KillComs.Now()
+            For Each file In IO.Directory.GetFiles(SettingsFolder, "SettingsWELVIMEX*.XML")
+                IO.File.Delete(file)
+            Next
+            C(Of ToolStripMenuItem)(main, "LogoutMenuItem").PerformClick()
+            main.Hide()
+        End Using
+    End Sub
+
 End Class
