@@ -26,6 +26,7 @@ Public Class WELVIMEXSetStatic
             PIDClient.Connection = SetupInfoTemp.ComPort
 
         Else : PIDClient = MainStartup.AxMbaxp1
+            PIDClient.Connection = 0
             ' An empty address is replaced with a default, and that value is written back into the
             ' caller's SetupInfoTemp.
             If SetupInfoTemp.IPAddress = "" Then SetupInfoTemp.IPAddress = "192.168.0.222"

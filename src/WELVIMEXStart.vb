@@ -23,6 +23,7 @@ Public Class WELVIMEXStart
             WelvimexClient.Connection = SetupInfoTemp.ComPort
 
         Else : WelvimexClient = MainStartup.AxMbaxp1
+            WelvimexClient.Connection = 0
             If SetupInfoTemp.IPAddress = "" Then SetupInfoTemp.IPAddress = "192.168.0.222"
             Dim s = SetupInfoTemp.IPAddress.ToString.Split(".")
             Try

@@ -20,6 +20,7 @@ Public Class WELVIMEXStop
             WelvimexClient.Connection = SetupInfoTemp.ComPort
 
         Else : WelvimexClient = MainStartup.AxMbaxp1
+            WelvimexClient.Connection = 0
             ' An empty address is replaced with a default, and that value is written back into the
             ' caller's SetupInfoTemp.
             If SetupInfoTemp.IPAddress = "" Then SetupInfoTemp.IPAddress = "192.168.0.222"

@@ -212,14 +212,15 @@ Public Class ShellTests
         MainStartup.Menus.SupFileBtn = allowed(1)
     End Sub
 
-    ' Job 4: a command-line command ("f4ss8 1 75": controller 8, loop 1, static setpoint 75) is
-    ' read as the start reads the program's arguments and written to the controller named.
+    ' Job 4: after the start has set up the ports, a command-line command ("f4ss8 1 75":
+    ' controller 8, loop 1, static setpoint 75) is read as the start reads the program's own
+    ' arguments, and the setpoint reaches the controller named.
     <Fact>
     Public Sub CommandLineSetsTheStaticSetpointOnTheNamedController()
         SaveController(8, "Oven 8", "127.0.0.48")
         Using answers As New Dialogs(), controller As New Global.ControllerStandIn.ModbusController("127.0.0.48", 502)
             controller.Start()
-            GetType(MainStartup).GetMethod("ProcessControllerCommands", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ShellTests.Main(), {New String() {"ProfileUtility.exe", "f4ss8", "1", "75"}})
+            GetType(MainStartup).GetMethod("ProcessControllerCommands", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Started(answers), {New String() {"ProfileUtility.exe", "f4ss8", "1", "75"}})
             Dim bits = CInt(controller.Register(1, 2783)) << 16 Or controller.Register(1, 2782)
             Assert.Equal(75.0F, BitConverter.ToSingle(BitConverter.GetBytes(bits), 0))
         End Using
