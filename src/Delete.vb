@@ -26,7 +26,7 @@ Public Class Delete
                 Case 9
                     FileName = "SettingsWELVIMEX10.XML"
                 Case 10
-                    FileName = "SettingsWELVIMEX1.XML"
+                    FileName = "SettingsWELVIMEX11.XML"
                 Case 11
                     FileName = "SettingsWELVIMEX12.XML"
                 Case 12
@@ -143,7 +143,7 @@ Public Class Delete
                 Case 9
                     FileName = "DataLogSettings10.XML"
                 Case 10
-                    FileName = "DataLogSettings1.XML"
+                    FileName = "DataLogSettings11.XML"
                 Case 11
                     FileName = "DataLogSettings12.XML"
                 Case 12
@@ -253,7 +253,7 @@ Public Class Delete
                 Case 9
                     FileName = "ReportSettings10.XML"
                 Case 10
-                    FileName = "ReportSettings1.XML"
+                    FileName = "ReportSettings11.XML"
                 Case 11
                     FileName = "ReportSettings12.XML"
                 Case 12
