@@ -185,7 +185,7 @@ Public Class ShellTests
     End Sub
 
     ' Job 3: a supervisor removes a controller from the network (its tab and settings file go),
-    ' then File > Exit stops the program's timers and connections and closes the main window.
+    ' then File > Exit closes the main window (its Closing handler stops the timers and connections).
     <Fact>
     Public Sub ControllerIsRemovedAndExitCloses()
         SaveController(4, "Oven 4", "127.0.0.44")
