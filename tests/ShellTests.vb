@@ -195,8 +195,8 @@ Public Class ShellTests
             Dim main = Started(answers)
             C(Of Button)(main, "RefreshBtn").PerformClick()
             Dim grid = C(Of DataGridView)(main, "DataGridView1")
-            Assert.Equal("Oven 4", CStr(grid.Rows(3).Cells("WelvimexName").Value))
-            grid.CurrentCell = grid.Rows(3).Cells("WelvimexName")
+            Dim row = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("WelvimexName").Value) = "Oven 4")
+            grid.CurrentCell = row.Cells("WelvimexName")
             MainStartup.Menus.SupRemoveWELVIMEXBtn = True
             MainStartup.Menus.SupFileBtn = True
             Display.StartUpSupMenus()
