@@ -13,13 +13,26 @@ Public Class ChartTests
         Return o.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, args)
     End Function
 
-    ' Closes the message box with this caption that the code under test opens, so that the test
-    ' does not wait on it; other tests' message boxes are left alone.
-    Private Shared Function CloseMessageBox(caption As String) As Timer
+    ' Answers Yes to the message boxes with these captions that the code under test opens, so that
+    ' the test does not wait on them; other tests' message boxes are left alone.
+    Private Shared Function CloseMessageBox(ParamArray captions As String()) As Timer
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Text = caption).ToList()
-                                   f.Close()
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso captions.Contains(x.Text)).ToList()
+                                   f.DialogResult = DialogResult.Yes
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ' Types this file name into the save dialog that the code under test opens and saves.
+    Private Shared Function SaveAs(file As String) As Timer
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Text = "Save As").ToList()
+                                   f.Controls.OfType(Of ComboBox)().Single(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("(*.")).Text = file
+                                   f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Save").PerformClick()
                                Next
                            End Sub
         t.Start()
@@ -97,34 +110,50 @@ Public Class ChartTests
     End Sub
 
     <Fact>
-    Public Sub HistoricalViewerListsSessionsAndRoundTripsCsv()
+    Public Sub HistoricalViewerListsSessionsRoundTripsCsvAndFillsTheLiveChart()
         Dim db = NewDatabase(1, False)
-        Using closer = CloseMessageBox("CSV Import Complete"), f As New HistoricalViewerForm(db)
+        Using closer = CloseMessageBox("CSV Import Complete", "Confirm Load into Live Chart", "Load Complete"), f As New HistoricalViewerForm(db)
             f.Show()
             Dim sessions = CType(Field(f, "_lstSessions"), ListBox)
             Assert.Equal(2, sessions.Items.Count)
             sessions.SelectedIndex = 1
             CType(Field(f, "_btnLoadData"), Button).PerformClick()
             Assert.NotNull(CType(Field(f, "_WinChartViewer1"), ChartDirector.WinChartViewer).Chart)
-
             Dim csv = Path.ChangeExtension(db, ".csv")
             Invoke(f, "ExportToCustomCSV", csv)
             Invoke(f, "ImportCsvFile", csv)
             Dim data = CType(Field(f, "currentData"), IDictionary)
             Assert.Equal(10, CType(data("Zone 1"), ICollection).Count)
+
+            Dim live = NewChartManager()
+            f.SetLiveChartManager(live)
+            CType(Field(f, "_btnLoadIntoLiveChart"), Button).PerformClick()
+            live.ForceUpdateChart()
+            Dim ds = CType(live.ChartViewer.Chart, ChartDirector.XYChart).getLayerByZ(0).getDataSet(0)
+            Assert.Equal({100.0, 109.0}, {ds.getValue(0), ds.getValue(9)})
         End Using
     End Sub
 
     <Fact>
-    Public Sub TrendComparisonOverlaysTheSelectedSessions()
+    Public Sub TrendComparisonOverlaysTheSelectedSessionsAndExportsPngAndPdf()
         Dim db = NewDatabase(2, True)
         Dim ids As New List(Of Integer) From {1, 2}
-        Using f As New TrendComparisonForm(db, ids)
+        Dim png = Path.ChangeExtension(db, ".png"), pdf = Path.ChangeExtension(db, ".pdf")
+        Using closer = CloseMessageBox("Export Complete"), f As New TrendComparisonForm(db, ids)
             f.Show()
             CType(Field(f, "_btnLoadData"), Button).PerformClick()
             CType(Field(f, "_btnDrawChart"), Button).PerformClick()
             Dim c = CType(CType(Field(f, "_chartViewer"), ChartDirector.WinChartViewer).Chart, ChartDirector.XYChart)
             Assert.Equal(2, c.getLayerCount())
+            For Each target In {png, pdf}
+                Using saver = SaveAs(target)
+                    CType(Field(f, If(target = png, "_btnExportPNG", "_btnExportPDF")), Button).PerformClick()
+                End Using
+            Next
+            Using written = Image.FromFile(png)
+                Assert.Equal(c.getWidth(), written.Width)
+            End Using
+            Assert.StartsWith("%PDF", File.ReadAllText(pdf))
         End Using
     End Sub
 
