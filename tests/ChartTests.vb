@@ -110,15 +110,19 @@ Public Class ChartTests
     End Sub
 
     <Fact>
-    Public Sub HistoricalViewerListsSessionsRoundTripsCsvAndFillsTheLiveChart()
+    Public Sub HistoricalViewerListsSessionsExportsPdfAndCsvAndFillsTheLiveChart()
         Dim db = NewDatabase(1, False)
-        Using closer = CloseMessageBox("CSV Import Complete", "Confirm Load into Live Chart", "Load Complete"), f As New HistoricalViewerForm(db)
+        Dim pdf = Path.ChangeExtension(db, ".pdf")
+        Using closer = CloseMessageBox("Export Complete", "CSV Import Complete", "Confirm Load into Live Chart", "Load Complete"), saver = SaveAs(pdf),
+              f As New HistoricalViewerForm(db)
             f.Show()
             Dim sessions = CType(Field(f, "_lstSessions"), ListBox)
             Assert.Equal(2, sessions.Items.Count)
             sessions.SelectedIndex = 1
             CType(Field(f, "_btnLoadData"), Button).PerformClick()
             Assert.NotNull(CType(Field(f, "_WinChartViewer1"), ChartDirector.WinChartViewer).Chart)
+            CType(Field(f, "_btnExportPDF"), Button).PerformClick()
+            Assert.StartsWith("%PDF", File.ReadAllText(pdf))
             Dim csv = Path.ChangeExtension(db, ".csv")
             Invoke(f, "ExportToCustomCSV", csv)
             Invoke(f, "ImportCsvFile", csv)
