@@ -713,23 +713,20 @@ Partial Public Class HistoricalViewerForm
             Using connection As New SQLiteConnection(_connectionString)
                 connection.Open()
 
-                ' The display name comes from the session's own parameter config when present and
-                ' otherwise from the parameter's default; sorting by internal name decides which
+                ' Rows are those SessionStatisticsManager stores: the internal name with the display
+                ' name it resolved from the session's config; sorting by internal name decides which
                 ' row keeps a key when two rows would share it.
                 Dim sql As String = "
                     SELECT
-                        pd.InternalName,
-                        COALESCE(spc.DisplayName, pd.DefaultDisplayName) AS DisplayName,
-                        ss.MinValue,
-                        ss.MaxValue,
-                        ss.AvgValue,
-                        ss.DataPointCount
+                        ss.ParameterName,
+                        ss.DisplayName,
+                        ss.PVMin,
+                        ss.PVMax,
+                        ss.PVAvg,
+                        ss.RecordCount
                     FROM SessionStatistics ss
-                    INNER JOIN ParameterDefinitions pd ON ss.ParameterId = pd.ParameterId
-                    LEFT JOIN SessionParameterConfig spc
-                        ON ss.SessionId = spc.SessionId AND ss.ParameterId = spc.ParameterId
                     WHERE ss.SessionId = @sessionId
-                    ORDER BY pd.InternalName"
+                    ORDER BY ss.ParameterName"
 
                 Using cmd As New SQLiteCommand(sql, connection)
                     cmd.Parameters.AddWithValue("@sessionId", sessionId)

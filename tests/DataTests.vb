@@ -14,6 +14,119 @@ Public Class DataTests
         Return parent.Controls.Cast(Of Windows.Forms.Control)().SelectMany(Function(c) AllControls(c).Prepend(c))
     End Function
 
+    ' Answers the program's message boxes while a job runs; while the start refuses the test
+    ' runner's arguments as a controller command, the File menu is greyed so the window stays open.
+    Private Shared Function Member(Of T)(owner As Object, name As String) As T
+        Return CType(owner.GetType().GetProperty(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(owner), T)
+    End Function
+
+    ' The program's own main window, the default instance that Program.Main runs.
+    Private Shared Function MainWindow() As MainStartup
+        Dim forms = GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty("MainStartup").GetValue(forms), MainStartup)
+    End Function
+
+    ' Answers the program's message boxes and hands its other dialogs to Handle while a job runs.
+    ' The start takes the test runner's arguments as a controller command whose refusal closes the
+    ' main window: the File menu is greyed meanwhile, so the window refuses to close.
+    Private Class Operator1
+        Implements IDisposable
+        Public Handle As Action(Of Windows.Forms.Form) = Sub(f)
+                                                          End Sub
+        Private WithEvents Poll As New Windows.Forms.Timer With {.Interval = 50}
+        Public Sub New()
+            Poll.Start()
+        End Sub
+        Private Sub Poll_Tick(sender As Object, e As EventArgs) Handles Poll.Tick
+            For Each f In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().ToList()
+                If f.GetType().Name.Contains("MessageBox") Then
+                    If f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Any(Function(x) x.FieldType Is GetType(String) AndAlso CStr(x.GetValue(f)) Like "*Incorrect Command Line*") Then
+                        Member(Of Windows.Forms.ToolStripMenuItem)(MainWindow(), "FileMenuItem").Enabled = False
+                    End If
+                    f.DialogResult = Windows.Forms.DialogResult.OK
+                ElseIf f.Modal Then
+                    Handle(f)
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Poll.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Sub Pump(seconds As Double)
+        Dim until = DateTime.Now.AddSeconds(seconds)
+        While DateTime.Now < until
+            Windows.Forms.Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    ' Job 1: a controller set to log on power-on starts its session when the program starts and
+    ' its panel opens; its zone reading from the controller lands in TimeSeriesData each log
+    ' interval. Unticking power-on logging in Data Log > Setup stops the session, and the data log
+    ' viewer and the session manager show the rows.
+    <Fact>
+    Public Sub PowerOnSessionLogsTheControllerReadingsThatTheViewersShow()
+        Dim data As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView")
+        Dim settingsFile As String = Path.Combine(data, "Settings", "SettingsWELVIMEX6.XML")
+        Directory.CreateDirectory(Path.GetDirectoryName(settingsFile))
+        Dim info As New SetupInfo With {.WelvimexName = "Oven 6", .IPAddress = "127.0.0.76", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 6, .WELVIMEXRowNumber = 5, .NetworkAddr = 1, .ComPortNumber = 6, .WELVIMEXConfig = "6", .Loop1 = "YES", .CascadeUsed1 = True}
+        info.ComPortArray(0) = 6
+        Assert.True(File1.SaveXML(settingsFile, info, GetType(SetupInfo)))
+        Dim db As String = Path.Combine(data, "ProcessData.db")
+        Assert.True(New DataLogConfigurationManager(db).SaveConfiguration(6, New DataLogSettings With {.PowerOnChkBx = True, .ZoneInnerCkBx1 = True, .LogIntervalValue = "1", .UnitsCmboBx = 0}))
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.76", 502), user As New Operator1()
+            Dim pv = BitConverter.GetBytes(151.5F)
+            For Each address In {4180, 4182} ' loop 1's cascade sources A and B (outer and inner)
+                controller.Register(1, address) = BitConverter.ToUInt16(pv, 0)
+                controller.Register(1, address + 1) = BitConverter.ToUInt16(pv, 2)
+            Next
+            controller.Start()
+            Dim window = MainWindow()
+            If Not window.Visible Then
+                window.Show()
+                Pump(3)
+                Member(Of Windows.Forms.ToolStripMenuItem)(window, "FileMenuItem").Enabled = True
+            End If
+            MainStartup.Menus.AutoLoginCmbBx = "Supervisor"
+            SaveMenuPw.MenuItems()
+            Populate.GridView()
+            Member(Of Windows.Forms.TabControl)(window, "MainTab").SelectedTab = MainStartup.WELVIMEX6
+            Dim main = MainStartup.ControlMain6
+            Pump(6)
+            Assert.True(main.IsDataLoggingActive())
+
+            user.Handle = Sub(f)
+                              If TypeOf f Is DataLoggingConfigurationDialog Then
+                                  CType(f.Controls.Find("chkLogOnPowerOn", True).Single(), Windows.Forms.CheckBox).Checked = False
+                                  CType(f.Controls.Find("btnOK", True).Single(), Windows.Forms.Button).PerformClick()
+                              End If
+                          End Sub
+            Member(Of Windows.Forms.ToolStripMenuItem)(main, "SetupDataLoggingMenuItem").PerformClick()
+            Assert.False(main.IsDataLoggingActive())
+            For Each name In {"ArrayTimer", "DataTimer", "ChartTimer", "AlarmTimer"}
+                Member(Of Windows.Forms.Timer)(main, name).Enabled = False
+            Next
+            Member(Of Windows.Forms.Timer)(window, "PublishTimer").Enabled = False
+            KillComs.Now()
+
+            Using sessions As New SessionManagerDialog($"Data Source={db};Version=3;", db)
+                Dim row = sessions.Controls.Find("dgvSessions", True).Cast(Of Windows.Forms.DataGridView)().Single().Rows(0)
+                Assert.StartsWith("Oven 6_", CStr(row.Cells("SessionName").Value))
+                Assert.True(CInt(row.Cells("RecordCount").Value) >= 2)
+            End Using
+            Member(Of Windows.Forms.ToolStripMenuItem)(main, "ViewLogActivityToolStripMenuItem").PerformClick()
+            Dim viewer = Windows.Forms.Application.OpenForms.OfType(Of DataLogViewerDialog)().Single()
+            Dim grid = viewer.Controls.Find("dgvData", True).Cast(Of Windows.Forms.DataGridView)().Single()
+            Assert.Contains(grid.Rows.Cast(Of Windows.Forms.DataGridViewRow)().SelectMany(Function(r) r.Cells.Cast(Of Windows.Forms.DataGridViewCell)()), Function(c) CStr(c.FormattedValue).StartsWith("151.5"))
+            viewer.Close()
+            MainStartup.Menus.AutoLoginCmbBx = "None"
+            window.Hide()
+        End Using
+        File.Delete(settingsFile)
+    End Sub
+
     ' Job 1: a controller's data log set-up is kept in ProcessData.db and in DataLogSettings{N}.XML.
     <Fact>
     Public Sub DataLogSettingsSurviveTheDatabaseAndTheXmlFile()
@@ -70,12 +183,12 @@ Public Class DataTests
         Assert.DoesNotContain("Changed Data Log Interval", File.ReadAllText(auditFile))
         Dim plain As String = TempPath("audit.csv")
         Security.AuditEncryptOrDecryptFile(auditFile, plain, Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionDecrypt, MainStartup.AuditfsInput, MainStartup.AuditfsOutput)
-        Dim table As DataTable = ReadData.GetCsvData(Path.GetDirectoryName(plain), Path.GetFileName(plain), False)
-        Assert.Equal(2, table.Rows.Count)
-        Assert.Equal("Changed Data Log Interval", table.Rows(0)("Description"))
-        Assert.Equal("10.0", table.Rows(0)("New Value"))
-        Assert.Equal("Oven 2", table.Rows(1)("WELVIMEX Name"))
-        Assert.EndsWith("/tmp/a, b.csv", CStr(table.Rows(1)("Description")))
+        ' Only this controller's rows: panels that other tests started may record their own.
+        Dim rows = ReadData.GetCsvData(Path.GetDirectoryName(plain), Path.GetFileName(plain), False).Select("[WELVIMEX Name] = 'Oven 2'")
+        Assert.Equal(2, rows.Length)
+        Assert.Equal("Changed Data Log Interval", rows(0)("Description"))
+        Assert.Equal("10.0", rows(0)("New Value"))
+        Assert.EndsWith("/tmp/a, b.csv", CStr(rows(1)("Description")))
 
         MainStartup.Menus.AuditEnableCkBx = False
         AddAudit.Controller(main, "", "", "Not recorded", setup, New DataLogSettings())
