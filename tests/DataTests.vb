@@ -14,16 +14,19 @@ Public Class DataTests
         Return parent.Controls.Cast(Of Windows.Forms.Control)().SelectMany(Function(c) AllControls(c).Prepend(c))
     End Function
 
-    ' Answers the program's message boxes while a job runs; while the start refuses the test
-    ' runner's arguments as a controller command, the File menu is greyed so the window stays open.
+    ' A form's designer control or timer, which are Friend.
     Private Shared Function Member(Of T)(owner As Object, name As String) As T
         Return CType(owner.GetType().GetProperty(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(owner), T)
     End Function
 
-    ' The program's own main window, the default instance that Program.Main runs.
-    Private Shared Function MainWindow() As MainStartup
+    ' The program's own default form instances (Program.Main shows MainStartup's).
+    Private Shared Function MyForm(Of T)(name As String) As T
         Dim forms = GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
-        Return CType(forms.GetType().GetProperty("MainStartup").GetValue(forms), MainStartup)
+        Return CType(forms.GetType().GetProperty(name).GetValue(forms), T)
+    End Function
+
+    Private Shared Function MainWindow() As MainStartup
+        Return MyForm(Of MainStartup)("MainStartup")
     End Function
 
     ' Answers the program's message boxes and hands its other dialogs to Handle while a job runs.
@@ -250,6 +253,32 @@ Public Class DataTests
         Assert.Equal("Cure Oven 7", GetReport.Readfile(New ReportMgr(), "ReportSettings47.XML").TitleLbl1)
     End Sub
 
+    ' Job 6: at the end of a profile the controller's panel shows its report, titled from the
+    ' report set-up, and passed since the profile completed within its tolerance bands.
+    <Fact>
+    Public Sub ProfileEndShowsTheControllersReport()
+        Dim main = MainStartup.ControlMain8
+        main.Name = "ControlMain8"
+        main.SetupInfoTemp = MainStartup.SetupInfo8
+        main.ReportSettingsTemp = MainStartup.ReportSettings8
+        MainStartup.SetupInfo8.WelvimexNumber = 8
+        MainStartup.SetupInfo8.ViewReportNode = True
+        MainStartup.ReportSettings8.ReportCkBx = True
+        MainStartup.DataLogSettings8.DateFormat = "MM/dd/yyyy"
+        GetType(Main1).GetField("ProfileCompleted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(main, 1)
+        Dim settingsFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
+        Directory.CreateDirectory(settingsFolder)
+        Assert.True(File1.SaveXML(Path.Combine(settingsFolder, "ReportSettings8.XML"), New ReportMgr With {.ReportCkBx = True, .TitleLbl1 = "Cure Oven 8"}, GetType(ReportMgr)))
+
+        GetType(Main1).GetMethod("ShowReportsIfNeeded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, Nothing)
+        Dim report = MyForm(Of Report)("IReport8")
+        Assert.Same(report, main.ReportTemp)
+        Assert.True(report.Visible)
+        Assert.Equal("Cure Oven 8", report.Controls.Find("TitleLbl1", True).Single().Text)
+        Assert.Equal("PASS", report.Controls.Find("PassLbl1", True).Single().Text)
+        report.Close()
+    End Sub
+
     ' Job 7: an alarm notice goes by SMTP to the server on the e-mail settings (a local one here).
     <Fact>
     Public Sub AlarmEmailReachesTheLocalSmtpServer()
@@ -294,5 +323,70 @@ Public Class DataTests
         listener.Stop()
         Assert.Contains("Chamber 1 Alarm Status: High", received)
         Assert.Contains("shift@localhost", received)
+    End Sub
+
+    ' Job 7: at the end of a profile the finished log goes by FTP to the site set in FTP Login; the
+    ' code asks for active mode, so this small server opens the data connection back to the port
+    ' the program names.
+    <Fact>
+    Public Sub FinishedLogIsUploadedToTheFtpSite()
+        Dim log As String = TempPath("Run3.csv")
+        File.WriteAllText(log, "Date,Time,Zone 1" & vbCrLf & "12182026,0701:00,150.0" & vbCrLf)
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim said As New List(Of String)
+        Dim stored As String = Nothing
+        Dim server = Task.Run(Sub()
+                                  Using client = listener.AcceptTcpClient(), stream = client.GetStream(),
+                                        reader As New StreamReader(stream), writer As New StreamWriter(stream) With {.AutoFlush = True, .NewLine = vbCrLf}
+                                      writer.WriteLine("220 ready")
+                                      Dim dataPort As IPEndPoint = Nothing
+                                      Do
+                                          Dim line As String = reader.ReadLine()
+                                          If line Is Nothing Then Exit Do
+                                          said.Add(line)
+                                          Dim verb = line.Split(" "c)(0).ToUpperInvariant()
+                                          If verb = "USER" Then
+                                              writer.WriteLine("331 password")
+                                          ElseIf verb = "PASS" Then
+                                              writer.WriteLine("230 logged in")
+                                          ElseIf verb = "PWD" Then
+                                              writer.WriteLine("257 ""/""")
+                                          ElseIf verb = "PORT" Then
+                                              Dim n = line.Substring(5).Split(","c).Select(Function(x) CInt(x)).ToArray()
+                                              dataPort = New IPEndPoint(IPAddress.Parse($"{n(0)}.{n(1)}.{n(2)}.{n(3)}"), n(4) * 256 + n(5))
+                                              writer.WriteLine("200 PORT ok")
+                                          ElseIf verb = "STOR" Then
+                                              Using data As New TcpClient()
+                                                  data.Connect(dataPort)
+                                                  writer.WriteLine("150 opening")
+                                                  stored = New StreamReader(data.GetStream()).ReadToEnd()
+                                              End Using
+                                              writer.WriteLine("226 stored")
+                                          ElseIf verb = "QUIT" Then
+                                              writer.WriteLine("221 bye") : Exit Do
+                                          Else
+                                              writer.WriteLine("200 ok")
+                                          End If
+                                      Loop
+                                  End Using
+                              End Sub)
+        Using login As New FTPLogin(), main As New Main1()
+            login.Show()
+            login.Controls.Find("FTPSiteTxBx", True).Single().Text = "ftp://127.0.0.1"
+            login.Controls.Find("FTPUserNameTxBx", True).Single().Text = "oven"
+            login.Controls.Find("FTPPasswordTxBx", True).Single().Text = "kiln"
+            login.Controls.Find("PortTxBx", True).Single().Text = CType(listener.LocalEndpoint, IPEndPoint).Port.ToString()
+            CType(login.Controls.Find("ReturnBtn", True).Single(), Windows.Forms.Button).PerformClick()
+            main.DataLogSettingsTemp = New DataLogSettings With {.FTPChkBx = True}
+            GetType(Main1).GetField("DataLogFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(main, log)
+            GetType(Main1).GetMethod("HandleFTPUpload", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, Nothing)
+        End Using
+        server.Wait(5000)
+        listener.Stop()
+        Assert.Contains("USER oven", said)
+        Assert.Contains("PASS kiln", said)
+        Assert.Contains(said, Function(l) l.StartsWith("STOR ") AndAlso l.EndsWith("Run3.csv"))
+        Assert.Equal(File.ReadAllText(log), stored)
     End Sub
 End Class
