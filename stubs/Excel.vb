@@ -84,7 +84,7 @@ Namespace Microsoft.Office.Interop.Excel
     Public Class Sheets
         Inherits List(Of Worksheet)
         ' Sheets are numbered from 1, as in Excel.
-        Default Public Overloads ReadOnly Property Item(index As Object) As Object
+        Default Public Shadows ReadOnly Property Item(index As Integer) As Object
             Get
                 Return MyBase.Item(CInt(index) - 1)
             End Get

@@ -2,6 +2,7 @@ Imports System.Data
 Imports System.Windows.Forms
 
 Public Class ScreensTests
+    Implements IDisposable
     ' A controller's holding registers, as the MCT4 downloader reaches them through IModbusClient.
     Private Class RegisterMap
         Implements IModbusClient
@@ -213,11 +214,35 @@ Public Class ScreensTests
     ' Slot n as the start wires it (SelectForm.Used hands these to each form of the slot): its
     ' settings, its panel named ControlMainN, and MainStartup's connection N pointed at a
     ' controller stand-in on 127.0.0.(60+n).
-    Private Shared Function Slot(n As Integer, controller As ControllerStandIn.ModbusController) As Main1
+    Private Shared Function MainWindow() As MainStartup
         Dim project = GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MyProject")
         Dim forms = project.GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
-        Dim window = forms.GetType().GetProperty("MainStartup").GetValue(forms)
-        Dim port = CType(window.GetType().GetProperty("AxMbaxp" & n, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(window), AxMBAXPLib.AxMbaxp)
+        Return CType(forms.GetType().GetProperty("MainStartup").GetValue(forms), MainStartup)
+    End Function
+
+    Private ReadOnly Slots As New List(Of Integer)
+
+    Private Shared Function Port(n As Integer) As AxMBAXPLib.AxMbaxp
+        Dim window = MainWindow()
+        Return CType(window.GetType().GetProperty("AxMbaxp" & n, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(window), AxMBAXPLib.AxMbaxp)
+    End Function
+
+    ' After each job its slots are switched off as on removing a controller: the panel's timers stop
+    ' and the connection polls no more.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each n In Slots
+            Dim panel = GetType(MainStartup).GetField("ControlMain" & n).GetValue(Nothing)
+            For Each timer In GetType(Main1).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(Timer))
+                CType(timer.GetValue(panel), Timer)?.Stop()
+            Next
+            DisableComs.Address(Port(n), Nothing, New SetupInfo())
+        Next
+    End Sub
+
+    Private Function Slot(n As Integer, controller As ControllerStandIn.ModbusController) As Main1
+        Slots.Add(n)
+        Dim window = MainWindow()
+        Dim port = ScreensTests.Port(n)
         ' The poll rates the start sets.
         window.GetType().GetMethod("ConfigureUpdateRates", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(window, Nothing)
         port.Connection = 0 : port.IPAddr1 = 127 : port.IPAddr2 = 0 : port.IPAddr3 = 0 : port.IPAddr4 = CShort(60 + n) : port.ConnectTimeout = 1000
@@ -266,6 +291,7 @@ Public Class ScreensTests
     Private Class User
         Implements IDisposable
         Private ReadOnly Entries As New Queue(Of String)
+        Public ReadOnly Files As New Queue(Of String)
         Private WithEvents Poll As New Timer With {.Interval = 50}
         Public Sub New(ParamArray typed As String())
             Array.ForEach(typed, AddressOf Entries.Enqueue)
@@ -274,6 +300,16 @@ Public Class ScreensTests
         Private Sub Poll_Tick(sender As Object, e As EventArgs) Handles Poll.Tick
             For Each f In Application.OpenForms.Cast(Of Form)().ToList()
                 If f.GetType().Name = "MessageBoxForm" Then f.DialogResult = DialogResult.Yes
+                If f.GetType().Name = "DialogForm" AndAlso f.Visible AndAlso Files.Count > 0 Then
+                    Dim dialog = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                    Dim field = Function(name As String) GetType(FileDialog).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)
+                    CType(field("fileNameComboBox"), ComboBox).Text = Files.Dequeue()
+                    CType(field("openSaveButton"), Button).PerformClick()
+                End If
+                If TypeOf f Is ProfileEditSelection AndAlso f.Visible Then
+                    Find(Of CheckBox)(f, "WELVIMEXChkBx").Checked = True
+                    f.Close()
+                End If
                 If TypeOf f Is Keyboard1 AndAlso f.Visible AndAlso Entries.Count > 0 Then
                     Find(Of TextBox)(f, "Display1").Text = Entries.Dequeue()
                     f.DialogResult = DialogResult.OK
@@ -369,8 +405,11 @@ Public Class ScreensTests
             Click(Find(Of ToolStripMenuItem)(panel, "OpenLoopDetectAlarmsMenuItem"))
             Dim form = Opened(Of OpenLoop)("Open Loop Detect Alarm 15")
             Assert.Equal("Open Loop Detect Disabled", Find(Of Control)(form, "OpenLoopStatusLbl2").Text)
-            Find(Of CheckBox)(form, "OpenLoopEnableCkBx2").Checked = True
+            Dim detect = Find(Of CheckBox)(form, "OpenLoopEnableCkBx2")
+            detect.Checked = True
             Assert.Equal(106US, controller.Register(1, 2922))
+            detect.Checked = False
+            Assert.Equal(59US, controller.Register(1, 2922))
             Find(Of Control)(form, "LoopTimeTxBx2").Text = "120"
             Find(Of Control)(form, "LoopDevTxBx2").Text = "15"
             Click(Find(Of Control)(form, "ReturnBtn"))
@@ -425,5 +464,37 @@ Public Class ScreensTests
                 Assert.Equal(123, CInt(Saved(18).AInLeftPos11))
             End Using
         End Using
+    End Sub
+    ' The off-line editor, as the main window's Profile Editor menu opens it (for a WELVIMEX).
+    <Fact>
+    Public Sub OffLineProfileIsCreatedExportedToFileAndExcelAndImportedAgain()
+        Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
+        Using user As New User()
+            ' A supervisor allowed to edit profiles off line is logged in.
+            MainStartup.Menus.SupOfflineProfileBtn = True
+            Display.StartUpSupMenus()
+            Click(Find(Of ToolStripMenuItem)(MainWindow(), "ProfileEditorMenuItem"))
+            Using editor = Opened(Of ProfileEditor)("Profile Editor Main")
+                Dim view As IProfileEditor = editor
+                Click(Find(Of Control)(editor, "CreateProfileBtn"))
+                Find(Of ComboBox)(editor, "StepTypeCmboBx").SelectedItem = "Ramp Time"
+                view.ProfileNameTxBx.Text = "Cure"
+                user.Files.Enqueue(IO.Path.Combine(folder, "cure.xml"))
+                Click(Find(Of Control)(editor, "ExportBtn"))
+                user.Files.Enqueue(IO.Path.Combine(folder, "cure.xls"))
+                Click(Find(Of Control)(editor, "ExcelExportBtn"))
+                Dim sheet = IO.File.ReadAllText(IO.Path.Combine(folder, "cure.xls"))
+                Assert.Contains("Cure Profile Table", sheet)
+                Assert.Contains("Ramp Time", sheet)
+
+                Click(Find(Of Control)(editor, "CreateProfileBtn"))
+                Assert.Equal({"NewProfile", "Select Step Type"}, {view.ProfileNameTxBx.Text, view.StepLstBx.Items(0)})
+                user.Files.Enqueue(IO.Path.Combine(folder, "cure.xml"))
+                Click(Find(Of Control)(editor, "ImportBtn"))
+                Assert.Equal("Cure", view.ProfileNameTxBx.Text)
+                Assert.Equal({"Ramp Time"}, view.StepLstBx.Items.Cast(Of String)())
+            End Using
+        End Using
+        IO.Directory.Delete(folder, True)
     End Sub
 End Class
