@@ -246,7 +246,7 @@ Public Class ScreensTests
         ' The poll rates the start sets.
         window.GetType().GetMethod("ConfigureUpdateRates", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(window, Nothing)
         port.Connection = 0 : port.IPAddr1 = 127 : port.IPAddr2 = 0 : port.IPAddr3 = 0 : port.IPAddr4 = CShort(60 + n) : port.ConnectTimeout = 1000
-        GetType(MainStartup).GetField("SetupInfo" & n).SetValue(Nothing, New SetupInfo With {.NetworkAddr = 1, .WelvimexNumber = n})
+        GetType(MainStartup).GetField("SetupInfo" & n).SetValue(Nothing, New SetupInfo With {.NetworkAddr = 1, .WelvimexNumber = n, .WELVIMEXRowNumber = CShort(n - 1)})
         controller.Start()
         Dim panel = CType(GetType(MainStartup).GetField("ControlMain" & n).GetValue(Nothing), Main1)
         panel.Name = "ControlMain" & n
@@ -496,5 +496,24 @@ Public Class ScreensTests
             End Using
         End Using
         IO.Directory.Delete(folder, True)
+    End Sub
+    <Fact>
+    Public Sub OverTemperatureLimitShowsTheStatusThePollReads()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.79"), user As New User()
+            Dim panel = Slot(19, controller)
+            Dim run = Sub(name As String) GetType(Main1).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel, If(name.EndsWith("Tick"), {Nothing, EventArgs.Empty}, Nothing))
+            ' The panel's load hands it the slot's settings and builds the table the poll fills.
+            run("InitializeChartAndCommunication")
+            run("CreateWELVIMEXDataTables")
+            Click(Find(Of ToolStripMenuItem)(panel, "LimitMenuItem"))
+            Using form = Opened(Of Limit)("Limit 19")
+                panel.WELVIMEXDataTable.Rows(0)("LimitState1") = 51
+                run("MediumUpdateTimer_Tick")
+                Assert.Equal({"High Limit", "High Limit"}, {Find(Of Control)(form, "LimitStatusLbl1").Text, Find(Of Control)(panel, "LimitStatus1").Text})
+                panel.WELVIMEXDataTable.Rows(0)("LimitState1") = 61
+                run("MediumUpdateTimer_Tick")
+                Assert.Equal("Safe", Find(Of Control)(form, "LimitStatusLbl1").Text)
+            End Using
+        End Using
     End Sub
 End Class
