@@ -645,11 +645,14 @@ Partial Public Class Setup
 
     ''' <summary>
     ''' The form starts on its Comms page alone (EnableSetupTabs adds the others once a controller
-    ''' answers), with the PC's IPv4 addresses and serial ports listed.
+    ''' answers), with the serial ports and, when scanning is on, the PC's IPv4 addresses listed.
     ''' </summary>
     Private Sub Setup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         SetupTab.TabPages.Clear()
         SetupTab.TabPages.Add(Comms)
+        If Not MainStartup.ScanEnabled Then
+            IPNoteLblF.Visible = False : IPLabelGrpBx.Visible = False : IpInfoLbl.Visible = False : OrLbl.Visible = False
+        End If
         ScanErrorFlag = Not MainStartup.ScanEnabled
         ScannedArray = IParray.Where(Function(a) a.IndexOf(":") = -1).ToArray()
         PopulateIPAddresses()
