@@ -292,6 +292,8 @@ Public Class ScreensTests
         Implements IDisposable
         Private ReadOnly Entries As New Queue(Of String)
         Public ReadOnly Files As New Queue(Of String)
+        ' What the operator does in a window the program shows modally, before closing it.
+        Public WorkIn As Action(Of Form)
         Private WithEvents Poll As New Timer With {.Interval = 50}
         Public Sub New(ParamArray typed As String())
             Array.ForEach(typed, AddressOf Entries.Enqueue)
@@ -309,6 +311,15 @@ Public Class ScreensTests
                 If TypeOf f Is ProfileEditSelection AndAlso f.Visible Then
                     Find(Of CheckBox)(f, "WELVIMEXChkBx").Checked = True
                     f.Close()
+                End If
+                If WorkIn IsNot Nothing AndAlso f.Modal AndAlso f.Visible AndAlso f.GetType().Name <> "MessageBoxForm" Then
+                    Dim work = WorkIn
+                    WorkIn = Nothing
+                    ' Posted, so that this timer goes on answering the boxes the work opens.
+                    f.BeginInvoke(Sub()
+                                      work(f)
+                                      f.Close()
+                                  End Sub)
                 End If
                 If TypeOf f Is Keyboard1 AndAlso f.Visible AndAlso Entries.Count > 0 Then
                     Find(Of TextBox)(f, "Display1").Text = Entries.Dequeue()
@@ -514,6 +525,32 @@ Public Class ScreensTests
                 run("MediumUpdateTimer_Tick")
                 Assert.Equal("Safe", Find(Of Control)(form, "LimitStatusLbl1").Text)
             End Using
+        End Using
+    End Sub
+    <Fact>
+    Public Sub PanelProfileEditorSendsAProfileToTheController()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.80"), user As New User()
+            Dim panel = Slot(20, controller)
+            GetType(Main1).GetMethod("InitializeChartAndCommunication", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel, Nothing)
+            user.WorkIn = Sub(f)
+                              Dim view As IProfileEditor = CType(f, IProfileEditor)
+                              ' The steps as the editor inserts them, then edited.
+                              Dim profile = view.GetProfile()
+                              Dim steps As New UndoRedoManager()
+                              steps.ExecuteCommand(New InsertStepCommand(profile, 0, "Ramp Time"))
+                              steps.ExecuteCommand(New InsertStepCommand(profile, 1, "End"))
+                              profile.Rows(0)("Hours") = 2
+                              profile.Rows(0)("TargetSP1") = 250
+                              view.TempProfile = profile
+                              view.ProfileNameTxBx.Text = "Cure"
+                              Click(Find(Of Control)(f, "UpdateControllerBtn"))
+                          End Sub
+            Click(Find(Of ToolStripMenuItem)(panel, "ProfilesMenuItem"))
+            ' The first free profile, its name, then step 1 (a ramp of 2 h to 250) and step 2 (the end).
+            Assert.Equal(1US, controller.Register(1, 18888))
+            Assert.Equal("Cure", String.Concat(Enumerable.Range(18606, 4).Select(Function(a) ChrW(controller.Register(1, a)))))
+            Assert.Equal({1928US, 2US, 27US}, {controller.Register(1, 19094), controller.Register(1, 19096), controller.Register(1, 19094 + 170)})
+            Assert.Equal(250.0F, Float(controller, 19114))
         End Using
     End Sub
 End Class
