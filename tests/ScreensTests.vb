@@ -236,6 +236,8 @@ Public Class ScreensTests
                 CType(timer.GetValue(panel), Timer)?.Stop()
             Next
             DisableComs.Address(Port(n), Nothing, New SetupInfo())
+            ' The slot's settings, saved by a job, hold only what the test set: another class's start would read them.
+            IO.File.Delete(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings", $"SettingsWELVIMEX{n}.XML"))
         Next
     End Sub
 
