@@ -211,9 +211,6 @@ Public Class ScreensTests
             Assert.Equal(2US, controller.Register(1, 16558))
         End Using
     End Sub
-    ' Slot n as the start wires it (SelectForm.Used hands these to each form of the slot): its
-    ' settings, its panel named ControlMainN, and MainStartup's connection N pointed at a
-    ' controller stand-in on 127.0.0.(60+n).
     Private Shared Function MainWindow() As MainStartup
         Dim project = GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MyProject")
         Dim forms = project.GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
@@ -239,6 +236,9 @@ Public Class ScreensTests
         Next
     End Sub
 
+    ' Slot n as the start wires it (SelectForm.Used hands these to each form of the slot): its
+    ' settings, its panel named ControlMainN, and MainStartup's connection N pointed at a
+    ' controller stand-in on 127.0.0.(60+n).
     Private Function Slot(n As Integer, controller As ControllerStandIn.ModbusController) As Main1
         Slots.Add(n)
         Dim window = MainWindow()
@@ -278,6 +278,7 @@ Public Class ScreensTests
             End Using
         End Using
     End Sub
+
     Private Shared Sub Click(item As Object)
         If TypeOf item Is ToolStripItem Then
             CType(item, ToolStripItem).PerformClick()
@@ -287,7 +288,8 @@ Public Class ScreensTests
     End Sub
 
     ' The operator at the program's dialogs while a job runs: message boxes are answered Yes, the
-    ' on-screen keyboard gets the next of the given entries.
+    ' on-screen keyboard gets the next of the given entries, a file dialog the next file name, the
+    ' off-line editor's controller choice is a WELVIMEX.
     Private Class User
         Implements IDisposable
         Private ReadOnly Entries As New Queue(Of String)
