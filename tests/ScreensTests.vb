@@ -294,8 +294,9 @@ Public Class ScreensTests
         Implements IDisposable
         Private ReadOnly Entries As New Queue(Of String)
         Public ReadOnly Files As New Queue(Of String)
-        ' What the operator does in a window the program shows modally, before closing it.
-        Public WorkIn As Action(Of Form)
+        ' What the operator does in a window the program shows modally, once it is ready (True when
+        ' done), before closing it.
+        Public WorkIn As Func(Of Form, Boolean)
         Private WithEvents Poll As New Timer With {.Interval = 50}
         Public Sub New(ParamArray typed As String())
             Array.ForEach(typed, AddressOf Entries.Enqueue)
@@ -317,11 +318,18 @@ Public Class ScreensTests
                 If WorkIn IsNot Nothing AndAlso f.Modal AndAlso f.Visible AndAlso f.GetType().Name <> "MessageBoxForm" Then
                     Dim work = WorkIn
                     WorkIn = Nothing
-                    ' Posted, so that this timer goes on answering the boxes the work opens.
-                    f.BeginInvoke(Sub()
-                                      work(f)
-                                      f.Close()
-                                  End Sub)
+                    ' A timer of its own, so that this one goes on answering the boxes the work opens.
+                    Dim turn As New Timer With {.Interval = 100}
+                    AddHandler turn.Tick, Sub()
+                                              turn.Stop()
+                                              If Not work(f) Then
+                                                  turn.Start()
+                                                  Return
+                                              End If
+                                              turn.Dispose()
+                                              f.Close()
+                                          End Sub
+                    turn.Start()
                 End If
                 If TypeOf f Is Keyboard1 AndAlso f.Visible AndAlso Entries.Count > 0 Then
                     Find(Of TextBox)(f, "Display1").Text = Entries.Dequeue()
@@ -530,12 +538,17 @@ Public Class ScreensTests
         End Using
     End Sub
     <Fact>
-    Public Sub PanelProfileEditorSendsAProfileToTheController()
+    Public Sub PanelProfileEditorSendsAProfileToAnEmptySlotAndDeletesIt()
         Using controller As New ControllerStandIn.ModbusController("127.0.0.80"), user As New User()
             Dim panel = Slot(20, controller)
             GetType(Main1).GetMethod("InitializeChartAndCommunication", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel, Nothing)
-            user.WorkIn = Sub(f)
+            ' The controller's map: slot 1 holds profile 1.
+            controller.Register(1, 48002) = 1
+            Dim listed As String = Nothing, sent As UShort
+            user.WorkIn = Function(f)
                               Dim view As IProfileEditor = CType(f, IProfileEditor)
+                              If view.ProfileLstBx.Items.Count < 40 Then Return False
+                              view.ProfileLstBx.SelectedIndex = 0
                               ' The steps as the editor inserts them, then edited.
                               Dim profile = view.GetProfile()
                               Dim steps As New UndoRedoManager()
@@ -546,13 +559,19 @@ Public Class ScreensTests
                               view.TempProfile = profile
                               view.ProfileNameTxBx.Text = "Cure"
                               Click(Find(Of Control)(f, "UpdateControllerBtn"))
-                          End Sub
+                              listed = view.ProfileLstBx.Items(0).ToString()
+                              sent = controller.Register(1, 18890)
+                              Click(Find(Of Control)(f, "DeleteProfileBtn"))
+                              Return True
+                          End Function
             Click(Find(Of ToolStripMenuItem)(panel, "ProfilesMenuItem"))
-            ' The first free profile, its name, then step 1 (a ramp of 2 h to 250) and step 2 (the end).
-            Assert.Equal(1US, controller.Register(1, 18888))
+            ' Profile 1 takes the name and the steps: a ramp of 2 h to 250, then the end.
+            Assert.Equal({"1:Cure", "1375"}, {listed, CStr(sent)})
             Assert.Equal("Cure", String.Concat(Enumerable.Range(18606, 4).Select(Function(a) ChrW(controller.Register(1, a)))))
             Assert.Equal({1928US, 2US, 27US}, {controller.Register(1, 19094), controller.Register(1, 19096), controller.Register(1, 19094 + 170)})
             Assert.Equal(250.0F, Float(controller, 19114))
+            ' Deleting clears profile 1 on the controller.
+            Assert.Equal({1US, 1772US}, {controller.Register(1, 18888), controller.Register(1, 18890)})
         End Using
     End Sub
 End Class
