@@ -8,10 +8,10 @@ Public Class MCT4ProgramDownloader
     Public Const StepBase As Integer = 3010            ' step n starts at StepBase + (n - 1) * StepSize
     Public Const StepSize As Integer = 10
     Public Const MaxSteps As Integer = 100
-    Public Const ControlAddr As Integer = 2990         ' command, start step
-    Public Const CmdStop As Integer = 0
-    Public Const CmdRun As Integer = 1
-    Public Const CmdHold As Integer = 2
+    Public Const ControlAddr As Integer = 14           ' start step, then run control (Address.MCRCReg), as the panel writes them
+    Public Const CmdRun As Integer = 0
+    Public Const CmdHold As Integer = 1
+    Public Const CmdStop As Integer = 2
 
     Private ReadOnly _client As IModbusClient
 
@@ -67,14 +67,14 @@ Public Class MCT4ProgramDownloader
     End Function
 
     Public Function StartProgram(Optional startStep As Integer = 1) As Boolean
-        Return _client.WriteMultipleRegisters(ControlAddr, {CmdRun, startStep})
+        Return _client.WriteMultipleRegisters(ControlAddr, {startStep, CmdRun})
     End Function
 
     Public Function StopProgram() As Boolean
-        Return _client.WriteMultipleRegisters(ControlAddr, {CmdStop})
+        Return _client.WriteMultipleRegisters(ControlAddr + 1, {CmdStop})
     End Function
 
     Public Function HoldProgram() As Boolean
-        Return _client.WriteMultipleRegisters(ControlAddr, {CmdHold})
+        Return _client.WriteMultipleRegisters(ControlAddr + 1, {CmdHold})
     End Function
 End Class

@@ -55,11 +55,12 @@ Public Class ScreensTests
         Assert.Equal(CInt(StepType.EndStep), r(step1 + 20))
 
         Assert.True(manager.StartProgram(1))
-        Assert.Equal({MCT4ProgramDownloader.CmdRun, 1}, {r(MCT4ProgramDownloader.ControlAddr), r(MCT4ProgramDownloader.ControlAddr + 1)})
+        ' Start step and run control as the panel writes them (registers 14 and 15).
+        Assert.Equal({1, 0}, {r(14), r(15)})
         manager.HoldProgram()
-        Assert.Equal(MCT4ProgramDownloader.CmdHold, r(MCT4ProgramDownloader.ControlAddr))
+        Assert.Equal(1, r(15))
         manager.StopProgram()
-        Assert.Equal(MCT4ProgramDownloader.CmdStop, r(MCT4ProgramDownloader.ControlAddr))
+        Assert.Equal(2, r(15))
     End Sub
 
     <Fact>
