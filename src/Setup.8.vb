@@ -39,12 +39,6 @@ Partial Public Class Setup
                     Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData),
                     "ProcessView\Settings")
 
-                ' When IPLbl1F's text is exactly "Label4", the tick returns before any scan or
-                ' slot reservation. The handler is still reattached by the Finally block.
-                If IPLbl1F?.Text = "Label4" Then
-                    'discovery already done just return
-                    Exit Sub
-                End If
                 'start searching for IP address and RS232 connections
                 ScanLbl1.Visible = False
                 Dim Scan_Number As Integer  ' keeps track of highest WELVIMEX Name number available on list
@@ -85,7 +79,12 @@ Partial Public Class Setup
                     End Try
                 End If
                 Check_Settings = False
-
+                ' When IPLbl1F's text is exactly "Label4", the tick returns after the slot
+                ' reservation and before any scan. The handler is still reattached by the Finally block.
+                If IPLbl1F?.Text = "Label4" Then
+                    'discovery already done just return
+                    Exit Sub
+                End If
 
                 'This logic we will try not to loop
                 Try

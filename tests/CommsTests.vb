@@ -294,18 +294,31 @@ Public Class CommsTests
         Return Nothing
     End Function
 
-    ' Job: a supervisor adds a PM (Ethernet, its address on the keypad, units F) and a D4T through
-    ' their setup forms; both are saved, the PM is listed in the network view, and Settings > Comms
-    ' moves the PM to another address.
+    ' Job: a supervisor adds a WELVIMEX, a PM (Ethernet, units F) and a D4T through their setup
+    ' forms, each address typed on the keypad; all are saved, the WELVIMEX and the PM are listed in
+    ' the network view, and Settings > Comms moves the PM to another address.
     <Fact>
     Public Sub ControllersAddedThroughTheirSetupFormsAreSavedAndTheirAddressEdited()
-        Using pm As New ModbusController("127.0.0.9"), moved As New ModbusController("127.0.0.10"), d4t As New ModbusController("127.0.0.82"), user As New Operator1()
-            pm.Start()
-            moved.Start()
-            d4t.Start()
+        Using welvimex As New ModbusController("127.0.0.81"), pm As New ModbusController("127.0.0.9"), moved As New ModbusController("127.0.0.10"),
+              d4t As New ModbusController("127.0.0.82"), user As New Operator1()
+            For Each controller In {welvimex, pm, moved, d4t}
+                controller.Start()
+            Next
             pm.Register(1, 1838) = 30US ' a PM answers its identity register with 30 or 15
             Dim main = Started()
             LogInSupervisor()
+            Dim grid = C(Of DataGridView)(main, "DataGridView1")
+            Dim Listed = Function(address As String) grid.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells("NetworkAddress").Value) = address)
+
+            C(Of ToolStripMenuItem)(main, "AddWELVIMEXMenuItem").PerformClick()
+            Dim setup = Forms(Of Setup)("Setup")
+            Pump(6) ' the Communications page's first scan tick claims the controller's slot
+            user.Typed.Enqueue("127.0.0.81")
+            C(Of Button)(setup, "IPaddressBtn").PerformClick()
+            C(Of Button)(setup, "ExitButton").PerformClick()
+            Assert.True(Listed("127.0.0.81"))
+            Assert.NotNull(Saved("127.0.0.81"))
+
             C(Of ToolStripMenuItem)(main, "AddNewPMMenuItem").PerformClick()
             Dim pmForm = Forms(Of PM_Setup)("PM_Setup")
             C(Of CheckBox)(pmForm, "ModbusRTUCkBx").Checked = False
@@ -314,7 +327,6 @@ Public Class CommsTests
             Assert.Contains(user.Said, Function(s) s.Contains("PM or RUI Connection Sucessful"))
             C(Of TextBox)(pmForm, "UnitsTxBx1").Text = "F"
             C(Of Button)(pmForm, "ExitButton").PerformClick()
-            Dim grid = C(Of DataGridView)(main, "DataGridView1")
             Dim row = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("NetworkAddress").Value) = "127.0.0.9")
             Assert.Equal(ChrW(176) & "F", Saved("127.0.0.9").Unit1)
 
@@ -332,7 +344,7 @@ Public Class CommsTests
             user.Typed.Enqueue("127.0.0.10")
             C(Of Button)(comms, "IPaddressBtn").PerformClick()
             C(Of Button)(comms, "ExitButton").PerformClick()
-            Assert.Contains(grid.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("NetworkAddress").Value) = "127.0.0.10")
+            Assert.True(Listed("127.0.0.10"))
             Assert.Equal(ChrW(176) & "F", Saved("127.0.0.10").Unit1)
             KillComs.Now()
             For Each file In IO.Directory.GetFiles(SettingsFolder, "SettingsWELVIMEX*.XML")
