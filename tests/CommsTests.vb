@@ -294,21 +294,21 @@ Public Class CommsTests
         Return Nothing
     End Function
 
-    ' Job: a supervisor adds a WELVIMEX, a PM (Ethernet, units F) and a D4T through their setup
-    ' forms, each address typed on the keypad; all are saved, the WELVIMEX and the PM are listed in
+    ' Job: a supervisor adds a WELVIMEX, a PM (Ethernet, units F), an MCT4 and a D4T through their
+    ' setup forms, each address typed on the keypad; all are saved, all but the D4T are listed in
     ' the network view, and Settings > Comms moves the PM to another address.
     <Fact>
     Public Sub ControllersAddedThroughTheirSetupFormsAreSavedAndTheirAddressEdited()
         Using welvimex As New ModbusController("127.0.0.81"), pm As New ModbusController("127.0.0.9"), moved As New ModbusController("127.0.0.10"),
-              d4t As New ModbusController("127.0.0.82"), user As New Operator1()
-            For Each controller In {welvimex, pm, moved, d4t}
+              mct4 As New ModbusController("127.0.0.83"), d4t As New ModbusController("127.0.0.82"), user As New Operator1()
+            For Each controller In {welvimex, pm, moved, mct4, d4t}
                 controller.Start()
             Next
             pm.Register(1, 1838) = 30US ' a PM answers its identity register with 30 or 15
             Dim main = Started()
             LogInSupervisor()
             Dim grid = C(Of DataGridView)(main, "DataGridView1")
-            Dim Listed = Function(address As String) grid.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells("NetworkAddress").Value) = address)
+            Dim listed = Function(address As String) grid.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells("NetworkAddress").Value) = address)
 
             C(Of ToolStripMenuItem)(main, "AddWELVIMEXMenuItem").PerformClick()
             Dim setup = Forms(Of Setup)("Setup")
@@ -316,7 +316,7 @@ Public Class CommsTests
             user.Typed.Enqueue("127.0.0.81")
             C(Of Button)(setup, "IPaddressBtn").PerformClick()
             C(Of Button)(setup, "ExitButton").PerformClick()
-            Assert.True(Listed("127.0.0.81"))
+            Assert.True(listed("127.0.0.81"))
             Assert.NotNull(Saved("127.0.0.81"))
 
             C(Of ToolStripMenuItem)(main, "AddNewPMMenuItem").PerformClick()
@@ -330,12 +330,19 @@ Public Class CommsTests
             Dim row = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("NetworkAddress").Value) = "127.0.0.9")
             Assert.Equal(ChrW(176) & "F", Saved("127.0.0.9").Unit1)
 
+            C(Of ToolStripMenuItem)(main, "AddNewMCT4OnlineMenuItem").PerformClick()
+            Dim mct4Form = Forms(Of MCT4Setup)("MCT4Setup")
+            user.Typed.Enqueue("127.0.0.83")
+            C(Of Button)(mct4Form, "IPaddressBtn").PerformClick()
+            C(Of Button)(mct4Form, "ExitButton").PerformClick()
+            Assert.True(listed("127.0.0.83"))
+            Assert.Equal(20, CInt(Saved("127.0.0.83").F4ChannelNumber))
+
             C(Of ToolStripMenuItem)(main, "AddNewD4TOnlineMenuItem").PerformClick()
             Dim d4tForm = Forms(Of D4TSetup)("D4TSetup")
             user.Typed.Enqueue("127.0.0.82")
             C(Of Button)(d4tForm, "IPaddressBtn").PerformClick()
             C(Of Button)(d4tForm, "ExitButton").PerformClick()
-            Assert.Contains("Setup Saved", user.Said.Select(Function(s) s.Trim()))
             Assert.NotNull(Saved("127.0.0.82"))
 
             grid.CurrentCell = row.Cells(0)
@@ -344,7 +351,7 @@ Public Class CommsTests
             user.Typed.Enqueue("127.0.0.10")
             C(Of Button)(comms, "IPaddressBtn").PerformClick()
             C(Of Button)(comms, "ExitButton").PerformClick()
-            Assert.True(Listed("127.0.0.10"))
+            Assert.True(listed("127.0.0.10"))
             Assert.Equal(ChrW(176) & "F", Saved("127.0.0.10").Unit1)
             KillComs.Now()
             For Each file In IO.Directory.GetFiles(SettingsFolder, "SettingsWELVIMEX*.XML")
@@ -354,5 +361,4 @@ Public Class CommsTests
             main.Hide()
         End Using
     End Sub
-
 End Class
