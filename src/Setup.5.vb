@@ -49,6 +49,7 @@ Partial Public Class Setup
                     ' from channel 0, because the save and polling calls that follow key on these
                     ' values.
                     SetupInfoTemp.WelvimexNumber = Test17
+                    SetupInfoTemp.WELVIMEXRowNumber = Test17 - 1
                     SetupInfoTemp.F4ChannelNumber = 0
                     SaveSettings.SaveSetupValues(SetupInfoTemp, ControlMain, Menu11)
                     SetupExit2.Init(SetupInfoTemp, ControlMain, Me)

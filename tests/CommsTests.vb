@@ -294,7 +294,7 @@ Public Class CommsTests
         Return Nothing
     End Function
 
-    ' Job: a supervisor adds a WELVIMEX, a PM (Ethernet, units F), an MCT4 and a D4T through their
+    ' Job: a supervisor adds a PM (Ethernet, units F), a WELVIMEX, an MCT4 and a D4T through their
     ' setup forms, each address typed on the keypad; all are saved, all but the D4T are listed in
     ' the network view, and Settings > Comms moves the PM to another address.
     <Fact>
@@ -305,19 +305,15 @@ Public Class CommsTests
                 controller.Start()
             Next
             pm.Register(1, 1838) = 30US ' a PM answers its identity register with 30 or 15
+            ' A WELVIMEX's part number, one character a register from 16 (character 11 is its loop
+            ' configuration), of unit 0: the Ethernet path sets no Modbus address.
+            For i = 0 To 14
+                welvimex.Register(0, 16 + i) = CUShort(AscW("F4T1D1AAAAA1AAA"(i)))
+            Next
             Dim main = Started()
             LogInSupervisor()
             Dim grid = C(Of DataGridView)(main, "DataGridView1")
             Dim listed = Function(address As String) grid.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells("NetworkAddress").Value) = address)
-
-            C(Of ToolStripMenuItem)(main, "AddWELVIMEXMenuItem").PerformClick()
-            Dim setup = Forms(Of Setup)("Setup")
-            Pump(6) ' the Communications page's first scan tick claims the controller's slot
-            user.Typed.Enqueue("127.0.0.81")
-            C(Of Button)(setup, "IPaddressBtn").PerformClick()
-            C(Of Button)(setup, "ExitButton").PerformClick()
-            Assert.True(listed("127.0.0.81"))
-            Assert.NotNull(Saved("127.0.0.81"))
 
             C(Of ToolStripMenuItem)(main, "AddNewPMMenuItem").PerformClick()
             Dim pmForm = Forms(Of PM_Setup)("PM_Setup")
@@ -329,6 +325,15 @@ Public Class CommsTests
             C(Of Button)(pmForm, "ExitButton").PerformClick()
             Dim row = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("NetworkAddress").Value) = "127.0.0.9")
             Assert.Equal(ChrW(176) & "F", Saved("127.0.0.9").Unit1)
+
+            C(Of ToolStripMenuItem)(main, "AddWELVIMEXMenuItem").PerformClick()
+            Dim setup = Forms(Of Setup)("Setup")
+            Pump(6) ' the Communications page's first scan tick claims the controller's slot
+            user.Typed.Enqueue("127.0.0.81")
+            C(Of Button)(setup, "IPaddressBtn").PerformClick()
+            C(Of Button)(setup, "ExitButton").PerformClick()
+            Assert.True(listed("127.0.0.81") And listed("127.0.0.9"))
+            Assert.NotNull(Saved("127.0.0.81"))
 
             C(Of ToolStripMenuItem)(main, "AddNewMCT4OnlineMenuItem").PerformClick()
             Dim mct4Form = Forms(Of MCT4Setup)("MCT4Setup")
