@@ -14,6 +14,122 @@ Public Class DataTests
         Return parent.Controls.Cast(Of Windows.Forms.Control)().SelectMany(Function(c) AllControls(c).Prepend(c))
     End Function
 
+    ' A form's designer control or timer, which are Friend.
+    Private Shared Function Member(Of T)(owner As Object, name As String) As T
+        Return CType(owner.GetType().GetProperty(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(owner), T)
+    End Function
+
+    ' The program's own default form instances (Program.Main shows MainStartup's).
+    Private Shared Function MyForm(Of T)(name As String) As T
+        Dim forms = GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty(name).GetValue(forms), T)
+    End Function
+
+    Private Shared Function MainWindow() As MainStartup
+        Return MyForm(Of MainStartup)("MainStartup")
+    End Function
+
+    ' Answers the program's message boxes and hands its other dialogs to Handle while a job runs.
+    ' The start takes the test runner's arguments as a controller command whose refusal closes the
+    ' main window: the File menu is greyed meanwhile, so the window refuses to close.
+    Private Class Operator1
+        Implements IDisposable
+        Public Handle As Action(Of Windows.Forms.Form) = Sub(f)
+                                                          End Sub
+        Private WithEvents Poll As New Windows.Forms.Timer With {.Interval = 50}
+        Public Sub New()
+            Poll.Start()
+        End Sub
+        Private Sub Poll_Tick(sender As Object, e As EventArgs) Handles Poll.Tick
+            For Each f In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().ToList()
+                If f.GetType().Name.Contains("MessageBox") Then
+                    If f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Any(Function(x) x.FieldType Is GetType(String) AndAlso CStr(x.GetValue(f)) Like "*Incorrect Command Line*") Then
+                        Member(Of Windows.Forms.ToolStripMenuItem)(MainWindow(), "FileMenuItem").Enabled = False
+                    End If
+                    f.DialogResult = Windows.Forms.DialogResult.OK
+                ElseIf f.Modal Then
+                    Handle(f)
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Poll.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Sub Pump(seconds As Double)
+        Dim until = DateTime.Now.AddSeconds(seconds)
+        While DateTime.Now < until
+            Windows.Forms.Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    ' Job 1: a controller set to log on power-on starts its session when the program starts and
+    ' its panel opens; its zone reading from the controller lands in TimeSeriesData each log
+    ' interval. Unticking power-on logging in Data Log > Setup stops the session, and the data log
+    ' viewer and the session manager show the rows.
+    <Fact>
+    Public Sub PowerOnSessionLogsTheControllerReadingsThatTheViewersShow()
+        Dim data As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView")
+        Dim settingsFile As String = Path.Combine(data, "Settings", "SettingsWELVIMEX6.XML")
+        Directory.CreateDirectory(Path.GetDirectoryName(settingsFile))
+        Dim info As New SetupInfo With {.WelvimexName = "Oven 6", .IPAddress = "127.0.0.76", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 6, .WELVIMEXRowNumber = 5, .NetworkAddr = 1, .ComPortNumber = 6, .WELVIMEXConfig = "6", .Loop1 = "YES", .CascadeUsed1 = True}
+        info.ComPortArray(0) = 6
+        Assert.True(File1.SaveXML(settingsFile, info, GetType(SetupInfo)))
+        Dim db As String = Path.Combine(data, "ProcessData.db")
+        Assert.True(New DataLogConfigurationManager(db).SaveConfiguration(6, New DataLogSettings With {.PowerOnChkBx = True, .ZoneInnerCkBx1 = True, .LogIntervalValue = "1", .UnitsCmboBx = 0}))
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.76", 502), user As New Operator1()
+            Dim pv = BitConverter.GetBytes(151.5F)
+            For Each address In {4180, 4182} ' loop 1's cascade sources A and B (outer and inner)
+                controller.Register(1, address) = BitConverter.ToUInt16(pv, 0)
+                controller.Register(1, address + 1) = BitConverter.ToUInt16(pv, 2)
+            Next
+            controller.Start()
+            Dim window = MainWindow()
+            If Not window.Visible Then
+                window.Show()
+                Pump(3)
+                Member(Of Windows.Forms.ToolStripMenuItem)(window, "FileMenuItem").Enabled = True
+            End If
+            MainStartup.Menus.AutoLoginCmbBx = "Supervisor"
+            SaveMenuPw.MenuItems()
+            Populate.GridView()
+            Member(Of Windows.Forms.TabControl)(window, "MainTab").SelectedTab = MainStartup.WELVIMEX6
+            Dim main = MainStartup.ControlMain6
+            Pump(6)
+            Assert.True(main.IsDataLoggingActive())
+
+            user.Handle = Sub(f)
+                              If TypeOf f Is DataLoggingConfigurationDialog Then
+                                  CType(f.Controls.Find("chkLogOnPowerOn", True).Single(), Windows.Forms.CheckBox).Checked = False
+                                  CType(f.Controls.Find("btnOK", True).Single(), Windows.Forms.Button).PerformClick()
+                              End If
+                          End Sub
+            Member(Of Windows.Forms.ToolStripMenuItem)(main, "SetupDataLoggingMenuItem").PerformClick()
+            Assert.False(main.IsDataLoggingActive())
+            For Each name In {"ArrayTimer", "DataTimer", "ChartTimer", "AlarmTimer"}
+                Member(Of Windows.Forms.Timer)(main, name).Enabled = False
+            Next
+            Member(Of Windows.Forms.Timer)(window, "PublishTimer").Enabled = False
+            KillComs.Now()
+
+            Using sessions As New SessionManagerDialog($"Data Source={db};Version=3;", db)
+                Dim row = sessions.Controls.Find("dgvSessions", True).Cast(Of Windows.Forms.DataGridView)().Single().Rows(0)
+                Assert.StartsWith("Oven 6_", CStr(row.Cells("SessionName").Value))
+                Assert.True(CInt(row.Cells("RecordCount").Value) >= 2)
+            End Using
+            Member(Of Windows.Forms.ToolStripMenuItem)(main, "ViewLogActivityToolStripMenuItem").PerformClick()
+            Dim viewer = Windows.Forms.Application.OpenForms.OfType(Of DataLogViewerDialog)().Single()
+            Dim grid = viewer.Controls.Find("dgvData", True).Cast(Of Windows.Forms.DataGridView)().Single()
+            Assert.Contains(grid.Rows.Cast(Of Windows.Forms.DataGridViewRow)().SelectMany(Function(r) r.Cells.Cast(Of Windows.Forms.DataGridViewCell)()), Function(c) CStr(c.FormattedValue).StartsWith("151.5"))
+            viewer.Close()
+            MainStartup.Menus.AutoLoginCmbBx = "None"
+            window.Hide()
+        End Using
+        File.Delete(settingsFile)
+    End Sub
+
     ' Job 1: a controller's data log set-up is kept in ProcessData.db and in DataLogSettings{N}.XML.
     <Fact>
     Public Sub DataLogSettingsSurviveTheDatabaseAndTheXmlFile()
@@ -70,12 +186,12 @@ Public Class DataTests
         Assert.DoesNotContain("Changed Data Log Interval", File.ReadAllText(auditFile))
         Dim plain As String = TempPath("audit.csv")
         Security.AuditEncryptOrDecryptFile(auditFile, plain, Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionDecrypt, MainStartup.AuditfsInput, MainStartup.AuditfsOutput)
-        Dim table As DataTable = ReadData.GetCsvData(Path.GetDirectoryName(plain), Path.GetFileName(plain), False)
-        Assert.Equal(2, table.Rows.Count)
-        Assert.Equal("Changed Data Log Interval", table.Rows(0)("Description"))
-        Assert.Equal("10.0", table.Rows(0)("New Value"))
-        Assert.Equal("Oven 2", table.Rows(1)("WELVIMEX Name"))
-        Assert.EndsWith("/tmp/a, b.csv", CStr(table.Rows(1)("Description")))
+        ' Only this controller's rows: panels that other tests started may record their own.
+        Dim rows = ReadData.GetCsvData(Path.GetDirectoryName(plain), Path.GetFileName(plain), False).Select("[WELVIMEX Name] = 'Oven 2'")
+        Assert.Equal(2, rows.Length)
+        Assert.Equal("Changed Data Log Interval", rows(0)("Description"))
+        Assert.Equal("10.0", rows(0)("New Value"))
+        Assert.EndsWith("/tmp/a, b.csv", CStr(rows(1)("Description")))
 
         MainStartup.Menus.AuditEnableCkBx = False
         AddAudit.Controller(main, "", "", "Not recorded", setup, New DataLogSettings())
@@ -137,6 +253,32 @@ Public Class DataTests
         Assert.Equal("Cure Oven 7", GetReport.Readfile(New ReportMgr(), "ReportSettings47.XML").TitleLbl1)
     End Sub
 
+    ' Job 6: at the end of a profile the controller's panel shows its report, titled from the
+    ' report set-up, and passed since the profile completed within its tolerance bands.
+    <Fact>
+    Public Sub ProfileEndShowsTheControllersReport()
+        Dim main = MainStartup.ControlMain8
+        main.Name = "ControlMain8"
+        main.SetupInfoTemp = MainStartup.SetupInfo8
+        main.ReportSettingsTemp = MainStartup.ReportSettings8
+        MainStartup.SetupInfo8.WelvimexNumber = 8
+        MainStartup.SetupInfo8.ViewReportNode = True
+        MainStartup.ReportSettings8.ReportCkBx = True
+        MainStartup.DataLogSettings8.DateFormat = "MM/dd/yyyy"
+        GetType(Main1).GetField("ProfileCompleted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(main, 1)
+        Dim settingsFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
+        Directory.CreateDirectory(settingsFolder)
+        Assert.True(File1.SaveXML(Path.Combine(settingsFolder, "ReportSettings8.XML"), New ReportMgr With {.ReportCkBx = True, .TitleLbl1 = "Cure Oven 8"}, GetType(ReportMgr)))
+
+        GetType(Main1).GetMethod("ShowReportsIfNeeded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, Nothing)
+        Dim report = MyForm(Of Report)("IReport8")
+        Assert.Same(report, main.ReportTemp)
+        Assert.True(report.Visible)
+        Assert.Equal("Cure Oven 8", report.Controls.Find("TitleLbl1", True).Single().Text)
+        Assert.Equal("PASS", report.Controls.Find("PassLbl1", True).Single().Text)
+        report.Close()
+    End Sub
+
     ' Job 7: an alarm notice goes by SMTP to the server on the e-mail settings (a local one here).
     <Fact>
     Public Sub AlarmEmailReachesTheLocalSmtpServer()
@@ -181,5 +323,70 @@ Public Class DataTests
         listener.Stop()
         Assert.Contains("Chamber 1 Alarm Status: High", received)
         Assert.Contains("shift@localhost", received)
+    End Sub
+
+    ' Job 7: at the end of a profile the finished log goes by FTP to the site set in FTP Login; the
+    ' code asks for active mode, so this small server opens the data connection back to the port
+    ' the program names.
+    <Fact>
+    Public Sub FinishedLogIsUploadedToTheFtpSite()
+        Dim log As String = TempPath("Run3.csv")
+        File.WriteAllText(log, "Date,Time,Zone 1" & vbCrLf & "12182026,0701:00,150.0" & vbCrLf)
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim said As New List(Of String)
+        Dim stored As String = Nothing
+        Dim server = Task.Run(Sub()
+                                  Using client = listener.AcceptTcpClient(), stream = client.GetStream(),
+                                        reader As New StreamReader(stream), writer As New StreamWriter(stream) With {.AutoFlush = True, .NewLine = vbCrLf}
+                                      writer.WriteLine("220 ready")
+                                      Dim dataPort As IPEndPoint = Nothing
+                                      Do
+                                          Dim line As String = reader.ReadLine()
+                                          If line Is Nothing Then Exit Do
+                                          said.Add(line)
+                                          Dim verb = line.Split(" "c)(0).ToUpperInvariant()
+                                          If verb = "USER" Then
+                                              writer.WriteLine("331 password")
+                                          ElseIf verb = "PASS" Then
+                                              writer.WriteLine("230 logged in")
+                                          ElseIf verb = "PWD" Then
+                                              writer.WriteLine("257 ""/""")
+                                          ElseIf verb = "PORT" Then
+                                              Dim n = line.Substring(5).Split(","c).Select(Function(x) CInt(x)).ToArray()
+                                              dataPort = New IPEndPoint(IPAddress.Parse($"{n(0)}.{n(1)}.{n(2)}.{n(3)}"), n(4) * 256 + n(5))
+                                              writer.WriteLine("200 PORT ok")
+                                          ElseIf verb = "STOR" Then
+                                              Using data As New TcpClient()
+                                                  data.Connect(dataPort)
+                                                  writer.WriteLine("150 opening")
+                                                  stored = New StreamReader(data.GetStream()).ReadToEnd()
+                                              End Using
+                                              writer.WriteLine("226 stored")
+                                          ElseIf verb = "QUIT" Then
+                                              writer.WriteLine("221 bye") : Exit Do
+                                          Else
+                                              writer.WriteLine("200 ok")
+                                          End If
+                                      Loop
+                                  End Using
+                              End Sub)
+        Using login As New FTPLogin(), main As New Main1()
+            login.Show()
+            login.Controls.Find("FTPSiteTxBx", True).Single().Text = "ftp://127.0.0.1"
+            login.Controls.Find("FTPUserNameTxBx", True).Single().Text = "oven"
+            login.Controls.Find("FTPPasswordTxBx", True).Single().Text = "kiln"
+            login.Controls.Find("PortTxBx", True).Single().Text = CType(listener.LocalEndpoint, IPEndPoint).Port.ToString()
+            CType(login.Controls.Find("ReturnBtn", True).Single(), Windows.Forms.Button).PerformClick()
+            main.DataLogSettingsTemp = New DataLogSettings With {.FTPChkBx = True}
+            GetType(Main1).GetField("DataLogFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(main, log)
+            GetType(Main1).GetMethod("HandleFTPUpload", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, Nothing)
+        End Using
+        server.Wait(5000)
+        listener.Stop()
+        Assert.Contains("USER oven", said)
+        Assert.Contains("PASS kiln", said)
+        Assert.Contains(said, Function(l) l.StartsWith("STOR ") AndAlso l.EndsWith("Run3.csv"))
+        Assert.Equal(File.ReadAllText(log), stored)
     End Sub
 End Class
