@@ -67,8 +67,8 @@ Public Class DataTests
 
     ' Job 1: a controller set to log on power-on starts its session when the program starts and
     ' its panel opens; its zone reading from the controller lands in TimeSeriesData each log
-    ' interval. Unticking power-on logging in Data Log > Setup stops the session, and the data log
-    ' viewer and the session manager show the rows.
+    ' interval. Unticking Enable Data Logging in Setup Data Logging stops the session, and the data
+    ' log viewer and the session manager show the rows.
     <Fact>
     Public Sub PowerOnSessionLogsTheControllerReadingsThatTheViewersShow()
         Dim data As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView")
@@ -114,10 +114,17 @@ Public Class DataTests
             Member(Of Windows.Forms.Timer)(window, "PublishTimer").Enabled = False
             KillComs.Now()
 
+            Dim sessionId As Integer
             Using sessions As New SessionManagerDialog($"Data Source={db};Version=3;", db)
                 Dim row = sessions.Controls.Find("dgvSessions", True).Cast(Of Windows.Forms.DataGridView)().Single().Rows(0)
                 Assert.StartsWith("Oven 6_", CStr(row.Cells("SessionName").Value))
                 Assert.True(CInt(row.Cells("RecordCount").Value) >= 2)
+                sessionId = CInt(row.Cells("SessionId").Value)
+            End Using
+            ' The statistics the stop stored are those the historical viewer's export reads.
+            Using historical As New HistoricalViewerForm(db)
+                Dim stats = CType(GetType(HistoricalViewerForm).GetMethod("LoadSessionStatisticsFromDatabase", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(historical, {sessionId}), Collections.IDictionary)
+                Assert.Equal(151.5, CDbl(CallByName(stats("Zone 1"), "MaxValue", CallType.Get)))
             End Using
             Member(Of Windows.Forms.ToolStripMenuItem)(main, "ViewLogActivityToolStripMenuItem").PerformClick()
             Dim viewer = Windows.Forms.Application.OpenForms.OfType(Of DataLogViewerDialog)().Single()
