@@ -97,7 +97,11 @@ Public Class DataTests
             Populate.GridView()
             Member(Of Windows.Forms.TabControl)(window, "MainTab").SelectedTab = MainStartup.WELVIMEX6
             Dim main = MainStartup.ControlMain6
-            Pump(6)
+            Dim deadline = DateTime.Now.AddSeconds(20)
+            Do
+                Pump(0.5)
+            Loop Until Member(Of Windows.Forms.Label)(main, "ZoneValue1").Text.StartsWith("15") OrElse DateTime.Now > deadline
+            Pump(3) ' a few log intervals
             Assert.True(main.IsDataLoggingActive())
 
             user.Handle = Sub(f)
