@@ -2,6 +2,7 @@ Imports System.Data
 Imports System.Windows.Forms
 
 Public Class ScreensTests
+    Implements IDisposable
     ' A controller's holding registers, as the MCT4 downloader reaches them through IModbusClient.
     Private Class RegisterMap
         Implements IModbusClient
@@ -213,15 +214,39 @@ Public Class ScreensTests
     ' Slot n as the start wires it (SelectForm.Used hands these to each form of the slot): its
     ' settings, its panel named ControlMainN, and MainStartup's connection N pointed at a
     ' controller stand-in on 127.0.0.(60+n).
-    Private Shared Function Slot(n As Integer, controller As ControllerStandIn.ModbusController) As Main1
+    Private Shared Function MainWindow() As MainStartup
         Dim project = GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MyProject")
         Dim forms = project.GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
-        Dim window = forms.GetType().GetProperty("MainStartup").GetValue(forms)
-        Dim port = CType(window.GetType().GetProperty("AxMbaxp" & n, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(window), AxMBAXPLib.AxMbaxp)
+        Return CType(forms.GetType().GetProperty("MainStartup").GetValue(forms), MainStartup)
+    End Function
+
+    Private ReadOnly Slots As New List(Of Integer)
+
+    Private Shared Function Port(n As Integer) As AxMBAXPLib.AxMbaxp
+        Dim window = MainWindow()
+        Return CType(window.GetType().GetProperty("AxMbaxp" & n, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(window), AxMBAXPLib.AxMbaxp)
+    End Function
+
+    ' After each job its slots are switched off as on removing a controller: the panel's timers stop
+    ' and the connection polls no more.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each n In Slots
+            Dim panel = GetType(MainStartup).GetField("ControlMain" & n).GetValue(Nothing)
+            For Each timer In GetType(Main1).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(Timer))
+                CType(timer.GetValue(panel), Timer)?.Stop()
+            Next
+            DisableComs.Address(Port(n), Nothing, New SetupInfo())
+        Next
+    End Sub
+
+    Private Function Slot(n As Integer, controller As ControllerStandIn.ModbusController) As Main1
+        Slots.Add(n)
+        Dim window = MainWindow()
+        Dim port = ScreensTests.Port(n)
         ' The poll rates the start sets.
         window.GetType().GetMethod("ConfigureUpdateRates", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(window, Nothing)
         port.Connection = 0 : port.IPAddr1 = 127 : port.IPAddr2 = 0 : port.IPAddr3 = 0 : port.IPAddr4 = CShort(60 + n) : port.ConnectTimeout = 1000
-        GetType(MainStartup).GetField("SetupInfo" & n).SetValue(Nothing, New SetupInfo With {.NetworkAddr = 1, .WelvimexNumber = n})
+        GetType(MainStartup).GetField("SetupInfo" & n).SetValue(Nothing, New SetupInfo With {.NetworkAddr = 1, .WelvimexNumber = n, .WELVIMEXRowNumber = CShort(n - 1)})
         controller.Start()
         Dim panel = CType(GetType(MainStartup).GetField("ControlMain" & n).GetValue(Nothing), Main1)
         panel.Name = "ControlMain" & n
@@ -266,6 +291,9 @@ Public Class ScreensTests
     Private Class User
         Implements IDisposable
         Private ReadOnly Entries As New Queue(Of String)
+        Public ReadOnly Files As New Queue(Of String)
+        ' What the operator does in a window the program shows modally, before closing it.
+        Public WorkIn As Action(Of Form)
         Private WithEvents Poll As New Timer With {.Interval = 50}
         Public Sub New(ParamArray typed As String())
             Array.ForEach(typed, AddressOf Entries.Enqueue)
@@ -274,6 +302,25 @@ Public Class ScreensTests
         Private Sub Poll_Tick(sender As Object, e As EventArgs) Handles Poll.Tick
             For Each f In Application.OpenForms.Cast(Of Form)().ToList()
                 If f.GetType().Name = "MessageBoxForm" Then f.DialogResult = DialogResult.Yes
+                If f.GetType().Name = "DialogForm" AndAlso f.Visible AndAlso Files.Count > 0 Then
+                    Dim dialog = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                    Dim field = Function(name As String) GetType(FileDialog).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)
+                    CType(field("fileNameComboBox"), ComboBox).Text = Files.Dequeue()
+                    CType(field("openSaveButton"), Button).PerformClick()
+                End If
+                If TypeOf f Is ProfileEditSelection AndAlso f.Visible Then
+                    Find(Of CheckBox)(f, "WELVIMEXChkBx").Checked = True
+                    f.Close()
+                End If
+                If WorkIn IsNot Nothing AndAlso f.Modal AndAlso f.Visible AndAlso f.GetType().Name <> "MessageBoxForm" Then
+                    Dim work = WorkIn
+                    WorkIn = Nothing
+                    ' Posted, so that this timer goes on answering the boxes the work opens.
+                    f.BeginInvoke(Sub()
+                                      work(f)
+                                      f.Close()
+                                  End Sub)
+                End If
                 If TypeOf f Is Keyboard1 AndAlso f.Visible AndAlso Entries.Count > 0 Then
                     Find(Of TextBox)(f, "Display1").Text = Entries.Dequeue()
                     f.DialogResult = DialogResult.OK
@@ -369,8 +416,11 @@ Public Class ScreensTests
             Click(Find(Of ToolStripMenuItem)(panel, "OpenLoopDetectAlarmsMenuItem"))
             Dim form = Opened(Of OpenLoop)("Open Loop Detect Alarm 15")
             Assert.Equal("Open Loop Detect Disabled", Find(Of Control)(form, "OpenLoopStatusLbl2").Text)
-            Find(Of CheckBox)(form, "OpenLoopEnableCkBx2").Checked = True
+            Dim detect = Find(Of CheckBox)(form, "OpenLoopEnableCkBx2")
+            detect.Checked = True
             Assert.Equal(106US, controller.Register(1, 2922))
+            detect.Checked = False
+            Assert.Equal(59US, controller.Register(1, 2922))
             Find(Of Control)(form, "LoopTimeTxBx2").Text = "120"
             Find(Of Control)(form, "LoopDevTxBx2").Text = "15"
             Click(Find(Of Control)(form, "ReturnBtn"))
@@ -424,6 +474,83 @@ Public Class ScreensTests
                 menu.Items("SaveMenu").PerformClick()
                 Assert.Equal(123, CInt(Saved(18).AInLeftPos11))
             End Using
+        End Using
+    End Sub
+    ' The off-line editor, as the main window's Profile Editor menu opens it (for a WELVIMEX).
+    <Fact>
+    Public Sub OffLineProfileIsCreatedExportedToFileAndExcelAndImportedAgain()
+        Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
+        Using user As New User()
+            ' A supervisor allowed to edit profiles off line is logged in.
+            MainStartup.Menus.SupOfflineProfileBtn = True
+            Display.StartUpSupMenus()
+            Click(Find(Of ToolStripMenuItem)(MainWindow(), "ProfileEditorMenuItem"))
+            Using editor = Opened(Of ProfileEditor)("Profile Editor Main")
+                Dim view As IProfileEditor = editor
+                Click(Find(Of Control)(editor, "CreateProfileBtn"))
+                Find(Of ComboBox)(editor, "StepTypeCmboBx").SelectedItem = "Ramp Time"
+                view.ProfileNameTxBx.Text = "Cure"
+                user.Files.Enqueue(IO.Path.Combine(folder, "cure.xml"))
+                Click(Find(Of Control)(editor, "ExportBtn"))
+                user.Files.Enqueue(IO.Path.Combine(folder, "cure.xls"))
+                Click(Find(Of Control)(editor, "ExcelExportBtn"))
+                Dim sheet = IO.File.ReadAllText(IO.Path.Combine(folder, "cure.xls"))
+                Assert.Contains("Cure Profile Table", sheet)
+                Assert.Contains("Ramp Time", sheet)
+
+                Click(Find(Of Control)(editor, "CreateProfileBtn"))
+                Assert.Equal({"NewProfile", "Select Step Type"}, {view.ProfileNameTxBx.Text, view.StepLstBx.Items(0)})
+                user.Files.Enqueue(IO.Path.Combine(folder, "cure.xml"))
+                Click(Find(Of Control)(editor, "ImportBtn"))
+                Assert.Equal("Cure", view.ProfileNameTxBx.Text)
+                Assert.Equal({"Ramp Time"}, view.StepLstBx.Items.Cast(Of String)())
+            End Using
+        End Using
+        IO.Directory.Delete(folder, True)
+    End Sub
+    <Fact>
+    Public Sub OverTemperatureLimitShowsTheStatusThePollReads()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.79"), user As New User()
+            Dim panel = Slot(19, controller)
+            Dim run = Sub(name As String) GetType(Main1).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel, If(name.EndsWith("Tick"), {Nothing, EventArgs.Empty}, Nothing))
+            ' The panel's load hands it the slot's settings and builds the table the poll fills.
+            run("InitializeChartAndCommunication")
+            run("CreateWELVIMEXDataTables")
+            Click(Find(Of ToolStripMenuItem)(panel, "LimitMenuItem"))
+            Using form = Opened(Of Limit)("Limit 19")
+                panel.WELVIMEXDataTable.Rows(0)("LimitState1") = 51
+                run("MediumUpdateTimer_Tick")
+                Assert.Equal({"High Limit", "High Limit"}, {Find(Of Control)(form, "LimitStatusLbl1").Text, Find(Of Control)(panel, "LimitStatus1").Text})
+                panel.WELVIMEXDataTable.Rows(0)("LimitState1") = 61
+                run("MediumUpdateTimer_Tick")
+                Assert.Equal("Safe", Find(Of Control)(form, "LimitStatusLbl1").Text)
+            End Using
+        End Using
+    End Sub
+    <Fact>
+    Public Sub PanelProfileEditorSendsAProfileToTheController()
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.80"), user As New User()
+            Dim panel = Slot(20, controller)
+            GetType(Main1).GetMethod("InitializeChartAndCommunication", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel, Nothing)
+            user.WorkIn = Sub(f)
+                              Dim view As IProfileEditor = CType(f, IProfileEditor)
+                              ' The steps as the editor inserts them, then edited.
+                              Dim profile = view.GetProfile()
+                              Dim steps As New UndoRedoManager()
+                              steps.ExecuteCommand(New InsertStepCommand(profile, 0, "Ramp Time"))
+                              steps.ExecuteCommand(New InsertStepCommand(profile, 1, "End"))
+                              profile.Rows(0)("Hours") = 2
+                              profile.Rows(0)("TargetSP1") = 250
+                              view.TempProfile = profile
+                              view.ProfileNameTxBx.Text = "Cure"
+                              Click(Find(Of Control)(f, "UpdateControllerBtn"))
+                          End Sub
+            Click(Find(Of ToolStripMenuItem)(panel, "ProfilesMenuItem"))
+            ' The first free profile, its name, then step 1 (a ramp of 2 h to 250) and step 2 (the end).
+            Assert.Equal(1US, controller.Register(1, 18888))
+            Assert.Equal("Cure", String.Concat(Enumerable.Range(18606, 4).Select(Function(a) ChrW(controller.Register(1, a)))))
+            Assert.Equal({1928US, 2US, 27US}, {controller.Register(1, 19094), controller.Register(1, 19096), controller.Register(1, 19094 + 170)})
+            Assert.Equal(250.0F, Float(controller, 19114))
         End Using
     End Sub
 End Class
