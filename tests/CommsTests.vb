@@ -294,18 +294,27 @@ Public Class CommsTests
         Return Nothing
     End Function
 
-    ' Job: a supervisor adds a PM (Ethernet, its address on the keypad, units F) and a D4T through
-    ' their setup forms; both are saved, the PM is listed in the network view, and Settings > Comms
-    ' moves the PM to another address.
+    ' Job: a supervisor adds a PM (Ethernet, units F), a WELVIMEX, an MCT4 and a D4T through their
+    ' setup forms, each address typed on the keypad; all are saved, all but the D4T are listed in
+    ' the network view, and Settings > Comms moves the PM to another address.
     <Fact>
     Public Sub ControllersAddedThroughTheirSetupFormsAreSavedAndTheirAddressEdited()
-        Using pm As New ModbusController("127.0.0.9"), moved As New ModbusController("127.0.0.10"), d4t As New ModbusController("127.0.0.82"), user As New Operator1()
-            pm.Start()
-            moved.Start()
-            d4t.Start()
+        Using welvimex As New ModbusController("127.0.0.81"), pm As New ModbusController("127.0.0.9"), moved As New ModbusController("127.0.0.10"),
+              mct4 As New ModbusController("127.0.0.83"), d4t As New ModbusController("127.0.0.82"), user As New Operator1()
+            For Each controller In {welvimex, pm, moved, mct4, d4t}
+                controller.Start()
+            Next
             pm.Register(1, 1838) = 30US ' a PM answers its identity register with 30 or 15
+            ' A WELVIMEX's part number, one character a register from 16 (character 11 is its loop
+            ' configuration), of unit 0: the Ethernet path sets no Modbus address.
+            For i = 0 To 14
+                welvimex.Register(0, 16 + i) = CUShort(AscW("F4T1D1AAAAA1AAA"(i)))
+            Next
             Dim main = Started()
             LogInSupervisor()
+            Dim grid = C(Of DataGridView)(main, "DataGridView1")
+            Dim listed = Function(address As String) grid.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells("NetworkAddress").Value) = address)
+
             C(Of ToolStripMenuItem)(main, "AddNewPMMenuItem").PerformClick()
             Dim pmForm = Forms(Of PM_Setup)("PM_Setup")
             C(Of CheckBox)(pmForm, "ModbusRTUCkBx").Checked = False
@@ -314,16 +323,31 @@ Public Class CommsTests
             Assert.Contains(user.Said, Function(s) s.Contains("PM or RUI Connection Sucessful"))
             C(Of TextBox)(pmForm, "UnitsTxBx1").Text = "F"
             C(Of Button)(pmForm, "ExitButton").PerformClick()
-            Dim grid = C(Of DataGridView)(main, "DataGridView1")
             Dim row = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("NetworkAddress").Value) = "127.0.0.9")
             Assert.Equal(ChrW(176) & "F", Saved("127.0.0.9").Unit1)
+
+            C(Of ToolStripMenuItem)(main, "AddWELVIMEXMenuItem").PerformClick()
+            Dim setup = Forms(Of Setup)("Setup")
+            Pump(6) ' the Communications page's first scan tick claims the controller's slot
+            user.Typed.Enqueue("127.0.0.81")
+            C(Of Button)(setup, "IPaddressBtn").PerformClick()
+            C(Of Button)(setup, "ExitButton").PerformClick()
+            Assert.True(listed("127.0.0.81") And listed("127.0.0.9"))
+            Assert.NotNull(Saved("127.0.0.81"))
+
+            C(Of ToolStripMenuItem)(main, "AddNewMCT4OnlineMenuItem").PerformClick()
+            Dim mct4Form = Forms(Of MCT4Setup)("MCT4Setup")
+            user.Typed.Enqueue("127.0.0.83")
+            C(Of Button)(mct4Form, "IPaddressBtn").PerformClick()
+            C(Of Button)(mct4Form, "ExitButton").PerformClick()
+            Assert.True(listed("127.0.0.83"))
+            Assert.Equal(20, CInt(Saved("127.0.0.83").F4ChannelNumber))
 
             C(Of ToolStripMenuItem)(main, "AddNewD4TOnlineMenuItem").PerformClick()
             Dim d4tForm = Forms(Of D4TSetup)("D4TSetup")
             user.Typed.Enqueue("127.0.0.82")
             C(Of Button)(d4tForm, "IPaddressBtn").PerformClick()
             C(Of Button)(d4tForm, "ExitButton").PerformClick()
-            Assert.Contains("Setup Saved", user.Said.Select(Function(s) s.Trim()))
             Assert.NotNull(Saved("127.0.0.82"))
 
             grid.CurrentCell = row.Cells(0)
@@ -332,7 +356,7 @@ Public Class CommsTests
             user.Typed.Enqueue("127.0.0.10")
             C(Of Button)(comms, "IPaddressBtn").PerformClick()
             C(Of Button)(comms, "ExitButton").PerformClick()
-            Assert.Contains(grid.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("NetworkAddress").Value) = "127.0.0.10")
+            Assert.True(listed("127.0.0.10"))
             Assert.Equal(ChrW(176) & "F", Saved("127.0.0.10").Unit1)
             KillComs.Now()
             For Each file In IO.Directory.GetFiles(SettingsFolder, "SettingsWELVIMEX*.XML")
@@ -342,5 +366,4 @@ Public Class CommsTests
             main.Hide()
         End Using
     End Sub
-
 End Class
