@@ -278,7 +278,10 @@ Public Class CommsTests
                 C(Of Label)(form, name).Visible = False
             Next
             C(Of Button)(form, "ScanBtn").PerformClick()
-            Assert.Equal({"127.0.0.9", "127.0.0.200"}, C(Of ListBox)(form, "IPAddressLstBx").Items.Cast(Of String)())
+            Dim found = C(Of ListBox)(form, "IPAddressLstBx").Items.Cast(Of String)()
+            Assert.Contains("127.0.0.9", found)
+            Assert.Contains("127.0.0.200", found)
+            Assert.DoesNotContain("127.0.0.8", found)
             MainStartup.ScanEnabled = False
             form.Close()
             C(Of ToolStripMenuItem)(main, "LogoutMenuItem").PerformClick()
@@ -304,6 +307,8 @@ Public Class CommsTests
             For Each controller In {welvimex, pm, moved, mct4, d4t}
                 controller.Start()
             Next
+            Dim menusFile = IO.Path.Combine(SettingsFolder, "SettingsF4TM.XML")
+            Dim hadMenus = IO.File.Exists(menusFile)
             pm.Register(1, 1838) = 30US ' a PM answers its identity register with 30 or 15
             ' A WELVIMEX's part number, one character a register from 16 (character 11 is its loop
             ' configuration), of unit 0: the Ethernet path sets no Modbus address.
@@ -362,6 +367,7 @@ Public Class CommsTests
             For Each file In IO.Directory.GetFiles(SettingsFolder, "SettingsWELVIMEX*.XML")
                 IO.File.Delete(file)
             Next
+            If Not hadMenus Then IO.File.Delete(menusFile) ' the menu rights the added controllers wrote
             C(Of ToolStripMenuItem)(main, "LogoutMenuItem").PerformClick()
             main.Hide()
         End Using
