@@ -10,11 +10,14 @@ Partial Public Class Main1
     Private _toleranceToggles() As ModernToggleSwitch
 
     ''' <summary>
-    ''' Declare makes a platform call into kernel32, which returns milliseconds since system start.
-    ''' Because it is Private, only code in this class and its other partial files can call it. The
-    ''' class-level lngStart and lngFinish below are Long, matching the return type declared here.
+    ''' Milliseconds since system start, the count kernel32's GetTickCount gives; Environment.TickCount
+    ''' reads it without kernel32, which Mono lacks. Because it is Private, only code in this class and its
+    ''' other partial files can call it. The class-level lngStart and lngFinish below are Long, matching
+    ''' the return type declared here.
     ''' </summary>
-    Private Declare Function GetTickCount Lib "kernel32" () As Long
+    Private Shared Function GetTickCount() As Long
+        Return Environment.TickCount
+    End Function
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer

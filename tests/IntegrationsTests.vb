@@ -209,6 +209,7 @@ Public Class IntegrationsTests
         tabs.TabPages.Insert(0, New TabPage("Oven A"))
         MainStartup.Menus.RemoteServer = "127.0.0.1"
         MainStartup.Menus.ServerPort = "1883"
+        Dim controller As New ControllerStandIn.ModbusController("127.0.0.81")
         Try
             Using answers = AnswerMessageBoxes(DialogResult.OK), dialog As New MqttSetup()
                 dialog.Show()
@@ -224,10 +225,25 @@ Public Class IntegrationsTests
             remote.SubscribeAsync("WELVIMEX/C1/NM").Wait()
             Pump(Function() names.Contains("WELVIMEX/C1/NM=Oven A"))
             Assert.Contains("WELVIMEX/C1/NM=Oven A", names)
-            ' A start for controller 1 becomes its panel's run state 1, which its chart timer acts on.
-            remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/Start").WithPayload("True").WithAtLeastOnceQoS().Build()).Wait()
-            Pump(Function() MainStartup.ControlMain1.RunState = 1)
-            Assert.Equal(1, MainStartup.ControlMain1.RunState)
+            ' Controller 1 on a stand-in, a profile chosen on its panel: a remote start and stop run
+            ' there as the panel's chart timer ticks (start 1782 to 16562, stop 148 to 16566).
+            Dim port = CType(main.GetType().GetProperty("AxMbaxp1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(main), AxMBAXPLib.AxMbaxp)
+            port.Connection = 0 : port.IPAddr1 = 127 : port.IPAddr2 = 0 : port.IPAddr3 = 0 : port.IPAddr4 = 81
+            MainStartup.SetupInfo1 = New SetupInfo With {.NetworkAddr = 1, .WelvimexNumber = 1, .ComPortNumber = 1, .PenCkBx1 = True}
+            controller.Start()
+            port.OpenConnection()
+            Dim panel = MainStartup.ControlMain1
+            panel.Name = "ControlMain1"
+            Find(Of Label)(panel, "ProfileStatusValue1").Text = "Idle"
+            Find(Of ComboBox)(panel, "ProfileCmBx").Items.Add("1:Cure")
+            Find(Of ComboBox)(panel, "ProfileCmBx").SelectedIndex = 0
+            panel.Isloaded = True
+            panel.SetChartTimerEnabled(True)
+            For Each verb In {"Start", "Stop"}
+                remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/" & verb).WithPayload("True").WithAtLeastOnceQoS().Build()).Wait()
+                Pump(Function() controller.Register(1, If(verb = "Start", 16562, 16566)) <> 0, 15000)
+            Next
+            Assert.Equal({1782US, 148US}, {controller.Register(1, 16562), controller.Register(1, 16566)})
             ' Controller 1's loop 1 reads back Manual.
             Using oven As New Main1() With {.SetupInfoTemp = New SetupInfo With {.WelvimexNumber = 1}, .Isloaded = True}
                 remote.SubscribeAsync("WELVIMEX/C1/RCMode1").Wait()
@@ -239,6 +255,9 @@ Public Class IntegrationsTests
             Disconnect.MqttClient()
             Assert.False(MainStartup.mqClient.IsConnected)
         Finally
+            MainStartup.ControlMain1.SetChartTimerEnabled(False)
+            MainStartup.ControlMain1.Isloaded = False
+            controller.Dispose()
             MainStartup.ControlMain1.RunState = 0
             grid.Rows.RemoveAt(0)
             tabs.TabPages.RemoveAt(0)
