@@ -192,6 +192,60 @@ Public Class ChartTests
         End Using
     End Sub
 
+    ' Job 1 from the program's start: the panel of a configured controller polls the stand-in, and the
+    ' chart feed its load starts (the logging service's chart timer) plots the polled zone 1 value.
+    <Fact>
+    Public Sub StartedPanelPlotsThePolledZoneOnItsLiveTrend()
+        Dim data = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView")
+        Dim settingsFile = Path.Combine(data, "Settings", "SettingsWELVIMEX7.XML")
+        Directory.CreateDirectory(Path.GetDirectoryName(settingsFile))
+        Dim info As New SetupInfo With {.WelvimexName = "Oven 7", .IPAddress = "127.0.0.87", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 7, .WELVIMEXRowNumber = 6, .NetworkAddr = 1, .ComPortNumber = 7, .WELVIMEXConfig = "6", .Loop1 = "YES", .CascadeUsed1 = True, .ZoneButton1 = "YES", .PenCkBx1 = True}
+        info.ComPortArray(0) = 7
+        Assert.True(File1.SaveXML(settingsFile, info, GetType(SetupInfo)))
+        Dim forms = GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim window = CType(forms.GetType().GetProperty("MainStartup").GetValue(forms), MainStartup)
+        Dim fileMenu = CType(Field(window, "_FileMenuItem"), ToolStripMenuItem)
+        ' The start takes the test runner's arguments as a controller command and refuses them; the
+        ' greyed File menu keeps the main window open meanwhile.
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.87", 502), closer As New Timer With {.Interval = 50}
+            AddHandler closer.Tick, Sub()
+                                        For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
+                                            fileMenu.Enabled = False
+                                            f.DialogResult = DialogResult.OK
+                                        Next
+                                    End Sub
+            closer.Start()
+            Dim pv = BitConverter.GetBytes(151.0F)
+            controller.Register(1, 4180) = BitConverter.ToUInt16(pv, 0) ' loop 1's cascade source A
+            controller.Register(1, 4181) = BitConverter.ToUInt16(pv, 2)
+            controller.Start()
+            window.Show()
+            Pump(3)
+            fileMenu.Enabled = True
+            Populate.GridView()
+            window.MainTab.SelectedTab = MainStartup.WELVIMEX7
+            Pump(6)
+            Dim panel = MainStartup.ControlMain7
+            Dim c = CType(panel.ChartManager.ChartViewer.Chart, ChartDirector.XYChart)
+            Dim ds = c.getLayerByZ(0).getDataSet(0)
+            Assert.Equal(151.0, ds.getValue(0))
+            For Each name In {"ArrayTimer", "DataTimer", "ChartTimer", "AlarmTimer"}
+                CType(Field(panel, "_" & name), Timer).Enabled = False
+            Next
+            KillComs.Now()
+            window.Hide()
+        End Using
+        File.Delete(settingsFile)
+    End Sub
+
+    Private Shared Sub Pump(seconds As Double)
+        Dim until = Date.Now.AddSeconds(seconds)
+        While Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
     <Fact>
     Public Sub CircularBufferKeepsNewestValuesOldestFirst()
         Dim buffer As New CircularBuffer(3)
