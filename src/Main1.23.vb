@@ -99,6 +99,7 @@ Partial Public Class Main1
             Try
                 If Me.InvokeRequired Then
                 End If
+                SafeDataTimerTick()
             Catch ex As Exception
                 SafeShowMessage(String.Format("Timer error: {0}", ex.Message))
             Finally
