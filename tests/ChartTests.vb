@@ -18,7 +18,7 @@ Public Class ChartTests
     Private Shared Function CloseMessageBox(ParamArray captions As String()) As Timer
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso captions.Contains(x.Text)).ToList()
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) (x.GetType().Name = "MessageBoxForm" OrElse TypeOf x Is TrendSaveDialog) AndAlso captions.Contains(x.Text)).ToList()
                                    f.DialogResult = DialogResult.Yes
                                Next
                            End Sub
@@ -30,7 +30,7 @@ Public Class ChartTests
     Private Shared Function SaveAs(file As String) As Timer
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Text = "Save As").ToList()
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Text = "Save As" OrElse x.Text = "Save Chart As PDF").ToList()
                                    f.Controls.OfType(Of ComboBox)().Single(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("(*.")).Text = file
                                    f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Save").PerformClick()
                                Next
@@ -229,6 +229,19 @@ Public Class ChartTests
             Dim c = CType(panel.ChartManager.ChartViewer.Chart, ChartDirector.XYChart)
             Dim ds = c.getLayerByZ(0).getDataSet(0)
             Assert.Equal(151.0, ds.getValue(0))
+            ' Records a trend session from the panel's button, keeps it under its name, then saves the chart as PDF.
+            CType(Field(panel, "_RecordingBtn"), Button).PerformClick()
+            Dim sid = CInt(Field(panel, "_currentTrendSessionId"))
+            Pump(4)
+            Dim pdf = Path.Combine(Path.GetTempPath(), "live" & Guid.NewGuid().ToString("N") & ".pdf")
+            Using keeper = CloseMessageBox("Save Trend Session?", "Export PDF"), saver = SaveAs(pdf)
+                CType(Field(panel, "_StopRecordBtn"), Button).PerformClick()
+                CType(Field(panel, "_GraphPDFMenuItem"), ToolStripMenuItem).PerformClick()
+            End Using
+            Dim db As New DatabaseManager(Path.Combine(data, "ProcessData.db"))
+            Assert.NotEmpty(db.GetTrendName(sid))
+            Assert.True(New FileInfo(pdf).Length > 0)
+            File.Delete(pdf)
             For Each name In {"ArrayTimer", "DataTimer", "ChartTimer", "AlarmTimer"}
                 CType(Field(panel, "_" & name), Timer).Enabled = False
             Next
