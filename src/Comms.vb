@@ -344,6 +344,7 @@ Public Class Comms
                 ComPort.IPAddr3 = parts(2)
                 ComPort.IPAddr4 = parts(3)
                 ComPort.ConnectTimeout = 5000
+                ComPort.Connection = MBAXPLib.enumConnection.ctTCPIP
             Catch
                 MessageBox.Show("IPAddress was entered in the wrong format XXX.XXX.XXX.XXX")
             End Try

@@ -303,8 +303,8 @@ Public Class CommsTests
     <Fact>
     Public Sub ControllersAddedThroughTheirSetupFormsAreSavedAndTheirAddressEdited()
         Using welvimex As New ModbusController("127.0.0.81"), pm As New ModbusController("127.0.0.9"), moved As New ModbusController("127.0.0.10"),
-              mct4 As New ModbusController("127.0.0.83"), d4t As New ModbusController("127.0.0.82"), user As New Operator1()
-            For Each controller In {welvimex, pm, moved, mct4, d4t}
+              mct4 As New ModbusController("127.0.0.83"), d4t As New ModbusController("127.0.0.82"), f4 As New ModbusController("127.0.0.84"), user As New Operator1()
+            For Each controller In {welvimex, pm, moved, mct4, d4t, f4}
                 controller.Start()
             Next
             Dim menusFile = IO.Path.Combine(SettingsFolder, "SettingsF4TM.XML")
@@ -355,7 +355,17 @@ Public Class CommsTests
             C(Of Button)(d4tForm, "ExitButton").PerformClick()
             Assert.NotNull(Saved("127.0.0.82"))
 
+            C(Of ToolStripMenuItem)(main, "AddNewF4MenuItem").PerformClick()
+            Dim f4Form = Forms(Of F4Setup)("F4Setup")
+            C(Of CheckBox)(f4Form, "ModbusRTUCkBx").Checked = False
+            user.Typed.Enqueue("127.0.0.84")
+            C(Of Button)(f4Form, "IPaddressBtn").PerformClick()
+            C(Of Button)(f4Form, "ExitButton").PerformClick()
+            Assert.True(listed("Server #:127.0.0.84 .ID:1")) ' an F4 row shows its server and unit
+
             grid.CurrentCell = row.Cells(0)
+            Dim slot = C(Of AxMBAXPLib.AxMbaxp)(main, "AxMbaxp1")
+            slot.Connection = 3 ' as the PM's slot stands after a serial (RTU) setup on COM3
             C(Of ToolStripMenuItem)(main, "CommsMenuItem").PerformClick()
             Dim comms = Forms(Of Comms)("Comms")
             user.Typed.Enqueue("127.0.0.10")
@@ -363,6 +373,7 @@ Public Class CommsTests
             C(Of Button)(comms, "ExitButton").PerformClick()
             Assert.True(listed("127.0.0.10"))
             Assert.Equal(ChrW(176) & "F", Saved("127.0.0.10").Unit1)
+            Assert.Equal(0, CInt(slot.Connection)) ' back on Ethernet
             KillComs.Now()
             For Each file In IO.Directory.GetFiles(SettingsFolder, "SettingsWELVIMEX*.XML")
                 IO.File.Delete(file)
