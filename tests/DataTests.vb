@@ -265,14 +265,15 @@ Public Class DataTests
     End Sub
 
     ' Job 6: at the end of a profile the controller's panel shows its report, titled from the
-    ' report set-up, and passed since the profile completed within its tolerance bands.
+    ' report set-up, and passed since the profile completed within its tolerance bands. The profile
+    ' end turns the data log label OFF while the log is open; the panel's next data timer tick,
+    ' with its controller connected, ends the log and shows the report.
     <Fact>
     Public Sub ProfileEndShowsTheControllersReport()
         Dim main = MainStartup.ControlMain8
         main.Name = "ControlMain8"
-        main.SetupInfoTemp = MainStartup.SetupInfo8
-        main.ReportSettingsTemp = MainStartup.ReportSettings8
         MainStartup.SetupInfo8.WelvimexNumber = 8
+        MainStartup.SetupInfo8.ComPortNumber = 8
         MainStartup.SetupInfo8.ViewReportNode = True
         MainStartup.ReportSettings8.ReportCkBx = True
         MainStartup.DataLogSettings8.DateFormat = "MM/dd/yyyy"
@@ -280,8 +281,20 @@ Public Class DataTests
         Dim settingsFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
         Directory.CreateDirectory(settingsFolder)
         Assert.True(File1.SaveXML(Path.Combine(settingsFolder, "ReportSettings8.XML"), New ReportMgr With {.ReportCkBx = True, .TitleLbl1 = "Cure Oven 8"}, GetType(ReportMgr)))
+        main.DataLogInit = True
+        Member(Of Windows.Forms.Label)(main, "EnableLbl").Text = "OFF"
 
-        GetType(Main1).GetMethod("ShowReportsIfNeeded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, Nothing)
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.78", 502)
+            controller.Start()
+            Dim port = Member(Of AxMBAXPLib.AxMbaxp)(MainWindow(), "AxMbaxp8")
+            port.IPAddr4 = 78
+            Assert.True(port.OpenConnection())
+            Dim timer = Member(Of Windows.Forms.Timer)(main, "DataTimer")
+            timer.Interval = 100
+            timer.Enabled = True
+            Pump(1)
+            port.CloseConnection()
+        End Using
         Dim report = MyForm(Of Report)("IReport8")
         Assert.Same(report, main.ReportTemp)
         Assert.True(report.Visible)
