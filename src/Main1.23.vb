@@ -257,7 +257,7 @@ Partial Public Class Main1
             InitializeDataLogFile()
 
             lineNumber = 1
-            SafeSetControlText(ViewData.FileLbl, DataLogFile)
+            SafeSetControlText(ViewData.FileLbl, If(DataLogSettingsTemp.EncryptCkBx, DataLogFile.Replace(".csv", "_csv.encrypt"), DataLogFile))
 
             If SafeGetControlText(EnableLbl).Contains("OFF") And DataLogInit Then
                 SetupPathsForAppendData(lineNumber)

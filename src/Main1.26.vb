@@ -58,7 +58,7 @@ Partial Public Class Main1
     ''' Shows the data view window paired with this panel, chosen by the control's Name; a name
     ''' outside ControlMain1 to ControlMain50 matches no case and nothing is shown.
     ''' </summary>
-    Private Sub ViewDataLogMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ViewDataLogMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ViewDataLogMenuItem.Click
         Dim Page As String = Me.Name
         Select Case Page
             Case "ControlMain1"

@@ -66,6 +66,7 @@ Partial Class Main1
         DataLogMenuItem = New ToolStripMenuItem()
         SetupDataLoggingMenuItem = New ToolStripMenuItem()
         ViewLogActivityToolStripMenuItem = New ToolStripMenuItem()
+        ViewDataLogMenuItem = New ToolStripMenuItem()
         HistoricalDataViewerMenuItem = New ToolStripMenuItem()
         AnalogInputsMenuItem = New ToolStripMenuItem()
         UserInputMenuItem = New ToolStripMenuItem()
@@ -791,7 +792,7 @@ Partial Class Main1
         ' 
         ' DataLogMenuItem
         ' 
-        DataLogMenuItem.DropDownItems.AddRange(New ToolStripItem() {SetupDataLoggingMenuItem, ViewLogActivityToolStripMenuItem, HistoricalDataViewerMenuItem})
+        DataLogMenuItem.DropDownItems.AddRange(New ToolStripItem() {SetupDataLoggingMenuItem, ViewLogActivityToolStripMenuItem, ViewDataLogMenuItem, HistoricalDataViewerMenuItem})
         DataLogMenuItem.Font = New Font("Segoe UI Variable Display", 9F, FontStyle.Regular, GraphicsUnit.Point, CByte(0))
         DataLogMenuItem.Name = "DataLogMenuItem"
         DataLogMenuItem.Padding = New Padding(3, 0, 3, 0)
@@ -809,6 +810,8 @@ Partial Class Main1
         ViewLogActivityToolStripMenuItem.Name = "ViewLogActivityToolStripMenuItem"
         ViewLogActivityToolStripMenuItem.Size = New Size(188, 22)
         ViewLogActivityToolStripMenuItem.Text = "View Log Activity"
+        ViewDataLogMenuItem.Name = "ViewDataLogMenuItem"
+        ViewDataLogMenuItem.Text = "View Data Log"
         ' 
         ' HistoricalDataViewerMenuItem
         ' 

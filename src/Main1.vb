@@ -27,6 +27,7 @@ Partial Public Class Main1
     Friend WithEvents ProfileCmBx As ComboBox
     Friend WithEvents ActiveProfileLbl As Label
     Friend WithEvents ViewLogActivityToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ViewDataLogMenuItem As ToolStripMenuItem
     ''' <summary>
     ''' HistoricalDataViewerMenuItem and HistoricalDataMenuItem, declared later among the state
     ''' fields, are two separate menu item fields.

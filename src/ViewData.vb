@@ -672,8 +672,7 @@ Public Class ViewData
                     Dim filename2 As String = ""
                     Dim BUName As String = ""
                     Dim OutputDirectory As String
-                    OutputDirectory = My.Computer.FileSystem.GetParentPath(My.Computer.FileSystem.SpecialDirectories.Temp)
-                    OutputDirectory = OutputDirectory & "\Temp\DataLogTemp"
+                    OutputDirectory = My.Computer.FileSystem.CombinePath(My.Computer.FileSystem.SpecialDirectories.Temp, "DataLogTemp")
                     Dim strOutputDecryptFile As String = My.Computer.FileSystem.GetName(FileName)
                     ' Example: "Run1_csv.encrypt" opens as "Run1.csv" in the temp DataLogTemp
                     ' folder.

@@ -65,6 +65,15 @@ Public Class DataTests
         End While
     End Sub
 
+    ' Picks a file in the program's file dialog as the user would.
+    Private Shared Sub ChooseFile(f As Windows.Forms.Form, name As String)
+        If f.GetType().Name <> "DialogForm" Then Return
+        Dim dialog = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+        Dim field = Function(n As String) GetType(Windows.Forms.FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)
+        CType(field("fileNameComboBox"), Windows.Forms.ComboBox).Text = name
+        CType(field("openSaveButton"), Windows.Forms.Button).PerformClick()
+    End Sub
+
     ' Job 1: a controller set to log on power-on starts its session when the program starts and
     ' its panel opens; its zone reading from the controller lands in TimeSeriesData each log
     ' interval. Unticking Enable Data Logging in Setup Data Logging stops the session, and the data
@@ -211,30 +220,59 @@ Public Class DataTests
         End Using
     End Sub
 
-    ' Job 2: a CSV data log gets its header once and one line a tick without the IsSummary field, is
-    ' read back for viewing, and is encrypted and decrypted with the audit password.
+    ' Job 2: a controller's Data Logging > View Data Log opens its data log window. Start Data Log
+    ' names a CSV log in the data log folder, the panel's data timer writes a row each tick while
+    ' the panel shows a running profile (set here as its poll would), and End Data Log closes the
+    ' log. With Encrypt Data Log File in the data log settings the end leaves it only encrypted,
+    ' and Load Data opens it, decrypted, in the window.
     <Fact>
-    Public Sub CsvDataLogIsWrittenReadAndEncrypted()
-        Dim log As String = TempPath("Run2.csv")
-        File.Delete(log)
-        Dim settings As New DataLogSettings With {.DateFormat = "MM/dd/yyyy"}
-        Dim store As New DataTable
-        For Each name In {"Date", "Time", "Zone 1", "Data_Log_Notes"}
-            store.Columns.Add(name)
+    Public Sub CsvDataLogIsStartedEndedAndViewedFromTheDataLogWindow()
+        Dim folder As String = TempPath("Logs 9")
+        If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        Dim main = MainStartup.ControlMain9
+        main.Name = "ControlMain9"
+        MainStartup.SetupInfo9 = New SetupInfo With {.WelvimexName = "Oven 9", .WelvimexNumber = 9, .ComPortNumber = 9, .NetworkAddr = 1, .Loop1 = "YES"}
+        For Each shown In {"ProfileStatusValue1=Running", "StepTypeValue1=Soak", "ZoneValue1=151.5", "CurrentSetpoint1=150.0", "TargetSetpoint1=150.0"}
+            Member(Of Windows.Forms.Label)(main, shown.Split("="c)(0)).Text = shown.Split("="c)(1)
         Next
-        Dim header As String = "Date,Time,Zone 1,Data_Log_Notes,IsSummary"
-        WriteData.CreateCSVfile("None", log, header, "12182026,0501:00,150.0,,0", settings, store, Nothing)
-        WriteData.CreateCSVfile("None", log, header, "12182026,0501:10,151.5,Event Note Door Open,0", settings, store, Nothing)
-        Assert.Equal({"Date,Time,Zone 1,Data_Log_Notes", "12182026,0501:00,150.0,", "12182026,0501:10,151.5,Event Note Door Open"}, File.ReadAllLines(log))
-        Assert.Equal("12-18-2026", store.Rows(1)("Date"))
-        Dim view As DataTable = ReadData.GetCsvData(Path.GetDirectoryName(log), Path.GetFileName(log), False)
-        Assert.Equal("151.5", view.Rows(1)("Zone 1"))
+        Dim profiles = Member(Of Windows.Forms.ComboBox)(main, "ProfileCmBx")
+        profiles.SelectedIndex = profiles.Items.Add("1:Cure")
+        Dim logs As New List(Of String)
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.79", 502), user As New Operator1()
+            controller.Start()
+            Dim port = Member(Of AxMBAXPLib.AxMbaxp)(MainWindow(), "AxMbaxp9")
+            port.IPAddr4 = 79
+            Assert.True(port.OpenConnection())
+            Member(Of Windows.Forms.Timer)(main, "DataTimer").Interval = 200
+            Dim window As ViewData = Nothing
+            For Each encrypt In {False, True}
+                MainStartup.DataLogSettings9 = New DataLogSettings With {.DataFileFolderPath = folder, .DateFormat = "MM/dd/yyyy", .ZoneInnerCkBx1 = True, .EncryptCkBx = encrypt}
+                window = MyForm(Of ViewData)("IViewData9")
+                ' Mono's grid fails to bind a table while it sizes its columns to the displayed cells.
+                Member(Of Windows.Forms.DataGridView)(window, "DataViewerDGV").AutoSizeColumnsMode = Windows.Forms.DataGridViewAutoSizeColumnsMode.None
+                Member(Of Windows.Forms.ToolStripMenuItem)(main, "ViewDataLogMenuItem").PerformClick()
+                Member(Of Windows.Forms.Button)(window, "StartDataLogBtn").PerformClick()
+                Pump(1.5)
+                Member(Of Windows.Forms.Button)(window, "EndDataLogBtn").PerformClick()
+                logs.Add(Member(Of Windows.Forms.Label)(window, "FileLbl").Text)
+                If Not encrypt Then Member(Of Windows.Forms.Button)(window, "ReturnBtn").PerformClick()
+            Next
+            port.CloseConnection()
+            Dim plain = File.ReadAllLines(logs(0))
+            Assert.StartsWith("Date,Time,Zone 1,", plain(0))
+            Assert.True(plain.Count(Function(l) l.Contains(",151.5,")) >= 2)
+            Assert.EndsWith("End of Datalog File", plain.Last())
+            Assert.EndsWith("_csv.encrypt", logs(1))
+            Assert.False(File.Exists(logs(1).Replace("_csv.encrypt", ".csv")))
+            Assert.DoesNotContain("Date,Time", File.ReadAllText(logs(1)))
 
-        Using main As New Main1()
-            Security.EncryptOrDecryptFile(log, TempPath("Run2_csv.encrypt"), Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionEncrypt, main, False)
-            Security.EncryptOrDecryptFile(TempPath("Run2_csv.encrypt"), TempPath("Run2 decrypted.csv"), Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionDecrypt, main, False)
+            user.Handle = Sub(f) ChooseFile(f, logs(1))
+            Member(Of Windows.Forms.Button)(window, "LoadDataBtn").PerformClick()
+            Dim grid = Member(Of Windows.Forms.DataGridView)(window, "DataViewerDGV")
+            Assert.True(grid.Columns.Contains("Data_Log_Notes"))
+            Assert.Equal("151.5", grid.Rows(0).Cells("Zone 1").Value)
+            Member(Of Windows.Forms.Button)(window, "ReturnBtn").PerformClick()
         End Using
-        Assert.Equal(File.ReadAllText(log), File.ReadAllText(TempPath("Run2 decrypted.csv")))
     End Sub
 
     ' Job 5: a data log is turned into XML, signed, and the signature verifies until the file changes.
