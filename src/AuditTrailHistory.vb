@@ -70,10 +70,9 @@ Public Class AuditTrailHistory
                 AuditTrailFileLbl.Text = filename
 
                 'Create Temp Folder If Needed 
-                Dim TempPath As String = My.Computer.FileSystem.GetParentPath(My.Computer.FileSystem.SpecialDirectories.Temp)
-                ' Takes the parent of the special Temp directory and appends "\Temp\", which names
-                ' a folder called Temp beside it; when the special directory is itself named Temp,
-                ' this is the same folder with a trailing separator.
+                Dim TempPath As String = My.Computer.FileSystem.SpecialDirectories.Temp
+                ' Appends "\Temp\", which names a folder called Temp inside the special Temp
+                ' directory.
                 TempPath += "\Temp\"
                 Dim baseFileName As String = My.Computer.FileSystem.GetName(filename)
                 ' The decrypted copy keeps the encrypted file's own name, e.g. Log_csv.encrypt,

@@ -187,36 +187,44 @@ Public Class DataTests
         Assert.Same(missing, GetDataLogSettings.Readfile(missing, "DataLogSettings48.XML"))
     End Sub
 
-    ' Job 4: a change is recorded in the audit trail, encrypted with the audit password, and the
-    ' history view decrypts it back into rows.
+    ' Job 4: with the audit trail on, switching Event 1 at a controller's panel is recorded in this
+    ' month's encrypted audit file (not while the trail is off). Quality Control > Export Audit
+    ' Trail opens the audit history: Load shows the file's rows and Export writes it as CSV.
     <Fact>
-    Public Sub AuditTrailIsRecordedEncryptedAndReadBack()
+    Public Sub AuditTrailRecordsAnEventSwitchThatTheHistoryShowsAndExports()
         Dim folder As String = TempPath("Audit Trails")
         If Directory.Exists(folder) Then Directory.Delete(folder, True)
         MainStartup.AuditFolderPath = folder
-        MainStartup.Menus.AuditEnableCkBx = True
         MainStartup.Menus.AuditCommentCkBx = False
         MainStartup.Menus.AuditPassword = "audit"
-        Dim setup As New SetupInfo With {.WelvimexName = "Oven 2"}
-        Using main As New Main1()
-        AddAudit.Controller(main, "5.0", "10.0", "Changed Data Log Interval", setup, New DataLogSettings())
-        AddAudit.Controller(main, "", "", "Data Logging Started to File: " & vbCrLf & "/tmp/a, b.csv", setup, New DataLogSettings())
+        Dim main = MainStartup.ControlMain10
+        main.Name = "ControlMain10"
+        MainStartup.SetupInfo10 = New SetupInfo With {.WelvimexName = "Oven 10", .WelvimexNumber = 10, .ComPortNumber = 10, .NetworkAddr = 1}
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.80", 502), user As New Operator1()
+            controller.Start()
+            Dim port = Member(Of AxMBAXPLib.AxMbaxp)(MainWindow(), "AxMbaxp10")
+            port.IPAddr4 = 80
+            Assert.True(port.OpenConnection())
+            Dim toggle = Member(Of Windows.Forms.Control)(main, "Toggle1")
+            Dim click = GetType(Windows.Forms.Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            MainStartup.Menus.AuditEnableCkBx = True
+            click.Invoke(toggle, {EventArgs.Empty})
+            MainStartup.Menus.AuditEnableCkBx = False
+            click.Invoke(toggle, {EventArgs.Empty})
+            port.CloseConnection()
 
-        Dim auditFile As String = Directory.GetFiles(folder, "*Audit Trail_csv.encrypt").Single()
-        Assert.DoesNotContain("Changed Data Log Interval", File.ReadAllText(auditFile))
-        Dim plain As String = TempPath("audit.csv")
-        Security.AuditEncryptOrDecryptFile(auditFile, plain, Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionDecrypt, MainStartup.AuditfsInput, MainStartup.AuditfsOutput)
-        ' Only this controller's rows: panels that other tests started may record their own.
-        Dim rows = ReadData.GetCsvData(Path.GetDirectoryName(plain), Path.GetFileName(plain), False).Select("[WELVIMEX Name] = 'Oven 2'")
-        Assert.Equal(2, rows.Length)
-        Assert.Equal("Changed Data Log Interval", rows(0)("Description"))
-        Assert.Equal("10.0", rows(0)("New Value"))
-        Assert.EndsWith("/tmp/a, b.csv", CStr(rows(1)("Description")))
-
-        MainStartup.Menus.AuditEnableCkBx = False
-        AddAudit.Controller(main, "", "", "Not recorded", setup, New DataLogSettings())
-        Security.AuditEncryptOrDecryptFile(auditFile, plain, Key.CreateKey("audit"), IVector.CreateIV("audit"), Security.CryptoAction.ActionDecrypt, MainStartup.AuditfsInput, MainStartup.AuditfsOutput)
-        Assert.DoesNotContain("Not recorded", File.ReadAllText(plain))
+            Dim auditFile As String = Directory.GetFiles(folder, "*Audit Trail_csv.encrypt").Single()
+            Assert.DoesNotContain("Event 1", File.ReadAllText(auditFile))
+            Member(Of Windows.Forms.ToolStripMenuItem)(MainWindow(), "ExportAuditTrailMenuItem").PerformClick()
+            Dim history = MyForm(Of AuditTrailHistory)("AuditTrailHistory")
+            user.Handle = Sub(f) ChooseFile(f, auditFile)
+            Member(Of Windows.Forms.Button)(history, "LoadAuditBtn").PerformClick()
+            Dim rows = Member(Of Windows.Forms.DataGridView)(history, "AuditHistoryGridView").Rows.Cast(Of Windows.Forms.DataGridViewRow)().Where(Function(r) CStr(r.Cells("WELVIMEX Name").Value) = "Oven 10").ToList()
+            Assert.Equal({"Event 1 Set On"}, rows.Select(Function(r) CStr(r.Cells("Description").Value)))
+            Member(Of Windows.Forms.Button)(history, "ExportBtn").PerformClick()
+            Dim exported = Path.Combine(TempPath("CSV Audit Trails"), Path.GetFileName(auditFile).Replace("_csv.encrypt", ".csv"))
+            Assert.Contains("""Event 1 Set On""", File.ReadAllText(exported))
+            Member(Of Windows.Forms.Button)(history, "ReturnBtn").PerformClick()
         End Using
     End Sub
 
