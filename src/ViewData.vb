@@ -233,9 +233,10 @@ Public Class ViewData
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles SignBtn.Click
         Dim HeaderText As String = ""
-        ' Index of the last grid row, used to read its notes cell. This method has no Try, so a
-        ' missing "* Data Log Notes" column or an empty grid raises an exception to the caller.
-        Dim EndofFile As Integer = DataViewerDGV.Rows.Count - 1
+        ' Index of the last log row (before the grid's new-row line, when it shows one), used to
+        ' read its notes cell. This method has no Try, so a missing "* Data Log Notes" column or
+        ' an empty grid raises an exception to the caller.
+        Dim EndofFile As Integer = If(DataViewerDGV.NewRowIndex >= 0, DataViewerDGV.NewRowIndex, DataViewerDGV.Rows.Count) - 1
         Dim NumofCol = DataViewerDGV.ColumnCount
         Dim Signature As String = ""
 
@@ -449,37 +450,37 @@ Public Class ViewData
                         DataLogTable = ControlMain.StoreDataTable
                     End If
                     ' The block rows are written one per call, in a fixed order: heading, user,
-                    ' time, decision, meaning, end marker. Each call appends ControlMain.DataRow
-                    ' to FullPath, and each one is followed by a refresh of DataLogTable when no
-                    ' network error is reported.
-                    ControlMain.DataRow = HeaderText & "Digital Signature:"
+                    ' time, decision, meaning, end marker. Each row ends with the IsSummary flag (0) that
+                    ' CreateCSVfile drops; each call appends ControlMain.DataRow to FullPath, and each is
+                    ' followed by a refresh of DataLogTable when no network error is reported.
+                    ControlMain.DataRow = HeaderText & "Digital Signature:,0"
                     WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
                     If ControlMain.NetworkError = False Then
                         DataLogTable = ControlMain.StoreDataTable
                     End If
-                    ControlMain.DataRow = HeaderText & "User: " & MainStartup.UserSignature
+                    ControlMain.DataRow = HeaderText & "User: " & MainStartup.UserSignature & ",0"
                     WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
                     If ControlMain.NetworkError = False Then
                         DataLogTable = ControlMain.StoreDataTable
                     End If
-                    ControlMain.DataRow = HeaderText & " Signature Signing Time: " & Date.Now.ToString
+                    ControlMain.DataRow = HeaderText & " Signature Signing Time: " & Date.Now.ToString & ",0"
                     WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
                     If ControlMain.NetworkError = False Then
                         DataLogTable = ControlMain.StoreDataTable
                     End If
-                    ControlMain.DataRow = HeaderText & DecisionInfo
+                    ControlMain.DataRow = HeaderText & DecisionInfo & ",0"
                     WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
                     If ControlMain.NetworkError = False Then
                         DataLogTable = ControlMain.StoreDataTable
                     End If
-                    ControlMain.DataRow = HeaderText & "Meaning of change: " & MainStartup.MeanofChange
+                    ControlMain.DataRow = HeaderText & "Meaning of change: " & MainStartup.MeanofChange & ",0"
                     WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
                     If ControlMain.NetworkError = False Then
                         DataLogTable = ControlMain.StoreDataTable
                     End If
                     ' This marker is what the check at the top of this method accepts on a later
                     ' signing attempt.
-                    ControlMain.DataRow = HeaderText & "End of Digital Signature"
+                    ControlMain.DataRow = HeaderText & "End of Digital Signature,0"
                     WriteData.CreateCSVfile(ControlMain.BackupPath, ControlMain.FullPath, ControlMain.HeaderRow, ControlMain.DataRow, DataLogSettingsTemp, ControlMain.StoreDataTable, Me, True, True, Nothing)
                     DataLogTable = ControlMain.StoreDataTable
                     If ControlMain.NetworkError = False Then

@@ -36,6 +36,7 @@ Public Class DataTests
         Implements IDisposable
         Public Handle As Action(Of Windows.Forms.Form) = Sub(f)
                                                           End Sub
+        Public ReadOnly Said As New List(Of String)
         Private WithEvents Poll As New Windows.Forms.Timer With {.Interval = 50}
         Public Sub New()
             Poll.Start()
@@ -43,6 +44,7 @@ Public Class DataTests
         Private Sub Poll_Tick(sender As Object, e As EventArgs) Handles Poll.Tick
             For Each f In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().ToList()
                 If f.GetType().Name.Contains("MessageBox") Then
+                    Said.Add(String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))))
                     If f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Any(Function(x) x.FieldType Is GetType(String) AndAlso CStr(x.GetValue(f)) Like "*Incorrect Command Line*") Then
                         Member(Of Windows.Forms.ToolStripMenuItem)(MainWindow(), "FileMenuItem").Enabled = False
                     End If
@@ -63,6 +65,24 @@ Public Class DataTests
             Windows.Forms.Application.DoEvents()
             Threading.Thread.Sleep(10)
         End While
+    End Sub
+
+    ' A supervisor, kept in the user store as the Security window keeps users, logs in through the
+    ' Login window with the default rights.
+    Private Shared Sub LogInSupervisor()
+        SaveMenuPw.MenuItems()
+        If MainStartup.UserTable.Columns.Count = 0 Then
+            For Each column In {"FullName", "UserName", "Password", "Role", "CreateTime", "Pin"}
+                MainStartup.UserTable.Columns.Add(column, GetType(String))
+            Next
+        End If
+        MainStartup.UserTable.Rows.Add("Quinn", User.Encrypt("quinn"), User.Encrypt("Sign#2026"), User.Encrypt("Supervisor"), User.Encrypt(Now.ToString()), User.Encrypt(""))
+        Using login As New Login1()
+            login.Show()
+            Member(Of Windows.Forms.TextBox)(login, "UserNameTxBx").Text = "quinn"
+            Member(Of Windows.Forms.TextBox)(login, "PasswordTxBx").Text = "Sign#2026"
+            Member(Of Windows.Forms.Button)(login, "LoginBtn").PerformClick()
+        End Using
     End Sub
 
     ' Picks a file in the program's file dialog as the user would.
@@ -283,18 +303,68 @@ Public Class DataTests
         End Using
     End Sub
 
-    ' Job 5: a data log is turned into XML, signed, and the signature verifies until the file changes.
+    ' Job 5: a finished log in the data log folder (as the historical viewer exports it), opened in
+    ' a controller's View Data Log window, is signed there: the Electronic Signature dialog checks
+    ' the user's password, the signature rows are added to the log and it is saved as signed XML,
+    ' which Verify accepts until the file is changed.
     <Fact>
-    Public Sub SignedDataLogVerifiesAndDetectsChanges()
-        Dim csv As String = TempPath("Run1.csv")
-        File.WriteAllText(csv, "Date,Time,Zone 1" & vbCrLf & "12182026,0401:05,""21,5""" & vbCrLf)
-        Dim xml As String = TempPath("Run1_csv_signed.xml")
-        ConvertCSVto.Xml(csv, "Data Log", ","c, xml, Nothing)
-        Sign.AndCreateSignedXMLFile(New Windows.Forms.ProgressBar(), xml)
-        Assert.True(SignVerify.File(xml))
-        Assert.Contains("<Zone_x0020_1>21,5</Zone_x0020_1>", File.ReadAllText(xml))
-        File.WriteAllText(xml, File.ReadAllText(xml).Replace("21,5", "25,0"))
-        Assert.False(SignVerify.File(xml))
+    Public Sub DataLogSignedInTheDataLogWindowVerifiesUntilChanged()
+        Dim folder As String = TempPath("Logs 11")
+        Directory.CreateDirectory(folder)
+        Dim log As String = Path.Combine(folder, "Run11.csv")
+        File.WriteAllLines(log, {"Date,Time,Zone 1,* Data Log Notes", "12182026,0401:05,150.0,", ",,,End of Datalog File"})
+        Dim settingsFile As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView", "Settings", "SettingsWELVIMEX11.XML")
+        Directory.CreateDirectory(Path.GetDirectoryName(settingsFile))
+        Dim info As New SetupInfo With {.WelvimexName = "Oven 11", .IPAddress = "127.0.0.91", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 11, .WELVIMEXRowNumber = 10, .NetworkAddr = 1, .ComPortNumber = 11, .WELVIMEXConfig = "1", .Loop1 = "YES"}
+        info.ComPortArray(0) = 11
+        Assert.True(File1.SaveXML(settingsFile, info, GetType(SetupInfo)))
+        MainStartup.Menus.DigitalSigCkBx = True
+        MainStartup.Menus.UserPINCkBx = False
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.91", 502), answers As New Operator1()
+            controller.Start()
+            Dim start = MainWindow()
+            If Not start.Visible Then
+                start.Show()
+                Pump(3)
+                Member(Of Windows.Forms.ToolStripMenuItem)(start, "FileMenuItem").Enabled = True
+            End If
+            Populate.GridView()
+            Member(Of Windows.Forms.TabControl)(start, "MainTab").SelectedTab = MainStartup.WELVIMEX11
+            LogInSupervisor()
+            Pump(1)
+            Dim main = MainStartup.ControlMain11
+            MainStartup.DataLogSettings11.DataFileFolderPath = folder
+            Dim window = MyForm(Of ViewData)("IViewData11")
+            Member(Of Windows.Forms.DataGridView)(window, "DataViewerDGV").AutoSizeColumnsMode = Windows.Forms.DataGridViewAutoSizeColumnsMode.None
+            Member(Of Windows.Forms.ToolStripMenuItem)(main, "ViewDataLogMenuItem").PerformClick()
+            answers.Handle = Sub(f) ChooseFile(f, log)
+            Member(Of Windows.Forms.Button)(window, "LoadDataBtn").PerformClick()
+            answers.Handle = Sub(f)
+                              If Not TypeOf f Is ElectronicSignature Then Return
+                              Member(Of Windows.Forms.TextBox)(f, "UserNameTxBx").Text = "quinn"
+                              Member(Of Windows.Forms.TextBox)(f, "PasswordTxBx").Text = "Sign#2026"
+                              Member(Of Windows.Forms.RadioButton)(f, "AcceptRBtn").Checked = True
+                              Member(Of Windows.Forms.Button)(f, "SignBtn").PerformClick()
+                          End Sub
+            Member(Of Windows.Forms.Button)(window, "SignBtn").PerformClick()
+            Assert.Contains(",,,User: quinn", File.ReadAllLines(log))
+            Assert.Contains(",,,Acceptance: Document Accepted ", File.ReadAllLines(log))
+            Dim signed As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView", "Signed Data Log Files", "Run11_csv_signed.xml")
+            answers.Handle = Sub(f) ChooseFile(f, signed)
+            Member(Of Windows.Forms.Button)(window, "VerifyBtn").PerformClick()
+            File.WriteAllText(signed, File.ReadAllText(signed).Replace("150.0", "155.0"))
+            Member(Of Windows.Forms.Button)(window, "VerifyBtn").PerformClick()
+            Assert.Contains(answers.Said, Function(m) m.Contains("Signature verified"))
+            Assert.Contains(answers.Said, Function(m) m.Contains("Invalid signature"))
+            Member(Of Windows.Forms.Button)(window, "ReturnBtn").PerformClick()
+            For Each name In {"ArrayTimer", "DataTimer", "ChartTimer", "AlarmTimer"}
+                Member(Of Windows.Forms.Timer)(main, name).Enabled = False
+            Next
+            KillComs.Now()
+            Member(Of Windows.Forms.ToolStripMenuItem)(start, "LogoutMenuItem").PerformClick()
+            start.Hide()
+        End Using
+        File.Delete(settingsFile)
     End Sub
 
     ' Job 6: the report editor saves the report set-up that the report reads back for its controller.
@@ -349,9 +419,11 @@ Public Class DataTests
         report.Close()
     End Sub
 
-    ' Job 7: an alarm notice goes by SMTP to the server on the e-mail settings (a local one here).
+    ' Job 7: Settings > Email/SMS Notifications takes the SMTP server (a local one here), sender
+    ' and recipients; with alarm e-mail on, a controller's row turning to Alarm in the network view
+    ' sends the notice there.
     <Fact>
-    Public Sub AlarmEmailReachesTheLocalSmtpServer()
+    Public Sub AlarmEmailGoesToTheServerSetInTheEmailSettings()
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
         Dim received As String = ""
@@ -375,23 +447,45 @@ Public Class DataTests
                                       Loop
                                   End Using
                               End Sub)
-        ' The server profile and recipients as the e-mail settings (Emailaddr, Email1) store them.
-        SaveSetting("EmailContacts", "Selected", "Name", "Local")
-        SaveSetting("EmailContacts", "Local", "SmtpServer", "127.0.0.1")
-        SaveSetting("EmailContacts", "Local", "UserName", "oven@localhost")
-        SaveSetting("EmailContacts", "Local", "PassWord", "")
-        SaveSetting("EmailContacts", "Local", "Port", CType(listener.LocalEndpoint, IPEndPoint).Port.ToString())
-        SaveSetting("EmailContacts", "Email1", "To", "operator@localhost; shift@localhost")
-        Try
-            Assert.True(Email.Send("Chamber 1 Alarm Status: High"))
-        Finally
-            DeleteSetting("EmailContacts", "Selected")
-            DeleteSetting("EmailContacts", "Local")
-            DeleteSetting("EmailContacts", "Email1")
-        End Try
+        Dim settingsFile As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView", "Settings", "SettingsWELVIMEX12.XML")
+        Directory.CreateDirectory(Path.GetDirectoryName(settingsFile))
+        Dim info As New SetupInfo With {.WelvimexName = "Chamber 12", .IPAddress = "127.0.0.92", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 12, .WELVIMEXRowNumber = 11, .NetworkAddr = 1, .ComPortNumber = 12, .WELVIMEXConfig = "1", .Loop1 = "YES"}
+        info.ComPortArray(0) = 12
+        Assert.True(File1.SaveXML(settingsFile, info, GetType(SetupInfo)))
+        Using controller As New ControllerStandIn.ModbusController("127.0.0.92", 502), user As New Operator1()
+            controller.Start()
+            Dim window = MainWindow()
+            If Not window.Visible Then
+                window.Show()
+                Pump(3)
+                Member(Of Windows.Forms.ToolStripMenuItem)(window, "FileMenuItem").Enabled = True
+            End If
+            Populate.GridView()
+            LogInSupervisor()
+            Member(Of Windows.Forms.ToolStripMenuItem)(window, "EmailMenuItem").PerformClick()
+            Dim settings = MyForm(Of Email1)("Email1")
+            Member(Of Windows.Forms.TextBox)(settings, "ServerSmtpTxtBx").Text = "127.0.0.1"
+            Member(Of Windows.Forms.TextBox)(settings, "PortTxBx").Text = CType(listener.LocalEndpoint, IPEndPoint).Port.ToString()
+            Member(Of Windows.Forms.TextBox)(settings, "ServerEmailAddrTxtBx").Text = "oven@localhost"
+            Member(Of Windows.Forms.TextBox)(settings, "ToAddrTxtBx").Text = "operator@localhost; shift@localhost"
+            Member(Of Windows.Forms.Button)(settings, "ReturnBtn").PerformClick()
+            MainStartup.Menus.EmailAlarm = True
+            Dim row = Member(Of Windows.Forms.DataGridView)(window, "DataGridView1").Rows.Cast(Of Windows.Forms.DataGridViewRow)().Single(Function(r) CStr(r.Cells("WelvimexName").Value) = "Chamber 12")
+            row.Cells(1).Value = "Alarm" ' as the controller's poll marks it
+            MainStartup.Menus.EmailAlarm = False
+            Assert.Contains(user.Said, Function(m) m.Contains("Email for Alarm Event Sent Successfully"))
+            For Each name In {"ArrayTimer", "DataTimer", "ChartTimer", "AlarmTimer"}
+                Member(Of Windows.Forms.Timer)(MainStartup.ControlMain12, name).Enabled = False
+            Next
+            KillComs.Now()
+            Member(Of Windows.Forms.ToolStripMenuItem)(window, "LogoutMenuItem").PerformClick()
+            window.Hide()
+        End Using
+        DeleteSetting("EmailContacts", "Email1")
+        File.Delete(settingsFile)
         server.Wait(5000)
         listener.Stop()
-        Assert.Contains("Chamber 1 Alarm Status: High", received)
+        Assert.Contains("Chamber 12 Alarm Status:", received)
         Assert.Contains("shift@localhost", received)
     End Sub
 
