@@ -984,12 +984,10 @@ Public Class AddComm
             ' A checked Modbus RTU box selects the serial branch; unchecked selects the
             ' network-address branch.
             Dim Comtypebool As Boolean = Setup.ModbusRTUCkBx.Checked
-            ' The selected item is read before the serial/network branch, so a selection is needed
-            ' in both modes. Without one the ToString call throws and the Catch ends the method.
-            ' "COM12" yields "12".
-            SerialPort = Setup.PortCmboBx.SelectedItem.ToString().Replace("COM", "")
             Dim IPaddress As String = Setup.IPLabel.Text
             If Comtypebool = True Then
+                ' "COM12" yields "12"; a missing selection throws here and the Catch ends the method.
+                SerialPort = Setup.PortCmboBx.SelectedItem.ToString().Replace("COM", "")
                 ' ComType True marks a serial channel. The network branch never assigns ComType,
                 ' so there it keeps the loaded or passed-in value.
                 SetupInfoTemp.ComType = True

@@ -62,6 +62,7 @@ Partial Public Class MCT4Setup
                     ' SettingsWELVIMEX<n>.XML uses that same n even if the calls above changed the
                     ' record.
                     SetupInfoTemp.WelvimexNumber = F4tnumber
+                    SetupInfoTemp.WELVIMEXRowNumber = F4tnumber - 1
                     SetupInfoTemp.F4ChannelNumber = 20
                     ' Initializes the controller from the record, ControlMain and this form before
                     ' the values are saved and polling starts.

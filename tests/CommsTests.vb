@@ -219,20 +219,20 @@ Public Class CommsTests
     ' and picks the ramp scale and action; each reaches the controller's registers.
     <Fact>
     Public Sub ControlWindowWritesModeSetpointAndRampToTheController()
-        Dim file = IO.Path.Combine(SettingsFolder, "SettingsWELVIMEX5.XML")
+        Dim file = IO.Path.Combine(SettingsFolder, "SettingsWELVIMEX9.XML")
         IO.Directory.CreateDirectory(SettingsFolder)
-        Dim info As New SetupInfo With {.WelvimexName = "Oven 5", .IPAddress = "127.0.0.75", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 5, .WELVIMEXRowNumber = 4, .NetworkAddr = 1, .ComPortNumber = 5, .WELVIMEXConfig = "1", .Loop1 = "YES", .ZoneName1 = "Air"}
-        info.ComPortArray(0) = 5
+        Dim info As New SetupInfo With {.WelvimexName = "Oven 9", .IPAddress = "127.0.0.75", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 9, .WELVIMEXRowNumber = 8, .NetworkAddr = 1, .ComPortNumber = 9, .WELVIMEXConfig = "1", .Loop1 = "YES", .ZoneName1 = "Air"}
+        info.ComPortArray(0) = 9
         Assert.True(File1.SaveXML(file, info, GetType(SetupInfo)))
         Using controller As New ModbusController("127.0.0.75"), user As New Operator1()
             controller.Start()
             Dim main = Started()
             MainStartup.Menus.AutoLoginCmbBx = "Supervisor"
             SaveMenuPw.MenuItems()
-            C(Of TabControl)(main, "MainTab").SelectedTab = MainStartup.WELVIMEX5
+            C(Of TabControl)(main, "MainTab").SelectedTab = MainStartup.WELVIMEX9
             Pump(1)
-            C(Of ToolStripMenuItem)(MainStartup.ControlMain5, "ControlMenuItem").PerformClick()
-            Dim control = Forms(Of Control1)("IControl5")
+            C(Of ToolStripMenuItem)(MainStartup.ControlMain9, "ControlMenuItem").PerformClick()
+            Dim control = Forms(Of Control1)("IControl9")
             Assert.True(control.Visible)
             controller.Register(1, 2814) = 10US ' the loop's active mode, as the controller reports it
             C(Of Button)(control, "Auto1Btn").PerformClick()
@@ -249,7 +249,7 @@ Public Class CommsTests
             Assert.DoesNotContain(user.Said, Function(s) s.Contains("Object reference") OrElse s.Contains("Conversion from"))
             control.Hide()
             For Each name In {"ArrayTimer", "DataTimer", "ChartTimer", "AlarmTimer"}
-                C(Of Timer)(MainStartup.ControlMain5, name).Enabled = False
+                C(Of Timer)(MainStartup.ControlMain9, name).Enabled = False
             Next
             KillComs.Now()
             MainStartup.Menus.AutoLoginCmbBx = "None"
@@ -345,7 +345,7 @@ Public Class CommsTests
             user.Typed.Enqueue("127.0.0.83")
             C(Of Button)(mct4Form, "IPaddressBtn").PerformClick()
             C(Of Button)(mct4Form, "ExitButton").PerformClick()
-            Assert.True(listed("127.0.0.83"))
+            Assert.True({"127.0.0.9", "127.0.0.81", "127.0.0.83"}.All(listed)) ' each in its own row
             Assert.Equal(20, CInt(Saved("127.0.0.83").F4ChannelNumber))
 
             C(Of ToolStripMenuItem)(main, "AddNewD4TOnlineMenuItem").PerformClick()
