@@ -70,10 +70,8 @@ Public Class AuditTrailHistory
                 AuditTrailFileLbl.Text = filename
 
                 'Create Temp Folder If Needed 
-                Dim TempPath As String = My.Computer.FileSystem.SpecialDirectories.Temp
-                ' Appends "\Temp\", which names a folder called Temp inside the special Temp
-                ' directory.
-                TempPath += "\Temp\"
+                ' The special Temp directory itself, with a trailing separator.
+                Dim TempPath As String = My.Computer.FileSystem.SpecialDirectories.Temp & "\"
                 Dim baseFileName As String = My.Computer.FileSystem.GetName(filename)
                 ' The decrypted copy keeps the encrypted file's own name, e.g. Log_csv.encrypt,
                 ' and GetCsvData below is given that same baseFileName to find it.
