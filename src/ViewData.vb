@@ -594,8 +594,7 @@ Public Class ViewData
                     If FileLbl.Text.Contains(".encrypt") Then ' need to decrypt file before graphing
                         Dim strFileToDecrypt As String = FileLbl.Text.ToString
                         Dim OutputDirectory As String
-                        OutputDirectory = My.Computer.FileSystem.GetParentPath(My.Computer.FileSystem.SpecialDirectories.Temp)
-                        OutputDirectory = OutputDirectory & "\Temp\DataLogTemp"
+                        OutputDirectory = My.Computer.FileSystem.CombinePath(My.Computer.FileSystem.SpecialDirectories.Temp, "DataLogTemp")
                         Dim strOutputDecryptFile As String = My.Computer.FileSystem.GetName(strFileToDecrypt)
                         ' Replace acts on the whole combined path, so only the "_csv.encrypt"
                         ' ending is expected to change.
