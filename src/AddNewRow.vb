@@ -1,4 +1,4 @@
-''' <summary>
+﻿''' <summary>
 ''' Holds only shared members and no state of its own. Everything it changes lives on MainStartup
 ''' and on the objects it is handed, so calls from anywhere share the same tabs, grids, Modbus
 ''' controls and data-log settings.
@@ -603,10 +603,11 @@ Public Class AddNewRow
                         End If
                     Catch
                     End Try
-                    ' The main window and the controller's form are shown and its chart timer is
+                    ' The main window (once its start has finished; Application.Run shows it
+                    ' after its Load) and the controller's form are shown and its chart timer is
                     ' started before the addresses are saved and all parameters are read. The form
                     ' is therefore live while those reads run.
-                    MainStartup.Show()
+                    If MainStartup.Isloaded Then MainStartup.Show()
                     WelvimexSystem.ChartTimer.Enabled = True
                     WelvimexSystem.Show()
                     ' The channel number is copied onto the form so its own code can tell which
