@@ -583,10 +583,11 @@ Public Class AddNewRow
                 ' that a controller is being added rather than refreshed.
                 MainStartup.AddNewWELVIMEX = True
                 ' WELVIMEXRowNumber is used directly as the row index into both overview grids, so
-                ' the controller's row is appended to each grid that does not reach it yet.
+                ' the controller's row is appended to each grid that does not reach it yet (the web
+                ' grid's new-row line is no row: a name set there is lost when rows are added).
                 Dim Index As Short = SetupInfoTemp.WELVIMEXRowNumber
                 While MainStartup.DataGridView1.Rows.Count <= Index : MainStartup.DataGridView1.Rows.Add() : End While
-                While MainStartup.WebGridView2.Rows.Count <= Index : MainStartup.WebGridView2.Rows.Add() : End While
+                While MainStartup.WebGridView2.Rows.Count <= Index OrElse MainStartup.WebGridView2.Rows(Index).IsNewRow : MainStartup.WebGridView2.Rows.Add() : End While
                 Dim MainOpen As Boolean = True
                 ' Both outcomes of StartPolling continue to set the controller up. The difference
                 ' lies in which extra steps run and how the last tab is left.

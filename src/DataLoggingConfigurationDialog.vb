@@ -1109,6 +1109,16 @@ Partial Public Class DataLoggingConfigurationDialog
     End Sub
 
     ''' <summary>
+    ''' Ticking the FTP box opens FTP Login (site, user, password and port), as the DataLogSetup
+    ''' form's FTP box did.
+    ''' </summary>
+    Private Sub chkFTPAfterProfile_CheckedChanged(sender As Object, e As EventArgs) Handles chkFTPAfterProfile.CheckedChanged
+        If Not _isInitializing AndAlso chkFTPAfterProfile.Checked Then
+            FTPLogin.Show()
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Handle setting change - notify parent for preview
     ''' </summary>
     Private Sub OnSettingChanged(sender As Object, e As EventArgs) Handles nudInterval.ValueChanged,

@@ -15,6 +15,10 @@ Partial Class Email1
         ToAddrLbl = New Label()
         ToAddrTxtBx = New TextBox()
         SslCkBx = New CheckBox()
+        EmailAlarmCkBx = New CheckBox()
+        SMSAlarmCkBx = New CheckBox()
+        EmailProfileCkBx = New CheckBox()
+        SMSProfileCkBx = New CheckBox()
         ServersBtn = New Button()
         ReturnBtn = New Button()
         SuspendLayout()
@@ -58,15 +62,31 @@ Partial Class Email1
         SslCkBx.Location = New Point(120, 162)
         SslCkBx.Text = "Use SSL"
         SslCkBx.Name = "SslCkBx"
-        ServersBtn.Location = New Point(120, 192)
+        EmailAlarmCkBx.AutoSize = True
+        EmailAlarmCkBx.Location = New Point(12, 192)
+        EmailAlarmCkBx.Text = "E-mail on alarm"
+        EmailAlarmCkBx.Name = "EmailAlarmCkBx"
+        SMSAlarmCkBx.AutoSize = True
+        SMSAlarmCkBx.Location = New Point(200, 192)
+        SMSAlarmCkBx.Text = "SMS on alarm"
+        SMSAlarmCkBx.Name = "SMSAlarmCkBx"
+        EmailProfileCkBx.AutoSize = True
+        EmailProfileCkBx.Location = New Point(12, 218)
+        EmailProfileCkBx.Text = "E-mail at end of profile"
+        EmailProfileCkBx.Name = "EmailProfileCkBx"
+        SMSProfileCkBx.AutoSize = True
+        SMSProfileCkBx.Location = New Point(200, 218)
+        SMSProfileCkBx.Text = "SMS at end of profile"
+        SMSProfileCkBx.Name = "SMSProfileCkBx"
+        ServersBtn.Location = New Point(120, 250)
         ServersBtn.Size = New Size(110, 30)
         ServersBtn.Text = "Servers..."
         ServersBtn.Name = "ServersBtn"
-        ReturnBtn.Location = New Point(260, 192)
+        ReturnBtn.Location = New Point(260, 250)
         ReturnBtn.Size = New Size(110, 30)
         ReturnBtn.Text = "Return"
         ReturnBtn.Name = "ReturnBtn"
-        ClientSize = New Size(384, 234)
+        ClientSize = New Size(384, 292)
         Controls.Add(ServerSmtpLbl)
         Controls.Add(ServerSmtpTxtBx)
         Controls.Add(PortLbl)
@@ -78,6 +98,10 @@ Partial Class Email1
         Controls.Add(ToAddrLbl)
         Controls.Add(ToAddrTxtBx)
         Controls.Add(SslCkBx)
+        Controls.Add(EmailAlarmCkBx)
+        Controls.Add(SMSAlarmCkBx)
+        Controls.Add(EmailProfileCkBx)
+        Controls.Add(SMSProfileCkBx)
         Controls.Add(ServersBtn)
         Controls.Add(ReturnBtn)
         FormBorderStyle = FormBorderStyle.FixedDialog
@@ -98,6 +122,10 @@ Partial Class Email1
     Friend WithEvents ToAddrLbl As System.Windows.Forms.Label
     Friend WithEvents ToAddrTxtBx As System.Windows.Forms.TextBox
     Friend WithEvents SslCkBx As System.Windows.Forms.CheckBox
+    Friend WithEvents EmailAlarmCkBx As System.Windows.Forms.CheckBox
+    Friend WithEvents SMSAlarmCkBx As System.Windows.Forms.CheckBox
+    Friend WithEvents EmailProfileCkBx As System.Windows.Forms.CheckBox
+    Friend WithEvents SMSProfileCkBx As System.Windows.Forms.CheckBox
     Friend WithEvents ServersBtn As System.Windows.Forms.Button
     Friend WithEvents ReturnBtn As System.Windows.Forms.Button
 End Class

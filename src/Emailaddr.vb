@@ -119,19 +119,18 @@ Public Class Emailaddr
     End Sub
 
     ''' <summary>
-    ''' Reads the profile named in ServerNameTxBx, which TextChanged keeps in step with the combo;
-    ''' "username" and "password" still find "UserName" and "PassWord" because registry value names
-    ''' ignore case.
+    ''' Reads the profile chosen in the combo (the name box may still hold the previous one) under
+    ''' the value names the save writes.
     ''' </summary>
     Private Sub cbocontacts_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbocontacts.SelectedIndexChanged
 
         Try
             If ServerNameTxBx.Text <> "" Then
-                email.Text = GetSetting("EmailContacts", ServerNameTxBx.Text, "username", "")
-                PasswordTxBx.Text = GetSetting("EmailContacts", ServerNameTxBx.Text, "password", "")
+                ServerNameTxBx.Text = cbocontacts.SelectedItem
+                email.Text = GetSetting("EmailContacts", ServerNameTxBx.Text, "UserName", "")
+                PasswordTxBx.Text = GetSetting("EmailContacts", ServerNameTxBx.Text, "PassWord", "")
                 Smtp.Text = GetSetting("EmailContacts", ServerNameTxBx.Text, "SmtpServer", "")
                 PortTxBx.Text = GetSetting("EmailContacts", ServerNameTxBx.Text, "Port", "")
-                ServerNameTxBx.Text = cbocontacts.SelectedItem
             End If
         Catch ex As Exception
         End Try

@@ -34,8 +34,7 @@ Public Class FTPLogin
 
     ''' <summary>
     ''' Fills the boxes from the in-memory MainStartup.Menus and skips empty stored values so the
-    ''' boxes keep their designer text; the port box is not touched here, so it always opens showing
-    ''' 21.
+    ''' boxes keep their designer text (the port 21).
     ''' </summary>
     Private Sub FTPLogin_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
@@ -56,6 +55,10 @@ Public Class FTPLogin
 
         If MainStartup.Menus.FTPPW <> "" Then
             FTPPasswordTxBx.Text = MainStartup.Menus.FTPPW
+        End If
+
+        If MainStartup.Menus.FTPPort <> "" Then
+            PortTxBx.Text = MainStartup.Menus.FTPPort
         End If
 
     End Sub
@@ -86,6 +89,7 @@ Public Class FTPLogin
             MainStartup.Menus.AuditPassword = Encrypt.PlainText(MainStartup.Menus.AuditPassword)
             MainStartup.Menus.FTPUserName = FTPUserNameTxBx.Text
             MainStartup.Menus.FTPSite = FTPSiteTxBx.Text
+            MainStartup.Menus.FTPPort = PortTxBx.Text
             ' SaveXML reports failure by returning False rather than throwing.
             If File1.SaveXML(fullpath, MainStartup.Menus, GetType(MenuMgr)) = False Then
                 MessageBox.Show("Save XML File Error")

@@ -186,7 +186,7 @@ Partial Public Class Main1
 
     ''' <summary>
     ''' Uploads one local file by FTP to the given address, with the port taken from
-    ''' MainStartup.FTPPort. It returns True once all bytes are written. On any exception it shows
+    ''' the FTP Login settings. It returns True once all bytes are written. On any exception it shows
     ''' the message and returns False.
     ''' </summary>
     Public Function UploadFTPFiles(ftpAddress As String, _
@@ -203,7 +203,7 @@ Partial Public Class Main1
             ' Make sure the ftp address ends with a "/"
             If Not ftpAddress.EndsWith("/") Then ftpAddress += "/"
             ftpAddress = ftpAddress.Trim.Remove(Len(ftpAddress) - 1)
-            ftpAddress = ftpAddress & ":" & MainStartup.FTPPort & "/"
+            ftpAddress = ftpAddress & ":" & MainStartup.Menus.FTPPort & "/"
 
             ' Only the file name is kept, so the file lands directly under the address path
             ' whatever folder it came from locally. Backslashes in the final URI are turned into

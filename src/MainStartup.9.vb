@@ -442,16 +442,16 @@ Partial Public Class MainStartup
                         table.Columns.Add(column.Name, column.CellType)
                     Next
                     For i As Integer = 0 To WebGridView2.Rows.Count - 1
-                        ' A table row is added only when the first cell is not an empty string,
-                        ' and only non-empty cells are copied.
+                        ' A table row is added only when the first cell (the controller name) is
+                        ' not an empty string, and only its non-empty cells are copied into it.
                         If WebGridView2.Rows(i).Cells(0).Value <> "" Then
                             table.Rows.Add()
+                            For j As Integer = 0 To WebGridView2.Columns.Count - 1
+                                If WebGridView2.Rows(i).Cells(j).Value <> "" Then
+                                    table.Rows(table.Rows.Count - 1)(j) = WebGridView2.Rows(i).Cells(j)
+                                End If
+                            Next
                         End If
-                        For j As Integer = 0 To WebGridView2.Columns.Count - 1
-                            If WebGridView2.Rows(i).Cells(j).Value <> "" Then
-                                table.Rows(i)(j) = WebGridView2.Rows(i).Cells(j)
-                            End If
-                        Next
                     Next
                     ProcessDataTable = table
                     ' Exceptions inside the inner Try are swallowed, so on failure result stays

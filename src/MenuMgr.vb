@@ -177,6 +177,7 @@ Public Class MenuMgr
     Public Property EmailNode As Boolean
     Public Property EmailProfile As Boolean
     Public Property FTPPW As String = ""
+    Public Property FTPPort As String = ""
     Public Property FTPSite As String = ""
     Public Property FTPUserName As String = ""
     Public Property FileNode As Boolean

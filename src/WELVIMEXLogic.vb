@@ -444,19 +444,17 @@ Public Class WELVIMEXLogic
 
             ' Only alarm states 3 to 8 come from the row. They are handled in order, so a "Safe"
             ' result for alarm 3 is checked against the labels of alarms 4 to 8 as the previous
-            ' refresh left them.
-            UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus3, AlarmForm1.AlarmStatus3, row.Item("AlarmState3"), RowNum)
-            ControlMain.AlarmStat3 = AlarmForm1.AlarmStatus3.Text
-            UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus4, AlarmForm1.AlarmStatus4, row.Item("AlarmState4"), RowNum)
-            ControlMain.AlarmStat4 = AlarmForm1.AlarmStatus4.Text
-            UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus5, AlarmForm2.AlarmStatus5, row.Item("AlarmState5"), RowNum)
-            ControlMain.AlarmStat5 = AlarmForm2.AlarmStatus5.Text
-            UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus6, AlarmForm2.AlarmStatus6, row.Item("AlarmState6"), RowNum)
-            ControlMain.AlarmStat6 = AlarmForm2.AlarmStatus6.Text
-            UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus7, AlarmForm2.AlarmStatus7, row.Item("AlarmState7"), RowNum)
-            ControlMain.AlarmStat7 = AlarmForm2.AlarmStatus7.Text
-            UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus8, AlarmForm2.AlarmStatus8, row.Item("AlarmState8"), RowNum)
-            ControlMain.AlarmStat8 = AlarmForm2.AlarmStatus8.Text
+            ' refresh left them. Each state is stored before the grid cell changes, since the change
+            ' sends the alarm notice at once from the stored states; alarms 1 and 2 are shown by
+            ' their bound labels.
+            ControlMain.AlarmStat1 = ControlMain.AlarmStatus1.Text
+            ControlMain.AlarmStat2 = ControlMain.AlarmStatus2.Text
+            UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus3, AlarmForm1.AlarmStatus3, row.Item("AlarmState3"), RowNum, ControlMain.AlarmStat3)
+            UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus4, AlarmForm1.AlarmStatus4, row.Item("AlarmState4"), RowNum, ControlMain.AlarmStat4)
+            UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus5, AlarmForm2.AlarmStatus5, row.Item("AlarmState5"), RowNum, ControlMain.AlarmStat5)
+            UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus6, AlarmForm2.AlarmStatus6, row.Item("AlarmState6"), RowNum, ControlMain.AlarmStat6)
+            UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus7, AlarmForm2.AlarmStatus7, row.Item("AlarmState7"), RowNum, ControlMain.AlarmStat7)
+            UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus8, AlarmForm2.AlarmStatus8, row.Item("AlarmState8"), RowNum, ControlMain.AlarmStat8)
 
             ' Overwrites the loop 1 tune setpoint that UpdateSetpointDisplays wrote from the
             ' target setpoint. The tune form ends up showing the monitored setpoint with the
@@ -671,23 +669,26 @@ Public Class WELVIMEXLogic
 
     ' Maps alarm status codes to display text and colors on both the
     ' main control panel and the alarm form, including grid updates.
-    Private Shared Sub UpdateAlarmStatus(ByVal ControlMain As Main1, ByVal mainLabel As Object, ByVal formLabel As Object, ByVal alarmCode As Short, ByVal rowNum As Short)
+    Private Shared Sub UpdateAlarmStatus(ByVal ControlMain As Main1, ByVal mainLabel As Object, ByVal formLabel As Object, ByVal alarmCode As Short, ByVal rowNum As Short, ByRef alarmStat As String)
         ' Mirrors each state onto the main window label and the alarm form label. High, low and
         ' error states also mark this window's row in the startup grid as in alarm. "Safe" clears
         ' the grid only when every alarm and limit is safe. Start-up, blocked and unknown states
-        ' leave the grid cell as it was.
+        ' leave the grid cell as it was. alarmStat takes the state before the grid cell changes.
         Select Case alarmCode
             Case ALARM_HIGH_PROCESS
                 SetAlarmLabel(mainLabel, "High Process", Color.DarkRed, Color.White)
                 SetAlarmLabel(formLabel, "High Process", Color.DarkRed, Color.White)
+                alarmStat = formLabel.Text
                 SetGridAlarm(rowNum)
             Case ALARM_LOW_PROCESS
                 SetAlarmLabel(mainLabel, "Low Process", Color.DarkRed, Color.White)
                 SetAlarmLabel(formLabel, "Low Process", Color.DarkRed, Color.White)
+                alarmStat = formLabel.Text
                 SetGridAlarm(rowNum)
             Case ALARM_SAFE
                 SetAlarmLabel(mainLabel, "Safe", Color.ForestGreen, Color.White)
                 SetAlarmLabel(formLabel, "Safe", Color.ForestGreen, Color.White)
+                alarmStat = formLabel.Text
                 ' The labels are set before the check, so the alarm being handled already counts
                 ' as safe inside AreAllAlarmsSafe.
                 If AreAllAlarmsSafe(ControlMain) Then
@@ -702,11 +703,13 @@ Public Class WELVIMEXLogic
             Case ALARM_ERROR
                 SetAlarmLabel(mainLabel, "Error", Color.DarkRed, Color.White)
                 SetAlarmLabel(formLabel, "Error", Color.Red, Color.White)
+                alarmStat = formLabel.Text
                 SetGridAlarm(rowNum)
             Case Else
                 SetAlarmLabel(mainLabel, "Unknown", Color.White, Color.Black)
                 SetAlarmLabel(formLabel, "Unknown", Color.White, Color.Black)
         End Select
+        alarmStat = formLabel.Text
     End Sub
 
     ' Sets text and colors on a single alarm status label.
