@@ -434,7 +434,7 @@ Partial Public Class MainStartup
                 If Dgv.InvokeRequired Then
                     Dgv.Invoke(New GetDataGridValue(AddressOf GetDataViewValue2), New Object() {Dgv, ColumnNum, RowNum})
                 Else
-                    DataValue = Dgv(ColumnNum, RowNum - 1).Value.ToString()
+                    DataValue = System.Convert.ToString(Dgv(ColumnNum, RowNum - 1).Value) ' an empty first value (Nothing) leaves the table to be built
                     Dim table As New DataTable()
                     ' Builds the same kind of snapshot as GetDataViewValue, but from WebGridView2,
                     ' and publishes it through GetProcessData instead of Test2.

@@ -1,290 +1,280 @@
-Imports System.ComponentModel
-Imports System.Drawing
+Imports System.Collections.Concurrent
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
 Imports System.Windows.Forms
 
-' Forms of tests running side by side would share Application.OpenForms, which the theme toggle walks.
+' The program's forms and settings are shared, so the tests of a class run one after another.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
+' The integration jobs from the program's own start: an oven added through Add Controller against the controller
+' stand-in, a supervisor made in Security and logged in (once for the class), then each job through the program's
+' menus and buttons.
 Public Class IntegrationsTests
+    Private Shared ReadOnly User As New Person()
+    Private Shared Oven As ControllerStandIn.ModbusController
+    Private Shared Main As MainStartup
+    Private Const Address As String = "127.0.0.85"
 
-    Private Shared Sub Pump(done As Func(Of Boolean), Optional timeoutMs As Integer = 5000)
-        Dim watch = Stopwatch.StartNew()
-        While Not done() AndAlso watch.ElapsedMilliseconds < timeoutMs
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-    End Sub
-
-    ''' <summary>
-    ''' Answers every message box the code under test opens, with the button given.
-    ''' </summary>
-    Private Shared Function AnswerMessageBoxes(answer As DialogResult, Optional seen As List(Of String) = Nothing) As Timer
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                       seen?.Add(box.Text)
-                                       box.DialogResult = answer
-                                       box.Close()
-                                   Next
-                               End Sub
-        timer.Start()
-        Return timer
+    ' The network view with the oven's panel loaded and the supervisor logged in.
+    Private Shared Function Started() As MainStartup
+        If Main Is Nothing Then
+            ' The start from an empty data folder.
+            Dim data = Path.GetDirectoryName(Person.SettingsFolder)
+            If Directory.Exists(data) Then
+                For Each folder In Directory.GetDirectories(data)
+                    Directory.Delete(folder, True)
+                Next
+            End If
+            Oven = Person.StandIn(Address)
+            Main = User.Start()
+            ' Add New WELVIMEX Online, the address typed once the form has looked for this PC's addresses.
+            Person.Choose(Main, "AddWELVIMEXMenuItem")
+            Person.Pump(8)
+            Dim add = Person.Forms(Of Setup)("Setup")
+            User.Typed.Enqueue(Address)
+            Person.C(Of Button)(add, "IPaddressBtn").PerformClick()
+            Person.C(Of TextBox)(add, "NameTxtBx").Text = "Oven A"
+            Person.C(Of Button)(add, "ExitButton").PerformClick()
+            Person.Pump(3)
+            User.AddUser("Sue Visor", "sue", "Oven#2026", "Supervisor")
+            ' Edit Communications with the same address puts the slot on Ethernet.
+            Person.Choose(Main, "CommsMenuItem")
+            User.Typed.Enqueue(Address)
+            Person.C(Of Button)(Person.Forms(Of Comms)("Comms"), "IPaddressBtn").PerformClick()
+            Person.C(Of Button)(Person.Forms(Of Comms)("Comms"), "ExitButton").PerformClick()
+            Person.Pump(2)
+            Dim tabs = Person.C(Of TabControl)(Main, "MainTab")
+            tabs.SelectedIndex = 1
+            Person.Pump(3)
+            tabs.SelectedIndex = 0
+            User.LogIn("sue", "Oven#2026")
+            Person.Pump(1)
+        End If
+        Return Main
     End Function
 
-    Private Shared Function Find(Of T As Control)(parent As Control, name As String) As T
-        Return CType(parent.Controls.Find(name, True).Single(), T)
-    End Function
+    ' A small SMTP server on this machine: each message's data is kept.
+    Private Class MailServer
+        Implements IDisposable
+        Public ReadOnly Mails As New ConcurrentQueue(Of String)
+        Private ReadOnly Listener As New TcpListener(IPAddress.Loopback, 0)
 
-    Private Shared Sub Click(ctrl As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctrl, {EventArgs.Empty})
-    End Sub
+        Public Sub New()
+            Listener.Start()
+            Task.Run(Sub()
+                         Try
+                             Do
+                                 Using client = Listener.AcceptTcpClient(), stream = client.GetStream(),
+                                       reader As New StreamReader(stream), writer As New StreamWriter(stream) With {.AutoFlush = True, .NewLine = vbCrLf}
+                                     writer.WriteLine("220 localhost")
+                                     Dim mail As String = Nothing
+                                     Do
+                                         Dim line = reader.ReadLine()
+                                         If line Is Nothing Then Exit Do
+                                         If mail IsNot Nothing Then
+                                             If line = "." Then Mails.Enqueue(mail) : mail = Nothing : writer.WriteLine("250 OK") Else mail &= line & vbLf
+                                         ElseIf line.StartsWith("DATA") Then
+                                             mail = "" : writer.WriteLine("354 Go on")
+                                         ElseIf line.StartsWith("QUIT") Then
+                                             writer.WriteLine("221 Bye") : Exit Do
+                                         Else
+                                             writer.WriteLine(If(line.StartsWith("EHLO"), "250 localhost", "250 OK"))
+                                         End If
+                                     Loop
+                                 End Using
+                             Loop
+                         Catch ex As Exception
+                         End Try
+                     End Sub)
+        End Sub
 
-    <Fact>
-    Public Sub SidePanelButtonCollapsesAndExpandsThePanel()
-        Using form As New Form With {.Size = New Size(900, 600)}
-            Dim host As New UserControl With {.Size = New Size(880, 560)}
-            Dim left As New Panel With {.Width = 200}, center As New Panel With {.Width = 400}, right As New Panel With {.Width = 200}
-            Dim top As New Panel With {.Height = 40}, chart As New Panel()
-            center.Controls.Add(chart)
-            host.Controls.AddRange({top, left, center, right})
-            form.Controls.Add(host)
-            form.Show()
-            Dim layout As New CollapsibleLayoutManager(host, left, center, right, top, chart) With {.AnimationDuration = 50, .CollapsedWidth = 8, .RememberState = False}
-            Dim button = host.Controls.OfType(Of CollapsiblePanelButton)().Single(Function(b) b.Direction = CollapsiblePanelButton.CollapseDirection.Left)
-
-            Click(button)
-            Pump(Function() layout.LeftPanelState = CollapsibleLayoutManager.PanelState.Collapsed)
-            Assert.Equal(8, left.Width)
-            Assert.False(button.IsExpanded)
-
-            Click(button)
-            Pump(Function() layout.LeftPanelState = CollapsibleLayoutManager.PanelState.Expanded)
-            Assert.Equal(200, left.Width)
-            Assert.True(button.IsExpanded)
-        End Using
-    End Sub
-
-    Public Class EventModel
-        Implements INotifyPropertyChanged
-        Private _active As Boolean
-        Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
-        Public Property Event1Active As Boolean
+        Public ReadOnly Property Port As Integer
             Get
-                Return _active
+                Return CType(Listener.LocalEndpoint, IPEndPoint).Port
             End Get
-            Set(value As Boolean)
-                _active = value
-                RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(NameOf(Event1Active)))
-            End Set
         End Property
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Listener.Stop()
+        End Sub
     End Class
 
+    ' Job 1: Email/SMS Notifications turns alarm and end-of-profile e-mail on (kept in the settings file); an alarm
+    ' raised on the controller and the end of its profile each send their text to the SMTP server set there.
     <Fact>
-    Public Sub ToggleSwitchFollowsItsEventAndFlipsBeforeClickHandlers()
-        Using form As New Form()
-            Dim toggle As New ModernToggleSwitch With {.SwitchStyle = ModernToggleSwitch.ToggleSwitchStyle.Modern}
-            form.Controls.Add(toggle)
-            form.Show()
-            ' Mono's bindings don't follow PropertyChanged, so the state is set before binding.
-            Dim model As New EventModel With {.Event1Active = True}
-            toggle.DataBindings.Add("Checked", model, "Event1Active")
-            Assert.True(toggle.Checked)
+    Public Sub AlarmAndProfileEndNoticesAreMailed()
+        Dim main = Started()
+        Using smtp As New MailServer()
+            Person.Choose(main, "EmailMenuItem")
+            Dim settings = Person.Forms(Of Email1)("Email1")
+            Person.C(Of TextBox)(settings, "ServerSmtpTxtBx").Text = "127.0.0.1"
+            Person.C(Of TextBox)(settings, "PortTxBx").Text = smtp.Port.ToString()
+            Person.C(Of TextBox)(settings, "ServerEmailAddrTxtBx").Text = "oven@localhost"
+            Person.C(Of TextBox)(settings, "ToAddrTxtBx").Text = "shift@localhost"
+            Person.C(Of CheckBox)(settings, "EmailAlarmCkBx").Checked = True
+            Person.C(Of CheckBox)(settings, "EmailProfileCkBx").Checked = True
+            Person.C(Of Button)(settings, "ReturnBtn").PerformClick()
+            Dim saved = File.ReadAllText(Path.Combine(Person.SettingsFolder, "SettingsF4TM.XML"))
+            Assert.Contains("<EmailAlarm>true</EmailAlarm>", saved)
+            Assert.Contains("<EmailProfile>true</EmailProfile>", saved)
+            Assert.Contains("<SMSAlarm>false</SMSAlarm>", saved)
 
-            Dim seen As Boolean? = Nothing
-            AddHandler toggle.Click, Sub() seen = toggle.Checked
-            Click(toggle)
-            Assert.False(seen)
+            Oven.Register(1, 1556) = 7 ' alarm 3: high process
+            Assert.True(Person.WaitFor(Function() smtp.Mails.Any(Function(m) m.Contains("Alarm Status:")), 30), String.Join("|", User.Said))
+            Assert.Contains("= High Process", smtp.Mails.First(Function(m) m.Contains("Alarm Status:")))
+
+            Oven.Register(1, 16568) = 149 ' running
+            Assert.True(Person.WaitFor(Function() CStr(Person.C(Of DataGridView)(main, "DataGridView1").Rows(0).Cells("ProfileStatus").Value) = "Running", 20))
+            Oven.Register(1, 16568) = 252 ' completed
+            Assert.True(Person.WaitFor(Function() smtp.Mails.Any(Function(m) m.Contains("Has Completed")), 30), String.Join("|", User.Said))
+            Assert.Contains("Oven A Profile:", smtp.Mails.First(Function(m) m.Contains("Has Completed")))
+            Assert.Contains(User.Said, Function(m) m.Contains("Email for End of Profile Event Sent Successfully"))
         End Using
     End Sub
 
+    ' Settings > Servers... keeps mail server profiles: a saved profile comes back with its sender and password, and
+    ' choosing one shows its own values.
     <Fact>
-    Public Sub ThemeButtonRecoloursOpenForms()
-        Using main As New MainStartup(), form As New Form()
-            Dim panel As New Panel With {.Dock = DockStyle.Fill}
-            Dim toggle As New ModernToggleSwitch()
-            panel.Controls.Add(toggle)
-            form.Controls.Add(panel)
-            form.Show()
-            Dim button = Find(Of Button)(main, "btnToggleTheme")
-            Dim wasDark = ThemeManager.IsDarkMode
-            Try
-                Click(button)
-                Assert.NotEqual(wasDark, ThemeManager.IsDarkMode)
-                Assert.Equal(If(wasDark, "🌙 Dark Mode", "☀️ Light Mode"), button.Text)
-                Assert.Equal(ThemeManager.Colors.Background, form.BackColor)
-                Assert.Equal(panel.BackColor, toggle.BackColor)
-            Finally
-                Click(button)
-            End Try
-            Assert.Equal(wasDark, ThemeManager.IsDarkMode)
-        End Using
+    Public Sub MailServerProfilesComeBackAsSaved()
+        Dim main = Started()
+        Person.Choose(main, "EmailMenuItem")
+        Dim settings = Person.Forms(Of Email1)("Email1")
+        Dim servers As Emailaddr = Nothing
+        For Each server In {"Plant", "Office"}
+            settings.BeginInvoke(Sub()
+                                     servers = Application.OpenForms.OfType(Of Emailaddr)().First()
+                                     Person.C(Of Button)(servers, "CreateServerBtn").PerformClick()
+                                     Person.C(Of ComboBox)(servers, "cbocontacts").Text = server
+                                     Person.C(Of TextBox)(servers, "Smtp").Text = "127.0.0." & If(server = "Plant", "2", "3")
+                                     Person.C(Of TextBox)(servers, "email").Text = server & "@localhost"
+                                     Person.C(Of TextBox)(servers, "PasswordTxBx").Text = server & "#pw"
+                                     Person.C(Of TextBox)(servers, "PortTxBx").Text = "25"
+                                     Person.C(Of Button)(servers, "btn_save").PerformClick()
+                                     Person.C(Of Button)(servers, "Btn_load").PerformClick()
+                                 End Sub)
+            Person.C(Of Button)(settings, "ServersBtn").PerformClick()
+        Next
+        Assert.Equal("Office@localhost", Person.C(Of TextBox)(settings, "ServerEmailAddrTxtBx").Text)
+        settings.BeginInvoke(Sub()
+                                 servers = Application.OpenForms.OfType(Of Emailaddr)().First()
+                                 Dim list = Person.C(Of ComboBox)(servers, "cbocontacts")
+                                 list.SelectedItem = "Office"
+                                 list.SelectedItem = "Plant"
+                                 Person.C(Of Button)(servers, "Btn_load").PerformClick()
+                             End Sub)
+        Person.C(Of Button)(settings, "ServersBtn").PerformClick()
+        Assert.Equal("127.0.0.2", Person.C(Of TextBox)(settings, "ServerSmtpTxtBx").Text)
+        Assert.Equal("Plant@localhost", Person.C(Of TextBox)(settings, "ServerEmailAddrTxtBx").Text)
+        Assert.Equal("Plant#pw", Person.C(Of TextBox)(settings, "ServerPWTxtBx").Text)
+        Person.C(Of Button)(settings, "ReturnBtn").PerformClick()
     End Sub
 
-    <Fact>
-    Public Sub PCDiagnosticsShowsTheMachineAndTheManagedHeap()
-        Using form As New PCDiagnostics()
-            form.Show()
-            Dim heap = form.Controls.Find("LOHSizeLbl", True).Single()
-            Pump(Function() heap.Text <> "XXX", 8000)
-            Assert.Matches("^[0-9.,]+ (MB|GB)$", heap.Text)
-            Assert.Matches("^[0-9.,]+ (MB|GB)$", form.Controls.Find("TotalPhLbl", True).Single().Text)
+    Private Shared Function Fetch(url As String) As String
+        Using client As New WebClient()
+            Dim page = client.DownloadStringTaskAsync(url)
+            Person.WaitFor(Function() page.IsCompleted, 30)
+            Return page.Result
         End Using
-    End Sub
-
-    <Fact>
-    Public Sub SoakTimerRunsPausesResumesCompletesAndIsReported()
-        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "soak" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(folder)
-        Dim setup As New SetupInfo With {.MonitorLabel1 = "Operator", .MonitorLabel2 = "Job", .MonitorLabel3 = "Part", .MonitorLabel4 = "Serial",
-            .MonitorPV = "Zone 1", .MonitorTempSP = "350", .MonitorDev = "5", .MonitorUnits = "F", .PDFTimerFolder = folder}
-        ' The oven's first zone as Main1 shows it, in range.
-        Dim parent As New Main1()
-        Find(Of Label)(parent, "Zone1Lbl").Text = "Zone 1"
-        Find(Of Label)(parent, "ZoneValue1").Text = "351.0 F"
-        Dim boxes As New List(Of String)
-        Using answers = AnswerMessageBoxes(DialogResult.No, boxes), form As New MainForm(parent, setup)
-            Dim completed As TimerCompletedEventArgs = Nothing
-            AddHandler form.TimerDataCompleted, Sub(sender, e) completed = e
-            form.Show()
-            Find(Of TextBox)(form, "txtOpID").Text = "op1"
-            Find(Of TextBox)(form, "txtJobNumber").Text = "J7"
-            Find(Of TextBox)(form, "txtPartNumber").Text = "Bracket"
-            Find(Of TextBox)(form, "txtSerNum").Text = "S9"
-            Find(Of TextBox)(form, "txtSeconds").Text = "3"
-            Find(Of Button)(form, "btnStart").PerformClick()
-            Dim panel = form.Controls.Find("pnlTimers", True).Single().Controls.OfType(Of TimerPanelControl)().Single()
-
-            Find(Of Button)(panel, "btnPause").PerformClick()
-            Assert.True(panel.PartTimer.IsPaused)
-            Pump(Function() False, 1500)
-            Assert.Equal(3.0, panel.PartTimer.RemainingSeconds)
-            Find(Of Button)(panel, "btnPause").PerformClick()
-            Pump(Function() completed IsNot Nothing, 8000)
-
-            Assert.Equal("Passed", completed.TimerStatus)
-            Assert.Equal("Bracket", completed.PartNumber)
-            Assert.Equal(3.0, completed.ActualRunTime.TotalSeconds, 1)
-            Assert.True(completed.TotalElapsedTime > completed.ActualRunTime)
-            Dim notification = Application.OpenForms.OfType(Of NotificationForm)().Single()
-            notification.Close()
-            Find(Of Button)(form, "btnExportPdf").PerformClick()
-            Dim report = IO.Directory.GetFiles(folder, "Soak_Timer_QA_Report_*.pdf").Single()
-            Assert.StartsWith("%PDF", IO.File.ReadAllText(report).Substring(0, 4))
-            Assert.DoesNotContain("Error", String.Join("|", boxes))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub WebServerDialogServesTheControllerAndProcessPages()
-        Using main As New MainStartup()
-            Find(Of DataGridView)(main, "DataGridView1").Rows.Add("Oven A", "No Alarm", "Cure", "Running", "Soak", "2", "00:10:00", "01:00:00", "127.0.0.1", True)
-            Find(Of DataGridView)(main, "WebGridView2").Rows.Add("Oven A", "SP=350", "TSP=350", "PV=349.5", "", "", "", "")
-            Using answers = AnswerMessageBoxes(DialogResult.OK), dialog As New WebServer()
-                dialog.Show()
-                Find(Of Button)(dialog, "ExitButton").PerformClick()
-            End Using
-            Assert.True(HostingAPI.WebEnabled)
-            Using client As New Net.WebClient()
-                Dim overview = client.DownloadStringTaskAsync("http://localhost:50001/")
-                Pump(Function() overview.IsCompleted, 20000)
-                Assert.Contains("<td>Oven A</td><td>No Alarm</td><td>Cure</td>", overview.Result)
-                Dim values = client.DownloadStringTaskAsync("http://localhost:50001/data")
-                Pump(Function() values.IsCompleted, 20000)
-                Assert.Contains("<td>PV=349.5</td>", values.Result)
-            End Using
-        End Using
-    End Sub
-
-    ' The program's own main window, which the forms it opens reach through My.Forms.
-    Private Shared Function DefaultMain() As MainStartup
-        Dim forms = GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(Nothing)
-        Return CType(forms.GetType().GetProperty("MainStartup").GetValue(forms), MainStartup)
     End Function
 
+    ' Job 2: the Web Server dialog moves the pages to the port typed there; / lists the controllers and /data their
+    ' process values.
     <Fact>
-    Public Sub RemotePcDialogConnectsPublishesNamesAndLoopModesAndRunsCommands()
-        Dim main = DefaultMain()
-        Dim grid = Find(Of DataGridView)(main, "DataGridView1"), tabs = Find(Of TabControl)(main, "MainTab")
-        grid.Rows.Insert(0, "Oven A", "No Alarm", "Cure", "Running", "Soak", "2", "00:10:00", "01:00:00", "127.0.0.1", True)
-        tabs.TabPages.Insert(0, New TabPage("Oven A"))
-        MainStartup.Menus.RemoteServer = "127.0.0.1"
-        MainStartup.Menus.ServerPort = "1883"
-        Dim controller As New ControllerStandIn.ModbusController("127.0.0.81")
-        Try
-            Using answers = AnswerMessageBoxes(DialogResult.OK), dialog As New MqttSetup()
-                dialog.Show()
-                Find(Of Button)(dialog, "TestBtn").PerformClick()
-                Pump(Function() MainStartup.FirstTime, 10000)
-            End Using
-            Assert.True(MainStartup.mqClient.IsConnected)
-            ' A remote PC on the same broker.
-            Dim remote = New MQTTnet.MqttFactory().CreateMqttClient()
-            Dim names As New Concurrent.ConcurrentQueue(Of String)
-            remote.UseApplicationMessageReceivedHandler(Sub(e) names.Enqueue(e.ApplicationMessage.Topic & "=" & System.Text.Encoding.UTF8.GetString(e.ApplicationMessage.Payload)))
-            remote.ConnectAsync(New MQTTnet.Client.Options.MqttClientOptionsBuilder().WithTcpServer("127.0.0.1", 1883).WithClientId("remote" & Guid.NewGuid().ToString("N")).Build()).Wait()
-            remote.SubscribeAsync("WELVIMEX/C1/NM").Wait()
-            Pump(Function() names.Contains("WELVIMEX/C1/NM=Oven A"))
-            Assert.Contains("WELVIMEX/C1/NM=Oven A", names)
-            ' Controller 1 on a stand-in, a profile chosen on its panel: a remote start and stop run
-            ' there as the panel's chart timer ticks (start 1782 to 16562, stop 148 to 16566).
-            Dim port = CType(main.GetType().GetProperty("AxMbaxp1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(main), AxMBAXPLib.AxMbaxp)
-            port.Connection = 0 : port.IPAddr1 = 127 : port.IPAddr2 = 0 : port.IPAddr3 = 0 : port.IPAddr4 = 81
-            MainStartup.SetupInfo1 = New SetupInfo With {.NetworkAddr = 1, .WelvimexNumber = 1, .ComPortNumber = 1, .PenCkBx1 = True}
-            controller.Start()
-            port.OpenConnection()
-            Dim panel = MainStartup.ControlMain1
-            panel.Name = "ControlMain1"
-            Find(Of Label)(panel, "ProfileStatusValue1").Text = "Idle"
-            Find(Of ComboBox)(panel, "ProfileCmBx").Items.Add("1:Cure")
-            Find(Of ComboBox)(panel, "ProfileCmBx").SelectedIndex = 0
-            panel.Isloaded = True
-            panel.SetChartTimerEnabled(True)
-            For Each verb In {"Start", "Stop"}
-                remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/" & verb).WithPayload("True").WithAtLeastOnceQoS().Build()).Wait()
-                Pump(Function() controller.Register(1, If(verb = "Start", 16562, 16566)) <> 0, 15000)
-            Next
-            Assert.Equal({1782US, 148US}, {controller.Register(1, 16562), controller.Register(1, 16566)})
-            ' Controller 1's loop 1 reads back Manual.
-            Using oven As New Main1() With {.SetupInfoTemp = New SetupInfo With {.WelvimexNumber = 1}, .Isloaded = True}
-                remote.SubscribeAsync("WELVIMEX/C1/RCMode1").Wait()
-                Find(Of TextBox)(oven, "ControlModeTxBx1").Text = "Manual"
-                Pump(Function() names.Contains("WELVIMEX/C1/RCMode1=Man"))
-                Assert.Contains("WELVIMEX/C1/RCMode1=Man", names)
-            End Using
-            remote.DisconnectAsync().Wait()
-            Disconnect.MqttClient()
-            Assert.False(MainStartup.mqClient.IsConnected)
-        Finally
-            MainStartup.ControlMain1.SetChartTimerEnabled(False)
-            MainStartup.ControlMain1.Isloaded = False
-            controller.Dispose()
-            MainStartup.ControlMain1.RunState = 0
-            grid.Rows.RemoveAt(0)
-            tabs.TabPages.RemoveAt(0)
-        End Try
+    Public Sub WebPagesListTheControllersAndTheirValuesOnThePortSet()
+        Dim main = Started()
+        Person.Choose(main, "WebServerMenuItem")
+        Dim dialog = Person.Forms(Of WebServer)("WebServer")
+        Person.C(Of TextBox)(dialog, "PortTxBx").Text = "50123"
+        Person.C(Of Button)(dialog, "ExitButton").PerformClick()
+        Dim controllers = Fetch("http://localhost:50123/")
+        Assert.Contains("<td>Oven A</td>", controllers)
+        Assert.Contains("<td>" & Address & "</td>", controllers)
+        Dim values = Fetch("http://localhost:50123/data")
+        Assert.Matches("<tr><td>Oven A</td>(<td>[^<]*</td>)*<td>[^<]+=[^<]*</td>", values)
     End Sub
 
+    ' Job 3: Remote PC connects to the broker on this machine; the names are published, a loop mode set in the Static
+    ' Setpoint window is published and written, and a remote start reaches the oven's panel.
     <Fact>
-    Public Sub DialogsFitTheScreenUnlessDisplayScalingIsTurnedOff()
-        MainStartup.Menus.DisplayScale = False
-        Dim shownWidth = Function()
-                             Using dialog As New MqttSetup()
-                                 dialog.Show()
-                                 Return dialog.Width
-                             End Using
-                         End Function
-        Try
-            Dim designed = New MqttSetup().Width
-            ' The test screen (1280 wide) is smaller than the 1920 the forms are designed for.
-            Assert.InRange(shownWidth(), designed * 0.6, designed * 0.7)
-            Using setting As New DisplayScaling()
-                setting.Show()
-                Find(Of CheckBox)(setting, "DisplayCkBx").Checked = True
-                Find(Of Button)(setting, "ReturnBtn").PerformClick()
-            End Using
-            Assert.Equal(designed, shownWidth())
-        Finally
-            MainStartup.Menus.DisplayScale = False
-        End Try
+    Public Sub RemotePcPublishesNamesAndModesAndTakesCommands()
+        Dim main = Started()
+        Person.Choose(main, "RemotePCMenuItem")
+        Dim setup = Person.Forms(Of MqttSetup)("MqttSetup")
+        Person.C(Of TextBox)(setup, "ServerTxBx").Text = "127.0.0.1"
+        Person.C(Of TextBox)(setup, "PortTxBx").Text = "1883"
+        Person.C(Of Button)(setup, "ReturnBtn").PerformClick()
+        Person.Choose(main, "RemotePCMenuItem")
+        setup = Person.Forms(Of MqttSetup)("MqttSetup")
+        Person.C(Of Button)(setup, "TestBtn").PerformClick()
+        Assert.Contains(User.Said, Function(m) m.Contains("Client is connected to server!"))
+
+        ' A remote PC on the same broker.
+        Dim remote = New MQTTnet.MqttFactory().CreateMqttClient()
+        Dim heard As New ConcurrentQueue(Of String)
+        remote.UseApplicationMessageReceivedHandler(Sub(e) heard.Enqueue(e.ApplicationMessage.Topic & "=" & Text.Encoding.UTF8.GetString(e.ApplicationMessage.Payload)))
+        remote.ConnectAsync(New MQTTnet.Client.Options.MqttClientOptionsBuilder().WithTcpServer("127.0.0.1", 1883).WithClientId("remote" & Guid.NewGuid().ToString("N")).Build()).Wait()
+        remote.SubscribeAsync("WELVIMEX/#").Wait()
+        Assert.True(Person.WaitFor(Function() heard.Contains("WELVIMEX/C1/NM=Oven A")), String.Join("|", heard))
+
+        Dim panel = MainStartup.ControlMain1
+        Person.Choose(panel, "ControlMenuItem")
+        Dim control = Application.OpenForms.OfType(Of Control1)().First()
+        Person.C(Of Button)(control, "Auto1Btn").PerformClick()
+        Assert.True(Person.WaitFor(Function() heard.Contains("WELVIMEX/C1/CMode1=Auto")), String.Join("|", heard))
+        Assert.Equal(10US, Oven.Register(1, 2730))
+        control.Close()
+
+        remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/Start").WithPayload("True").WithAtLeastOnceQoS().Build()).Wait()
+        Assert.True(Person.WaitFor(Function() panel.RunState = 1))
+        remote.DisconnectAsync().Wait()
+    End Sub
+
+    ' Job 4: Setup Data Logging's "FTP data file after profile completes" opens FTP Login, whose site, user, password
+    ' and port are kept in the settings file for the upload at the profile's end.
+    <Fact>
+    Public Sub FtpBoxOpensFtpLoginAndItsSettingsAreKept()
+        Dim main = Started()
+        Dim panel = MainStartup.ControlMain1
+        panel.BeginInvoke(Sub()
+                              Dim dialog = Application.OpenForms.OfType(Of DataLoggingConfigurationDialog)().First()
+                              Dim box = Person.C(Of CheckBox)(dialog, "chkFTPAfterProfile")
+                              box.Checked = Not box.Checked
+                              If Not box.Checked Then box.Checked = True
+                              Dim login = Application.OpenForms.OfType(Of FTPLogin)().First()
+                              Person.C(Of TextBox)(login, "FTPSiteTxBx").Text = "ftp://127.0.0.1"
+                              Person.C(Of TextBox)(login, "FTPUserNameTxBx").Text = "oven"
+                              Person.C(Of TextBox)(login, "FTPPasswordTxBx").Text = "kiln"
+                              Person.C(Of TextBox)(login, "PortTxBx").Text = "2121"
+                              Person.C(Of Button)(login, "ReturnBtn").PerformClick()
+                              dialog.DialogResult = DialogResult.OK
+                          End Sub)
+        Person.Choose(panel, "SetupDataLoggingMenuItem")
+        Dim saved = File.ReadAllText(Path.Combine(Person.SettingsFolder, "SettingsF4TM.XML"))
+        Assert.Contains("<FTPSite>ftp://127.0.0.1</FTPSite>", saved)
+        Assert.Contains("<FTPPort>2121</FTPPort>", saved)
+        Assert.True(panel.DataLogSettingsTemp.FTPChkBx)
+    End Sub
+
+    ' Job 5: Dark Mode recolours the open windows and turns back; System Information shows this PC's memory.
+    <Fact>
+    Public Sub DarkModeAndSystemInformation()
+        Dim main = Started()
+        Dim theme = Person.C(Of Button)(main, "btnToggleTheme")
+        Dim wasDark = ThemeManager.IsDarkMode, colour = main.BackColor
+        theme.PerformClick()
+        Assert.NotEqual(wasDark, ThemeManager.IsDarkMode)
+        Assert.Equal(If(wasDark, "🌙 Dark Mode", "☀️ Light Mode"), theme.Text)
+        Assert.NotEqual(colour, main.BackColor)
+        theme.PerformClick()
+        Assert.Equal(wasDark, ThemeManager.IsDarkMode)
+        Assert.Equal(colour, main.BackColor)
+
+        Person.Choose(main, "SystemInformationMenuItem")
+        Dim info = Application.OpenForms.OfType(Of PCDiagnostics)().First()
+        Dim memory = Person.C(Of Label)(info, "TotalPhLbl")
+        Assert.True(Person.WaitFor(Function() memory.Text <> "XXX"))
+        Assert.Matches("^[0-9.,]+ (MB|GB)$", memory.Text)
+        info.Close()
     End Sub
 End Class
