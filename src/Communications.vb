@@ -7,6 +7,9 @@
 Public Class Communications
     Public Shared Sub Init(ByRef FileName As String, ByRef SetupInfoTemp As SetupInfo, ByRef CommOK As Boolean, SetupForm As Setup, MCT4SetupForm As MCT4Setup)
         Dim RowNumber As Integer = 0
+        ' An address typed before the form's first scan tick finds no slot settings on the form yet:
+        ' AddComm then fills the claimed slot's own.
+        If SetupInfoTemp Is Nothing Then SetupInfoTemp = New SetupInfo
         If SetupForm IsNot Nothing Then
             AddComm.ToArray(SetupInfoTemp, RowNumber, SetupForm)
         Else

@@ -106,7 +106,7 @@ Public Class InitConfig
         End Try
     End Sub
 
-    Private Shared Sub InitializeComponents(ByRef configData As WELVIMEXConfigurationData, ByRef comPort As AxMBAXPLib.AxMbaxp, ControlMain As Main1, SetupEdit As Setup, SetupInfoTemp As SetupInfo, rowNumber As Integer)
+    Private Shared Sub InitializeComponents(ByRef configData As WELVIMEXConfigurationData, ByRef comPort As AxMBAXPLib.AxMbaxp, ByRef ControlMain As Main1, SetupEdit As Setup, SetupInfoTemp As SetupInfo, rowNumber As Integer)
         ' Initialize the com port
         comPort = New AxMBAXPLib.AxMbaxp()
 

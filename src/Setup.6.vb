@@ -209,9 +209,11 @@ Partial Public Class Setup
         Try
             Dim I As Short
             I = MainStartup.DataGridView1.RowCount + 1
-            ' Same row-count-to-control mapping as in Button1_Click_6. The new controller uses the
-            ' slot one past the current number of rows.
-            Select Case CShort(MainStartup.DataGridView1.RowCount + 1)
+            ' A first row with no name is the placeholder of a start with no controller listed: the
+            ' new controller takes its place, as in MCT4Setup. Otherwise it uses the slot one past
+            ' the current number of rows.
+            If I > 1 AndAlso MainStartup.DataGridView1.Rows(0).Cells("WelvimexName").Value = "" Then I -= 1
+            Select Case I
                 Case 1
                     ComPort = MainStartup.AxMbaxp1
                 Case 2

@@ -35,7 +35,9 @@ Namespace ControllerStandIn
             End Set
         End Property
 
+        ' Unit 0 addresses the device itself over Modbus TCP: it holds the registers of unit 1.
         Private Function Map(unit As Byte) As UShort()
+            If unit = 0 Then unit = 1
             If Not _units.ContainsKey(unit) Then _units(unit) = New UShort(65535) {}
             Return _units(unit)
         End Function
