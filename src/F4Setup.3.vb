@@ -1891,6 +1891,10 @@ Partial Public Class F4Setup
         End If
         ' Cleared on both paths before the form closes.
         LookF4Tx = False
+        ' The name was checked when its box was left. Closing checks it no more (Mono's Close
+        ' validates every box, Windows only the focused one), so the name just saved is not taken
+        ' for a duplicate.
+        F4NameTxtBx.CausesValidation = False
         'Close the setup and apply the saved axis limits to the chart
         Close()
         ' After Close the method still runs to its end. The ?. operator skips each axis call when

@@ -13,6 +13,10 @@ Partial Public Class MCT4Setup
     ''' </summary>
     Protected Overridable Sub Button1_Click_3(sender As Object, e As EventArgs) Handles ExitButton.Click
         Dim SetupName As String = ""
+        ' The name was checked when its box was left, and the form closes at the end of this
+        ' handler. Closing checks it no more (Mono's Close validates every box, Windows only the
+        ' focused one), so the name just saved is not taken for a duplicate.
+        NameTxtBx.CausesValidation = False
         Dim Rowcount As Int16 = MainStartup.DataGridView1.RowCount
         Dim F4tnumber As Int16
 

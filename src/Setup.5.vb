@@ -346,6 +346,10 @@ Partial Public Class Setup
                 ReadF4Profile.WELVIMEXNames(ControlMain, ComPort, SetupInfoTemp, Me.ProfileEditor)
                 ChangeMain.Address(ComPort, ControlMain, SetupInfoTemp, 0)
                 ' The form is closed before the file dialogs are disposed.
+                ' The name was checked when its box was left. Closing checks it no more (Mono's Close
+                ' validates every box, Windows only the focused one), so the name just saved is not
+                ' taken for a duplicate.
+                NameTxtBx.CausesValidation = False
                 Me.Close()
                 SaveFD.Dispose()
                 OpenFD.Dispose()
