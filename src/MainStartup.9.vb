@@ -298,6 +298,11 @@ Partial Public Class MainStartup
             If Not IsHandleCreated Then
                 CreateHandle()
             End If
+            ' Each controller's tab is selected in turn, so its panel loads during the start, before
+            ' anyone logs in (a panel first loaded later sets the logged-out menus); then the first again.
+            For Each Page As TabPage In MainTab.TabPages
+                MainTab.SelectedTab = Page
+            Next
             Try
                 MainTab.SelectedIndex = 0
             Catch ex As Exception
