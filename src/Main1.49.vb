@@ -29,16 +29,16 @@ Partial Public Class Main1
             StopTrendButton.Visible = True
 
             ResumeButton.Visible = False
-            GraphStatLbl.Text = "PAUSED (Still Logging)"
-            GraphStatLbl.BackColor = Color.Yellow
+            GraphStatLbl.Text = "Trending"
+            GraphStatLbl.BackColor = Color.LimeGreen
             StopTrendButton.BringToFront()
         Else
 
             StopTrendButton.Visible = False
             ResumeButton.Visible = True
             StopTrendButton.BackColor = SystemColors.Control
-            GraphStatLbl.Text = "Trending"
-            GraphStatLbl.BackColor = Color.LimeGreen
+            GraphStatLbl.Text = "PAUSED (Still Logging)"
+            GraphStatLbl.BackColor = Color.Yellow
             ResumeButton.BringToFront()
         End If
 

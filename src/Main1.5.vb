@@ -13,7 +13,7 @@ Partial Public Class Main1
 
     ''' <summary>
     ''' Declared WithEvents, but its MousePositionChanged and ChartClicked events are wired by
-    ''' AddHandler in InitializeChartDirectorChart, not by Handles clauses.
+    ''' AddHandler in InitializeChartDirectorChart and InitializeAnnotations, not by Handles clauses.
     ''' </summary>
     Public WithEvents ChartManager As RealTimeChartManager
 
@@ -98,7 +98,6 @@ Partial Public Class Main1
 
             ' Subscribe to events
             AddHandler ChartManager.MousePositionChanged, AddressOf ChartManager_MousePositionChanged
-            AddHandler ChartManager.ChartClicked, AddressOf ChartManager_ChartClicked
             ' Subscribed only after the manager exists, so a resize can never reach UpdateLayout
             ' before the first layout is built.
             AddHandler CenterPanel.SizeChanged, AddressOf CenterPanel_SizeChanged
