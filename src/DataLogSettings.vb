@@ -145,7 +145,8 @@
     ' File names, folders, formats and interval
     Public Property BackUpFile As String
     Public Property BadgeColor As String
-    Public Property DataFileFolderPath As String
+    ' The data log folder until one is saved, as the data log setup form's load falls back to it.
+    Public Property DataFileFolderPath As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Data Log Files")
     Public Property DateFormat As String
     Public Property FileFormat As String
     Public Property GraphFolderPath As String

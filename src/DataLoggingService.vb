@@ -158,7 +158,7 @@ Public Class DataLoggingService
         ' Seconds become milliseconds, e.g. a ChartFrequencySeconds of 5 gives 5000. A Windows
         ' Forms Timer rejects intervals below 1, so a frequency of 0 throws here. The interval is
         ' set only once, so later configuration changes do not reach a service that is already
-        ' built.
+        ' built; the data log timer follows RefreshDataLogSettings.
         _chartTimer.Interval = _config.ChartFrequencySeconds * 1000
 
         ' Setup data log timer
@@ -197,6 +197,13 @@ Public Class DataLoggingService
         ' The new object replaces the old reference; nothing is carried over from the earlier
         ' settings.
         _dataLogSettings = newSettings
+        ' The saved interval (seconds, minutes or hours) takes effect at once, for the next session
+        ' and for the running one.
+        Dim interval As Integer
+        If Integer.TryParse(CStr(newSettings.LogIntervalValue), interval) AndAlso interval > 0 AndAlso newSettings.UnitsCmboBx >= 0 AndAlso newSettings.UnitsCmboBx <= 2 Then
+            _config.DataLogFrequencySeconds = interval * {1, 60, 3600}(newSettings.UnitsCmboBx)
+            _dataLogTimer.Interval = _config.DataLogFrequencySeconds * 1000
+        End If
         ' The collector re-reads its own settings, since it decides what CollectAll returns for
         ' the data log rows.
         _dataCollector.RefreshSettings()

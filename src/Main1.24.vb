@@ -329,8 +329,8 @@ Partial Public Class Main1
             If (DataLogSettingsTemp.PrintProfCkBx = True And SafeGetControlText(ViewData.FileLbl) <> "FileNameLbl") Or DataLogSettingsTemp.PDFProfCkBx = True Then
                 SafeInvokeUI(Sub()
                                  Try
-
-
+                                     If DataLogSettingsTemp.PrintProfCkBx = True And SafeGetControlText(ViewData.FileLbl) <> "FileNameLbl" Then PrintGraphMenuItem_Click(Me, EventArgs.Empty)
+                                     If DataLogSettingsTemp.PDFProfCkBx = True Then StoreGraphAsPDFFileMenuItem_Click(Me, EventArgs.Empty)
                                  Catch ex As Exception
                                  End Try
                              End Sub)

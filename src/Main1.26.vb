@@ -256,6 +256,7 @@ Partial Public Class Main1
         Nothing,
         Sub(enableLogging As Boolean)
                             ' Handle start/stop session based on dialog state
+                            _loggingService?.RefreshDataLogSettings(DataLogSettingsTemp)
                             If enableLogging Then
                                 ' Enable logging - start the data logging session if not already started
                                 If _loggingService IsNot Nothing AndAlso Not _loggingService.IsLogging Then

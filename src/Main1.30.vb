@@ -193,6 +193,7 @@ Partial Public Class Main1
             Using saveDialog As New SaveFileDialog()
                 saveDialog.Filter = "PDF Files (*.pdf)|*.pdf"
                 saveDialog.Title = "Save Chart As PDF"
+                saveDialog.InitialDirectory = DataLogSettingsTemp.GraphFolderPath
                 ' The suggested name stamps the click time as year, month, day, then 24-hour
                 ' hours, minutes and seconds, so exports a second or more apart get distinct
                 ' default names.

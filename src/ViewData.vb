@@ -234,7 +234,7 @@ Public Class ViewData
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles SignBtn.Click
         Dim HeaderText As String = ""
         ' Index of the last log row (before the grid's new-row line, when it shows one), used to
-        ' read its notes cell. This method has no Try, so a missing "* Data Log Notes" column or
+        ' read its notes cell. This method has no Try, so a missing "Data_Log_Notes" column or
         ' an empty grid raises an exception to the caller.
         Dim EndofFile As Integer = If(DataViewerDGV.NewRowIndex >= 0, DataViewerDGV.NewRowIndex, DataViewerDGV.Rows.Count) - 1
         Dim NumofCol = DataViewerDGV.ColumnCount
@@ -403,7 +403,7 @@ Public Class ViewData
             ' The required markers mean logging has finished, or the file was signed before.
             ' Because a previous signature ends with "End of Digital Signature", a file can be
             ' signed again.
-            If DataViewerDGV.Item("* Data Log Notes", EndofFile).Value.ToString = "End of Datalog File" Or DataViewerDGV.Item("* Data Log Notes", EndofFile).Value.ToString = "End of Digital Signature" Then
+            If DataViewerDGV.Item("Data_Log_Notes", EndofFile).Value.ToString = "End of Datalog File" Or DataViewerDGV.Item("Data_Log_Notes", EndofFile).Value.ToString = "End of Digital Signature" Then
                 Dim dr As DialogResult
                 ' The block below runs only on OK. Whichever button is pressed, the dialog is
                 ' closed and disposed afterwards.
@@ -425,7 +425,7 @@ Public Class ViewData
                     ' signature line lands in the notes field. Example: notes as the fourth column
                     ' gives ",,," and then the text.
                     For Each col As DataGridViewColumn In DataViewerDGV.Columns
-                        If col.HeaderText = "* Data Log Notes" Then
+                        If col.HeaderText = "Data_Log_Notes" Then
                             Exit For
                         Else
                             HeaderText = HeaderText & ","
