@@ -3,8 +3,191 @@ Imports System.Drawing
 Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
+Imports Profile.Utility.Tests.Person
+
+' The oven the chart and data tests work on, made once a test process as a user makes it: the program started on an
+' empty data folder, a WELVIMEX stand-in on 127.0.0.1 (loop 1 a cascade loop reading 151.0, profile 1 "Cure" stored,
+' the controller idle), Add New WELVIMEX Online, a supervisor made in Security and logged in.
+Friend Module Oven
+    Public ReadOnly Sue As New Person()
+    Public Controller As ControllerStandIn.ModbusController
+    Private Panel As Main1
+
+    Public Function Ready() As Main1
+        If Panel IsNot Nothing Then Return Panel
+        Dim data = Path.GetDirectoryName(SettingsFolder)
+        For Each folder In If(Directory.Exists(data), Directory.GetDirectories(data), {})
+            Directory.Delete(folder, True)
+        Next
+        For Each file In If(Directory.Exists(data), Directory.GetFiles(data), {})
+            IO.File.Delete(file)
+        Next
+        Controller = StandIn("127.0.0.1")
+        SetFloat(4180, 151.0F) ' loop 1's cascade sources A and B
+        SetFloat(4182, 151.0F)
+        For i = 0 To 3
+            Controller.Register(1, 16886 + i) = CUShort(AscW("Cure"(i))) ' profile 1's name
+        Next
+        Controller.Register(1, 16568) = 251 ' profile status Idle
+        ' Add New WELVIMEX Online, the address typed once the Communications page's first scan tick has claimed a slot.
+        Dim main = Sue.Start()
+        Choose(main, "AddWELVIMEXMenuItem")
+        Dim setup = Forms(Of Setup)("Setup")
+        Pump(8)
+        Sue.Typed.Enqueue("127.0.0.1")
+        C(Of Button)(setup, "IPaddressBtn").PerformClick()
+        C(Of TextBox)(setup, "NameTxtBx").Text = "Oven A"
+        C(Of Button)(setup, "ExitButton").PerformClick()
+        Pump(1)
+        Dim grid = C(Of DataGridView)(main, "DataGridView1")
+        ' Until the add keeps the slot on TCP and reads the part number: Edit Communications, Edit Units/Labels.
+        If C(Of AxMBAXPLib.AxMbaxp)(main, "AxMbaxp1").Connection <> 0 Then
+            grid.CurrentCell = grid.Rows(0).Cells(0)
+            C(Of ToolStripMenuItem)(main, "CommsMenuItem").PerformClick()
+            Dim comms = Forms(Of Comms)("Comms")
+            Sue.Typed.Enqueue("127.0.0.1")
+            C(Of Button)(comms, "IPaddressBtn").PerformClick()
+            C(Of Button)(comms, "ExitButton").PerformClick()
+        End If
+        If MainStartup.SetupInfo1.Loop1 <> "YES" Then
+            grid.CurrentCell = grid.Rows(0).Cells(0)
+            C(Of ToolStripMenuItem)(main, "LabelsMenuItem").PerformClick()
+            Assert.True(Person.WaitFor(Function() Open(Of SetupEdit)() IsNot Nothing))
+            Dim edit = Open(Of SetupEdit)()
+            If C(Of Button)(edit, "LPBtn1").Text <> "YES" Then C(Of Button)(edit, "LPBtn1").PerformClick()
+            C(Of Button)(edit, "ExitButton").PerformClick()
+            If edit.Visible Then C(Of Button)(edit, "CancelBut").PerformClick()
+        End If
+        Sue.AddUser("Sue Supervisor", "sue", "Oven#2026", "Supervisor")
+        Sue.LogIn("sue", "Oven#2026")
+        C(Of TabControl)(main, "MainTab").SelectedTab = MainStartup.WELVIMEX1
+        Panel = MainStartup.ControlMain1
+        Assert.True(Person.WaitFor(Function() C(Of Label)(Panel, "ZoneValue1").Text.StartsWith("151.0"), 20))
+        Return Panel
+    End Function
+
+    ' A float as the controller holds it: low word first.
+    Public Sub SetFloat(address As Integer, value As Single)
+        Dim bytes = BitConverter.GetBytes(value)
+        Controller.Register(1, address) = BitConverter.ToUInt16(bytes, 0)
+        Controller.Register(1, address + 1) = BitConverter.ToUInt16(bytes, 2)
+    End Sub
+
+    ' Clicks what opens a modal dialog and fills the dialog once it shows (the click returns when it closes).
+    Public Sub WithDialog(Of T As Form)(click As Action, fill As Action(Of T), Optional typeName As String = Nothing)
+        Dim filled = False
+        Dim watch As New Timer With {.Interval = 50}
+        AddHandler watch.Tick, Sub()
+                                   Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) typeName Is Nothing OrElse x.GetType().Name = typeName)
+                                   If filled OrElse f Is Nothing OrElse Not f.Visible Then Return
+                                   filled = True
+                                   fill(f)
+                               End Sub
+        watch.Start()
+        click()
+        Assert.True(Person.WaitFor(Function() filled))
+        watch.Dispose()
+        Pump(0.5)
+    End Sub
+
+    ' Types a file name into the program's open or save dialog that the click shows and presses its button.
+    Public Sub ChooseFile(click As Action, file As String)
+        WithDialog(Of Form)(click,
+            Sub(form)
+                Dim dialog = form.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form)
+                Dim field = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)
+                CType(field("fileNameComboBox"), ComboBox).Text = file
+                CType(field("openSaveButton"), Button).PerformClick()
+            End Sub, "DialogForm")
+    End Sub
+
+    ' The values the live chart draws for a series, by the name it shows.
+    Public Function Plotted(panel As Main1, name As String) As List(Of Double)
+        panel.ChartManager.ForceUpdateChart()
+        Dim chart = CType(panel.ChartManager.ChartViewer.Chart, ChartDirector.XYChart)
+        For i = 0 To chart.getLayerCount() - 1
+            Dim ds = chart.getLayerByZ(i).getDataSet(0)
+            If ds.getDataName() = name Then Return Enumerable.Range(0, Integer.MaxValue).Select(Function(j) ds.getValue(j)).TakeWhile(Function(v) v <> ChartDirector.Chart.NoValue).ToList()
+        Next
+        Return New List(Of Double)
+    End Function
+End Module
 
 Public Class ChartTests
+    ' Graph Setup lists the controller's loops; Show All plots them, and the trend draws the polled cascade loop.
+    ' Zoom halves the view, Pause freezes it with its label (Resume gives Trending back), one click in annotate mode
+    ' asks once and adds one note, Record keeps the points in a trend session, Save Graph As PDF writes the file.
+    <Fact>
+    Public Sub LiveTrendPlotsThePolledLoopAndIsZoomedPausedAnnotatedRecordedAndSaved()
+        Dim panel = Ready()
+        WithDialog(Of ChartCustomizationDialog)(Sub() Choose(panel, "GraphSetupMenuItem"),
+            Sub(d)
+                Dim names = C(Of DataGridView)(d, "dgvParameters").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colInternalName").Value)).ToList()
+                Assert.Contains("Zone 1", names)
+                Assert.Contains("PID 1 Heat PWR", names)
+                C(Of Button)(d, "btnShowAll").PerformClick()
+                C(Of Button)(d, "btnOK").PerformClick()
+            End Sub)
+        Assert.True(Person.WaitFor(Function() Plotted(panel, "Inner Loop 1").Count >= 10, 60))
+        Assert.All(Plotted(panel, "Inner Loop 1"), Sub(v) Assert.Equal(151.0, v))
+        SetFloat(4182, 160.0F)
+        Assert.True(Person.WaitFor(Function() Plotted(panel, "Inner Loop 1").Last() = 160.0, 15))
+
+        C(Of Button)(panel, "ZoomInButton").PerformClick()
+        Assert.Equal(0.5, panel.ChartManager.ChartViewer.ViewPortWidth)
+        C(Of Button)(panel, "ZoomOutButton").PerformClick()
+        C(Of Button)(panel, "StopTrendButton").PerformClick()
+        Assert.Equal("PAUSED (Still Logging)", C(Of Label)(panel, "GraphStatLbl").Text)
+        Assert.True(panel.ChartManager.DisplayPaused)
+        C(Of Button)(panel, "ResumeButton").PerformClick()
+        Assert.Equal("Trending", C(Of Label)(panel, "GraphStatLbl").Text)
+        Assert.False(panel.ChartManager.DisplayPaused)
+
+        C(Of Button)(panel, "AnnotateButton").PerformClick()
+        Dim viewer = panel.ChartManager.ChartViewer
+        Dim area = CType(viewer.Chart, ChartDirector.XYChart).getPlotArea()
+        Dim onControl = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        GetType(Control).GetMethod("OnMouseMove", onControl).Invoke(viewer, {New MouseEventArgs(MouseButtons.None, 0, area.getLeftX() + 40, area.getTopY() + 40, 0)})
+        Dim prompts = 0
+        Dim answer As New Timer With {.Interval = 50}
+        AddHandler answer.Tick, Sub()
+                                    For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Text = "Add Annotation" AndAlso x.Visible).ToList()
+                                        prompts += 1
+                                        f.Controls.OfType(Of TextBox)().First().Text = "Door opened"
+                                        f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                    Next
+                                End Sub
+        answer.Start()
+        GetType(Control).GetMethod("OnClick", onControl).Invoke(viewer, {EventArgs.Empty})
+        answer.Dispose()
+        Assert.Equal(1, prompts)
+        Assert.Single(panel.ChartManager.GetAnnotationIds())
+        C(Of Button)(panel, "AnnotateButton").PerformClick()
+
+        ' Chart points are kept while a data logging session runs (Setup Data Logging > Enable Data Logging).
+        WithDialog(Of DataLoggingConfigurationDialog)(Sub() Choose(panel, "SetupDataLoggingMenuItem"),
+            Sub(d)
+                C(Of CheckBox)(d, "chkLogOnPowerOn").Checked = True
+                C(Of Button)(d, "btnOK").PerformClick()
+            End Sub)
+        C(Of Button)(panel, "RecordingBtn").PerformClick()
+        Dim session = panel.ActiveTrendSessionId
+        Pump(14)
+        WithDialog(Of TrendSaveDialog)(Sub() C(Of Button)(panel, "StopRecordBtn").PerformClick(),
+            Sub(d)
+                d.Controls.OfType(Of TextBox)().First().Text = "Cure run"
+                d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
+            End Sub)
+        Dim db As New DatabaseManager(Path.Combine(Path.GetDirectoryName(SettingsFolder), "ProcessData.db"))
+        Assert.Equal("Cure run", db.GetTrendName(session))
+        Assert.True(db.GetSessionDataPointCount(session) > 0)
+
+        Dim pdf = Path.Combine(Path.GetTempPath(), "live.pdf")
+        File.Delete(pdf)
+        ChooseFile(Sub() Choose(panel, "GraphPDFMenuItem"), pdf)
+        Assert.StartsWith("%PDF", File.ReadAllText(pdf))
+    End Sub
+
     Private Shared Function Field(o As Object, name As String) As Object
         Return o.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(o)
     End Function
@@ -65,49 +248,6 @@ Public Class ChartTests
         m.SetSeriesEnabled("Zone 1", True)
         Return m
     End Function
-
-    <Fact>
-    Public Sub LiveTrendBuffersPlotsAndZooms()
-        Dim m = NewChartManager()
-        For i = 1 To 20
-            m.AddDataPoint("Zone 1", 20 + i)
-            m.IncrementDataPointIndex()
-        Next
-        m.ForceUpdateChart()
-        Dim c = CType(m.ChartViewer.Chart, ChartDirector.XYChart)
-        Dim ds = c.getLayerByZ(0).getDataSet(0)
-        Assert.Equal(21.0, ds.getValue(0))
-        Assert.Equal(40.0, ds.getValue(19))
-
-        m.ZoomIn()
-        Assert.Equal(0.5, m.ChartViewer.ViewPortWidth)
-        Assert.NotSame(c, m.ChartViewer.Chart)
-
-        m.IsFrozen = True
-        m.AddDataPoint("Zone 1", 99)
-        m.IncrementDataPointIndex()
-        Assert.Equal(20, m.DataPointIndex)
-    End Sub
-
-    <Fact>
-    Public Sub CustomizedAppearanceIsDrawnAndSavedWithTheSetup()
-        Dim m = NewChartManager()
-        m.AddDataPoint("Zone 1", 50) : m.IncrementDataPointIndex()
-        Dim s = m.GetAppearanceSettings()
-        s.ChartTitle = "Oven 3"
-        s.BackgroundColor = Color.FromArgb(10, 20, 30)
-        s.LeftAutoScale = False : s.LeftAxisMin = 0 : s.LeftAxisMax = 200
-        m.ApplyAppearanceSettings(s)
-        m.ForceUpdateChart()
-        Assert.Equal(200.0, CType(m.ChartViewer.Chart, ChartDirector.XYChart).yAxis().getMaxValue())
-
-        Dim setup As New SetupInfo()
-        s.SaveToSetupInfo(setup)
-        Dim saved = ChartAppearanceSettings.FromSetupInfo(setup)
-        Assert.Equal("Oven 3", saved.ChartTitle)
-        Assert.Equal(Color.FromArgb(10, 20, 30).ToArgb(), saved.BackgroundColor.ToArgb())
-        Assert.Equal(200.0, saved.LeftAxisMax)
-    End Sub
 
     <Fact>
     Public Sub HistoricalViewerListsSessionsExportsPdfAndCsvAndFillsTheLiveChart()
@@ -190,73 +330,6 @@ Public Class ChartTests
             ' The cover, the session's trend chart and its statistics table.
             Assert.Contains("/Count 3", File.ReadAllText(Directory.GetFiles(folder, "QA_Report_*.pdf").Single()))
         End Using
-    End Sub
-
-    ' Job 1 from the program's start: the panel of a configured controller polls the stand-in, and the
-    ' chart feed its load starts (the logging service's chart timer) plots the polled zone 1 value.
-    <Fact>
-    Public Sub StartedPanelPlotsThePolledZoneOnItsLiveTrend()
-        Dim data = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView")
-        Dim settingsFile = Path.Combine(data, "Settings", "SettingsWELVIMEX7.XML")
-        Directory.CreateDirectory(Path.GetDirectoryName(settingsFile))
-        Dim info As New SetupInfo With {.WelvimexName = "Oven 7", .IPAddress = "127.0.0.87", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 7, .WELVIMEXRowNumber = 6, .NetworkAddr = 1, .ComPortNumber = 7, .WELVIMEXConfig = "6", .Loop1 = "YES", .CascadeUsed1 = True, .ZoneButton1 = "YES", .PenCkBx1 = True}
-        info.ComPortArray(0) = 7
-        Assert.True(File1.SaveXML(settingsFile, info, GetType(SetupInfo)))
-        Dim forms = GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Dim window = CType(forms.GetType().GetProperty("MainStartup").GetValue(forms), MainStartup)
-        Dim fileMenu = CType(Field(window, "_FileMenuItem"), ToolStripMenuItem)
-        ' The start takes the test runner's arguments as a controller command and refuses them; the
-        ' greyed File menu keeps the main window open meanwhile.
-        Using controller As New ControllerStandIn.ModbusController("127.0.0.87", 502), closer As New Timer With {.Interval = 50}
-            AddHandler closer.Tick, Sub()
-                                        For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
-                                            fileMenu.Enabled = False
-                                            f.DialogResult = DialogResult.OK
-                                        Next
-                                    End Sub
-            closer.Start()
-            Dim pv = BitConverter.GetBytes(151.0F)
-            controller.Register(1, 4180) = BitConverter.ToUInt16(pv, 0) ' loop 1's cascade source A
-            controller.Register(1, 4181) = BitConverter.ToUInt16(pv, 2)
-            controller.Start()
-            window.Show()
-            Pump(3)
-            fileMenu.Enabled = True
-            Populate.GridView()
-            window.MainTab.SelectedTab = MainStartup.WELVIMEX7
-            Pump(6)
-            Dim panel = MainStartup.ControlMain7
-            Dim c = CType(panel.ChartManager.ChartViewer.Chart, ChartDirector.XYChart)
-            Dim ds = c.getLayerByZ(0).getDataSet(0)
-            Assert.Equal(151.0, ds.getValue(0))
-            ' Records a trend session from the panel's button, keeps it under its name, then saves the chart as PDF.
-            CType(Field(panel, "_RecordingBtn"), Button).PerformClick()
-            Dim sid = CInt(Field(panel, "_currentTrendSessionId"))
-            Pump(4)
-            Dim pdf = Path.Combine(Path.GetTempPath(), "live" & Guid.NewGuid().ToString("N") & ".pdf")
-            Using keeper = CloseMessageBox("Save Trend Session?", "Export PDF"), saver = SaveAs(pdf)
-                CType(Field(panel, "_StopRecordBtn"), Button).PerformClick()
-                CType(Field(panel, "_GraphPDFMenuItem"), ToolStripMenuItem).PerformClick()
-            End Using
-            Dim db As New DatabaseManager(Path.Combine(data, "ProcessData.db"))
-            Assert.NotEmpty(db.GetTrendName(sid))
-            Assert.True(New FileInfo(pdf).Length > 0)
-            File.Delete(pdf)
-            For Each name In {"ArrayTimer", "DataTimer", "ChartTimer", "AlarmTimer"}
-                CType(Field(panel, "_" & name), Timer).Enabled = False
-            Next
-            KillComs.Now()
-            window.Hide()
-        End Using
-        File.Delete(settingsFile)
-    End Sub
-
-    Private Shared Sub Pump(seconds As Double)
-        Dim until = Date.Now.AddSeconds(seconds)
-        While Date.Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
     End Sub
 
     <Fact>

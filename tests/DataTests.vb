@@ -277,8 +277,7 @@ Public Class DataTests
                 MainStartup.DataLogSettings9 = New DataLogSettings With {.DataFileFolderPath = folder, .DateFormat = "MM/dd/yyyy", .ZoneInnerCkBx1 = True, .EncryptCkBx = encrypt}
                 window = MyForm(Of ViewData)("IViewData9")
                 ' Mono's grid fails to bind a table while it sizes its columns to the displayed cells.
-                Member(Of Windows.Forms.DataGridView)(window, "DataViewerDGV").AutoSizeColumnsMode = Windows.Forms.DataGridViewAutoSizeColumnsMode.None
-                Member(Of Windows.Forms.ToolStripMenuItem)(main, "ViewDataLogMenuItem").PerformClick()
+                    Member(Of Windows.Forms.ToolStripMenuItem)(main, "ViewDataLogMenuItem").PerformClick()
                 Member(Of Windows.Forms.Button)(window, "StartDataLogBtn").PerformClick()
                 Pump(1.5)
                 Member(Of Windows.Forms.Button)(window, "EndDataLogBtn").PerformClick()
@@ -303,7 +302,7 @@ Public Class DataTests
         End Using
     End Sub
 
-    ' Job 5: a finished log in the data log folder (as the historical viewer exports it), opened in
+    ' Job 5: a finished log in the data log folder (as the window's own logs name their notes column), opened in
     ' a controller's View Data Log window, is signed there: the Electronic Signature dialog checks
     ' the user's password, the signature rows are added to the log and it is saved as signed XML,
     ' which Verify accepts until the file is changed.
@@ -312,7 +311,7 @@ Public Class DataTests
         Dim folder As String = TempPath("Logs 11")
         Directory.CreateDirectory(folder)
         Dim log As String = Path.Combine(folder, "Run11.csv")
-        File.WriteAllLines(log, {"Date,Time,Zone 1,* Data Log Notes", "12182026,0401:05,150.0,", ",,,End of Datalog File"})
+        File.WriteAllLines(log, {"Date,Time,Zone 1,Data_Log_Notes", "12182026,0401:05,150.0,", ",,,End of Datalog File"})
         Dim settingsFile As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView", "Settings", "SettingsWELVIMEX11.XML")
         Directory.CreateDirectory(Path.GetDirectoryName(settingsFile))
         Dim info As New SetupInfo With {.WelvimexName = "Oven 11", .IPAddress = "127.0.0.91", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 11, .WELVIMEXRowNumber = 10, .NetworkAddr = 1, .ComPortNumber = 11, .WELVIMEXConfig = "1", .Loop1 = "YES"}
@@ -335,7 +334,6 @@ Public Class DataTests
             Dim main = MainStartup.ControlMain11
             MainStartup.DataLogSettings11.DataFileFolderPath = folder
             Dim window = MyForm(Of ViewData)("IViewData11")
-            Member(Of Windows.Forms.DataGridView)(window, "DataViewerDGV").AutoSizeColumnsMode = Windows.Forms.DataGridViewAutoSizeColumnsMode.None
             Member(Of Windows.Forms.ToolStripMenuItem)(main, "ViewDataLogMenuItem").PerformClick()
             answers.Handle = Sub(f) ChooseFile(f, log)
             Member(Of Windows.Forms.Button)(window, "LoadDataBtn").PerformClick()
