@@ -100,13 +100,12 @@ Public Class Menu1
             New MenuItemMapping("LimitBtn", ControlMain.LimitMenuItem),
             New MenuItemMapping("OpenLoopBtn", ControlMain.OpenLoopDetectAlarmsMenuItem),
             New MenuItemMapping("SoftAlarmsBtn", ControlMain.SoftwareAlarmsMenuItem),
-            New MenuItemMapping("ReportBtn", ControlMain.ViewReportMenuItem),
+            New MenuItemMapping("ReportBtn", ControlMain.QAReportsMenuItem),
             New MenuItemMapping("ViewReportBtn", ControlMain.ViewReportMenuItem),
             New MenuItemMapping("ConfigReportBtn", ControlMain.ConfigureReportMenuItem)
         }
-            ' Entries are applied in list order, so when two suffixes share an item the later one
-            ' wins. ReportBtn and ViewReportBtn both target ViewReportMenuItem, so the
-            ' ViewReportBtn value is what the user ends up with.
+            ' Entries are applied in list order. ReportBtn is the QA Reports menu, the parent of
+            ' View Report, Configure Report and Tolerance (the Report node of the rights tree).
             For Each mapping As MenuItemMapping In pm16Main
                 Try
                     Dim enabled As Boolean = MenuSecurityHelper.GetMenuValue(MainStartup.Menus, rolePrefix, mapping.PropertySuffix)

@@ -2,7 +2,8 @@ Partial Public Class PidSets
     Inherits System.Windows.Forms.Form
 
     Private Sub ReturnBtn_Click(sender As Object, e As EventArgs) Handles ReturnBtn.Click
-        ' Close raises FormClosing first, and a cancelled FormClosing leaves this window open.
-        Me.Close()
+        ' The box that had focus was validated when the click took focus, as on Windows, where
+        ' closing validates only the focused control; Mono's Close would validate every box.
+        Me.Dispose()
     End Sub
 End Class
