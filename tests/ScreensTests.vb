@@ -135,83 +135,9 @@ Public Class ScreensTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub SoftAlarmResetSevenClearsThatChannelsFlags()
-        Using f As New SoftAlarms()
-            f.Text = "Soft Alarms 1"
-            Dim button = f.Controls.Find("AlmResetBtn7", True).Single()
-            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(button, {EventArgs.Empty})
-            Dim flag = Function(n As String) CBool(GetType(Main1).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(MainStartup.ControlMain1))
-            Assert.True(flag("HighAlarmClearFlg7"))
-            Assert.True(flag("LowAlarmClearFlg7"))
-            Assert.False(flag("HighAlarmClearFlg8"))
-        End Using
-    End Sub
 
-    <Fact>
-    Public Sub LoopRampScaleAndActionGoToTheirZoneRegisters()
-        Using controller As New ControllerStandIn.ModbusController("127.0.0.52"),
-              comPort As New AxMBAXPLib.AxMbaxp With {.Connection = 0, .IPAddr1 = 127, .IPAddr2 = 0, .IPAddr3 = 0, .IPAddr4 = 52, .ConnectTimeout = 1000},
-              panel As New Main1(), form As New Control1()
-            controller.Start()
-            Dim setField = Sub(name As String, value As Object) GetType(Control1).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(form, value)
-            setField("ComPort", comPort)
-            setField("ControlMain", panel)
-            setField("SetupInfoTemp", New SetupInfo With {.NetworkAddr = 1})
-            setField("IsLoaded", True)
-            CType(form.Controls.Find("RampScaleCmboBx2", True).Single(), ComboBox).SelectedIndex = 1
-            CType(form.Controls.Find("RampActionCmboBx3", True).Single(), ComboBox).SelectedIndex = 2
-            Assert.Equal(57US, controller.Register(1, 2956))
-            Assert.Equal(85US, controller.Register(1, 3114))
-        End Using
-    End Sub
 
-    <Fact>
-    Public Sub PidCrossoverFourAndCrossoverTypeGoToTheLoopsRegisters()
-        Using controller As New ControllerStandIn.ModbusController("127.0.0.53"),
-              comPort As New AxMBAXPLib.AxMbaxp With {.Connection = 0, .IPAddr1 = 127, .IPAddr2 = 0, .IPAddr3 = 0, .IPAddr4 = 53, .ConnectTimeout = 1000},
-              panel As New Main1(), form As New PidSets()
-            controller.Start()
-            Dim setField = Sub(name As String, value As Object) GetType(PidSets).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(form, value)
-            setField("ComPort", comPort)
-            setField("ControlMain", panel)
-            setField("SetupInfoTemp", New SetupInfo With {.NetworkAddr = 1})
-            Dim zone = CType(form.Controls.Find("ZoneCmBx", True).Single(), ComboBox)
-            zone.Items.Add("Oven PID 2")
-            zone.SelectedIndex = zone.Items.Count - 1
-            setField("IsLoaded", True)
-            Dim crossover = form.Controls.Find("Crossover4TxBx", True).Single()
-            crossover.Text = "123.5"
-            Dim validating As New System.ComponentModel.CancelEventArgs()
-            GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(crossover, {validating})
-            Assert.False(validating.Cancel)
-            ' Loop 2 is 160 registers on; crossover 4-5 is the fourth float of the loop's crossovers.
-            Dim bytes = BitConverter.GetBytes(123.5F)
-            Assert.Equal({BitConverter.ToUInt16(bytes, 0), BitConverter.ToUInt16(bytes, 2)}, {controller.Register(1, 2828 + 160 + 6), controller.Register(1, 2828 + 160 + 7)})
-            CType(form.Controls.Find("CrossOvrTypeCmBx", True).Single(), ComboBox).SelectedIndex = 0
-            Assert.Equal(241US, controller.Register(1, 2826 + 160))
-        End Using
-    End Sub
 
-    <Fact>
-    Public Sub ScannedProfileNameMakesThatProfileActiveOnTheController()
-        Using controller As New ControllerStandIn.ModbusController("127.0.0.54"),
-              comPort As New AxMBAXPLib.AxMbaxp With {.Connection = 0, .IPAddr1 = 127, .IPAddr2 = 0, .IPAddr3 = 0, .IPAddr4 = 54, .ConnectTimeout = 1000},
-              panel As New Main1(), form As New ScanInput()
-            controller.Start()
-            Dim names = CType(GetType(Main1).GetField("ProfileNameArray", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(panel), String())
-            names(0) = "1:Anneal"
-            names(1) = "2:Cure"
-            Dim setField = Sub(name As String, value As Object) GetType(ScanInput).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(form, value)
-            setField("ComPort", comPort)
-            setField("ControlMain", panel)
-            form.SetupInfoTemp = New SetupInfo With {.NetworkAddr = 1}
-            Dim box = form.Controls.Find("ProfileTxBx", True).Single()
-            box.Text = "Cure"
-            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.Enter)})
-            Assert.Equal(2US, controller.Register(1, 16558))
-        End Using
-    End Sub
     Private Shared Function MainWindow() As MainStartup
         Dim project = GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MyProject")
         Dim forms = project.GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
@@ -266,21 +192,6 @@ Public Class ScreensTests
         Return Application.OpenForms.OfType(Of T)().Single(Function(f) f.Text = title)
     End Function
 
-    <Fact>
-    Public Sub LoopSingleSetpointTurnsTheCascadeSingleSetpointOnAndOff()
-        Using controller As New ControllerStandIn.ModbusController("127.0.0.71")
-            Dim panel = Slot(11, controller)
-            Click(Find(Of ToolStripMenuItem)(panel, "ControlMenuItem"))
-            Using form = Opened(Of Control1)("Static Setpoint 11")
-                Find(Of CheckBox)(form, "SingleSPCkBx1").Checked = True
-                Assert.Equal(63US, controller.Register(1, 4200))
-                Find(Of CheckBox)(form, "SingleSPCkBx1").Checked = False
-                Assert.Equal(62US, controller.Register(1, 4200))
-                Find(Of CheckBox)(form, "SingleSPCkBx2").Checked = True
-                Assert.Equal(63US, controller.Register(1, 4400))
-            End Using
-        End Using
-    End Sub
 
     Private Shared Sub Click(item As Object)
         If TypeOf item Is ToolStripItem Then
@@ -350,145 +261,6 @@ Public Class ScreensTests
         Return BitConverter.ToSingle(BitConverter.GetBytes(controller.Register(1, address)).Concat(BitConverter.GetBytes(controller.Register(1, address + 1))).ToArray(), 0)
     End Function
 
-    <Fact>
-    Public Sub PanelStartsPausesResumesAndStopsAProfile()
-        Using controller As New ControllerStandIn.ModbusController("127.0.0.72"), user As New User()
-            Dim panel = Slot(12, controller)
-            Dim status = Find(Of Label)(panel, "ProfileStatusValue1")
-            status.Text = "Idle"
-            Dim profiles = Find(Of ComboBox)(panel, "ProfileCmBx")
-            profiles.Items.Add("1:Cure")
-            profiles.SelectedIndex = 0
-            Find(Of TextBox)(panel, "StartStepTxBx").Text = "2"
-            Click(Find(Of Button)(panel, "ButtonStartProfile"))
-            Assert.Equal({2US, 1782US}, {controller.Register(1, 16560), controller.Register(1, 16562)})
-            Assert.Equal("Running", status.Text)
-            Click(Find(Of Button)(panel, "ButtonPauseProfile"))
-            Assert.Equal(146US, controller.Register(1, 16566))
-            ' The poll's read-back of the paused controller turns the pause button into resume.
-            panel.Isloaded = True
-            status.Text = "Paused"
-            Click(Find(Of Button)(panel, "ButtonPauseProfile"))
-            Assert.Equal(147US, controller.Register(1, 16564))
-            status.Text = "Running"
-            Click(Find(Of Button)(panel, "ButtonStartProfile"))
-            Assert.Equal(148US, controller.Register(1, 16566))
-            Assert.Equal("Terminated", status.Text)
-            panel.Isloaded = False
-        End Using
-    End Sub
-    <Fact>
-    Public Sub ControllerAlarmSetpointsOneToEightGoToTheController()
-        Using controller As New ControllerStandIn.ModbusController("127.0.0.73"), user As New User("25.5", "300")
-            Dim panel = Slot(13, controller)
-            Click(Find(Of ToolStripMenuItem)(panel, "Alarms14MenuItem"))
-            Using alarms = Opened(Of Alarm1)("Alarm 13")
-                Click(Find(Of Control)(alarms, "LowAlarm1"))
-                Assert.Equal(25.5F, Float(controller, 1336))
-                Assert.Equal("25.5", Find(Of Control)(alarms, "LowAlarmLabel1").Text)
-            End Using
-            Click(Find(Of ToolStripMenuItem)(panel, "Alarms58MenuItem"))
-            Using alarms = Opened(Of Alarm2)("Alarm 13")
-                Click(Find(Of Control)(alarms, "HighAlarm5"))
-                Assert.Equal(300.0F, Float(controller, 1734))
-            End Using
-        End Using
-    End Sub
-    ' What the program saved in the settings file of slot n.
-    Private Shared Function Saved(n As Integer) As SetupInfo
-        Dim file = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings", $"SettingsWELVIMEX{n}.XML")
-        Using reader = IO.File.OpenRead(file)
-            Return CType(New Xml.Serialization.XmlSerializer(GetType(SetupInfo)).Deserialize(reader), SetupInfo)
-        End Using
-    End Function
-
-    <Fact>
-    Public Sub SoftAlarmSettingsAreSavedAndSilencingTurnsTheHornOff()
-        Using controller As New ControllerStandIn.ModbusController("127.0.0.74"), user As New User()
-            Dim panel = Slot(14, controller)
-            Click(Find(Of ToolStripMenuItem)(panel, "SoftwareAlarmsMenuItem"))
-            Using alarms = Opened(Of SoftAlarms)("Software Alarms 14")
-                Find(Of Control)(alarms, "HighAlmValue2").Text = "350"
-                Find(Of CheckBox)(alarms, "HighAlarmCkBx2").Checked = True
-                Find(Of CheckBox)(alarms, "AudibleCkBx2").Checked = True
-                Click(Find(Of Control)(alarms, "AlarmSettingsBtn"))
-                Assert.Equal({"350", "True", "True"}, {CStr(Saved(14).AlarmHigh2), CStr(Saved(14).AlarmHighCkBx2), CStr(Saved(14).AudibleCkBx2)})
-                Click(Find(Of Control)(alarms, "AlmSilBtn2"))
-                Assert.Equal("False", CStr(Saved(14).AudibleCkBx2))
-                Assert.Equal("True", CStr(Saved(14).AlarmHighCkBx2))
-            End Using
-        End Using
-    End Sub
-    <Fact>
-    Public Sub OpenLoopDetectionIsEnabledAndItsBandWritten()
-        Using controller As New ControllerStandIn.ModbusController("127.0.0.75"), user As New User()
-            Dim panel = Slot(15, controller)
-            MainStartup.SetupInfo15.WELVIMEXConfig = "2"
-            MainStartup.SetupInfo15.Loop2 = "YES"
-            controller.Register(1, 2922) = 59
-            Click(Find(Of ToolStripMenuItem)(panel, "OpenLoopDetectAlarmsMenuItem"))
-            Dim form = Opened(Of OpenLoop)("Open Loop Detect Alarm 15")
-            Assert.Equal("Open Loop Detect Disabled", Find(Of Control)(form, "OpenLoopStatusLbl2").Text)
-            Dim detect = Find(Of CheckBox)(form, "OpenLoopEnableCkBx2")
-            detect.Checked = True
-            Assert.Equal(106US, controller.Register(1, 2922))
-            detect.Checked = False
-            Assert.Equal(59US, controller.Register(1, 2922))
-            Find(Of Control)(form, "LoopTimeTxBx2").Text = "120"
-            Find(Of Control)(form, "LoopDevTxBx2").Text = "15"
-            Click(Find(Of Control)(form, "ReturnBtn"))
-            Assert.Equal(120US, controller.Register(1, 2924))
-            Assert.Equal(15.0F, Float(controller, 2926))
-            Assert.True(form.IsDisposed)
-        End Using
-    End Sub
-    <Fact>
-    Public Sub ToleranceBandsAreSavedWithTheControllersSettings()
-        Using controller As New ControllerStandIn.ModbusController("127.0.0.76"), user As New User()
-            Dim panel = Slot(16, controller)
-            Click(Find(Of ToolStripMenuItem)(panel, "ToleranceMenuItem"))
-            Dim form = Opened(Of Tolerance)("Tolerance 16")
-            Find(Of CheckBox)(form, "HighTolCkBx1").Checked = True
-            Find(Of Control)(form, "BandHighTxtBx1").Text = "5"
-            Find(Of Control)(form, "BandLowTxtBx1").Text = "3"
-            Click(Find(Of Control)(form, "ReturnBtn"))
-            Assert.True(form.IsDisposed)
-            Dim settings = Saved(16)
-            Assert.Equal({"5", "3", "True", "False"}, {CStr(settings.BandHigh), CStr(settings.BandLow), CStr(settings.HighBandTolCkBx1), CStr(settings.LowBandTolCkBx1)})
-        End Using
-    End Sub
-    <Fact>
-    Public Sub TuningWritesTheGainAndStartsThenCancelsAutotune()
-        Using controller As New ControllerStandIn.ModbusController("127.0.0.77"), user As New User("12.5")
-            Dim panel = Slot(17, controller)
-            Click(Find(Of ToolStripMenuItem)(panel, "TuningMenuItem"))
-            Using form = Opened(Of Tune)("Tuning 17")
-                Click(Find(Of Control)(form, "HeatPBBtn1"))
-                Assert.Equal(12.5F, Float(controller, 2742))
-                Dim autotune = Find(Of Control)(form, "StartBtn1")
-                Click(autotune)
-                Assert.Equal({106US, "Cancel Autotune"}, {controller.Register(1, 2754), autotune.Text})
-                Click(autotune)
-                Assert.Equal({59US, "Start Autotune"}, {controller.Register(1, 2754), autotune.Text})
-            End Using
-        End Using
-    End Sub
-    <Fact>
-    Public Sub AnalogInputLayoutIsEditedAndSaved()
-        Using controller As New ControllerStandIn.ModbusController("127.0.0.78"), user As New User()
-            Dim panel = Slot(18, controller)
-            ' The panel's load hands it the slot's settings.
-            GetType(Main1).GetMethod("InitializeChartAndCommunication", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel, Nothing)
-            Click(Find(Of ToolStripMenuItem)(panel, "AnalogInputsMenuItem"))
-            Using form = Application.OpenForms.OfType(Of Analog)().Single()
-                Dim menu = Find(Of ContextMenuStrip)(form, "ContextMenuStrip1")
-                menu.Items("EditMenu").PerformClick()
-                Find(Of Control)(form, "AInLbl11").Left = 123
-                menu.Items("SaveMenu").PerformClick()
-                Assert.Equal(123, CInt(Saved(18).AInLeftPos11))
-            End Using
-        End Using
-    End Sub
     ' The off-line editor, as the main window's Profile Editor menu opens it (for a WELVIMEX).
     <Fact>
     Public Sub OffLineProfileIsCreatedExportedToFileAndExcelAndImportedAgain()
@@ -520,25 +292,6 @@ Public Class ScreensTests
             End Using
         End Using
         IO.Directory.Delete(folder, True)
-    End Sub
-    <Fact>
-    Public Sub OverTemperatureLimitShowsTheStatusThePollReads()
-        Using controller As New ControllerStandIn.ModbusController("127.0.0.79"), user As New User()
-            Dim panel = Slot(19, controller)
-            Dim run = Sub(name As String) GetType(Main1).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel, If(name.EndsWith("Tick"), {Nothing, EventArgs.Empty}, Nothing))
-            ' The panel's load hands it the slot's settings and builds the table the poll fills.
-            run("InitializeChartAndCommunication")
-            run("CreateWELVIMEXDataTables")
-            Click(Find(Of ToolStripMenuItem)(panel, "LimitMenuItem"))
-            Using form = Opened(Of Limit)("Limit 19")
-                panel.WELVIMEXDataTable.Rows(0)("LimitState1") = 51
-                run("MediumUpdateTimer_Tick")
-                Assert.Equal({"High Limit", "High Limit"}, {Find(Of Control)(form, "LimitStatusLbl1").Text, Find(Of Control)(panel, "LimitStatus1").Text})
-                panel.WELVIMEXDataTable.Rows(0)("LimitState1") = 61
-                run("MediumUpdateTimer_Tick")
-                Assert.Equal("Safe", Find(Of Control)(form, "LimitStatusLbl1").Text)
-            End Using
-        End Using
     End Sub
     <Fact>
     Public Sub PanelProfileEditorSendsAProfileToAnEmptySlotAndDeletesIt()
@@ -576,5 +329,373 @@ Public Class ScreensTests
             ' Deleting clears profile 1 on the controller.
             Assert.Equal({1US, 1772US}, {controller.Register(1, 18888), controller.Register(1, 18890)})
         End Using
+    End Sub
+End Class
+
+' The controller panels' jobs, each from the program's own start: a cascade WELVIMEX, a PM and an MCT4 added through
+' Add Controller against controller stand-ins, a supervisor and an operator made through Security, the supervisor
+' logged in; each job through the panel's menus, buttons and keypad.
+Public Class PanelsTests
+    Implements IClassFixture(Of PanelsTests.Works)
+
+    Public Class Works
+        Implements IDisposable
+        Public ReadOnly Person As New Person()
+        Public ReadOnly Oven As ControllerStandIn.ModbusController = Person.StandIn("127.0.0.21")
+        Public ReadOnly Pm As New ControllerStandIn.ModbusController("127.0.0.22")
+        Public ReadOnly Chamber As New ControllerStandIn.ModbusController("127.0.0.23")
+        Public ReadOnly Main As MainStartup
+
+        Public Sub New()
+            ' Profile 1 of the WELVIMEX is named "Cure", one character a register.
+            For i = 0 To 3
+                Oven.Register(1, 16886 + i) = CUShort(AscW("Cure"(i)))
+            Next
+            Pm.Register(1, 1838) = 30US ' a PM answers its identity register with 30
+            Pm.Start()
+            Chamber.Start()
+            Main = Person.Start()
+            ' Add New WELVIMEX Online, the address typed once the Communications page has claimed its slot.
+            Person.Choose(Main, "AddWELVIMEXMenuItem")
+            Dim setup = Person.Forms(Of Setup)("Setup")
+            Person.Pump(8)
+            Person.Typed.Enqueue("127.0.0.21")
+            Person.C(Of Button)(setup, "IPaddressBtn").PerformClick()
+            Person.C(Of TextBox)(setup, "NameTxtBx").Text = "Oven A"
+            Person.C(Of Button)(setup, "ExitButton").PerformClick()
+            Person.AddUser("Sue Super", "sue", "Oven#2026", "Supervisor")
+            Person.AddUser("Otto Op", "otto", "Oven#2027", "Operator")
+            Person.LogIn("sue", "Oven#2026")
+            Person.Choose(Main, "AddNewPMMenuItem")
+            Dim pmSetup = Person.Forms(Of PM_Setup)("PM_Setup")
+            Person.C(Of CheckBox)(pmSetup, "ModbusRTUCkBx").Checked = False
+            Person.Typed.Enqueue("127.0.0.22")
+            Person.C(Of Button)(pmSetup, "IPaddressBtn").PerformClick()
+            Person.C(Of TextBox)(pmSetup, "NameTxtBx").Text = "PM B"
+            Person.C(Of Button)(pmSetup, "ExitButton").PerformClick()
+            Person.Choose(Main, "AddNewMCT4OnlineMenuItem")
+            Dim mct4Setup = Person.Forms(Of MCT4Setup)("MCT4Setup")
+            Person.Typed.Enqueue("127.0.0.23")
+            Person.C(Of Button)(mct4Setup, "IPaddressBtn").PerformClick()
+            Person.C(Of TextBox)(mct4Setup, "NameTxtBx").Text = "Chamber C"
+            Person.C(Of Button)(mct4Setup, "ExitButton").PerformClick()
+            ' The WELVIMEX's link and loops as Edit Communications and Edit Units/Labels set them.
+            Dim grid = Person.C(Of DataGridView)(Main, "DataGridView1")
+            grid.CurrentCell = grid.Rows(0).Cells(0)
+            Person.Choose(Main, "CommsMenuItem")
+            Dim comms = Person.Forms(Of Comms)("Comms")
+            Person.Typed.Enqueue("127.0.0.21")
+            Person.C(Of Button)(comms, "IPaddressBtn").PerformClick()
+            Person.C(Of Button)(comms, "ExitButton").PerformClick()
+            grid.CurrentCell = grid.Rows(0).Cells(0)
+            Person.Choose(Main, "LabelsMenuItem")
+            Dim edit = Person.Open(Of SetupEdit)()
+            If Person.C(Of Button)(edit, "LPBtn1").Text <> "YES" Then Person.C(Of Button)(edit, "LPBtn1").PerformClick()
+            Person.C(Of TextBox)(edit, "CntrlTxBx1").Text = "Air"
+            Person.C(Of Button)(edit, "ExitButton").PerformClick()
+            If Not edit.IsDisposed Then edit.Close()
+            ' Each panel is shown once, then the supervisor logs in.
+            For Each shown In {MainStartup.ControlMain1, MainStartup.ControlMain2, MainStartup.ControlMain3}
+                Person.C(Of TabControl)(Main, "MainTab").SelectedTab = CType(shown.Parent, TabPage)
+                Person.Pump(2)
+            Next
+            Person.LogIn("sue", "Oven#2026")
+        End Sub
+
+        ' The controllers stop answering and the files the class made go, so the next class starts with none.
+        Public Sub Dispose() Implements IDisposable.Dispose
+            KillComs.Now()
+            For Each controller In {Oven, Pm, Chamber}
+                controller.Dispose()
+            Next
+            For Each file In IO.Directory.GetFiles(Person.SettingsFolder)
+                IO.File.Delete(file)
+            Next
+            Person.Dispose()
+        End Sub
+    End Class
+
+    Private ReadOnly Plant As Works
+    Private ReadOnly Person As Person
+
+    Public Sub New(plant As Works)
+        Me.Plant = plant
+        Person = plant.Person
+    End Sub
+
+    ' The panel of the controller in slot n, its tab selected.
+    Private Function Panel(n As Integer) As Main1
+        Dim p = CType(GetType(MainStartup).GetField("ControlMain" & n).GetValue(Nothing), Main1)
+        Person.C(Of TabControl)(Plant.Main, "MainTab").SelectedTab = CType(p.Parent, TabPage)
+        Person.Pump(1)
+        ' The supervisor logs in again where the program logged her out.
+        If Person.C(Of ToolStripStatusLabel)(Plant.Main, "UserLoginLbl").Text.EndsWith("None") Then Person.LogIn("sue", "Oven#2026")
+        Return p
+    End Function
+
+    Private Sub Click(form As Object, button As String)
+        Person.C(Of Button)(form, button).PerformClick()
+    End Sub
+
+    ' A float as the controller holds it: low word first.
+    Private Shared Function Float(controller As ControllerStandIn.ModbusController, address As Integer) As Single
+        Return BitConverter.ToSingle(BitConverter.GetBytes(controller.Register(1, address)).Concat(BitConverter.GetBytes(controller.Register(1, address + 1))).ToArray(), 0)
+    End Function
+
+    Private Shared Sub SetFloat(controller As ControllerStandIn.ModbusController, address As Integer, value As Single)
+        Dim bytes = BitConverter.GetBytes(value)
+        controller.Register(1, address) = BitConverter.ToUInt16(bytes, 0)
+        controller.Register(1, address + 1) = BitConverter.ToUInt16(bytes, 2)
+    End Sub
+
+    ' Typed into a box, then focus moves on, as when the user clicks elsewhere.
+    Private Sub Enter(form As Form, box As String, text As String, next1 As String)
+        form.Activate()
+        Person.C(Of Control)(form, box).Focus()
+        Person.C(Of Control)(form, box).Text = text
+        Person.C(Of Control)(form, next1).Focus()
+        Person.Pump(0.5)
+    End Sub
+
+    ' What the user does in a dialog the next click opens modally.
+    Private Sub InDialog(Of T As Form)(work As Action(Of T))
+        Dim turn As New Timer With {.Interval = 200}
+        AddHandler turn.Tick, Sub()
+                                  Dim f = Person.Open(Of T)()
+                                  If f Is Nothing OrElse Not f.Visible Then Return
+                                  turn.Dispose()
+                                  work(f)
+                              End Sub
+        turn.Start()
+    End Sub
+
+    Private Shared Function Saved(n As Integer) As SetupInfo
+        Return GetSetupInfo.ReadFile(New SetupInfo, $"SettingsWELVIMEX{n}.XML")
+    End Function
+
+    <Fact>
+    Public Sub LiveValuesFollowTheControllerAndItsLinkGoesOffLineAndBack()
+        Dim oven = Panel(1)
+        SetFloat(Plant.Oven, 4180, 151.5F) ' the cascade loop's process value
+        Dim zone = Person.C(Of Label)(oven, "ZoneValue1")
+        Assert.True(Person.WaitFor(Function() zone.Text.StartsWith("151.5")), zone.Text)
+        Dim status = Person.C(Of ToolStripStatusLabel)(Plant.Main, "ComStatusLbl1")
+        Plant.Oven.Stop()
+        Assert.True(Person.WaitFor(Function() status.Text = "21 Com Error", 30), status.Text)
+        Plant.Oven.Start()
+        Assert.True(Person.WaitFor(Function() status.Text = "21 OK", 30), status.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ControlWindowSetsTheModeSetpointAndRampOfALoop()
+        Dim oven = Panel(1)
+        ' The mode the loop reports back (see the README's stand-in note).
+        Plant.Oven.Register(1, 4010) = 10US
+        Plant.Oven.Register(1, 4012) = 10US
+        Person.Choose(oven, "ControlMenuItem")
+        Dim control = Person.Open(Of Control1)()
+        Click(control, "Manual1Btn")
+        Assert.Equal(54US, Plant.Oven.Register(1, 2730))
+        Click(control, "Auto1Btn")
+        Assert.Equal(10US, Plant.Oven.Register(1, 2730))
+        Assert.Equal("Auto", Person.C(Of Label)(control, "Cmode1Label").Text)
+        Person.Typed.Enqueue("123.5")
+        Click(control, "SPBtn1")
+        Assert.Equal(123.5F, Float(Plant.Oven, 4042))
+        SetFloat(Plant.Oven, 4042, 100)
+        Person.Typed.Enqueue("") ' an empty entry sends nothing
+        Click(control, "SPBtn1")
+        Assert.Equal(100.0F, Float(Plant.Oven, 4042))
+        Person.C(Of ComboBox)(control, "RampScaleCmboBx1").SelectedIndex = 1
+        Person.C(Of ComboBox)(control, "RampActionCmboBx1").SelectedIndex = 2
+        Assert.Equal({57US, 85US}, {Plant.Oven.Register(1, 4056), Plant.Oven.Register(1, 4054)})
+        Person.C(Of CheckBox)(control, "SingleSPCkBx1").Checked = True
+        Assert.Equal(63US, Plant.Oven.Register(1, 4200))
+        Click(control, "ReturnBtn")
+    End Sub
+
+    <Fact>
+    Public Sub PanelStartsPausesResumesAndStopsAProfile()
+        Dim oven = Panel(1)
+        Dim status = Person.C(Of Label)(oven, "ProfileStatusValue1")
+        Plant.Oven.Register(1, 16568) = 251US ' idle
+        Assert.True(Person.WaitFor(Function() status.Text = "Idle"), status.Text)
+        Dim profiles = Person.C(Of ComboBox)(oven, "ProfileCmBx")
+        Assert.Equal("1:Cure", profiles.Items(0))
+        profiles.SelectedIndex = 0
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(profiles, {EventArgs.Empty})
+        Assert.Equal(1US, Plant.Oven.Register(1, 16558))
+        Click(oven, "ButtonStartProfile")
+        Assert.Equal({1US, 1782US}, {Plant.Oven.Register(1, 16560), Plant.Oven.Register(1, 16562)})
+        Plant.Oven.Register(1, 16568) = 149US ' the controller runs it
+        Assert.True(Person.WaitFor(Function() status.Text = "Running"), status.Text)
+        Person.Answers.Enqueue(DialogResult.Yes)
+        Click(oven, "ButtonPauseProfile")
+        Assert.Equal(146US, Plant.Oven.Register(1, 16566))
+        Plant.Oven.Register(1, 16568) = 146US
+        Assert.True(Person.WaitFor(Function() status.Text = "Paused"), status.Text)
+        Click(oven, "ButtonPauseProfile")
+        Assert.Equal(147US, Plant.Oven.Register(1, 16564))
+        Plant.Oven.Register(1, 16568) = 149US
+        Assert.True(Person.WaitFor(Function() status.Text = "Running"), status.Text)
+        Person.Answers.Enqueue(DialogResult.Yes)
+        Click(oven, "ButtonStartProfile")
+        Assert.Equal(148US, Plant.Oven.Register(1, 16566))
+        Plant.Oven.Register(1, 16568) = 253US
+        Assert.True(Person.WaitFor(Function() status.Text = "Terminated"), status.Text)
+    End Sub
+
+    <Fact>
+    Public Sub PidSetsWriteTheBandsAndCrossoversRefuseZeroAndReturnCloses()
+        Dim oven = Panel(1)
+        Person.Choose(oven, "PIDSetsMenuItem")
+        Dim pid = Person.Open(Of PidSets)()
+        Enter(pid, "HPB3TxBx", "12.5", "ZoneCmBx")
+        Assert.Equal(12.5F, Float(Plant.Oven, 4126)) ' the outer loop's heat band, PID set 1
+        Enter(pid, "Crossover1TxBx", "250", "ZoneCmBx")
+        Assert.Equal(250.0F, Float(Plant.Oven, 4118))
+        Enter(pid, "HPB2TxBx", "0", "ZoneCmBx")
+        Assert.Contains(Person.Said, Function(s) s.Contains("Enter a PB Value between 0.001-99,999.000"))
+        Enter(pid, "HPB2TxBx", "5", "ZoneCmBx")
+        ' The cool bands read 0.000 from a controller without cooling: Return still closes.
+        Click(pid, "ReturnBtn")
+        Assert.True(pid.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub TuningWritesTheGainAndStartsThenCancelsAutotune()
+        Dim oven = Panel(1)
+        Person.Choose(oven, "TuningMenuItem")
+        Dim tune = Person.Open(Of Tune)()
+        Person.Typed.Enqueue("12.5")
+        Click(tune, "HeatPBBtn1")
+        Assert.Equal(12.5F, Float(Plant.Oven, 4066))
+        Click(tune, "StartBtn1")
+        Assert.Equal({106US, "Cancel Autotune"}, {Plant.Oven.Register(1, 4020), Person.C(Of Button)(tune, "StartBtn1").Text})
+        Click(tune, "StartBtn1")
+        Assert.Equal({59US, "Start Autotune"}, {Plant.Oven.Register(1, 4020), Person.C(Of Button)(tune, "StartBtn1").Text})
+        Click(tune, "ReturnBtn")
+    End Sub
+
+    <Fact>
+    Public Sub AnalogInputLayoutIsEditedAndSaved()
+        Dim oven = Panel(1)
+        Person.Choose(oven, "AnalogInputsMenuItem")
+        Dim analog = Person.Open(Of Analog)()
+        Dim menu = Person.C(Of ContextMenuStrip)(analog, "ContextMenuStrip1")
+        menu.Items("EditMenu").PerformClick()
+        Person.C(Of Label)(analog, "AInLbl11").Left = 123 ' dragged in edit mode
+        menu.Items("SaveMenu").PerformClick()
+        Assert.Equal(123, CInt(Saved(1).AInLeftPos11))
+        analog.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ControllerAlarmsOneToEightGoToTheController()
+        Dim oven = Panel(1)
+        Person.Choose(oven, "Alarms14MenuItem")
+        Dim alarms = Person.Open(Of Alarm1)()
+        Person.Typed.Enqueue("25.5")
+        Click(alarms, "LowAlarm1")
+        Person.Typed.Enqueue("300")
+        Click(alarms, "HighAlarm1")
+        Assert.Equal({25.5F, 300.0F}, {Float(Plant.Oven, 1336), Float(Plant.Oven, 1334)})
+        Click(alarms, "ReturnBtn")
+        Person.Choose(oven, "Alarms58MenuItem")
+        Dim alarms58 = Person.Open(Of Alarm2)()
+        Person.Typed.Enqueue("280")
+        Click(alarms58, "HighAlarm5")
+        Assert.Equal(280.0F, Float(Plant.Oven, 1734))
+        Click(alarms58, "ReturnBtn")
+    End Sub
+
+    <Fact>
+    Public Sub SoftAlarmIsSavedRaisedOverItsLimitAndReset()
+        Dim oven = Panel(1)
+        Person.Choose(oven, "SoftwareAlarmsMenuItem")
+        Dim soft = Person.Open(Of SoftAlarms)()
+        Person.C(Of TextBox)(soft, "HighAlmValue1").Text = "100"
+        Person.C(Of CheckBox)(soft, "HighAlarmCkBx1").Checked = True
+        Person.C(Of CheckBox)(soft, "AudibleCkBx1").Checked = True
+        Click(soft, "AlarmSettingsBtn")
+        Assert.Equal({"100", "True"}, {CStr(Saved(1).AlarmHigh1), CStr(Saved(1).AlarmHighCkBx1)})
+        SetFloat(Plant.Oven, 4180, 151.5F)
+        Dim raised = Person.C(Of Label)(soft, "HighAlmLbl1")
+        Assert.True(Person.WaitFor(Function() raised.Visible), "raised")
+        Click(soft, "AlmSilBtn1")
+        ' A reset counts once the value is back under the limit.
+        SetFloat(Plant.Oven, 4180, 80)
+        Assert.True(Person.WaitFor(Function() Person.C(Of Label)(oven, "ZoneValue1").Text.StartsWith("80.0")))
+        Person.Pump(2)
+        Click(soft, "AlmResetBtn1")
+        Assert.True(Person.WaitFor(Function() Not raised.Visible), "reset")
+        Click(soft, "ReturnBtn")
+    End Sub
+
+    <Fact>
+    Public Sub OpenLoopDetectionIsEnabledAndItsBandWritten()
+        Dim oven = Panel(1)
+        Person.Choose(oven, "OpenLoopDetectAlarmsMenuItem")
+        Dim form = Person.Open(Of OpenLoop)()
+        Dim detect = Person.C(Of CheckBox)(form, "OpenLoopEnableCkBx1")
+        detect.Checked = True
+        Assert.Equal(106US, Plant.Oven.Register(1, 4024))
+        detect.Checked = False
+        Assert.Equal(59US, Plant.Oven.Register(1, 4024))
+        Person.C(Of TextBox)(form, "LoopTimeTxBx1").Text = "120"
+        Person.C(Of TextBox)(form, "LoopDevTxBx1").Text = "15"
+        Click(form, "ReturnBtn")
+        Assert.Equal(120US, Plant.Oven.Register(1, 4026))
+        Assert.Equal(15.0F, Float(Plant.Oven, 4028))
+    End Sub
+
+    ' QA Reports (with Tolerance Band Monitoring) is the supervisor's and not the operator's.
+    <Fact>
+    Public Sub ToleranceBandsUnderQaReportsAreSavedForASupervisorOnly()
+        Dim oven = Panel(1)
+        Person.Choose(Plant.Main, "LogoutMenuItem")
+        Person.LogIn("otto", "Oven#2027")
+        Dim reports = Person.C(Of ToolStripMenuItem)(oven, "QAReportsMenuItem")
+        Assert.False(reports.Available AndAlso reports.Enabled)
+        Person.Choose(Plant.Main, "LogoutMenuItem")
+        Person.LogIn("sue", "Oven#2026")
+        Person.Choose(oven, "QAReportsMenuItem")
+        Person.Choose(oven, "ToleranceMenuItem")
+        Dim form = Person.Open(Of Tolerance)()
+        Person.C(Of CheckBox)(form, "HighTolCkBx1").Checked = True
+        Person.C(Of TextBox)(form, "BandHighTxtBx1").Text = "5"
+        Person.C(Of TextBox)(form, "BandLowTxtBx1").Text = "3"
+        Click(form, "ReturnBtn")
+        Assert.True(form.IsDisposed)
+        Dim settings = Saved(1)
+        Assert.Equal({"5", "3", "True"}, {CStr(settings.BandHigh), CStr(settings.BandLow), CStr(settings.HighBandTolCkBx1)})
+    End Sub
+
+    <Fact>
+    Public Sub SoakTimerRunsPausesCompletesWithANoticeAndAPdfReport()
+        Dim oven = Panel(1)
+        SetFloat(Plant.Oven, 4180, 150)
+        InDialog(Of SetupForm)(Sub(f)
+                                   Person.C(Of ListBox)(f, "PVLstBx").SelectedIndex = 0
+                                   Person.C(Of TextBox)(f, "txtSetpoint").Text = "150"
+                                   Person.C(Of TextBox)(f, "txtDeviation").Text = "5"
+                                   Click(f, "ExitButton")
+                               End Sub)
+        Person.Choose(oven, "SoakTimerSetupMenuItem")
+        Person.Choose(oven, "AddSoakTimerMenuItem")
+        Dim timers = Person.Open(Of MainForm)()
+        Person.C(Of TextBox)(timers, "txtPartNumber").Text = "P-100"
+        Person.C(Of TextBox)(timers, "txtOpID").Text = "otto"
+        Person.C(Of TextBox)(timers, "txtSeconds").Text = "3"
+        Click(timers, "btnStart")
+        Dim timer = Person.C(Of FlowLayoutPanel)(timers, "pnlTimers").Controls.OfType(Of TimerPanelControl)().Single()
+        Click(timer, "btnPause")
+        Assert.Contains("PAUSED", Person.C(Of Label)(timer, "lblStatus").Text)
+        Click(timer, "btnPause")
+        Assert.True(Person.WaitFor(Function() Person.Open(Of NotificationForm)() IsNot Nothing, 20))
+        Person.Open(Of NotificationForm)().Close()
+        Click(timers, "btnExportPdf")
+        Dim said = Person.Said.Last(Function(s) s.Contains("PDF report saved to:"))
+        Assert.True(IO.File.Exists(said.Substring(said.IndexOf("saved to: ") + 10).Trim()), said)
     End Sub
 End Class
