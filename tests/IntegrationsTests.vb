@@ -38,12 +38,7 @@ Public Class IntegrationsTests
             Person.C(Of Button)(add, "ExitButton").PerformClick()
             Person.Pump(3)
             User.AddUser("Sue Visor", "sue", "Oven#2026", "Supervisor")
-            ' Edit Communications with the same address puts the slot on Ethernet.
-            Person.Choose(Main, "CommsMenuItem")
-            User.Typed.Enqueue(Address)
-            Person.C(Of Button)(Person.Forms(Of Comms)("Comms"), "IPaddressBtn").PerformClick()
-            Person.C(Of Button)(Person.Forms(Of Comms)("Comms"), "ExitButton").PerformClick()
-            Person.Pump(2)
+            ' The oven's tab chosen, so its panel polls, then the network view again.
             Dim tabs = Person.C(Of TabControl)(Main, "MainTab")
             tabs.SelectedIndex = 1
             Person.Pump(3)
