@@ -117,12 +117,42 @@ Public Class Person
 
     ' Add Controller > Add New WELVIMEX Online: the address typed on the keypad, the name given, Save And Exit.
     Public Sub AddWelvimex(address As String, name As String)
+        Add(Of Setup)("AddWELVIMEXMenuItem", address, "NameTxtBx", name)
+    End Sub
+
+    ' Add Controller > Add New PM Controller or RUI Gateway Online, over Ethernet. A PM answers its units register
+    ' 1838 with 30 (F) or 15 (C).
+    Public Sub AddPM(address As String, name As String)
+        Add(Of PM_Setup)("AddNewPMMenuItem", address, "NameTxtBx", name)
+    End Sub
+
+    ' Add Controller > Add New Legacy F4 Online, over Ethernet (the F4's serial server).
+    Public Sub AddF4(address As String, name As String)
+        Add(Of F4Setup)("AddNewF4MenuItem", address, "F4NameTxtBx", name)
+    End Sub
+
+    ' Add Controller > Add New MCT4 Online.
+    Public Sub AddMCT4(address As String, name As String)
+        Add(Of MCT4Setup)("AddNewMCT4OnlineMenuItem", address, "NameTxtBx", name)
+    End Sub
+
+    ' Add Controller > Add New D4T Online (a recorder: the form names it "D4T Name <n>" itself).
+    Public Sub AddD4T(address As String)
+        Add(Of D4TSetup)("AddNewD4TOnlineMenuItem", address, "NameTxtBx", Nothing)
+    End Sub
+
+    ' The add form opened from its menu item, switched to Ethernet where it has a serial box, the address typed on the
+    ' keypad, the name given, Save And Exit.
+    Private Sub Add(Of T As Form)(item As String, address As String, nameBox As String, name As String)
         Dim main = Start()
-        Choose(main, "AddWELVIMEXMenuItem")
-        Dim setup = Forms(Of Setup)("Setup")
+        Choose(main, item)
+        Dim setup = Forms(Of T)(GetType(T).Name)
+        For Each serial As CheckBox In setup.Controls.Find("ModbusRTUCkBx", True)
+            serial.Checked = False
+        Next
         Typed.Enqueue(address)
         C(Of Button)(setup, "IPaddressBtn").PerformClick()
-        C(Of TextBox)(setup, "NameTxtBx").Text = name
+        If name IsNot Nothing Then C(Of TextBox)(setup, nameBox).Text = name
         C(Of Button)(setup, "ExitButton").PerformClick()
         Pump(1)
     End Sub
