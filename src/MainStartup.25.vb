@@ -412,6 +412,10 @@ Partial Public Class MainStartup
                 FirstTimeLoad = False
             ElseIf Isloaded Then
             End If
+            ' Mono sizes the header row to the header font alone, too low for its texts to be drawn:
+            ' the row takes the font's height and room for its borders.
+            DataGridView1.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+            DataGridView1.ColumnHeadersHeight = DataGridView1.ColumnHeadersDefaultCellStyle.Font.Height + 8
 
         Catch ex As Exception
 
