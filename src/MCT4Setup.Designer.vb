@@ -379,6 +379,7 @@ Partial Class MCT4Setup
         Me.CommsTitle.Location = New System.Drawing.Point(297, 12)
         Me.CommsTitle.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
         Me.CommsTitle.Name = "CommsTitle"
+        Me.CommsTitle.Text = "Configure Ethernet Communications"
         Me.CommsTitle.Size = New System.Drawing.Size(0, 22)
         Me.CommsTitle.TabIndex = 293
         Me.CommsTitle.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -405,6 +406,7 @@ Partial Class MCT4Setup
         Me.SerialTitleLbl.Location = New System.Drawing.Point(236, 227)
         Me.SerialTitleLbl.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
         Me.SerialTitleLbl.Name = "SerialTitleLbl"
+        Me.SerialTitleLbl.Text = "Configure Serial Communications"
         Me.SerialTitleLbl.Size = New System.Drawing.Size(0, 22)
         Me.SerialTitleLbl.TabIndex = 291
         Me.SerialTitleLbl.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -417,6 +419,7 @@ Partial Class MCT4Setup
         Me.PCComLbl.Location = New System.Drawing.Point(231, 262)
         Me.PCComLbl.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
         Me.PCComLbl.Name = "PCComLbl"
+        Me.PCComLbl.Text = "Select PC COM Port:"
         Me.PCComLbl.Size = New System.Drawing.Size(0, 22)
         Me.PCComLbl.TabIndex = 290
         Me.PCComLbl.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -472,6 +475,7 @@ Partial Class MCT4Setup
         Me.InfoLbl.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.InfoLbl.Location = New System.Drawing.Point(612, 175)
         Me.InfoLbl.Name = "InfoLbl"
+        Me.InfoLbl.Text = "Make sure the MCT4" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "IP Address Mode is Fixed."
         Me.InfoLbl.Size = New System.Drawing.Size(0, 15)
         Me.InfoLbl.TabIndex = 269
         '
@@ -493,6 +497,7 @@ Partial Class MCT4Setup
         Me.IPLabel0.ForeColor = System.Drawing.Color.Navy
         Me.IPLabel0.Location = New System.Drawing.Point(589, 95)
         Me.IPLabel0.Name = "IPLabel0"
+        Me.IPLabel0.Text = "Current MCT4" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "IP Address to Add:"
         Me.IPLabel0.Size = New System.Drawing.Size(199, 50)
         Me.IPLabel0.TabIndex = 267
         Me.IPLabel0.TextAlign = System.Drawing.ContentAlignment.BottomCenter
