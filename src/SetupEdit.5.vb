@@ -120,13 +120,13 @@ Partial Public Class SetupEdit
                 MessageBox.Show("WELVIMEX Communication Error, it will not be activated")
             End If
 
-            ' The grid's last row is always removed, whatever CurRow is; with 5 rows, index 4
-            ' goes. With no rows, LastRow is -1, RemoveAt throws, and the outer Catch ends the
-            ' handler.
+            ' A trailing row with no name is removed, unless it is the only row, as the add forms'
+            ' exits do (the last row was removed whatever it held, so the network view lost the
+            ' controller's row and the handler stopped before closing the form).
             Dim i As Integer = MainStartup.DataGridView1.Rows.Count
             Dim LastRow As Integer = i - 1
 
-            MainStartup.DataGridView1.Rows.RemoveAt(LastRow)
+            If LastRow > 0 AndAlso MainStartup.DataGridView1.Rows(LastRow).Cells("WelvimexName").Value = "" Then MainStartup.DataGridView1.Rows.RemoveAt(LastRow)
 
             SetupGraph.Close()
 
