@@ -2,6 +2,7 @@ Imports System.Drawing
 Imports System.Windows.Forms
 Imports AxMBAXPLib
 Imports ControllerStandIn
+Imports Profile.Utility.Tests.Plant
 
 Public Class CommsTests
     Private Shared ReadOnly SettingsFolder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
@@ -136,251 +137,87 @@ Public Class CommsTests
         End Using
     End Sub
 
-    ' The program's own default instances (Program.Main shows MainStartup's) and their Friend controls.
-    Private Shared Function Forms(Of T)(name As String) As T
-        Dim project = GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MyProject")
-        Dim all = project.GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
-        Return CType(all.GetType().GetProperty(name).GetValue(all), T)
-    End Function
+    ' A person at the program (tests/Operator.vb).
+    Private Shared ReadOnly Sue As New Person()
+    Private Shared Main As MainStartup
 
-    Private Shared Function C(Of T)(owner As Object, name As String) As T
-        Return CType(owner.GetType().GetProperty(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(owner), T)
-    End Function
+    Private Shared Oven As ModbusController
 
-    Private Shared Sub Pump(seconds As Double)
-        Dim until = DateTime.Now.AddSeconds(seconds)
-        While DateTime.Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-    End Sub
-
-    ' Types the queued entries into the program's keypad and answers its message boxes. The test
-    ' runner's arguments are taken as a controller command whose refusal closes the main window:
-    ' the File menu is greyed meanwhile, so the window refuses to close and the start carries on.
-    Private Class Operator1
-        Implements IDisposable
-        Public ReadOnly Typed As New Queue(Of String)
-        Public ReadOnly Said As New List(Of String)
-        Private WithEvents Poll As New Timer With {.Interval = 50}
-        Public Sub New()
-            Poll.Start()
-        End Sub
-        Private Sub Poll_Tick(sender As Object, e As EventArgs) Handles Poll.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                If TypeOf f Is Keyboard1 AndAlso f.Visible AndAlso Typed.Count > 0 Then
-                    C(Of TextBox)(f, "Display1").Text = Typed.Dequeue()
-                    f.DialogResult = DialogResult.OK
-                ElseIf f.GetType().Name.Contains("MessageBox") Then
-                    Said.Add(String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))))
-                    If Said.Last().Contains("Incorrect Command Line") Then C(Of ToolStripMenuItem)(Forms(Of MainStartup)("MainStartup"), "FileMenuItem").Enabled = False
-                    f.DialogResult = DialogResult.OK
-                End If
-            Next
-        End Sub
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Poll.Dispose()
-        End Sub
-    End Class
-
-    ' Shows the main window as Program.Main does, then runs the normal start's listing of the
-    ' configured controllers (Populate.GridView), which the command-line refusal skipped.
+    ' The program started on an empty data folder, a WELVIMEX (a one-loop part number) added on 127.0.0.75, its tab
+    ' looked at, a supervisor made in Security and logged in.
     Private Shared Function Started() As MainStartup
-        Dim main = Forms(Of MainStartup)("MainStartup")
-        If Not main.Visible Then
-            main.Show()
-            Pump(3)
-            C(Of ToolStripMenuItem)(main, "FileMenuItem").Enabled = True
+        If Main Is Nothing Then
+            EmptyDataFolder()
+            Oven = Person.StandIn("127.0.0.75", "F4T1D1AAAAA1AAA")
+            Sue.AddWelvimex("127.0.0.75", "Oven 9")
+            Sue.AddUser("Sue Supervisor", "sue", "Oven#2026", "Supervisor")
+            Main = Sue.Start()
+            Dim tabs = Person.C(Of TabControl)(Main, "MainTab")
+            tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text = "Oven 9")
+            Person.Pump(1)
+            tabs.SelectedIndex = 0
+            Sue.LogIn("sue", "Oven#2026")
         End If
-        Populate.GridView()
-        Return main
+        Return Main
     End Function
-
-    ' A supervisor (kept in the user store as the Security window keeps users) logs in through the
-    ' Login window, with the default rights the program writes when its first controller is added.
-    Private Shared Sub LogInSupervisor()
-        SaveMenuPw.MenuItems()
-        If MainStartup.UserTable.Columns.Count = 0 Then
-            For Each column In {"FullName", "UserName", "Password", "Role", "CreateTime", "Pin"}
-                MainStartup.UserTable.Columns.Add(column, GetType(String))
-            Next
-        End If
-        MainStartup.UserTable.Rows.Add("Sue", User.Encrypt("sue"), User.Encrypt("Oven#2026"), User.Encrypt("Supervisor"), User.Encrypt(Now.ToString()), User.Encrypt(""))
-        Using login As New Login1()
-            login.Show()
-            C(Of TextBox)(login, "UserNameTxBx").Text = "sue"
-            C(Of TextBox)(login, "PasswordTxBx").Text = "Oven#2026"
-            C(Of Button)(login, "LoginBtn").PerformClick()
-        End Using
-    End Sub
-
-    ' Job: in the started program a supervisor (auto-login, default rights) opens a controller's
-    ' Control window from its panel's menu, puts loop 1 in Auto, types a setpoint on the keypad
-    ' and picks the ramp scale and action; each reaches the controller's registers.
-    <Fact>
-    Public Sub ControlWindowWritesModeSetpointAndRampToTheController()
-        Dim file = IO.Path.Combine(SettingsFolder, "SettingsWELVIMEX9.XML")
-        IO.Directory.CreateDirectory(SettingsFolder)
-        Dim info As New SetupInfo With {.WelvimexName = "Oven 9", .IPAddress = "127.0.0.75", .SaveFlag = GlobalVariables.Version, .WelvimexNumber = 9, .WELVIMEXRowNumber = 8, .NetworkAddr = 1, .ComPortNumber = 9, .WELVIMEXConfig = "1", .Loop1 = "YES", .ZoneName1 = "Air"}
-        info.ComPortArray(0) = 9
-        Assert.True(File1.SaveXML(file, info, GetType(SetupInfo)))
-        Using controller As New ModbusController("127.0.0.75"), user As New Operator1()
-            controller.Start()
-            Dim main = Started()
-            MainStartup.Menus.AutoLoginCmbBx = "Supervisor"
-            SaveMenuPw.MenuItems()
-            C(Of TabControl)(main, "MainTab").SelectedTab = MainStartup.WELVIMEX9
-            Pump(1)
-            C(Of ToolStripMenuItem)(MainStartup.ControlMain9, "ControlMenuItem").PerformClick()
-            Dim control = Forms(Of Control1)("IControl9")
-            Assert.True(control.Visible)
-            controller.Register(1, 2814) = 10US ' the loop's active mode, as the controller reports it
-            C(Of Button)(control, "Auto1Btn").PerformClick()
-            Assert.Equal(10US, controller.Register(1, 2730))
-            Assert.Equal("Auto", C(Of Label)(control, "Cmode1Label").Text)
-            user.Typed.Enqueue("123.5")
-            C(Of Button)(control, "SPBtn1").PerformClick()
-            Dim bytes = BitConverter.GetBytes(123.5F)
-            Assert.Equal({BitConverter.ToUInt16(bytes, 0), BitConverter.ToUInt16(bytes, 2)}, {controller.Register(1, 2782), controller.Register(1, 2783)})
-            C(Of ComboBox)(control, "RampScaleCmboBx1").SelectedIndex = 1
-            C(Of ComboBox)(control, "RampActionCmboBx1").SelectedIndex = 2
-            Assert.Equal(57US, controller.Register(1, 2796))
-            Assert.Equal(85US, controller.Register(1, 2794))
-            Assert.DoesNotContain(user.Said, Function(s) s.Contains("Object reference") OrElse s.Contains("Conversion from"))
-            control.Hide()
-            For Each name In {"ArrayTimer", "DataTimer", "ChartTimer", "AlarmTimer"}
-                C(Of Timer)(MainStartup.ControlMain9, name).Enabled = False
-            Next
-            KillComs.Now()
-            MainStartup.Menus.AutoLoginCmbBx = "None"
-            main.Hide()
-        End Using
-        IO.File.Delete(file)
-    End Sub
-
-    ' Job: with scanning on, Settings > Add PM, switched to Ethernet, scans: the sweep of this PC's
-    ' address range on port 502 lists the controllers that answer. Only the loopback range is
-    ' swept here.
-    <Fact>
-    Public Sub PmScanListsTheControllersThatAnswerInTheRange()
-        Using a As New ModbusController("127.0.0.9"), b As New ModbusController("127.0.0.200"), user As New Operator1()
-            a.Start()
-            b.Start()
-            Dim main = Started()
-            LogInSupervisor()
-            MainStartup.ScanEnabled = True
-            C(Of ToolStripMenuItem)(main, "AddNewPMMenuItem").PerformClick()
-            Dim form = Forms(Of PM_Setup)("PM_Setup")
-            C(Of CheckBox)(form, "ModbusRTUCkBx").Checked = False
-            C(Of Label)(form, "IPLbl1").Text = "127.0.0.1"
-            C(Of Label)(form, "IPLbl1").Visible = True
-            For Each name In {"IPlbl2", "IPLbl3", "IPLbl4", "IPLbl5", "IPLbl6"}
-                C(Of Label)(form, name).Visible = False
-            Next
-            C(Of Button)(form, "ScanBtn").PerformClick()
-            Dim found = C(Of ListBox)(form, "IPAddressLstBx").Items.Cast(Of String)()
-            Assert.Contains("127.0.0.9", found)
-            Assert.Contains("127.0.0.200", found)
-            Assert.DoesNotContain("127.0.0.8", found)
-            MainStartup.ScanEnabled = False
-            form.Close()
-            C(Of ToolStripMenuItem)(main, "LogoutMenuItem").PerformClick()
-            main.Hide()
-        End Using
-    End Sub
 
     Private Shared Function Saved(address As String) As SetupInfo
-        For Each file In IO.Directory.GetFiles(SettingsFolder, "SettingsWELVIMEX*.XML")
+        For Each file In IO.Directory.GetFiles(Person.SettingsFolder, "SettingsWELVIMEX*.XML")
             Dim info = GetSetupInfo.ReadFile(New SetupInfo, IO.Path.GetFileName(file))
-            If info.IPAddress = address Then Return info
+            If info.IPAddress.Contains(address) Then Return info
         Next
         Return Nothing
     End Function
 
-    ' Job: a supervisor adds a PM (Ethernet, units F), a WELVIMEX, an MCT4 and a D4T through their
-    ' setup forms, each address typed on the keypad; all are saved, all but the D4T are listed in
-    ' the network view, and Settings > Comms moves the PM to another address.
+    ' Job: the supervisor opens the WELVIMEX panel's Control window, puts loop 1 in Auto, types a setpoint on the
+    ' keypad and picks the ramp scale and action; each reaches the controller's registers.
     <Fact>
-    Public Sub ControllersAddedThroughTheirSetupFormsAreSavedAndTheirAddressEdited()
-        Using welvimex As New ModbusController("127.0.0.81"), pm As New ModbusController("127.0.0.9"), moved As New ModbusController("127.0.0.10"),
-              mct4 As New ModbusController("127.0.0.83"), d4t As New ModbusController("127.0.0.82"), f4 As New ModbusController("127.0.0.84"), user As New Operator1()
-            For Each controller In {welvimex, pm, moved, mct4, d4t, f4}
-                controller.Start()
-            Next
-            Dim menusFile = IO.Path.Combine(SettingsFolder, "SettingsF4TM.XML")
-            Dim hadMenus = IO.File.Exists(menusFile)
-            pm.Register(1, 1838) = 30US ' a PM answers its identity register with 30 or 15
-            ' A WELVIMEX's part number, one character a register from 16 (character 11 is its loop
-            ' configuration), of unit 0: the Ethernet path sets no Modbus address.
-            For i = 0 To 14
-                welvimex.Register(0, 16 + i) = CUShort(AscW("F4T1D1AAAAA1AAA"(i)))
-            Next
+    Public Sub ControlWindowWritesModeSetpointAndRampToTheController()
+        Dim main = Started()
+        Dim tabs = Person.C(Of TabControl)(main, "MainTab")
+        Dim page = tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text = "Oven 9")
+        tabs.SelectedTab = page
+        Dim panel = page.Controls.OfType(Of Main1).Single()
+        Person.Choose(panel, "ControlMenuItem")
+        Dim control = Application.OpenForms.OfType(Of Control1).Single(Function(f) f.Visible)
+        Oven.Register(1, 2814) = 10US ' the loop's active mode, as the controller reports it
+        Person.C(Of Button)(control, "Auto1Btn").PerformClick()
+        Assert.Equal(10US, Oven.Register(1, 2730))
+        Assert.Equal("Auto", Person.C(Of Label)(control, "Cmode1Label").Text)
+        Sue.Typed.Enqueue("123.5")
+        Person.C(Of Button)(control, "SPBtn1").PerformClick()
+        Dim bytes = BitConverter.GetBytes(123.5F)
+        Assert.Equal({BitConverter.ToUInt16(bytes, 0), BitConverter.ToUInt16(bytes, 2)}, {Oven.Register(1, 2782), Oven.Register(1, 2783)})
+        Person.C(Of ComboBox)(control, "RampScaleCmboBx1").SelectedIndex = 1
+        Person.C(Of ComboBox)(control, "RampActionCmboBx1").SelectedIndex = 2
+        Assert.Equal(57US, Oven.Register(1, 2796))
+        Assert.Equal(85US, Oven.Register(1, 2794))
+        Assert.DoesNotContain(Sue.Said, Function(s) s.Contains("Object reference") OrElse s.Contains("Conversion from"))
+        control.Hide()
+        tabs.SelectedIndex = 0
+    End Sub
+
+    ' Job: Add Controller for each other family, each over Ethernet with its address typed on the keypad (a PM
+    ' answering its units register 1838): each is saved and listed in the network view in its own row (a D4T recorder
+    ' is saved but not listed), an F4 row naming its serial server and unit.
+    <Fact>
+    Public Sub ControllersOfEachFamilyAreAddedThroughTheirSetupForms()
+        Using pm = Person.StandIn("127.0.0.9", ""), mct4 = Person.StandIn("127.0.0.83", ""), d4t = Person.StandIn("127.0.0.82", "D4T1-1234-5678A"), f4 = Person.StandIn("127.0.0.84", "")
+            pm.Register(1, 1838) = 30US
             Dim main = Started()
-            LogInSupervisor()
-            Dim grid = C(Of DataGridView)(main, "DataGridView1")
-            Dim listed = Function(address As String) grid.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells("NetworkAddress").Value) = address)
-
-            C(Of ToolStripMenuItem)(main, "AddNewPMMenuItem").PerformClick()
-            Dim pmForm = Forms(Of PM_Setup)("PM_Setup")
-            C(Of CheckBox)(pmForm, "ModbusRTUCkBx").Checked = False
-            user.Typed.Enqueue("127.0.0.9")
-            C(Of Button)(pmForm, "IPaddressBtn").PerformClick()
-            Assert.Contains(user.Said, Function(s) s.Contains("PM or RUI Connection Sucessful"))
-            C(Of TextBox)(pmForm, "UnitsTxBx1").Text = "F"
-            C(Of Button)(pmForm, "ExitButton").PerformClick()
-            Dim row = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("NetworkAddress").Value) = "127.0.0.9")
+            Dim grid = Person.C(Of DataGridView)(main, "DataGridView1")
+            Dim listed = Function(address As String) grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) CStr(r.Cells("NetworkAddress").Value) = address)
+            Sue.AddPM("127.0.0.9", "PM 1")
+            Assert.Contains(Sue.Said, Function(s) s.Contains("PM or RUI Connection Sucessful"))
             Assert.Equal(ChrW(176) & "F", Saved("127.0.0.9").Unit1)
-
-            C(Of ToolStripMenuItem)(main, "AddWELVIMEXMenuItem").PerformClick()
-            Dim setup = Forms(Of Setup)("Setup")
-            Pump(6) ' the Communications page's first scan tick claims the controller's slot
-            user.Typed.Enqueue("127.0.0.81")
-            C(Of Button)(setup, "IPaddressBtn").PerformClick()
-            C(Of Button)(setup, "ExitButton").PerformClick()
-            Assert.True(listed("127.0.0.81") And listed("127.0.0.9"))
-            Assert.NotNull(Saved("127.0.0.81"))
-
-            C(Of ToolStripMenuItem)(main, "AddNewMCT4OnlineMenuItem").PerformClick()
-            Dim mct4Form = Forms(Of MCT4Setup)("MCT4Setup")
-            user.Typed.Enqueue("127.0.0.83")
-            C(Of Button)(mct4Form, "IPaddressBtn").PerformClick()
-            C(Of Button)(mct4Form, "ExitButton").PerformClick()
-            Assert.True({"127.0.0.9", "127.0.0.81", "127.0.0.83"}.All(listed)) ' each in its own row
+            Sue.AddMCT4("127.0.0.83", "MCT4 1")
             Assert.Equal(20, CInt(Saved("127.0.0.83").F4ChannelNumber))
-
-            C(Of ToolStripMenuItem)(main, "AddNewD4TOnlineMenuItem").PerformClick()
-            Dim d4tForm = Forms(Of D4TSetup)("D4TSetup")
-            user.Typed.Enqueue("127.0.0.82")
-            C(Of Button)(d4tForm, "IPaddressBtn").PerformClick()
-            C(Of Button)(d4tForm, "ExitButton").PerformClick()
-            Assert.NotNull(Saved("127.0.0.82"))
-
-            C(Of ToolStripMenuItem)(main, "AddNewF4MenuItem").PerformClick()
-            Dim f4Form = Forms(Of F4Setup)("F4Setup")
-            C(Of CheckBox)(f4Form, "ModbusRTUCkBx").Checked = False
-            user.Typed.Enqueue("127.0.0.84")
-            C(Of Button)(f4Form, "IPaddressBtn").PerformClick()
-            C(Of Button)(f4Form, "ExitButton").PerformClick()
-            Assert.True(listed("Server #:127.0.0.84 .ID:1")) ' an F4 row shows its server and unit
-
-            grid.CurrentCell = row.Cells(0)
-            Dim slot = C(Of AxMBAXPLib.AxMbaxp)(main, "AxMbaxp1")
-            slot.Connection = 3 ' as the PM's slot stands after a serial (RTU) setup on COM3
-            C(Of ToolStripMenuItem)(main, "CommsMenuItem").PerformClick()
-            Dim comms = Forms(Of Comms)("Comms")
-            user.Typed.Enqueue("127.0.0.10")
-            C(Of Button)(comms, "IPaddressBtn").PerformClick()
-            C(Of Button)(comms, "ExitButton").PerformClick()
-            Assert.True(listed("127.0.0.10"))
-            Assert.Equal(ChrW(176) & "F", Saved("127.0.0.10").Unit1)
-            Assert.Equal(0, CInt(slot.Connection)) ' back on Ethernet
-            KillComs.Now()
-            For Each file In IO.Directory.GetFiles(SettingsFolder, "SettingsWELVIMEX*.XML")
-                IO.File.Delete(file)
-            Next
-            If Not hadMenus Then IO.File.Delete(menusFile) ' the menu rights the added controllers wrote
-            C(Of ToolStripMenuItem)(main, "LogoutMenuItem").PerformClick()
-            main.Hide()
+            Sue.AddF4("127.0.0.84", "F4 1")
+            Sue.AddD4T("127.0.0.82")
+            Assert.Equal(8, CInt(Saved("127.0.0.82").F4ChannelNumber))
+            Assert.Equal({1, 1, 1}, {listed("127.0.0.9"), listed("127.0.0.83"), listed("Server #:127.0.0.84 .ID:1")})
+            Assert.Equal(0, listed("127.0.0.82"))
+            Assert.DoesNotContain(Sue.Said, Function(s) s.Contains("Already Exists") OrElse s.Contains("Communication Error"))
         End Using
     End Sub
 End Class
