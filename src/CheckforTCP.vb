@@ -240,7 +240,9 @@ Public Class CheckforTCP
 
             Try
                 Using pinger As New Ping()
-                    Dim reply As PingReply = Await pinger.SendPingAsync(ipAddress, PingTimeout)
+                    ' The address is handed over parsed: given as text, Mono's Ping first looks the
+                    ' address up by name and fails where it has no reverse DNS entry.
+                    Dim reply As PingReply = Await pinger.SendPingAsync(System.Net.IPAddress.Parse(ipAddress), PingTimeout)
 
                     If reply.Status = IPStatus.Success Then
                         bestPingTime = Math.Min(bestPingTime, reply.RoundtripTime)
