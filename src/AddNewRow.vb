@@ -658,11 +658,9 @@ Public Class AddNewRow
                     TabCount = MainStartup.MainTab.TabPages.Count
                     If TabCount > 1 Then
                         MainStartup.MainTab.TabPages.Item(TabCount - 1).Enabled = False
-                        MainStartup.MainTab.TabPages.Item(TabCount - 1).Text = " "
-                        ' Tracing the two assignments: Text becomes " ", then " " & " " & "
-                        ' Off-Line". The caption ends up as three spaces followed by "Off-Line",
-                        ' and the controller's name no longer shows on the tab.
-                        MainStartup.MainTab.TabPages.Item(TabCount - 1).Text = " " & MainStartup.MainTab.TabPages.Item(TabCount - 1).Text & " Off-Line"
+                        ' The caption is "<name> Off-Line", the form the ping check (CheckforTCP) looks
+                        ' for to bring the tab back on line.
+                        MainStartup.MainTab.TabPages.Item(TabCount - 1).Text = MainStartup.MainTab.TabPages.Item(TabCount - 1).Text & " Off-Line"
                     End If
                 End If
             Else
