@@ -592,14 +592,14 @@ Public Class ScanInput
     Private Sub ProfileTxBx_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles ProfileTxBx.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
-                Dim Profinfo() As String = ControlMain.ProfileNameArray
+                Dim Profinfo() As String = CType(ControlMain.ProfileNameArray.Clone(), String())
                 Dim TypedProfNameStr As String = ProfileTxBx.Text
                 Dim Intidx As Integer = 0
                 Dim Profnum As Integer = 0
                 Dim NewProfile As String = ""
 
                 Dim CharPos As Integer
-                ' Each stored entry loses everything up to and including its first colon. An entry
+                ' Each entry of the copy loses everything up to and including its first colon. An entry
                 ' with no colon has IndexOf return -1, which makes Remove(0, 0) leave it
                 ' unchanged.
                 For i = 0 To Profinfo.Length - 1
@@ -675,7 +675,7 @@ Public Class ScanInput
                             End If
                         End While
                     End If
-                    ControlMain.ProfileCmBx.SelectedItem = NewProfile
+                    ControlMain.ProfileCmBx.SelectedItem = ControlMain.ProfileNameArray(Profnum - 1)
                 Else
                     MessageBox.Show("Profile Name was not found in WELVIMEX/F4 Controller, Profile will not be made the Active Profile!")
                 End If
@@ -1093,6 +1093,8 @@ Public Class ScanInput
                                 If ControlMain.ProductTable.Rows(Row).Item(Column) = BatchEntryGV.CurrentCell.Value Then
                                     ProfileTxBx.Text = ControlMain.ProfileCmBx.Items(Column)
                                     ControlMain.ProfileCmBx.SelectedIndex = Column
+                                    ' The mapped profile becomes the controller's active profile, as when it is chosen on the panel.
+                                    ControlMain.ProfileCmBx_SelectionChangeCommitted(ControlMain.ProfileCmBx, EventArgs.Empty)
                                     ProfileTxBx.Enabled = False
                                     ProfileTxBx.Visible = True
                                     ProfileLbl.Visible = True
