@@ -45,11 +45,11 @@ Partial Public Class SetupEdit
                 Try
                     Dim Index As Integer = MainStartup.MainTab.SelectedIndex
 
-                    ' With more than one tab, the tab index is offset by one when the first grid
-                    ' cell is filled and the tab count equals the row count (for example, CurRow 2
-                    ' renames tab 3); otherwise the tab index equals the row.
+                    ' With more than one tab, the tab index is offset by one (the network view's tab
+                    ' comes first) when the first grid cell is filled and each row has its tab (for
+                    ' example, CurRow 2 renames tab 3); otherwise the tab index equals the row.
                     If MainStartup.MainTab.TabPages.Count > 1 Then
-                        If MainStartup.DataGridView1.Rows(0).Cells(0).Value.ToString <> "" And MainStartup.MainTab.TabPages.Count = MainStartup.DataGridView1.Rows.Count Then
+                        If MainStartup.DataGridView1.Rows(0).Cells(0).Value.ToString <> "" And MainStartup.MainTab.TabPages.Count = MainStartup.DataGridView1.Rows.Count + 1 Then
                             With MainStartup.MainTab.TabPages(CurRow + 1)
                                 .Text = String.Empty
                                 .Text = WELVIMEXNameTxtBx.Text
@@ -119,14 +119,6 @@ Partial Public Class SetupEdit
             Else
                 MessageBox.Show("WELVIMEX Communication Error, it will not be activated")
             End If
-
-            ' The grid's last row is always removed, whatever CurRow is; with 5 rows, index 4
-            ' goes. With no rows, LastRow is -1, RemoveAt throws, and the outer Catch ends the
-            ' handler.
-            Dim i As Integer = MainStartup.DataGridView1.Rows.Count
-            Dim LastRow As Integer = i - 1
-
-            MainStartup.DataGridView1.Rows.RemoveAt(LastRow)
 
             SetupGraph.Close()
 
