@@ -464,8 +464,11 @@ Partial Public Class Main1
 
             ' Create and show the SetupForm, passing this form as the parent
             Dim settingsForm As New SetupForm(ovenController, Me, SetupInfoTemp)
-            ' ShowDialog blocks input to this control until the setup form is closed.
+            ' ShowDialog blocks input to this control until the setup form is closed; a form shown
+            ' modally is not disposed by its closing, so it is disposed here (Mono's finalizer
+            ' cannot dispose a form).
             settingsForm.ShowDialog()
+            settingsForm.Dispose()
         End If
     End Sub
     ''' <summary>
