@@ -271,7 +271,9 @@ Partial Public Class Main1
                         ChangeMain.Address(ComPort, Me, SetupInfoTemp, 0)
                         MainStartup.Instance.FlushLogBuffer(comFilePath, portName)
                         CommErrorCount = 0
-                        MainStartup.PublishTimer.Enabled = True
+                        ' Publishing resumes where the remote PC link is in use (the start enables both
+                        ' together); without it the timer would publish through no client.
+                        If MainStartup.ServerEnableFlag Then MainStartup.PublishTimer.Enabled = True
                         wasConnected = True ' Indicate that the port was connected
                     Else
                         CommErrorCount += 1
