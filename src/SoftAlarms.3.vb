@@ -345,6 +345,8 @@ Partial Public Class SoftAlarms
             ' only raises the flags and never lowers them.
             ControlMain.HighAlarmClearFlg1 = True
             ControlMain.LowAlarmClearFlg1 = True
+            ' The panel's zone alarm check reads the clear request from its zone state.
+            ControlMain.ClearZoneAlarm(1)
         End If
     End Sub
     ''' <summary>
@@ -363,6 +365,7 @@ Partial Public Class SoftAlarms
             AddAudit.Controller(ControlMain, "NA", "NA", "Reset Soft Alarm 2", SetupInfoTemp, DataLogSettingsTemp)
             ControlMain.HighAlarmClearFlg2 = True
             ControlMain.LowAlarmClearFlg2 = True
+            ControlMain.ClearZoneAlarm(2)
         End If
     End Sub
     ''' <summary>
@@ -382,6 +385,7 @@ Partial Public Class SoftAlarms
             AddAudit.Controller(ControlMain, "NA", "NA", "Reset Soft Alarm 3", SetupInfoTemp, DataLogSettingsTemp)
             ControlMain.HighAlarmClearFlg3 = True
             ControlMain.LowAlarmClearFlg3 = True
+            ControlMain.ClearZoneAlarm(3)
         End If
     End Sub
     ''' <summary>
@@ -400,6 +404,7 @@ Partial Public Class SoftAlarms
             AddAudit.Controller(ControlMain, "NA", "NA", "Reset Soft Alarm 4", SetupInfoTemp, DataLogSettingsTemp)
             ControlMain.HighAlarmClearFlg4 = True
             ControlMain.LowAlarmClearFlg4 = True
+            ControlMain.ClearZoneAlarm(4)
         End If
     End Sub
     ''' <summary>
@@ -418,6 +423,7 @@ Partial Public Class SoftAlarms
             AddAudit.Controller(ControlMain, "NA", "NA", "Reset Soft Alarm 5", SetupInfoTemp, DataLogSettingsTemp)
             ControlMain.HighAlarmClearFlg5 = True
             ControlMain.LowAlarmClearFlg5 = True
+            ControlMain.ClearZoneAlarm(5)
         End If
     End Sub
     ''' <summary>
@@ -437,6 +443,7 @@ Partial Public Class SoftAlarms
             AddAudit.Controller(ControlMain, "NA", "NA", "Reset Soft Alarm 6", SetupInfoTemp, DataLogSettingsTemp)
             ControlMain.HighAlarmClearFlg6 = True
             ControlMain.LowAlarmClearFlg6 = True
+            ControlMain.ClearZoneAlarm(6)
         End If
     End Sub
 
