@@ -332,9 +332,9 @@ Public Class ScreensTests
     End Sub
 End Class
 
-' The controller panels' jobs, each from the program's own start: a cascade WELVIMEX, a PM and an MCT4 added through
-' Add Controller against controller stand-ins, a supervisor and an operator made through Security, the supervisor
-' logged in; each job through the panel's menus, buttons and keypad.
+' The controller panels' jobs, each from the program's own start: a cascade WELVIMEX (with a limit module in its
+' slot 2), a PM and an MCT4 added through Add Controller against controller stand-ins, a supervisor and an operator
+' made through Security, the supervisor logged in; each job through the panel's menus, buttons and keypad.
 Public Class PanelsTests
     Implements IClassFixture(Of PanelsTests.Works)
 
@@ -347,54 +347,23 @@ Public Class PanelsTests
         Public ReadOnly Main As MainStartup
 
         Public Sub New()
-            ' Profile 1 of the WELVIMEX is named "Cure", one character a register.
+            ' Profiles 1 and 2 of the WELVIMEX are named "Cure" and "Bake", one character a register.
             For i = 0 To 3
                 Oven.Register(1, 16886 + i) = CUShort(AscW("Cure"(i)))
+                Oven.Register(1, 16926 + i) = CUShort(AscW("Bake"(i)))
             Next
+            Oven.Register(1, 240) = &H3330US ' slot 2 holds a limit module
             Pm.Register(1, 1838) = 30US ' a PM answers its identity register with 30
             Pm.Start()
             Chamber.Start()
             Main = Person.Start()
-            ' Add New WELVIMEX Online, the address typed once the Communications page has claimed its slot.
-            Person.Choose(Main, "AddWELVIMEXMenuItem")
-            Dim setup = Person.Forms(Of Setup)("Setup")
-            Person.Pump(8)
-            Person.Typed.Enqueue("127.0.0.21")
-            Person.C(Of Button)(setup, "IPaddressBtn").PerformClick()
-            Person.C(Of TextBox)(setup, "NameTxtBx").Text = "Oven A"
-            Person.C(Of Button)(setup, "ExitButton").PerformClick()
+            Person.AddWelvimex("127.0.0.21", "Oven A")
+            Person.AddPM("127.0.0.22", "PM B")
+            Person.AddMCT4("127.0.0.23", "Chamber C")
             Person.AddUser("Sue Super", "sue", "Oven#2026", "Supervisor")
             Person.AddUser("Otto Op", "otto", "Oven#2027", "Operator")
-            Person.LogIn("sue", "Oven#2026")
-            Person.Choose(Main, "AddNewPMMenuItem")
-            Dim pmSetup = Person.Forms(Of PM_Setup)("PM_Setup")
-            Person.C(Of CheckBox)(pmSetup, "ModbusRTUCkBx").Checked = False
-            Person.Typed.Enqueue("127.0.0.22")
-            Person.C(Of Button)(pmSetup, "IPaddressBtn").PerformClick()
-            Person.C(Of TextBox)(pmSetup, "NameTxtBx").Text = "PM B"
-            Person.C(Of Button)(pmSetup, "ExitButton").PerformClick()
-            Person.Choose(Main, "AddNewMCT4OnlineMenuItem")
-            Dim mct4Setup = Person.Forms(Of MCT4Setup)("MCT4Setup")
-            Person.Typed.Enqueue("127.0.0.23")
-            Person.C(Of Button)(mct4Setup, "IPaddressBtn").PerformClick()
-            Person.C(Of TextBox)(mct4Setup, "NameTxtBx").Text = "Chamber C"
-            Person.C(Of Button)(mct4Setup, "ExitButton").PerformClick()
-            ' The WELVIMEX's link and loops as Edit Communications and Edit Units/Labels set them.
-            Dim grid = Person.C(Of DataGridView)(Main, "DataGridView1")
-            grid.CurrentCell = grid.Rows(0).Cells(0)
-            Person.Choose(Main, "CommsMenuItem")
-            Dim comms = Person.Forms(Of Comms)("Comms")
-            Person.Typed.Enqueue("127.0.0.21")
-            Person.C(Of Button)(comms, "IPaddressBtn").PerformClick()
-            Person.C(Of Button)(comms, "ExitButton").PerformClick()
-            grid.CurrentCell = grid.Rows(0).Cells(0)
-            Person.Choose(Main, "LabelsMenuItem")
-            Dim edit = Person.Open(Of SetupEdit)()
-            If Person.C(Of Button)(edit, "LPBtn1").Text <> "YES" Then Person.C(Of Button)(edit, "LPBtn1").PerformClick()
-            Person.C(Of TextBox)(edit, "CntrlTxBx1").Text = "Air"
-            Person.C(Of Button)(edit, "ExitButton").PerformClick()
-            If Not edit.IsDisposed Then edit.Close()
-            ' Each panel is shown once, then the supervisor logs in.
+            ' Each panel is shown once (a panel loads when first shown, with the logged-out menus), then the
+            ' supervisor logs in.
             For Each shown In {MainStartup.ControlMain1, MainStartup.ControlMain2, MainStartup.ControlMain3}
                 Person.C(Of TabControl)(Main, "MainTab").SelectedTab = CType(shown.Parent, TabPage)
                 Person.Pump(2)
@@ -428,8 +397,6 @@ Public Class PanelsTests
         Dim p = CType(GetType(MainStartup).GetField("ControlMain" & n).GetValue(Nothing), Main1)
         Person.C(Of TabControl)(Plant.Main, "MainTab").SelectedTab = CType(p.Parent, TabPage)
         Person.Pump(1)
-        ' The supervisor logs in again where the program logged her out.
-        If Person.C(Of ToolStripStatusLabel)(Plant.Main, "UserLoginLbl").Text.EndsWith("None") Then Person.LogIn("sue", "Oven#2026")
         Return p
     End Function
 
@@ -473,6 +440,8 @@ Public Class PanelsTests
         Return GetSetupInfo.ReadFile(New SetupInfo, $"SettingsWELVIMEX{n}.XML")
     End Function
 
+    ' The panel follows the WELVIMEX's registers; when the controller stops answering its tab goes off line
+    ' (disabled, its menus with it), and when it answers again the tab comes back on line.
     <Fact>
     Public Sub LiveValuesFollowTheControllerAndItsLinkGoesOffLineAndBack()
         Dim oven = Panel(1)
@@ -480,10 +449,21 @@ Public Class PanelsTests
         Dim zone = Person.C(Of Label)(oven, "ZoneValue1")
         Assert.True(Person.WaitFor(Function() zone.Text.StartsWith("151.5")), zone.Text)
         Dim status = Person.C(Of ToolStripStatusLabel)(Plant.Main, "ComStatusLbl1")
+        Dim tab = Function() CType(oven.Parent, TabPage)
         Plant.Oven.Stop()
         Assert.True(Person.WaitFor(Function() status.Text = "21 Com Error", 30), status.Text)
+        Assert.True(Person.WaitFor(Function() tab().Text = "Oven A Off-Line" AndAlso Not tab().Enabled, 40), tab().Text)
         Plant.Oven.Start()
-        Assert.True(Person.WaitFor(Function() status.Text = "21 OK", 30), status.Text)
+        Assert.True(Person.WaitFor(Function() tab().Text = "Oven A" AndAlso tab().Enabled, 90), tab().Text)
+        Assert.Equal("21 OK", status.Text)
+        Assert.True(Person.C(Of ToolStripMenuItem)(Panel(1), "ControlMenuItem").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub PmPanelFollowsItsController()
+        SetFloat(Plant.Pm, 360, 151) ' the PM's loop 1 process value
+        Dim pm = Person.C(Of Label)(Panel(2), "ZoneValue1")
+        Assert.True(Person.WaitFor(Function() pm.Text.StartsWith("151")), pm.Text)
     End Sub
 
     <Fact>
@@ -697,5 +677,49 @@ Public Class PanelsTests
         Click(timers, "btnExportPdf")
         Dim said = Person.Said.Last(Function(s) s.Contains("PDF report saved to:"))
         Assert.True(IO.File.Exists(said.Substring(said.IndexOf("saved to: ") + 10).Trim()), said)
+    End Sub
+
+    ' The limit module's state (slot 2's status register) on the panel and in its Limit window.
+    <Fact>
+    Public Sub LimitStatusFollowsTheLimitModule()
+        Dim oven = Panel(1)
+        Plant.Oven.Register(1, 11310) = 51US ' high limit
+        Dim status = Person.C(Of Label)(oven, "LimitStatus1")
+        Assert.True(Person.WaitFor(Function() status.Text = "High Limit"), status.Text)
+        Person.Choose(oven, "LimitMenuItem")
+        Dim limit = Person.Open(Of Limit)()
+        Dim shown = Person.C(Of Label)(limit, "LimitStatusLbl1")
+        Assert.Equal("High Limit", shown.Text)
+        Plant.Oven.Register(1, 11310) = 61US ' safe
+        Assert.True(Person.WaitFor(Function() shown.Text = "Safe" AndAlso status.Text = "Safe"), shown.Text)
+        Click(limit, "ReturnBtn")
+    End Sub
+
+    ' Batch Setup enables the batch entries, Map Product ID maps a product to profile 2, and the product scanned
+    ' into Batch User Input makes profile 2 the panel's profile and the controller's active profile.
+    <Fact>
+    Public Sub ScannedProductMappedToAProfileMakesItTheActiveProfile()
+        Dim oven = Panel(1)
+        Person.Choose(oven, "BatchSetupMenuItem")
+        Dim setup = Person.Open(Of ScanSetup)()
+        Click(setup, "EnableBtn")
+        Click(setup, "ReturnBtn")
+        Person.Choose(oven, "BatchMapMenuItem")
+        Dim map = Person.Open(Of BarcodeMap)()
+        Person.C(Of CheckBox)(map, "MapEnableCkBx").Checked = True
+        Person.C(Of ListBox)(map, "ProfileLstBx").SelectedIndex = 1
+        Person.C(Of TextBox)(map, "ProductNameTxBx").Text = "P-100"
+        Click(map, "AddBtn")
+        Click(map, "ReturnBtn")
+        Person.Choose(oven, "BatchInputMenuItem")
+        Dim input = Person.Open(Of ScanInput)()
+        Dim grid = Person.C(Of DataGridView)(input, "BatchEntryGV")
+        grid.CurrentCell = grid.Rows(2).Cells(1) ' the product ID
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = "P-100"
+        grid.EndEdit()
+        Assert.Equal("2:Bake", Person.C(Of ComboBox)(oven, "ProfileCmBx").SelectedItem)
+        Assert.Equal(2US, Plant.Oven.Register(1, 16558))
+        Click(input, "ReturnBtn")
     End Sub
 End Class
