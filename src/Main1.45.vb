@@ -15,6 +15,11 @@ Partial Public Class Main1
     ''' the event has to be raised on the UI thread.
     ''' </summary>
     Private Sub OnDataModelPropertyChanged(sender As Object, e As PropertyChangedEventArgs)
+        ' Mono's data binding follows only <Property>Changed events, not PropertyChanged: the controls bound to the
+        ' changed property (on this panel and its Control window) read it here, before the code below reads them.
+        For Each bound In BindingContext(modbusProcessor.DataModel).Bindings.Cast(Of Binding).Concat(Me.Control.BindingContext(modbusProcessor.DataModel).Bindings.Cast(Of Binding))
+            If bound.BindingMemberInfo.BindingField = e.PropertyName Then bound.ReadValue()
+        Next
         ' This runs before the Select Case for every property name, so ZonePV1Formatted must
         ' already hold a string: LastIndexOf on Nothing would throw even when an unrelated
         ' property such as CyclesRemaining changed.
