@@ -415,8 +415,10 @@ Public Class PMSetupEdit
             ' Nothing is written to the settings file on this path.
             MessageBox.Show("PM Controller Communication Error, " & "it will not be activated")
         End If
-        ' Runs whatever the outcome. With 5 rows, the row at index 4 is removed.
-        MainStartup.DataGridView1.Rows.RemoveAt(MainStartup.DataGridView1.Rows.Count - 1)
+        ' A trailing row with no name is removed, unless it is the only row, as the add forms' exits do (the last
+        ' row was removed whatever it held, so the network view lost the controller's row).
+        Dim LastRow As Integer = MainStartup.DataGridView1.Rows.Count - 1
+        If LastRow > 0 AndAlso MainStartup.DataGridView1.Rows(LastRow).Cells("WelvimexName").Value = "" Then MainStartup.DataGridView1.Rows.RemoveAt(LastRow)
 
         Me.Close()
     End Sub
