@@ -28,8 +28,9 @@ Partial Public Class MCT4SetupEdit
     Private Database As Database
     Private ReportSettingsTemp As ReportMgr
 
+    ' The slot is the number in the title ("MCT4 Setup Edit 3"); the 4 of "MCT4" is no part of it.
     Private Sub UseSharedForms()
-        SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit,
+        SelectForm.Used(Text.Replace("MCT4", ""), ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit,
                         ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp,
                         Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
     End Sub
@@ -44,6 +45,8 @@ Partial Public Class MCT4SetupEdit
             TopMost = True
             UseSharedForms()
             SetupEditInit.MCT4SetupInit(SetupInfoTemp, Me)
+            ' Save And Exit, hidden by the designer, is shown as the add form's load shows it.
+            ExitButton.Visible = True
         Catch
         End Try
     End Sub
