@@ -341,11 +341,14 @@ Partial Public Class D4TSetup
             Exit Sub
         End If
 
-        ' On a failed read the last grid row is removed and the monitor device is reset to 0. The
-        ' XML files and tabs are left untouched, and a removal error is ignored.
+        ' On a failed read a trailing grid row with no name is removed, unless it is the only row, as
+        ' the success path does (the last row was removed whatever it held: a D4T has no row, so a
+        ' listed controller's row went), and the monitor device is reset to 0. The XML files and tabs
+        ' are left untouched, and a removal error is ignored.
         MessageBox.Show("D4T Communication Error, it will not be activated")
         Try
-            MainStartup.DataGridView1.Rows.RemoveAt(MainStartup.DataGridView1.Rows.Count - 1)
+            Dim LastRow As Integer = MainStartup.DataGridView1.Rows.Count - 1
+            If LastRow > 0 AndAlso MainStartup.DataGridView1.Rows(LastRow).Cells("WelvimexName").Value = "" Then MainStartup.DataGridView1.Rows.RemoveAt(LastRow)
 
         Catch
         End Try
