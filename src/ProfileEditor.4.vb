@@ -87,7 +87,11 @@ Partial Public Class ProfileEditor
                 ' needs a selected type.
                 If StepTypeCmboBx.SelectedIndex > -1 Then
                     Dim row As Integer
+                    ' A step whose row already holds this type was just picked in the step list,
+                    ' while the boxes still show the step seen before: those are not saved into it.
+                    Dim TypeChosen As Boolean = True
                     If StepLstBx.SelectedIndex > -1 Then
+                        TypeChosen = TempProfile.Rows(StepLstBx.SelectedIndex)("StepType").ToString <> StepTypeCmboBx.SelectedItem.ToString
 
                         ' The list entry shows the type name, and the same list position is used
                         ' as the row number in TempProfile. The step list and the table rows must
@@ -100,11 +104,11 @@ Partial Public Class ProfileEditor
                         TempProfile.Rows(row)("StepType") = StepTypeCmboBx.SelectedItem
                     End If
 
-                    ' The two save routines run here only when the step list has entries, and
-                    ' while the panels are still laid out for the previous selection. They run
-                    ' again for every type after the Select Case, so they see the controls both
-                    ' before and after the new layout.
-                    If StepLstBx.Items.Count > 0 Then
+                    ' The two save routines run here only when the step list has entries and the
+                    ' type was chosen for the step, while the panels are still laid out for the
+                    ' previous selection. They run again after the Select Case, so they see the
+                    ' controls both before and after the new layout.
+                    If StepLstBx.Items.Count > 0 And TypeChosen Then
 
                         SaveCmboBxValues(TempProfile)
                         SaveTextBxValues(TempProfile)
@@ -1328,11 +1332,13 @@ Partial Public Class ProfileEditor
                             AutostartGpBx.BringToFront()
                     End Select
 
-                    ' Both save routines run for every selected type once its layout is set,
+                    ' Both save routines run for every chosen type once its layout is set,
                     ' including a type that matched no Case, so TempProfile reflects the controls
                     ' as they now stand.
-                    SaveCmboBxValues(TempProfile)
-                    SaveTextBxValues(TempProfile)
+                    If TypeChosen Then
+                        SaveCmboBxValues(TempProfile)
+                        SaveTextBxValues(TempProfile)
+                    End If
 
                 End If
             Catch ex As Exception

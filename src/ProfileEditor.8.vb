@@ -6,8 +6,8 @@ Partial Public Class ProfileEditor
     ''' <summary>
     ''' Refreshes the editor whenever a different step is picked in StepLstBx. It lines up
     ''' StepTypeCmboBx with the step's label, shows or hides the field groups that suit that step
-    ''' type, and copies the step's stored values from TempProfile row P into those controls. It
-    ''' then passes TempProfile to SaveTextBxValues and SaveCmboBxValues. Each branch sets
+    ''' type, and copies the step's stored values from TempProfile row P into those controls; boxes
+    ''' a step type does not show keep their text and are not saved into the step. Each branch sets
     ''' visibility only for the controls it names, so any control a branch leaves out keeps the
     ''' state the previously selected step gave it; what appears on screen can therefore depend on
     ''' the order in which steps are visited.
@@ -25,8 +25,8 @@ Partial Public Class ProfileEditor
         ' Work happens only when IsLoaded is set, TempProfile has at least one row, and the
         ' selected item differs from NoString. The three tests are joined with And rather than
         ' AndAlso, so all of them are evaluated every time. Any exception a case does not catch
-        ' for itself reaches the outer Catch, which swallows it and skips the two save calls at
-        ' the end.
+        ' for itself reaches the outer Catch, which swallows it and skips the rest of the
+        ' case.
         If ((IsLoaded) And (TempProfile.Rows.Count > 0)) And (StepLstBx.SelectedItem <> NoString) Then
             Try
 
@@ -2160,12 +2160,6 @@ Partial Public Class ProfileEditor
                         DayOfWeekCmboBx.SelectedIndex = index
 
                 End Select
-
-                ' Runs after whichever case executed, including an unmatched label, as long as no
-                ' exception escaped to the outer Catch. The same TempProfile that supplied the
-                ' values is passed to both calls, text boxes first and then combo boxes.
-                SaveTextBxValues(TempProfile)
-                SaveCmboBxValues(TempProfile)
             Catch
             End Try
         End If
