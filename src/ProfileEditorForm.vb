@@ -1056,6 +1056,13 @@ Partial Public Class ProfileEditorForm
     End Sub
 
     Private Sub StepDetailPanel_DataChanged(sender As Object, e As StepDetailPanel.StepChangedEventArgs)
+        ' The edit goes on the undo stack: the row as it was (the old value put back) and as it is.
+        Dim edit As New ModifyStepCommand(TempProfile, e.StepIndex, "Edit " & e.ColumnName)
+        edit.CaptureAfterState()
+        TempProfile.Rows(e.StepIndex)(e.ColumnName) = If(e.OldValue, DBNull.Value)
+        edit.CaptureBeforeState()
+        _undoManager.ExecuteCommand(edit)
+
         ' Audit log: record the before/after value
         If _dataLogSettingsTemp IsNot Nothing Then
             ' For example StepIndex 2 with column Hours changing from 1 to 2 logs "Step 3 Hours

@@ -140,9 +140,9 @@ Public Class StepDetailPanel
     Private ScrollPanel As Panel
     ''' <summary>
     ''' Sits on this panel rather than in ScrollPanel, docked to the top. Dbg writes every message
-    ''' into it.
+    ''' into it; it stays hidden.
     ''' </summary>
-    Private DebugLbl As Label ' Debug label visible on screen
+    Private DebugLbl As Label
 
     ' Step Type
     Private StepTypeLabel As Label, StepTypeCmboBx As ComboBox, SepLine As Label
@@ -384,6 +384,7 @@ Public Class StepDetailPanel
         ' === Debug label at top ===
         DebugLbl = New Label() With {
             .Text = "(debug info will appear here)",
+            .Visible = False,
             .Font = New Font("Consolas", SF(7.5F)),
             .ForeColor = Color.Red,
             .BackColor = Color.FromArgb(255, 255, 220),
