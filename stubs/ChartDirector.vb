@@ -2,7 +2,8 @@
 ' It holds the chart objects the program builds (axes, layers, data sets, boxes), maps data
 ' values to pixels linearly over the plot area, converts chart time for real (seconds since
 ' 0001-01-01) and lets WinChartViewer keep its chart and raise its viewport events.
-' It draws nothing: every image it returns or writes is blank, of the asked size.
+' It draws nothing: every image it returns or writes is blank, of the asked size; a PDF page carries the
+' chart's texts (addText, addTitle) at their places, so what a report writes can be read back.
 Imports System.ComponentModel
 Imports System.Drawing.Imaging
 Imports System.IO
@@ -50,11 +51,11 @@ Namespace ChartDirector
     Public Class Box
         Protected BgColor As Integer = Chart.Transparent
         Protected EdgeColor As Integer = Chart.Transparent
-        Protected X As Integer, Y As Integer
+        Protected Friend X As Integer, Y As Integer
         Protected Alignment As Integer = Chart.TopLeft
         Protected FontColor As Integer
         Protected FontName As String
-        Protected FontSize As Double
+        Protected Friend FontSize As Double
 
         Public Sub setBackground(color As Integer, Optional edgeColor As Integer = -1, Optional raisedEffect As Integer = 0)
             BgColor = color
@@ -467,6 +468,7 @@ Namespace ChartDirector
         Protected ReadOnly Width As Integer, Height As Integer
         Protected BgColor As Integer
         Private _drawArea As DrawArea
+        Friend ReadOnly Texts As New List(Of TextBox)
 
         Public Sub New(width As Integer, height As Integer, bgColor As Integer)
             Me.Width = width
@@ -482,11 +484,15 @@ Namespace ChartDirector
         End Function
 
         Public Function addText(x As Integer, y As Integer, text As String, Optional font As String = "", Optional fontSize As Double = 8, Optional fontColor As Integer = 0, Optional alignment As Integer = Chart.TopLeft) As TextBox
-            Return New TextBox(x, y, text, font, fontSize, fontColor, alignment)
+            Dim box As New TextBox(x, y, text, font, fontSize, fontColor, alignment)
+            Texts.Add(box)
+            Return box
         End Function
 
         Public Function addTitle(text As String, Optional font As String = "", Optional fontSize As Double = 12, Optional fontColor As Integer = 0) As TextBox
-            Return New TextBox(Width \ 2, 0, text, font, fontSize, fontColor, Chart.TopCenter)
+            Dim box As New TextBox(Width \ 2, 0, text, font, fontSize, fontColor, Chart.TopCenter)
+            Texts.Add(box)
+            Return box
         End Function
 
         Public Function addLine(x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer, Optional color As Integer = 0, Optional lineWidth As Integer = 1) As Line
@@ -712,10 +718,20 @@ Namespace ChartDirector
         Friend Shared Sub WritePdf(filename As String, pages As IEnumerable(Of BaseChart))
             Dim list = pages.ToList()
             Dim objs As New List(Of String) From {"<< /Type /Catalog /Pages 2 0 R >>",
-                "<< /Type /Pages /Kids [" & String.Join(" ", list.Select(Function(p, i) (i + 3) & " 0 R")) & "] /Count " & list.Count & " >>"}
+                "<< /Type /Pages /Kids [" & String.Join(" ", list.Select(Function(p, i) (2 * i + 3) & " 0 R")) & "] /Count " & list.Count & " >>"}
+            ' Each page is followed by its content: the chart's texts in Helvetica (object 3 + 2n + 1).
+            Dim font = 3 + 2 * list.Count
             For Each p In list
-                objs.Add("<< /Type /Page /Parent 2 0 R /MediaBox [0 0 " & p.getWidth() & " " & p.getHeight() & "] >>")
+                objs.Add("<< /Type /Page /Parent 2 0 R /MediaBox [0 0 " & p.getWidth() & " " & p.getHeight() & "] /Contents " & (objs.Count + 2) & " 0 R /Resources << /Font << /F1 " & font & " 0 R >> >> >>")
+                Dim content As New StringBuilder()
+                For Each t In p.Texts.Where(Function(x) Not String.IsNullOrEmpty(x.Text))
+                    For Each line In t.Text.Split({vbCrLf, vbLf}, StringSplitOptions.None).Select(Function(l, i) New With {l, i})
+                        content.Append("BT /F1 " & CInt(t.FontSize) & " Tf " & t.X & " " & (p.getHeight() - t.Y - CInt(t.FontSize) * (line.i + 1)) & " Td (" & line.l.Replace("\", "\\").Replace("(", "\(").Replace(")", "\)") & ") Tj ET" & vbLf)
+                    Next
+                Next
+                objs.Add("<< /Length " & content.Length & " >>" & vbLf & "stream" & vbLf & content.ToString() & "endstream")
             Next
+            objs.Add("<< /Type /Font /Subtype /Type1 /BaseFont /Helvetica >>")
             Dim sb As New StringBuilder("%PDF-1.4" & vbLf)
             Dim offsets As New List(Of Integer)
             For i = 0 To objs.Count - 1

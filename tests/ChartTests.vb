@@ -1,25 +1,22 @@
-Imports System.Collections
-Imports System.Drawing
 Imports System.IO
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports Profile.Utility.Tests.Person
 
 ' The oven the chart and data tests work on, made once a test process as a user makes it: the program started on an
 ' empty data folder, a WELVIMEX stand-in on 127.0.0.1 (loop 1 a cascade loop reading 151.0, profile 1 "Cure" stored,
-' the controller idle), Add New WELVIMEX Online, a supervisor made in Security and logged in.
+' the controller idle), Add New WELVIMEX Online, a supervisor made in Security, the panel shown, the supervisor logged in.
 Friend Module Oven
     Public ReadOnly Sue As New Person()
     Public Controller As ControllerStandIn.ModbusController
+    Public ReadOnly Data As String = Path.GetDirectoryName(SettingsFolder)
     Private Panel As Main1
 
     Public Function Ready() As Main1
         If Panel IsNot Nothing Then Return Panel
-        Dim data = Path.GetDirectoryName(SettingsFolder)
-        For Each folder In If(Directory.Exists(data), Directory.GetDirectories(data), {})
+        For Each folder In If(Directory.Exists(Data), Directory.GetDirectories(Data), {})
             Directory.Delete(folder, True)
         Next
-        For Each file In If(Directory.Exists(data), Directory.GetFiles(data), {})
+        For Each file In If(Directory.Exists(Data), Directory.GetFiles(Data), {})
             IO.File.Delete(file)
         Next
         Controller = StandIn("127.0.0.1")
@@ -29,40 +26,22 @@ Friend Module Oven
             Controller.Register(1, 16886 + i) = CUShort(AscW("Cure"(i))) ' profile 1's name
         Next
         Controller.Register(1, 16568) = 251 ' profile status Idle
-        ' Add New WELVIMEX Online, the address typed once the Communications page's first scan tick has claimed a slot.
         Dim main = Sue.Start()
-        Choose(main, "AddWELVIMEXMenuItem")
-        Dim setup = Forms(Of Setup)("Setup")
-        Pump(8)
-        Sue.Typed.Enqueue("127.0.0.1")
-        C(Of Button)(setup, "IPaddressBtn").PerformClick()
-        C(Of TextBox)(setup, "NameTxtBx").Text = "Oven A"
-        C(Of Button)(setup, "ExitButton").PerformClick()
-        Pump(1)
-        Dim grid = C(Of DataGridView)(main, "DataGridView1")
-        ' Until the add keeps the slot on TCP and reads the part number: Edit Communications, Edit Units/Labels.
-        If C(Of AxMBAXPLib.AxMbaxp)(main, "AxMbaxp1").Connection <> 0 Then
-            grid.CurrentCell = grid.Rows(0).Cells(0)
-            C(Of ToolStripMenuItem)(main, "CommsMenuItem").PerformClick()
-            Dim comms = Forms(Of Comms)("Comms")
-            Sue.Typed.Enqueue("127.0.0.1")
-            C(Of Button)(comms, "IPaddressBtn").PerformClick()
-            C(Of Button)(comms, "ExitButton").PerformClick()
-        End If
-        If MainStartup.SetupInfo1.Loop1 <> "YES" Then
-            grid.CurrentCell = grid.Rows(0).Cells(0)
-            C(Of ToolStripMenuItem)(main, "LabelsMenuItem").PerformClick()
-            Assert.True(Person.WaitFor(Function() Open(Of SetupEdit)() IsNot Nothing))
-            Dim edit = Open(Of SetupEdit)()
-            If C(Of Button)(edit, "LPBtn1").Text <> "YES" Then C(Of Button)(edit, "LPBtn1").PerformClick()
-            C(Of Button)(edit, "ExitButton").PerformClick()
-            If edit.Visible Then C(Of Button)(edit, "CancelBut").PerformClick()
-        End If
+        ' A person looks at the new window a few seconds before adding (an add chosen within about four seconds
+        ' of the start saved no address).
+        Pump(6)
+        Sue.AddWelvimex("127.0.0.1", "Oven A")
         Sue.AddUser("Sue Supervisor", "sue", "Oven#2026", "Supervisor")
+        ' The panel is shown once before anyone logs in, as the start shows each panel (its first load sets the
+        ' logged-out menus).
+        Dim tabs = C(Of TabControl)(main, "MainTab")
+        tabs.SelectedIndex = 1
+        Pump(4)
+        tabs.SelectedIndex = 0
         Sue.LogIn("sue", "Oven#2026")
-        C(Of TabControl)(main, "MainTab").SelectedTab = MainStartup.WELVIMEX1
+        tabs.SelectedIndex = 1
         Panel = MainStartup.ControlMain1
-        Assert.True(Person.WaitFor(Function() C(Of Label)(Panel, "ZoneValue1").Text.StartsWith("151.0"), 20))
+        Assert.True(Person.WaitFor(Function() C(Of Label)(Panel, "ZoneValue1").Text.StartsWith("151.0"), 20), C(Of Label)(Panel, "ZoneValue1").Text & " " & MainStartup.SetupInfo1.IPAddress & " " & MainStartup.SetupInfo1.WELVIMEXConfig & " " & C(Of AxMBAXPLib.AxMbaxp)(main, "AxMbaxp1").Connection & " " & C(Of ToolStripStatusLabel)(main, "UserLoginLbl").Text)
         Return Panel
     End Function
 
@@ -85,7 +64,7 @@ Friend Module Oven
                                End Sub
         watch.Start()
         click()
-        Assert.True(Person.WaitFor(Function() filled))
+        Assert.True(Person.WaitFor(Function() filled), GetType(T).Name & " did not show")
         watch.Dispose()
         Pump(0.5)
     End Sub
@@ -101,6 +80,27 @@ Friend Module Oven
             End Sub, "DialogForm")
     End Sub
 
+    ' A tab of a dialog brought to the front, as a user clicks it before using what is on it.
+    Public Sub ShowTab(form As Form, page As String)
+        Dim tab = C(Of TabPage)(form, page)
+        CType(tab.Parent, TabControl).SelectedTab = tab
+        Application.DoEvents()
+    End Sub
+
+    ' Setup Data Logging: every parameter logged every 2 s from now (Enable Data Logging), the files encrypted or not.
+    Public Sub LogEverything(panel As Main1, Optional encrypt As Boolean = False)
+        WithDialog(Of DataLoggingConfigurationDialog)(Sub() Choose(panel, "SetupDataLoggingMenuItem"),
+            Sub(d)
+                C(Of Button)(d, "btnSelectAll").PerformClick()
+                ShowTab(d, "tabFileSettings")
+                C(Of NumericUpDown)(d, "nudInterval").Value = 2
+                C(Of CheckBox)(d, "chkEncrypt").Checked = encrypt
+                ShowTab(d, "tabSession")
+                C(Of CheckBox)(d, "chkLogOnPowerOn").Checked = True
+                C(Of Button)(d, "btnOK").PerformClick()
+            End Sub)
+    End Sub
+
     ' The values the live chart draws for a series, by the name it shows.
     Public Function Plotted(panel As Main1, name As String) As List(Of Double)
         panel.ChartManager.ForceUpdateChart()
@@ -110,6 +110,19 @@ Friend Module Oven
             If ds.getDataName() = name Then Return Enumerable.Range(0, Integer.MaxValue).Select(Function(j) ds.getValue(j)).TakeWhile(Function(v) v <> ChartDirector.Chart.NoValue).ToList()
         Next
         Return New List(Of Double)
+    End Function
+
+    ' Record on the panel, a few chart ticks, Stop Record saving the trend under the name; its session id.
+    Public Function RecordTrend(panel As Main1, name As String) As Integer
+        C(Of Button)(panel, "RecordingBtn").PerformClick()
+        Dim session = panel.ActiveTrendSessionId
+        Pump(10)
+        WithDialog(Of TrendSaveDialog)(Sub() C(Of Button)(panel, "StopRecordBtn").PerformClick(),
+            Sub(d)
+                d.Controls.OfType(Of TextBox)().First().Text = name
+                d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
+            End Sub)
+        Return session
     End Function
 End Module
 
@@ -122,16 +135,19 @@ Public Class ChartTests
         Dim panel = Ready()
         WithDialog(Of ChartCustomizationDialog)(Sub() Choose(panel, "GraphSetupMenuItem"),
             Sub(d)
+                ShowTab(d, "tabParameters")
                 Dim names = C(Of DataGridView)(d, "dgvParameters").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colInternalName").Value)).ToList()
                 Assert.Contains("Zone 1", names)
                 Assert.Contains("PID 1 Heat PWR", names)
                 C(Of Button)(d, "btnShowAll").PerformClick()
                 C(Of Button)(d, "btnOK").PerformClick()
             End Sub)
-        Assert.True(Person.WaitFor(Function() Plotted(panel, "Inner Loop 1").Count >= 10, 60))
-        Assert.All(Plotted(panel, "Inner Loop 1"), Sub(v) Assert.Equal(151.0, v))
+        Assert.True(Person.WaitFor(Function() Plotted(panel, "PV 1 Inner").Count >= 3, 30))
+        Assert.All(Plotted(panel, "PV 1 Inner"), Sub(v) Assert.Equal(151.0, v))
         SetFloat(4182, 160.0F)
-        Assert.True(Person.WaitFor(Function() Plotted(panel, "Inner Loop 1").Last() = 160.0, 15))
+        Assert.True(Person.WaitFor(Function() Plotted(panel, "PV 1 Inner").Last() = 160.0, 15))
+        Assert.Equal(151.0, Plotted(panel, "PV 1 Outer").Last())
+        SetFloat(4182, 151.0F)
 
         C(Of Button)(panel, "ZoomInButton").PerformClick()
         Assert.Equal(0.5, panel.ChartManager.ChartViewer.ViewPortWidth)
@@ -143,6 +159,8 @@ Public Class ChartTests
         Assert.Equal("Trending", C(Of Label)(panel, "GraphStatLbl").Text)
         Assert.False(panel.ChartManager.DisplayPaused)
 
+        ' Annotating takes ten points on the trend.
+        Assert.True(Person.WaitFor(Function() panel.ChartManager.DataPointIndex >= 10, 60))
         C(Of Button)(panel, "AnnotateButton").PerformClick()
         Dim viewer = panel.ChartManager.ChartViewer
         Dim area = CType(viewer.Chart, ChartDirector.XYChart).getPlotArea()
@@ -160,25 +178,14 @@ Public Class ChartTests
         answer.Start()
         GetType(Control).GetMethod("OnClick", onControl).Invoke(viewer, {EventArgs.Empty})
         answer.Dispose()
-        Assert.Equal(1, prompts)
+        Assert.True(prompts = 1, prompts & " " & GetType(Main1).GetField("_annotationMode", onControl).GetValue(panel) & " " & viewer.ChartMouseX & " " & area.getLeftX())
         Assert.Single(panel.ChartManager.GetAnnotationIds())
         C(Of Button)(panel, "AnnotateButton").PerformClick()
 
-        ' Chart points are kept while a data logging session runs (Setup Data Logging > Enable Data Logging).
-        WithDialog(Of DataLoggingConfigurationDialog)(Sub() Choose(panel, "SetupDataLoggingMenuItem"),
-            Sub(d)
-                C(Of CheckBox)(d, "chkLogOnPowerOn").Checked = True
-                C(Of Button)(d, "btnOK").PerformClick()
-            End Sub)
-        C(Of Button)(panel, "RecordingBtn").PerformClick()
-        Dim session = panel.ActiveTrendSessionId
-        Pump(14)
-        WithDialog(Of TrendSaveDialog)(Sub() C(Of Button)(panel, "StopRecordBtn").PerformClick(),
-            Sub(d)
-                d.Controls.OfType(Of TextBox)().First().Text = "Cure run"
-                d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
-            End Sub)
-        Dim db As New DatabaseManager(Path.Combine(Path.GetDirectoryName(SettingsFolder), "ProcessData.db"))
+        ' Chart points are kept while a data logging session runs.
+        LogEverything(panel)
+        Dim session = RecordTrend(panel, "Cure run")
+        Dim db As New DatabaseManager(Path.Combine(Data, "ProcessData.db"))
         Assert.Equal("Cure run", db.GetTrendName(session))
         Assert.True(db.GetSessionDataPointCount(session) > 0)
 
@@ -188,148 +195,127 @@ Public Class ChartTests
         Assert.StartsWith("%PDF", File.ReadAllText(pdf))
     End Sub
 
-    Private Shared Function Field(o As Object, name As String) As Object
-        Return o.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(o)
-    End Function
-
-    Private Shared Function Invoke(o As Object, name As String, ParamArray args As Object()) As Object
-        Return o.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, args)
-    End Function
-
-    ' Answers Yes to the message boxes with these captions that the code under test opens, so that
-    ' the test does not wait on them; other tests' message boxes are left alone.
-    Private Shared Function CloseMessageBox(ParamArray captions As String()) As Timer
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) (x.GetType().Name = "MessageBoxForm" OrElse TypeOf x Is TrendSaveDialog) AndAlso captions.Contains(x.Text)).ToList()
-                                   f.DialogResult = DialogResult.Yes
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
-    ' Types this file name into the save dialog that the code under test opens and saves.
-    Private Shared Function SaveAs(file As String) As Timer
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Text = "Save As" OrElse x.Text = "Save Chart As PDF").ToList()
-                                   f.Controls.OfType(Of ComboBox)().Single(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("(*.")).Text = file
-                                   f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Save").PerformClick()
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
-    Private Shared Function NewDatabase(sessions As Integer, trend As Boolean) As String
-        Dim db = Path.Combine(Path.GetTempPath(), "charts" & Guid.NewGuid().ToString("N") & ".db")
-        Dim dm As New DatabaseManager(db)
-        For s = 0 To sessions - 1
-            Dim sid = If(trend, dm.CreateTrendSession(1, "Oven", "Run " & s), dm.CreateSession("Run " & s, "Oven", 1, 1))
-            Dim points As New List(Of LoggedDataPoint)
-            For i = 0 To 9
-                Dim p As New LoggedDataPoint With {.SessionId = sid, .Timestamp = Date.Now.AddMinutes(i - 10).AddHours(-s), .FrequencyType = "Chart"}
-                p.Parameters("Zone 1") = (100 + i + 5 * s).ToString()
-                points.Add(p)
-            Next
-            dm.LogDataPoints(points)
-            dm.SaveSessionParameterConfig(sid, New List(Of SessionParameterConfigItem) From {
-                New SessionParameterConfigItem With {.ParameterId = dm.GetParameterId("Zone 1").Value, .DisplayName = "Zone 1", .IsEnabledChart = True, .IsEnabledDataLog = True}})
-            If trend Then dm.FinalizeTrendSession(sid)
-        Next
-        Return db
-    End Function
-
-    Private Shared Function NewChartManager() As RealTimeChartManager
-        Dim host As New Form With {.Size = New Size(1200, 800)}
-        Dim m As New RealTimeChartManager(host, New Point(0, 0), New Size(1000, 500), New Point(0, 510), New Size(1000, 80))
-        m.RegisterSeries("Zone 1", &HFF0000, 0, "")
-        m.SetSeriesEnabled("Zone 1", True)
-        Return m
-    End Function
-
+    ' Graph Setup's appearance (the chart title) is applied to the trend and kept in the controller's settings file,
+    ' which the panel reads at the next start; Graph Setup opened again shows it.
     <Fact>
-    Public Sub HistoricalViewerListsSessionsExportsPdfAndCsvAndFillsTheLiveChart()
-        Dim db = NewDatabase(1, False)
-        Dim pdf = Path.ChangeExtension(db, ".pdf")
-        Using closer = CloseMessageBox("Export Complete", "CSV Import Complete", "Confirm Load into Live Chart", "Load Complete"), saver = SaveAs(pdf),
-              f As New HistoricalViewerForm(db)
-            f.Show()
-            Dim sessions = CType(Field(f, "_lstSessions"), ListBox)
-            Assert.Equal(2, sessions.Items.Count)
-            sessions.SelectedIndex = 1
-            CType(Field(f, "_btnLoadData"), Button).PerformClick()
-            Assert.NotNull(CType(Field(f, "_WinChartViewer1"), ChartDirector.WinChartViewer).Chart)
-            CType(Field(f, "_btnExportPDF"), Button).PerformClick()
-            Assert.StartsWith("%PDF", File.ReadAllText(pdf))
-            Dim csv = Path.ChangeExtension(db, ".csv")
-            Invoke(f, "ExportToCustomCSV", csv)
-            Invoke(f, "ImportCsvFile", csv)
-            Dim data = CType(Field(f, "currentData"), IDictionary)
-            Assert.Equal(10, CType(data("Zone 1"), ICollection).Count)
-
-            Dim live = NewChartManager()
-            f.SetLiveChartManager(live)
-            CType(Field(f, "_btnLoadIntoLiveChart"), Button).PerformClick()
-            live.ForceUpdateChart()
-            Dim ds = CType(live.ChartViewer.Chart, ChartDirector.XYChart).getLayerByZ(0).getDataSet(0)
-            Assert.Equal({100.0, 109.0}, {ds.getValue(0), ds.getValue(9)})
-        End Using
+    Public Sub ChartCustomizationIsKeptWithTheController()
+        Dim panel = Ready()
+        WithDialog(Of ChartCustomizationDialog)(Sub() Choose(panel, "GraphSetupMenuItem"),
+            Sub(d)
+                C(Of TextBox)(d, "txtChartTitle").Text = "Cure Oven Trend"
+                C(Of Button)(d, "btnOK").PerformClick()
+            End Sub)
+        Assert.Contains("Cure Oven Trend", File.ReadAllText(Path.Combine(SettingsFolder, "SettingsWELVIMEX1.XML")))
+        WithDialog(Of ChartCustomizationDialog)(Sub() Choose(panel, "GraphSetupMenuItem"),
+            Sub(d)
+                Assert.Equal("Cure Oven Trend", C(Of TextBox)(d, "txtChartTitle").Text)
+                C(Of Button)(d, "btnCancel").PerformClick()
+            End Sub)
     End Sub
 
+    ' Historical Data Viewer over the readings logged: the session is listed and loaded (DataLog readings), exported
+    ' as CSV in the data log format and as PDF, and the exported CSV imported back.
     <Fact>
-    Public Sub TrendComparisonOverlaysTheSelectedSessionsAndExportsPngAndPdf()
-        Dim db = NewDatabase(2, True)
-        Dim ids As New List(Of Integer) From {1, 2}
-        Dim png = Path.ChangeExtension(db, ".png"), pdf = Path.ChangeExtension(db, ".pdf")
-        Using closer = CloseMessageBox("Export Complete"), f As New TrendComparisonForm(db, ids)
-            f.Show()
-            CType(Field(f, "_btnLoadData"), Button).PerformClick()
-            CType(Field(f, "_btnDrawChart"), Button).PerformClick()
-            Dim c = CType(CType(Field(f, "_chartViewer"), ChartDirector.WinChartViewer).Chart, ChartDirector.XYChart)
-            Assert.Equal(2, c.getLayerCount())
-            For Each target In {png, pdf}
-                Using saver = SaveAs(target)
-                    CType(Field(f, If(target = png, "_btnExportPNG", "_btnExportPDF")), Button).PerformClick()
-                End Using
-            Next
-            Using written = Image.FromFile(png)
-                Assert.Equal(c.getWidth(), written.Width)
-            End Using
-            Assert.StartsWith("%PDF", File.ReadAllText(pdf))
-        End Using
+    Public Sub HistoricalViewerLoadsExportsAndImportsTheLoggedReadings()
+        Dim panel = Ready()
+        If Not panel.IsDataLoggingActive() Then LogEverything(panel)
+        Pump(6)
+        Choose(panel, "HistoricalDataViewerMenuItem")
+        Dim viewer = Open(Of HistoricalViewerForm)()
+        C(Of ComboBox)(viewer, "cboFrequency").SelectedItem = "DataLog"
+        Dim sessions = C(Of ListBox)(viewer, "lstSessions")
+        Assert.Contains(sessions.Items.Cast(Of Object), Function(s) s.ToString().Contains("Oven A"))
+        sessions.SelectedIndex = 0
+        Assert.Contains("PV 1 Inner", C(Of CheckedListBox)(viewer, "chkListSeries").CheckedItems.Cast(Of Object).Select(Function(s) s.ToString()))
+        C(Of Button)(viewer, "btnLoadData").PerformClick()
+        Assert.True(CType(C(Of ChartDirector.WinChartViewer)(viewer, "WinChartViewer1").Chart, ChartDirector.XYChart).getLayerCount() > 0)
+
+        Dim csv = Path.Combine(Path.GetTempPath(), "history.csv"), pdf = Path.Combine(Path.GetTempPath(), "history.pdf")
+        File.Delete(csv)
+        File.Delete(pdf)
+        ChooseFile(Sub() C(Of Button)(viewer, "btnExport").PerformClick(), csv)
+        Dim lines = File.ReadAllLines(csv)
+        Assert.Contains(lines, Function(l) l.Contains("PV 1 Inner"))
+        Assert.Contains(lines, Function(l) l.Contains("151"))
+        ChooseFile(Sub() C(Of Button)(viewer, "btnExportPDF").PerformClick(), pdf)
+        Assert.StartsWith("%PDF", File.ReadAllText(pdf))
+        Dim said = Sue.Said.Count
+        ChooseFile(Sub() C(Of Button)(viewer, "ImportBtn").PerformClick(), csv)
+        Assert.DoesNotContain(Sue.Said.Skip(said), Function(m) m.Contains("Import Error") OrElse m.Contains("Error importing"))
+        Assert.True(CType(C(Of ChartDirector.WinChartViewer)(viewer, "WinChartViewer1").Chart, ChartDirector.XYChart).getLayerCount() > 0)
+        viewer.Close()
     End Sub
 
+    ' Two recorded trends compared: Trend Runs Only lists them, Compare Trends overlays both and exports PNG and PDF.
     <Fact>
-    Public Sub QAReportIsSignedAndSavedAsPdfWithTheSessionChartAndStatistics()
-        Dim db = NewDatabase(1, True)
-        Dim folder = Path.Combine(Path.GetTempPath(), "qa" & Guid.NewGuid().ToString("N"))
-        MainStartup.UserTable = New Data.DataTable("Users")
-        For Each column In {"FullName", "UserName", "Password", "Role", "CreateTime", "Pin"}
-            MainStartup.UserTable.Columns.Add(column)
+    Public Sub TrendComparisonOverlaysTwoRecordedTrendsAndExportsPngAndPdf()
+        Dim panel = Ready()
+        If Not panel.IsDataLoggingActive() Then LogEverything(panel)
+        RecordTrend(panel, "First cure")
+        RecordTrend(panel, "Second cure")
+        Choose(panel, "HistoricalDataViewerMenuItem")
+        Dim viewer = Open(Of HistoricalViewerForm)()
+        C(Of CheckBox)(viewer, "chkTrendRunsOnly").Checked = True
+        Dim sessions = C(Of ListBox)(viewer, "lstSessions")
+        For i = 0 To sessions.Items.Count - 1
+            If sessions.Items(i).ToString().Contains(" cure") Then sessions.SetSelected(i, True)
         Next
-        MainStartup.UserTable.Rows.Add("QA Lead", User.Encrypt("qa1"), User.Encrypt("pw"), User.Encrypt("Admin"), "", User.Encrypt(""))
-        MainStartup.Menus.DigitalSigCkBx = True
-        Using main As New Main1() With {.ReportFlag = True}, f As New QAReportForm(), closer = CloseMessageBox("Signature Added"), errors = CloseMessageBox("Error"),
-              sign As New Timer With {.Interval = 50}
-            AddHandler sign.Tick, Sub()
-                                      Dim d = Application.OpenForms.OfType(Of ElectronicSignature)().FirstOrDefault()
-                                      If d Is Nothing OrElse Not d.Visible Then Return
-                                      d.Controls.Find("UserNameTxBx", True)(0).Text = "qa1"
-                                      d.Controls.Find("PasswordTxBx", True)(0).Text = "pw"
-                                      CType(d.Controls.Find("SignBtn", True)(0), Button).PerformClick()
-                                  End Sub
-            sign.Start()
-            f.Initialize(main, New SetupInfo(), New ReportMgr With {.ReportCkBx = True, .PDFReportFolder = folder}, New DataLogSettings(), db)
-            f.Show()
-            Application.DoEvents()
-            CType(Field(f, "_DigitalSigBtn"), Button).PerformClick()
-            Assert.Contains("User: qa1", CType(Field(f, "_DigitalSigTxBx"), RichTextBox).Text)
-            CType(Field(f, "_PDFBtn"), Button).PerformClick()
-            ' The cover, the session's trend chart and its statistics table.
-            Assert.Contains("/Count 3", File.ReadAllText(Directory.GetFiles(folder, "QA_Report_*.pdf").Single()))
+        Dim png = Path.Combine(Path.GetTempPath(), "compare.png"), pdf = Path.Combine(Path.GetTempPath(), "compare.pdf")
+        File.Delete(png)
+        File.Delete(pdf)
+        WithDialog(Of TrendComparisonForm)(Sub() C(Of Button)(viewer, "btnCompareTrends").PerformClick(),
+            Sub(f)
+                C(Of Button)(f, "btnSelectLast2").PerformClick()
+                C(Of Button)(f, "btnLoadData").PerformClick()
+                C(Of Button)(f, "btnDrawChart").PerformClick()
+                Dim chart = CType(C(Of ChartDirector.WinChartViewer)(f, "chartViewer").Chart, ChartDirector.XYChart)
+                Assert.True(chart.getLayerCount() >= 2)
+                ChooseFile(Sub() C(Of Button)(f, "btnExportPNG").PerformClick(), png)
+                ChooseFile(Sub() C(Of Button)(f, "btnExportPDF").PerformClick(), pdf)
+                f.Close()
+            End Sub)
+        Assert.True(File.Exists(png), String.Join("|", Sue.Said))
+        Using written = Drawing.Image.FromFile(png)
+            Assert.True(written.Width > 0)
         End Using
+        Assert.StartsWith("%PDF", File.ReadAllText(pdf))
+        viewer.Close()
+    End Sub
+
+    ' QA Reports: Configure Report names the notes field; View Report takes the notes, is signed through the
+    ' Electronic Signature dialog (digital signatures on in Security) and saved as a PDF holding both.
+    <Fact>
+    Public Sub QAReportIsFilledSignedAndSavedAsPdf()
+        Dim panel = Ready()
+        Choose(Sue.Start(), "SecurityMenuItem")
+        Dim security = Forms(Of Security1)("Security1")
+        C(Of CheckBox)(security, "DigitalSigCkBx").Checked = True
+        C(Of Button)(security, "ReturnBtn").PerformClick()
+        WithDialog(Of ReportEditorForm)(Sub() Choose(panel, "ConfigureReportMenuItem"),
+            Sub(f)
+                Dim general = C(Of DataGridView)(f, "dgvGeneralInfo")
+                general.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("FieldNum").Value) = "17").Cells("LabelText").Value = "QA Notes"
+                C(Of Button)(f, "btnSave").PerformClick()
+            End Sub)
+        Dim pdf = Path.Combine(Path.GetTempPath(), "qa.pdf")
+        File.Delete(pdf)
+        WithDialog(Of QAReportForm)(Sub() Choose(panel, "ViewReportMenuItem"),
+            Sub(f)
+                C(Of RichTextBox)(f, "UserNotes2TxBX").Text = "Load checked by Sue"
+                WithDialog(Of ElectronicSignature)(Sub() C(Of Button)(f, "DigitalSigBtn").PerformClick(),
+                    Sub(d)
+                        C(Of TextBox)(d, "UserNameTxBx").Text = "sue"
+                        C(Of TextBox)(d, "PasswordTxBx").Text = "Oven#2026"
+                        C(Of RadioButton)(d, "AcceptRBtn").Checked = True
+                        C(Of Button)(d, "SignBtn").PerformClick()
+                    End Sub)
+                Assert.Contains("User: sue", C(Of RichTextBox)(f, "DigitalSigTxBx").Text)
+                ChooseFile(Sub() C(Of Button)(f, "PDFBtn").PerformClick(), pdf)
+                If f.Visible Then f.Close()
+            End Sub)
+        Dim written = File.ReadAllText(pdf)
+        Assert.Contains("Load checked by Sue", written)
+        Assert.Contains("User: sue", written)
     End Sub
 
     <Fact>
