@@ -381,9 +381,10 @@ Partial Public Class Main1
 
     Private Sub SaveIPAddressForMonitoring()
         ' Skips a null or empty address and any address containing "Slave", matched
-        ' case-sensitively. The IP address is the key, and the controller name is the value.
+        ' case-sensitively. The IP address is the key (a legacy F4's serial server is pinged at the
+        ' address its "Server #: <IP> .ID:<n>" text holds), and the controller name is the value.
         If String.IsNullOrEmpty(SetupInfoTemp.IPAddress) = False AndAlso Not SetupInfoTemp.IPAddress.Contains("Slave") Then
-            MainStartup.SavedIPs.Add(SetupInfoTemp.IPAddress, SetupInfoTemp.WelvimexName)
+            MainStartup.SavedIPs.Add(SetupInfoTemp.IPAddress.Replace("Server #: ", "").Split(" "c)(0), SetupInfoTemp.WelvimexName)
         End If
     End Sub
 
