@@ -181,7 +181,12 @@ Partial Public Class Main1
                 ' The refresh is clicked and the flag cleared only when a CommsPopUp is actually
                 ' open. Otherwise the flag stays set and is checked again next tick.
                 If Application.OpenForms.OfType(Of CommsPopUp)().Any Then
+                    ' Refresh sits on the Network View tab and clicks only while that tab is shown,
+                    ' so it is selected for the click (as the ping check does) and the view restored.
+                    Dim shownTab As Integer = MainStartup.MainTab.SelectedIndex
+                    MainStartup.MainTab.SelectedIndex = 0
                     MainStartup.RefreshBtn.PerformClick()
+                    MainStartup.MainTab.SelectedIndex = shownTab
                     MainStartup.CommsPopUpFlag = False
                 End If
             End If
