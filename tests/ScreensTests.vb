@@ -450,6 +450,7 @@ Public Class PanelsTests
         Assert.True(Person.WaitFor(Function() zone.Text.StartsWith("151.5")), zone.Text)
         Dim status = Person.C(Of ToolStripStatusLabel)(Plant.Main, "ComStatusLbl1")
         Dim tab = Function() CType(oven.Parent, TabPage)
+        Panel(2) ' the user watches another controller meanwhile
         Plant.Oven.Stop()
         Assert.True(Person.WaitFor(Function() status.Text = "21 Com Error", 30), status.Text)
         Assert.True(Person.WaitFor(Function() tab().Text = "Oven A Off-Line" AndAlso Not tab().Enabled, 40), tab().Text)
