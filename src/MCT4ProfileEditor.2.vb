@@ -84,12 +84,12 @@ Partial Public Class MCT4ProfileEditor
         MyBase.Size = newSize
     End Sub
 
+    ' The form and all its controls were scaled once above; scaling the whole form again for each
+    ' panel and group box compounded the factor (13 more passes) until the controls vanished.
     Private Sub ScalePanel(panel As Panel, width As Integer, height As Integer)
-        FormScaler.ScaleForm(Me)
     End Sub
 
     Private Sub ScaleGroupBox(groupBox As GroupBox, width As Integer, height As Integer)
-        FormScaler.ScaleForm(Me)
     End Sub
 
     ''' <summary>
