@@ -177,7 +177,7 @@ Partial Public Class MCT4ProfileEditor
                             ' Set the Ramp Units
                             If (TempProfile.Rows(RowInd)("RampUnits").ToString() = "HH:MM") Then
                                 RampUnitCmBx.SelectedIndex = 0
-                            Else
+                            ElseIf (TempProfile.Rows(RowInd)("RampUnits").ToString() = "MM:SS") Then
                                 RampUnitCmBx.SelectedIndex = 1
                             End If
                         Catch
@@ -251,10 +251,10 @@ Partial Public Class MCT4ProfileEditor
                             ControlGrpBx2.Visible = False
 
                             ' Dwell units follow the same rule as ramp units: "HH:MM" selects
-                            ' entry 0 and anything else selects entry 1.
+                            ' entry 0, "MM:SS" entry 1; a new step with none keeps the units shown.
                             If TempProfile.Rows(RowInd)("DwellUnits").ToString() = "HH:MM" Then
                                 DwellUnitCmBx.SelectedIndex = 0
-                            Else
+                            ElseIf TempProfile.Rows(RowInd)("DwellUnits").ToString() = "MM:SS" Then
                                 DwellUnitCmBx.SelectedIndex = 1
                             End If
                         Catch

@@ -86,8 +86,12 @@ Partial Public Class MCT4ProfileEditor
             ' With no type chosen (-1), the handler does nothing.
             If StepTypeCmboBx.SelectedIndex > -1 Then
                 Dim i As Integer
+                ' A step whose row already holds this type was just picked in the step list,
+                ' while the boxes still show the step seen before: those are not saved into it.
+                Dim TypeChosen As Boolean = True
                 'change steplist text when combobox value changes
                 If StepLstBx.SelectedIndex > -1 Then
+                    TypeChosen = TempProfile.Rows(StepLstBx.SelectedIndex)("StepType").ToString <> StepTypeCmboBx.SelectedItem.ToString
                     ' The list text and the row's StepType are replaced at the same index i, which
                     ' relies on list and table being aligned. If the table has fewer rows than the
                     ' list, the row write throws into the Catch.
@@ -96,7 +100,7 @@ Partial Public Class MCT4ProfileEditor
                     TempProfile.Rows(i)("StepType") = StepTypeCmboBx.SelectedItem
                 End If
                 'save values when selected index changed 
-                If StepLstBx.Items.Count > 0 Then
+                If StepLstBx.Items.Count > 0 And TypeChosen Then
                     ' With an empty step list, nothing is saved before the panels change.
                     SaveCmboBxValues(TempProfile)
                     SaveTextBxValues(TempProfile)
@@ -443,8 +447,10 @@ Partial Public Class MCT4ProfileEditor
                 End Select
                 ' Saved a second time after the visibility switch, so these saves see the panels
                 ' that match the new type.
-                SaveCmboBxValues(TempProfile)
-                SaveTextBxValues(TempProfile)
+                If TypeChosen Then
+                    SaveCmboBxValues(TempProfile)
+                    SaveTextBxValues(TempProfile)
+                End If
             End If
         Catch ex As Exception
         End Try

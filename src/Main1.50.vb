@@ -179,6 +179,7 @@ Partial Public Class Main1
     ''' control as owner, so the handler blocks until the editor closes.
     ''' </summary>
     Private Sub ProfilesMenuItem_Click(sender As Object, e As EventArgs) Handles ProfilesMenuItem.Click
+        If SetupInfoTemp.F4ChannelNumber = 20 Then ProfileEditorMenuItem_Click(sender, e) : Return ' an MCT4 opens its program editor
         Dim dialog As New ProfileEditorForm(Me, ComPort, SetupInfoTemp, DataLogSettingsTemp)
         dialog.ShowDialog(Me)
         ' A form shown with ShowDialog is hidden, not disposed, when it closes, so it is disposed
