@@ -468,8 +468,8 @@ Partial Public Class MCT4ProfileEditor
                         If Convert.ToInt32(JumpStepTxBx.Text) < StepLstBx.Items.Count + 1 And JumpStepTxBx.Text <> "0" Then
                             Dim n As Integer
                             If Integer.TryParse(JumpStepTxBx.Text, n) = True Then
-                                ' Typing 3 stores 2, which is the row index of the third step.
-                                TempProfile.Rows(index)("JumpStep") = n - 1
+                                ' The step number is stored as typed, as SaveTextBxValues saves it and the step list shows it.
+                                TempProfile.Rows(index)("JumpStep") = n
                             Else
                                 MessageBox.Show("Not a valid number")
                             End If
