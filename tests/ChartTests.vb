@@ -112,11 +112,13 @@ Friend Module Oven
         Return New List(Of Double)
     End Function
 
-    ' Record on the panel, a few chart ticks, Stop Record saving the trend under the name; its session id.
+    ' Record on the panel, the chart ticks until points are kept, Stop Record saving the trend under the name; its session id.
     Public Function RecordTrend(panel As Main1, name As String) As Integer
         C(Of Button)(panel, "RecordingBtn").PerformClick()
         Dim session = panel.ActiveTrendSessionId
-        Pump(10)
+        ' The points reach the database three chart ticks at a time (4 s a tick).
+        Dim db As New DatabaseManager(Path.Combine(Data, "ProcessData.db"))
+        Assert.True(Person.WaitFor(Function() db.GetSessionDataPointCount(session) > 0, 30), "recorded " & session)
         WithDialog(Of TrendSaveDialog)(Sub() C(Of Button)(panel, "StopRecordBtn").PerformClick(),
             Sub(d)
                 d.Controls.OfType(Of TextBox)().First().Text = name
@@ -142,10 +144,10 @@ Public Class ChartTests
                 C(Of Button)(d, "btnShowAll").PerformClick()
                 C(Of Button)(d, "btnOK").PerformClick()
             End Sub)
-        Assert.True(Person.WaitFor(Function() Plotted(panel, "PV 1 Inner").Count >= 3, 30))
+        Assert.True(Person.WaitFor(Function() Plotted(panel, "PV 1 Inner").Count >= 3, 30), "plotted")
         Assert.All(Plotted(panel, "PV 1 Inner"), Sub(v) Assert.Equal(151.0, v))
         SetFloat(4182, 160.0F)
-        Assert.True(Person.WaitFor(Function() Plotted(panel, "PV 1 Inner").Last() = 160.0, 15))
+        Assert.True(Person.WaitFor(Function() Plotted(panel, "PV 1 Inner").Last() = 160.0, 15), "160")
         Assert.Equal(151.0, Plotted(panel, "PV 1 Outer").Last())
         SetFloat(4182, 151.0F)
 
@@ -160,7 +162,7 @@ Public Class ChartTests
         Assert.False(panel.ChartManager.DisplayPaused)
 
         ' Annotating takes ten points on the trend.
-        Assert.True(Person.WaitFor(Function() panel.ChartManager.DataPointIndex >= 10, 60))
+        Assert.True(Person.WaitFor(Function() panel.ChartManager.DataPointIndex >= 10, 60), "points " & panel.ChartManager.DataPointIndex)
         C(Of Button)(panel, "AnnotateButton").PerformClick()
         Dim viewer = panel.ChartManager.ChartViewer
         Dim area = CType(viewer.Chart, ChartDirector.XYChart).getPlotArea()
@@ -187,7 +189,7 @@ Public Class ChartTests
         Dim session = RecordTrend(panel, "Cure run")
         Dim db As New DatabaseManager(Path.Combine(Data, "ProcessData.db"))
         Assert.Equal("Cure run", db.GetTrendName(session))
-        Assert.True(db.GetSessionDataPointCount(session) > 0)
+        Assert.True(db.GetSessionDataPointCount(session) > 0, "recorded " & session)
 
         Dim pdf = Path.Combine(Path.GetTempPath(), "live.pdf")
         File.Delete(pdf)
