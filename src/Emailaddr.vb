@@ -119,14 +119,15 @@ Public Class Emailaddr
     End Sub
 
     ''' <summary>
-    ''' Reads the profile chosen in the combo (the name box may still hold the previous one) under
-    ''' the value names the save writes.
+    ''' Reads the profile chosen in the combo under the value names the save writes. The name box
+    ''' takes the chosen name first: Mono raises no TextChanged when a list-only combo's choice
+    ''' changes (Windows raises it before this event), so the box still held the previous name.
     ''' </summary>
     Private Sub cbocontacts_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbocontacts.SelectedIndexChanged
 
         Try
+            ServerNameTxBx.Text = cbocontacts.Text
             If ServerNameTxBx.Text <> "" Then
-                ServerNameTxBx.Text = cbocontacts.SelectedItem
                 email.Text = GetSetting("EmailContacts", ServerNameTxBx.Text, "UserName", "")
                 PasswordTxBx.Text = GetSetting("EmailContacts", ServerNameTxBx.Text, "PassWord", "")
                 Smtp.Text = GetSetting("EmailContacts", ServerNameTxBx.Text, "SmtpServer", "")
