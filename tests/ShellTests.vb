@@ -235,3 +235,32 @@ Public Class ShellStartTests
         End Using
     End Sub
 End Class
+
+' A legacy F4 behind its serial server, added through Add New Legacy F4 Online (in a program of its own: after a removal
+' the program takes no new controller until it is restarted).
+Public Class ShellSerialServerTests
+    ' It stays on line through the minute's ping check of the server's address, and Remove Selected finds its tab and
+    ' takes it off the network.
+    <Fact>
+    Public Sub LegacyF4StaysOnLineThroughThePingCheckAndIsRemoved()
+        EmptyDataFolder()
+        Using user As New Person(), server = StandIn("127.0.0.3")
+            user.AddF4("127.0.0.3", "F4 1")
+            user.AddUser("Sue Supervisor", "sue", "Oven#2026", "Supervisor")
+            Dim main = user.Start()
+            Dim tabs = C(Of TabControl)(main, "MainTab")
+            Dim page = tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text = "F4 1")
+            tabs.SelectedTab = page
+            Pump(65)
+            tabs.SelectedIndex = 0
+            Assert.Equal("F4 1", page.Text)
+            Assert.True(page.Enabled)
+            user.LogIn("sue", "Oven#2026")
+            C(Of DataGridView)(main, "DataGridView1").CurrentCell = C(Of DataGridView)(main, "DataGridView1").Rows(0).Cells(0)
+            user.Answers.Enqueue(DialogResult.Yes)
+            Choose(main, "RemoveWELVIMEXMenuItem")
+            Assert.DoesNotContain(tabs.TabPages.Cast(Of TabPage), Function(p) p.Text.StartsWith("F4 1"))
+            Assert.False(File.Exists(Path.Combine(SettingsFolder, "SettingsWELVIMEX1.XML")))
+        End Using
+    End Sub
+End Class
