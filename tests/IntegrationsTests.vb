@@ -27,16 +27,17 @@ Public Class IntegrationsTests
                 Next
             End If
             Oven = Person.StandIn(Address)
+            ' Profile 1 is named "Cure", the profile is idle and loop 1 reports Auto (the stand-in holds what is set).
+            For i = 0 To 3
+                Oven.Register(1, 16886 + i) = CUShort(AscW("Cure"(i)))
+            Next
+            Oven.Register(1, 16568) = 251
+            Oven.Register(1, 4010) = 10
+            Oven.Register(1, 4012) = 10
             Main = User.Start()
-            ' Add New WELVIMEX Online, the address typed once the form has looked for this PC's addresses.
-            Person.Choose(Main, "AddWELVIMEXMenuItem")
-            Person.Pump(8)
-            Dim add = Person.Forms(Of Setup)("Setup")
-            User.Typed.Enqueue(Address)
-            Person.C(Of Button)(add, "IPaddressBtn").PerformClick()
-            Person.C(Of TextBox)(add, "NameTxtBx").Text = "Oven A"
-            Person.C(Of Button)(add, "ExitButton").PerformClick()
-            Person.Pump(3)
+            ' A person looks at the new window a few seconds before adding.
+            Person.Pump(6)
+            User.AddWelvimex(Address, "Oven A")
             User.AddUser("Sue Visor", "sue", "Oven#2026", "Supervisor")
             ' The oven's tab chosen, so its panel polls, then the network view again.
             Dim tabs = Person.C(Of TabControl)(Main, "MainTab")
@@ -188,10 +189,10 @@ Public Class IntegrationsTests
         Assert.Matches("<tr><td>Oven A</td>(<td>[^<]*</td>)*<td>[^<]+=[^<]*</td>", values)
     End Sub
 
-    ' Job 3: Remote PC connects to the broker on this machine; the names are published and a remote start reaches the
-    ' oven's panel.
+    ' Job 3: Remote PC connects to the broker on this machine; the names and a loop's mode set in the Control window
+    ' are published, and a remote start and stop reach the oven's panel and the controller.
     <Fact>
-    Public Sub RemotePcPublishesNamesAndTakesCommands()
+    Public Sub RemotePcPublishesNamesAndModesAndTakesStartAndStop()
         Dim main = Started()
         Person.Choose(main, "RemotePCMenuItem")
         Dim setup = Person.Forms(Of MqttSetup)("MqttSetup")
@@ -202,6 +203,7 @@ Public Class IntegrationsTests
         setup = Person.Forms(Of MqttSetup)("MqttSetup")
         Person.C(Of Button)(setup, "TestBtn").PerformClick()
         Assert.Contains(User.Said, Function(m) m.Contains("Client is connected to server!"))
+        setup.Close()
 
         ' A remote PC on the same broker.
         Dim remote = New MQTTnet.MqttFactory().CreateMqttClient()
@@ -211,10 +213,29 @@ Public Class IntegrationsTests
         remote.SubscribeAsync("WELVIMEX/#").Wait()
         Assert.True(Person.WaitFor(Function() heard.Contains("WELVIMEX/C1/NM=Oven A")), String.Join("|", heard))
 
+        ' Loop 1 set to Auto in the oven's Control window.
         Dim panel = MainStartup.ControlMain1
+        Person.C(Of TabControl)(main, "MainTab").SelectedIndex = 1
+        Person.Choose(panel, "ControlMenuItem")
+        Dim control = Application.OpenForms.OfType(Of Control1)().First()
+        Person.C(Of Button)(control, "Auto1Btn").PerformClick()
+        Assert.Equal(10US, Oven.Register(1, 2730))
+        Assert.True(Person.WaitFor(Function() heard.Contains("WELVIMEX/C1/CMode1=Auto")), String.Join("|", heard))
+        control.Close()
+
+        ' Profile 1 chosen on the panel, then started and stopped from the remote PC.
+        Dim profiles = Person.C(Of ComboBox)(panel, "ProfileCmBx")
+        profiles.SelectedIndex = 0
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(profiles, {EventArgs.Empty})
         remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/Start").WithPayload("True").WithAtLeastOnceQoS().Build()).Wait()
         Assert.True(Person.WaitFor(Function() panel.RunState = 1))
+        Assert.True(Person.WaitFor(Function() Oven.Register(1, 16562) = 1782US, 20), "the remote start reached no register")
+        Oven.Register(1, 16568) = 149 ' the controller runs it
+        Assert.True(Person.WaitFor(Function() Person.C(Of Label)(panel, "ProfileStatusValue1").Text = "Running", 20))
+        remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/Stop").WithPayload("True").WithAtLeastOnceQoS().Build()).Wait()
+        Assert.True(Person.WaitFor(Function() Oven.Register(1, 16566) = 148US, 20), "the remote stop reached no register")
         remote.DisconnectAsync().Wait()
+        Person.C(Of TabControl)(main, "MainTab").SelectedIndex = 0
     End Sub
 
     ' Job 4: Setup Data Logging's "FTP data file after profile completes" opens FTP Login, whose site, user, password
@@ -247,6 +268,8 @@ Public Class IntegrationsTests
     <Fact>
     Public Sub DarkModeAndSystemInformation()
         Dim main = Started()
+        ' The theme button shows on the network view.
+        Person.C(Of TabControl)(main, "MainTab").SelectedIndex = 0
         Dim theme = Person.C(Of Button)(main, "btnToggleTheme")
         Dim wasDark = ThemeManager.IsDarkMode, colour = main.BackColor
         theme.PerformClick()
