@@ -129,39 +129,40 @@ Public Class IntegrationsTests
         End Using
     End Sub
 
-    ' Settings > Servers... keeps mail server profiles: a saved profile comes back with its own sender and password.
+    ' Settings > Servers... keeps mail server profiles: each saved profile, chosen again in the list and loaded, brings
+    ' its own server, sender and password into the notice settings.
     <Fact>
     Public Sub MailServerProfilesComeBackAsSaved()
         Dim main = Started()
         Person.Choose(main, "EmailMenuItem")
         Dim settings = Person.Forms(Of Email1)("Email1")
-        Dim servers As Emailaddr = Nothing
-        For Each server In {"Plant", "Office"}
-            settings.BeginInvoke(Sub()
-                                     servers = Application.OpenForms.OfType(Of Emailaddr)().First()
+        settings.BeginInvoke(Sub()
+                                 Dim servers = Application.OpenForms.OfType(Of Emailaddr)().First()
+                                 For Each server In {"Plant", "Office"}
                                      Person.C(Of Button)(servers, "CreateServerBtn").PerformClick()
-                                     Person.C(Of ComboBox)(servers, "cbocontacts").Text = server
+                                     Person.C(Of TextBox)(servers, "ServerNameTxBx").Text = server
                                      Person.C(Of TextBox)(servers, "Smtp").Text = "127.0.0." & If(server = "Plant", "2", "3")
                                      Person.C(Of TextBox)(servers, "email").Text = server & "@localhost"
                                      Person.C(Of TextBox)(servers, "PasswordTxBx").Text = server & "#pw"
                                      Person.C(Of TextBox)(servers, "PortTxBx").Text = "25"
                                      Person.C(Of Button)(servers, "btn_save").PerformClick()
+                                 Next
+                                 servers.Close()
+                             End Sub)
+        Person.C(Of Button)(settings, "ServersBtn").PerformClick()
+        ' Opened again: each server chosen in the list and loaded.
+        For Each server In {"Plant", "Office", "Plant"}
+            settings.BeginInvoke(Sub()
+                                     Dim servers = Application.OpenForms.OfType(Of Emailaddr)().First()
+                                     Person.C(Of ComboBox)(servers, "cbocontacts").SelectedItem = server
                                      Person.C(Of Button)(servers, "Btn_load").PerformClick()
                                      If Not servers.IsDisposed Then servers.Close()
                                  End Sub)
             Person.C(Of Button)(settings, "ServersBtn").PerformClick()
+            Assert.Equal("127.0.0." & If(server = "Plant", "2", "3"), Person.C(Of TextBox)(settings, "ServerSmtpTxtBx").Text)
+            Assert.Equal(server & "@localhost", Person.C(Of TextBox)(settings, "ServerEmailAddrTxtBx").Text)
+            Assert.Equal(server & "#pw", Person.C(Of TextBox)(settings, "ServerPWTxtBx").Text)
         Next
-        Assert.Equal("Office@localhost", Person.C(Of TextBox)(settings, "ServerEmailAddrTxtBx").Text)
-        ' Opened again, the window shows a saved server with its own sender and password.
-        settings.BeginInvoke(Sub()
-                                 servers = Application.OpenForms.OfType(Of Emailaddr)().First()
-                                 Person.C(Of Button)(servers, "Btn_load").PerformClick()
-                                 If Not servers.IsDisposed Then servers.Close()
-                             End Sub)
-        Person.C(Of Button)(settings, "ServersBtn").PerformClick()
-        Dim shown = If(Person.C(Of TextBox)(settings, "ServerSmtpTxtBx").Text = "127.0.0.2", "Plant", "Office")
-        Assert.Equal(shown & "@localhost", Person.C(Of TextBox)(settings, "ServerEmailAddrTxtBx").Text)
-        Assert.Equal(shown & "#pw", Person.C(Of TextBox)(settings, "ServerPWTxtBx").Text)
         Person.C(Of Button)(settings, "ReturnBtn").PerformClick()
     End Sub
 
