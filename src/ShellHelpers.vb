@@ -63,16 +63,17 @@ Public Class ResetError
 End Class
 
 ''' <summary>
-''' The index of the first pen (SetupInfo.PenCkBx1, PenCkBx2, ...) switched on for the trend, or -1
-''' when none is.
+''' The count of pens (SetupInfo.PenCkBx1, PenCkBx2, ...) switched on for the trend, or -1 when the
+''' panel has no setup: with no pen on, the panel's tick still does its run-state work.
 ''' </summary>
 Public Class Find
     Public Shared Function ActiveSeries(ByVal SetupInfoTemp As SetupInfo, ByVal ControlMain As Main1, ByVal SetupGraph As SetupGraph) As Integer
-        Dim i As Integer = 1
+        If SetupInfoTemp Is Nothing Then Return -1
+        Dim i As Integer = 1, Count As Integer = 0
         Do
             Dim Pen = GetType(SetupInfo).GetProperty("PenCkBx" & i)
-            If Pen Is Nothing Then Return -1
-            If CBool(Pen.GetValue(SetupInfoTemp)) Then Return i - 1
+            If Pen Is Nothing Then Return Count
+            If CBool(Pen.GetValue(SetupInfoTemp)) Then Count += 1
             i += 1
         Loop
     End Function
