@@ -77,9 +77,10 @@ Partial Public Class Control1
     End Sub
 
     ''' <summary>
-    ''' Zones 1, 3 and 4's ramp action, as RampActionCmboBx2_SelectedIndexChanged does for zone 2.
+    ''' Zones 1, 3 and 4's ramp action, as RampActionCmboBx2_SelectedIndexChanged does for zone 2, on the user's pick
+    ''' only: the poll sets these lists from the registers it read, and a read taken before the write put the old code back.
     ''' </summary>
-    Private Sub RampActionCmboBx_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As EventArgs) Handles RampActionCmboBx1.SelectedIndexChanged, RampActionCmboBx3.SelectedIndexChanged, RampActionCmboBx4.SelectedIndexChanged
+    Private Sub RampActionCmboBx_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As EventArgs) Handles RampActionCmboBx1.SelectionChangeCommitted, RampActionCmboBx3.SelectionChangeCommitted, RampActionCmboBx4.SelectionChangeCommitted
         Dim Zone As Integer = If(sender Is RampActionCmboBx1, 1, If(sender Is RampActionCmboBx3, 3, 4))
         Dim Addr = {ControlMain.RampActionAddr1, ControlMain.RampActionAddr2, ControlMain.RampActionAddr3, ControlMain.RampActionAddr4}(Zone - 1)
         Dim ZoneName = {SetupInfoTemp.ZoneName1, SetupInfoTemp.ZoneName2, SetupInfoTemp.ZoneName3, SetupInfoTemp.ZoneName4}(Zone - 1)
@@ -89,7 +90,7 @@ Partial Public Class Control1
     ''' <summary>
     ''' Ramp scale of zones 1 to 4: Hours writes 39 and Minutes 57 to RampScaleAddrN.
     ''' </summary>
-    Private Sub RampScaleCmboBx_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As EventArgs) Handles RampScaleCmboBx1.SelectedIndexChanged, RampScaleCmboBx2.SelectedIndexChanged, RampScaleCmboBx3.SelectedIndexChanged, RampScaleCmboBx4.SelectedIndexChanged
+    Private Sub RampScaleCmboBx_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As EventArgs) Handles RampScaleCmboBx1.SelectionChangeCommitted, RampScaleCmboBx2.SelectionChangeCommitted, RampScaleCmboBx3.SelectionChangeCommitted, RampScaleCmboBx4.SelectionChangeCommitted
         Dim Zone As Integer = Array.IndexOf({RampScaleCmboBx1, RampScaleCmboBx2, RampScaleCmboBx3, RampScaleCmboBx4}, sender) + 1
         Dim Addr = {ControlMain.RampScaleAddr1, ControlMain.RampScaleAddr2, ControlMain.RampScaleAddr3, ControlMain.RampScaleAddr4}(Zone - 1)
         Dim ZoneName = {SetupInfoTemp.ZoneName1, SetupInfoTemp.ZoneName2, SetupInfoTemp.ZoneName3, SetupInfoTemp.ZoneName4}(Zone - 1)
