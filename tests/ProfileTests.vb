@@ -223,6 +223,12 @@ Public Class ProfileTests
                 Click(f, "UpdateControllerBtn")
                 Person.WaitFor(Function() list.Items(0).ToString() <> "1: (empty)")
                 seen.Add(list.Items(0).ToString())
+                ' A step inserted here and not sent, then the slot chosen again: its steps are read from the controller.
+                Click(f, "InsertAfterBtn")
+                Person.C(Of ContextMenuStrip)(f, "StepTypeContextMenu").Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Soak").PerformClick()
+                Person.Pump(0.5)
+                seen.Add(CStr(grid.Rows.Count))
+                list.SelectedIndex = 1
                 list.SelectedIndex = 0
                 Person.WaitFor(Function() grid.Rows.Count = 4)
                 seen.Add(Rows(grid))
@@ -237,7 +243,7 @@ Public Class ProfileTests
         Dim imported = "Ramp Time 2:30:00 ; Soak 1:00:00 ; End 0:00:00"
         Dim edited = "Ramp Time 2:30:00 ; Soak 1:00:00 ; Soak 2:00:00 ; End 0:00:00"
         Dim inserted = "Ramp Time 2:30:00 ; Soak 1:00:00 ; Soak 0:00:00 ; End 0:00:00"
-        Assert.Equal({"1: (empty)", imported, "True", edited, inserted, imported, inserted, edited, "1:Cure", edited, "1: (empty)"}, seen.ToArray())
+        Assert.Equal({"1: (empty)", imported, "True", edited, inserted, imported, inserted, edited, "1:Cure", "5", edited, "1: (empty)"}, seen.ToArray())
     End Sub
 
     Private Shared Function All(c As Control) As IEnumerable(Of Control)
