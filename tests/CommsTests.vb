@@ -188,8 +188,12 @@ Public Class CommsTests
         Person.C(Of Button)(control, "SPBtn1").PerformClick()
         Dim bytes = BitConverter.GetBytes(123.5F)
         Assert.Equal({BitConverter.ToUInt16(bytes, 0), BitConverter.ToUInt16(bytes, 2)}, {Oven.Register(1, 2782), Oven.Register(1, 2783)})
-        Person.C(Of ComboBox)(control, "RampScaleCmboBx1").SelectedIndex = 1
-        Person.C(Of ComboBox)(control, "RampActionCmboBx1").SelectedIndex = 2
+        ' Each picked by the user (code setting SelectedIndex raises no SelectionChangeCommitted).
+        For Each pick In {({"RampScaleCmboBx1", 1}), ({"RampActionCmboBx1", 2})}
+            Dim box = Person.C(Of ComboBox)(control, CStr(pick(0)))
+            box.SelectedIndex = CInt(pick(1))
+            GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {EventArgs.Empty})
+        Next
         Assert.Equal(57US, Oven.Register(1, 2796))
         Assert.Equal(85US, Oven.Register(1, 2794))
         Assert.DoesNotContain(Sue.Said, Function(s) s.Contains("Object reference") OrElse s.Contains("Conversion from"))
