@@ -188,8 +188,8 @@ Public Class CommsTests
         Person.C(Of Button)(control, "SPBtn1").PerformClick()
         Dim bytes = BitConverter.GetBytes(123.5F)
         Assert.Equal({BitConverter.ToUInt16(bytes, 0), BitConverter.ToUInt16(bytes, 2)}, {Oven.Register(1, 2782), Oven.Register(1, 2783)})
-        Person.C(Of ComboBox)(control, "RampScaleCmboBx1").SelectedIndex = 1
-        Person.C(Of ComboBox)(control, "RampActionCmboBx1").SelectedIndex = 2
+        Person.Pick(Person.C(Of ComboBox)(control, "RampScaleCmboBx1"), 1)
+        Person.Pick(Person.C(Of ComboBox)(control, "RampActionCmboBx1"), 2)
         Assert.Equal(57US, Oven.Register(1, 2796))
         Assert.Equal(85US, Oven.Register(1, 2794))
         Assert.DoesNotContain(Sue.Said, Function(s) s.Contains("Object reference") OrElse s.Contains("Conversion from"))

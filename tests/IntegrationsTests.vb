@@ -226,8 +226,7 @@ Public Class IntegrationsTests
 
         ' Profile 1 chosen on the panel, then started and stopped from the remote PC.
         Dim profiles = Person.C(Of ComboBox)(panel, "ProfileCmBx")
-        profiles.SelectedIndex = 0
-        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(profiles, {EventArgs.Empty})
+        Person.Pick(profiles, 0)
         remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/Start").WithPayload("True").WithAtLeastOnceQoS().Build()).Wait()
         Assert.True(Person.WaitFor(Function() panel.RunState = 1))
         Assert.True(Person.WaitFor(Function() Oven.Register(1, 16562) = 1782US, 20), "the remote start reached no register")

@@ -67,6 +67,12 @@ Public Class Person
         Return Application.OpenForms.OfType(Of T)().FirstOrDefault()
     End Function
 
+    ' An item picked from a list by the user (code setting SelectedIndex raises no SelectionChangeCommitted).
+    Public Shared Sub Pick(box As ComboBox, index As Integer)
+        box.SelectedIndex = index
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {EventArgs.Empty})
+    End Sub
+
     Public Shared Sub Pump(seconds As Double)
         Dim until = DateTime.Now.AddSeconds(seconds)
         While DateTime.Now < until

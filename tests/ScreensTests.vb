@@ -84,12 +84,6 @@ Public Class PanelsTests
         controller.Register(1, address + 1) = BitConverter.ToUInt16(bytes, 2)
     End Sub
 
-    ' An item picked from a list by the user (code setting SelectedIndex raises no SelectionChangeCommitted).
-    Private Shared Sub Pick(box As ComboBox, index As Integer)
-        box.SelectedIndex = index
-        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {EventArgs.Empty})
-    End Sub
-
     ' Typed into a box, then focus moves on, as when the user clicks elsewhere.
     Private Sub Enter(form As Form, box As String, text As String, next1 As String)
         form.Activate()
@@ -162,8 +156,8 @@ Public Class PanelsTests
         Person.Typed.Enqueue("") ' an empty entry sends nothing
         Click(control, "SPBtn1")
         Assert.Equal(100.0F, Float(Plant.Oven, 4042))
-        Pick(Person.C(Of ComboBox)(control, "RampScaleCmboBx1"), 1)
-        Pick(Person.C(Of ComboBox)(control, "RampActionCmboBx1"), 2)
+        Person.Pick(Person.C(Of ComboBox)(control, "RampScaleCmboBx1"), 1)
+        Person.Pick(Person.C(Of ComboBox)(control, "RampActionCmboBx1"), 2)
         Assert.Equal({57US, 85US}, {Plant.Oven.Register(1, 4056), Plant.Oven.Register(1, 4054)})
         Person.C(Of CheckBox)(control, "SingleSPCkBx1").Checked = True
         Assert.Equal(63US, Plant.Oven.Register(1, 4200))
@@ -178,7 +172,7 @@ Public Class PanelsTests
         Assert.True(Person.WaitFor(Function() status.Text = "Idle"), status.Text)
         Dim profiles = Person.C(Of ComboBox)(oven, "ProfileCmBx")
         Assert.Equal("1:Cure", profiles.Items(0))
-        Pick(profiles, 0)
+        Person.Pick(profiles, 0)
         Assert.Equal(1US, Plant.Oven.Register(1, 16558))
         Click(oven, "ButtonStartProfile")
         Assert.Equal({1US, 1782US}, {Plant.Oven.Register(1, 16560), Plant.Oven.Register(1, 16562)})
