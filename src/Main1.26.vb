@@ -283,6 +283,7 @@ Partial Public Class Main1
                 If dialog.ShowDialog(Me) = DialogResult.OK Then
                     ' Get the updated settings
                     DataLogSettingsTemp = dialog.GetSettings()
+                    StoreDataLogSettingsInMemory()
 
                     ' Save to database
                     If Not configManager.SaveConfiguration(SetupInfoTemp.WelvimexNumber, DataLogSettingsTemp, Nothing, Nothing) Then

@@ -90,10 +90,9 @@ Partial Public Class Main1
                     ViewData.DataViewerDGV.Rows.Clear()
                     ViewData.DataViewerDGV.Columns.Clear()
 
-                    ' A new data file and header row are built only while the timer is stopped and
-                    ' the label reads "OFF". On success the indicators turn on, LastStep is
-                    ' cleared and DataLogInit is marked.
-                    If DataTimer.Enabled = False AndAlso EnableLbl.Text = "OFF" Then
+                    ' A new data file and header row are built only while the timer is stopped. On
+                    ' success the indicators turn on, LastStep is cleared and DataLogInit is marked.
+                    If DataTimer.Enabled = False Then
 
                         CreateDataFile.Save(DataLogSetup, Me, SetupInfoTemp, DataLogSettingsTemp)
 

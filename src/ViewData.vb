@@ -728,6 +728,7 @@ Public Class ViewData
     ''' </summary>
     Private Sub StartDataLogBtn_Click(sender As Object, e As EventArgs) Handles StartDataLogBtn.Click
         Try
+            SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit, Me, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             ' Without a saved folder path nothing is cleared or started, and the setup message is
             ' shown.
             If DataLogSettingsTemp.DataFileFolderPath IsNot Nothing Then
