@@ -238,30 +238,120 @@ Public Class IntegrationsTests
         Person.C(Of TabControl)(main, "MainTab").SelectedIndex = 0
     End Sub
 
+    ' A small active-mode FTP server on this machine: each stored file's name and bytes are kept.
+    Private Class FtpServer
+        Implements IDisposable
+        Public ReadOnly Files As New ConcurrentQueue(Of KeyValuePair(Of String, String))
+        Private ReadOnly Listener As New TcpListener(IPAddress.Loopback, 0)
+
+        Public Sub New()
+            Listener.Start()
+            Task.Run(Sub()
+                         Try
+                             Do
+                                 Using client = Listener.AcceptTcpClient(), stream = client.GetStream(),
+                                       reader As New StreamReader(stream), writer As New StreamWriter(stream) With {.AutoFlush = True, .NewLine = vbCrLf}
+                                     writer.WriteLine("220 localhost")
+                                     Dim dataPort As IPEndPoint = Nothing
+                                     Do
+                                         Dim line = reader.ReadLine()
+                                         If line Is Nothing Then Exit Do
+                                         Dim verb = line.Split(" "c)(0).ToUpperInvariant()
+                                         Select Case verb
+                                             Case "USER" : writer.WriteLine("331 Password")
+                                             Case "PASS" : writer.WriteLine("230 In")
+                                             Case "PWD" : writer.WriteLine("257 ""/""")
+                                             Case "CWD" : writer.WriteLine("250 OK")
+                                             Case "PORT"
+                                                 Dim n = line.Substring(5).Split(","c).Select(Function(x) CInt(x)).ToArray()
+                                                 dataPort = New IPEndPoint(IPAddress.Parse(String.Join(".", n.Take(4))), n(4) * 256 + n(5))
+                                                 writer.WriteLine("200 OK")
+                                             Case "STOR"
+                                                 writer.WriteLine("150 Go on")
+                                                 Using data As New TcpClient()
+                                                     data.Connect(dataPort)
+                                                     Using received As New StreamReader(data.GetStream())
+                                                         Files.Enqueue(New KeyValuePair(Of String, String)(line.Substring(5), received.ReadToEnd()))
+                                                     End Using
+                                                 End Using
+                                                 writer.WriteLine("226 Stored")
+                                             Case "QUIT" : writer.WriteLine("221 Bye") : Exit Do
+                                             Case Else : writer.WriteLine("200 OK")
+                                         End Select
+                                     Loop
+                                 End Using
+                             Loop
+                         Catch ex As Exception
+                         End Try
+                     End Sub)
+        End Sub
+
+        Public ReadOnly Property Port As Integer
+            Get
+                Return CType(Listener.LocalEndpoint, IPEndPoint).Port
+            End Get
+        End Property
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Listener.Stop()
+        End Sub
+    End Class
+
     ' Job 4: Setup Data Logging's "FTP data file after profile completes" opens FTP Login, whose site, user, password
-    ' and port are kept in the settings file for the upload at the profile's end.
+    ' and port are kept in the settings file; with the data logged during the profile, the profile's end uploads the
+    ' finished log to that FTP server.
     <Fact>
-    Public Sub FtpBoxOpensFtpLoginAndItsSettingsAreKept()
+    Public Sub ProfileEndUploadsItsLogToTheFtpSiteSet()
         Dim main = Started()
         Dim panel = MainStartup.ControlMain1
-        panel.BeginInvoke(Sub()
-                              Dim dialog = Application.OpenForms.OfType(Of DataLoggingConfigurationDialog)().First()
-                              Dim box = Person.C(Of CheckBox)(dialog, "chkFTPAfterProfile")
-                              box.Checked = Not box.Checked
-                              If Not box.Checked Then box.Checked = True
-                              Dim login = Application.OpenForms.OfType(Of FTPLogin)().First()
-                              Person.C(Of TextBox)(login, "FTPSiteTxBx").Text = "ftp://127.0.0.1"
-                              Person.C(Of TextBox)(login, "FTPUserNameTxBx").Text = "oven"
-                              Person.C(Of TextBox)(login, "FTPPasswordTxBx").Text = "kiln"
-                              Person.C(Of TextBox)(login, "PortTxBx").Text = "2121"
-                              Person.C(Of Button)(login, "ReturnBtn").PerformClick()
-                              Person.C(Of Button)(dialog, "btnOK").PerformClick()
-                          End Sub)
-        Person.Choose(panel, "SetupDataLoggingMenuItem")
-        Dim saved = File.ReadAllText(Path.Combine(Person.SettingsFolder, "SettingsF4TM.XML"))
-        Assert.Contains("<FTPSite>ftp://127.0.0.1</FTPSite>", saved)
-        Assert.Contains("<FTPPort>2121</FTPPort>", saved)
-        Assert.True(panel.DataLogSettingsTemp.FTPChkBx)
+        Using ftp As New FtpServer()
+            ' The profile left by an earlier test ends first (idle), before any upload is asked for.
+            Person.C(Of TabControl)(main, "MainTab").SelectedIndex = 1
+            Dim status = Person.C(Of Label)(panel, "ProfileStatusValue1")
+            Oven.Register(1, 16568) = 251 ' idle
+            Assert.True(Person.WaitFor(Function() status.Text = "Idle", 20), status.Text)
+            panel.BeginInvoke(Sub()
+                                  Dim dialog = Application.OpenForms.OfType(Of DataLoggingConfigurationDialog)().First()
+                                  Person.C(Of Button)(dialog, "btnSelectAll").PerformClick()
+                                  Person.C(Of CheckBox)(dialog, "chkLogOnPowerOn").Checked = True
+                                  Person.C(Of CheckBox)(dialog, "chkLogDuringProfile").Checked = True
+                                  Dim box = Person.C(Of CheckBox)(dialog, "chkFTPAfterProfile")
+                                  box.Checked = Not box.Checked
+                                  If Not box.Checked Then box.Checked = True
+                                  Dim login = Application.OpenForms.OfType(Of FTPLogin)().First()
+                                  Person.C(Of TextBox)(login, "FTPSiteTxBx").Text = "ftp://127.0.0.1"
+                                  Person.C(Of TextBox)(login, "FTPUserNameTxBx").Text = "oven"
+                                  Person.C(Of TextBox)(login, "FTPPasswordTxBx").Text = "kiln"
+                                  Person.C(Of TextBox)(login, "PortTxBx").Text = ftp.Port.ToString()
+                                  Person.C(Of Button)(login, "ReturnBtn").PerformClick()
+                                  Person.C(Of Button)(dialog, "btnOK").PerformClick()
+                              End Sub)
+            Person.Choose(panel, "SetupDataLoggingMenuItem")
+            Dim saved = File.ReadAllText(Path.Combine(Person.SettingsFolder, "SettingsF4TM.XML"))
+            Assert.Contains("<FTPSite>ftp://127.0.0.1</FTPSite>", saved)
+            Assert.Contains("<FTPPort>" & ftp.Port & "</FTPPort>", saved)
+
+            ' Profile 1 started on the panel and run by the controller; its log starts at step 2.
+            Person.Pick(Person.C(Of ComboBox)(panel, "ProfileCmBx"), 0)
+            Person.C(Of Button)(panel, "ButtonStartProfile").PerformClick()
+            Oven.Register(1, 16592) = 87 ' step type Soak
+            Oven.Register(1, 16590) = 1
+            Oven.Register(1, 16568) = 149 ' running
+            Assert.True(Person.WaitFor(Function() status.Text = "Running", 20), status.Text)
+            Oven.Register(1, 16590) = 2
+            Assert.True(Person.WaitFor(Function() Person.C(Of Label)(panel, "EnableLbl").Text.Contains("ON"), 30), Person.C(Of Label)(panel, "EnableLbl").Text)
+            ' The panel says "Running" at the click; a poll already under way may still read the oven idle and end
+            ' that start at once, before the controller runs it. What the end of the run itself says is counted.
+            Dim heard = User.Said.Count
+            Person.Pump(12) ' a data tick (10 s) writes a row
+            Oven.Register(1, 16568) = 252 ' completed
+            Assert.True(Person.WaitFor(Function() ftp.Files.Count > 0, 40), String.Join("|", User.Said))
+            Assert.Contains("Date,Time,", ftp.Files.First().Value)
+            Assert.DoesNotContain(User.Said.Skip(heard), Function(m) m.Contains("FTP Upload"))
+            Oven.Register(1, 16568) = 251
+            Assert.True(Person.WaitFor(Function() status.Text = "Idle", 20), status.Text)
+            Person.C(Of TabControl)(main, "MainTab").SelectedIndex = 0
+        End Using
     End Sub
 
     ' Job 5: Dark Mode recolours the open windows and turns back; System Information shows this PC's memory.
