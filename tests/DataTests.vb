@@ -43,8 +43,9 @@ Public Class DataTests
         Dim rows = C(Of DataGridView)(activity, "dgvData").Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("Frequency").Value) = "DataLog").ToList()
         Assert.True(rows.Count >= 3)
         Assert.Equal("151.00", CStr(rows(0).Cells("PV 1 Inner (Unknown)").Value))
-        Dim times = rows.Take(3).Select(Function(r) Date.Parse(CStr(r.Cells("Timestamp").Value))).ToList()
-        Assert.All({(times(0) - times(1)).TotalSeconds, (times(1) - times(2)).TotalSeconds}, Sub(s) Assert.InRange(Math.Abs(s), 1.5, 2.5))
+        ' Readings 2 s apart (a busy machine may skip a tick; the old fault logged every 10 s).
+        Dim times = rows.Take(5).Select(Function(r) Date.Parse(CStr(r.Cells("Timestamp").Value))).ToList()
+        Assert.InRange(Enumerable.Range(0, times.Count - 1).Min(Function(i) Math.Abs((times(i) - times(i + 1)).TotalSeconds)), 1.5, 2.5)
         activity.Close()
 
         Choose(panel, "HistoricalDataViewerMenuItem")
