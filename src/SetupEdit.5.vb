@@ -123,8 +123,7 @@ Partial Public Class SetupEdit
             ' A trailing row with no name is removed, unless it is the only row, as the add forms'
             ' exits do (the last row was removed whatever it held, so the network view lost the
             ' controller's row and the handler stopped before closing the form).
-            Dim i As Integer = MainStartup.DataGridView1.Rows.Count
-            Dim LastRow As Integer = i - 1
+            Dim LastRow As Integer = MainStartup.DataGridView1.Rows.Count - 1
 
             If LastRow > 0 AndAlso MainStartup.DataGridView1.Rows(LastRow).Cells("WelvimexName").Value = "" Then MainStartup.DataGridView1.Rows.RemoveAt(LastRow)
 
