@@ -1,4 +1,4 @@
-﻿''' <summary>
+''' <summary>
 ''' Holds only shared members and no state of its own. Everything it changes lives on MainStartup
 ''' and on the objects it is handed, so calls from anywhere share the same tabs, grids, Modbus
 ''' controls and data-log settings.
