@@ -112,8 +112,8 @@ Partial Public Class Main1
         Display.MainMenus()
         Display.Menus(SetupInfoTemp, Me)
         ' The auto-login combo text picks the role display. Any value other than the three role
-        ' names is handled the same way as "None".
-        Select Case MainStartup.Menus.AutoLoginCmbBx
+        ' names is handled the same way as "None". With no user made yet, the supervisor's, as at the start.
+        Select Case If(MainStartup.UserTable.Rows.Count = 0, "Supervisor", MainStartup.Menus.AutoLoginCmbBx)
             Case "None"
                 ConfigureNoUserLogin()
             Case "Operator"

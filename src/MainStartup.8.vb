@@ -456,7 +456,9 @@ Partial Public Class MainStartup
     ''' <summary>
     ''' Reads the user store (Users_sh.xml and Users_dt.xml in the settings folder), or writes an
     ''' empty one with its six columns, then sets the main menus for the auto-login role, or the
-    ''' logged-out menus when there is none.
+    ''' logged-out menus when there is none. With no user made yet there is no one to log in as, so
+    ''' the supervisor's menus are set (as the add's, which grants every menu), for Security to make
+    ''' the first user.
     ''' </summary>
     Private Sub InitializeUserManagementAndAuth()
         Dim settingsPath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
@@ -472,7 +474,7 @@ Partial Public Class MainStartup
             UserTable.WriteXml(settingsPath & "\Users_dt.xml")
         End If
 
-        Select Case Menus.AutoLoginCmbBx
+        Select Case If(UserTable.Rows.Count = 0, "Supervisor", Menus.AutoLoginCmbBx)
             Case "Operator" : Display.StartUpOpMenus()
             Case "Technician" : Display.StartUpTechMenus()
             Case "Supervisor" : Display.StartUpSupMenus()

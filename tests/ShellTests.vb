@@ -207,14 +207,16 @@ Public Class ShellTests
     End Sub
 End Class
 
-' A later start: the controller file an earlier Add New WELVIMEX Online wrote (tests/data) is in the settings folder
-' when the program starts as Program.Main starts it.
+' A later start: the controller and menu files an earlier Add New WELVIMEX Online wrote (tests/data), no user made yet,
+' are in the settings folder when the program starts as Program.Main starts it.
 Public Class ShellStartTests
     <Fact>
-    Public Sub StartListsTheSavedControllerWithItsLoadedPanelAndFileExitEnds()
+    Public Sub StartListsTheSavedControllerWithItsLoadedPanelTakesTheFirstUserAndFileExitEnds()
         EmptyDataFolder()
         Directory.CreateDirectory(SettingsFolder)
-        File.Copy(Path.Combine(AppContext.BaseDirectory, "data", "SettingsWELVIMEX1.XML"), Path.Combine(SettingsFolder, "SettingsWELVIMEX1.XML"))
+        For Each name In {"SettingsWELVIMEX1.XML", "SettingsF4TM.XML"}
+            File.Copy(Path.Combine(AppContext.BaseDirectory, "data", name), Path.Combine(SettingsFolder, name))
+        Next
         Using user As New Person(), oven = StandIn("127.0.0.1")
             PresetFloat(oven, 4180, 151.0F)
             Dim main = user.Start()
@@ -230,6 +232,10 @@ Public Class ShellStartTests
             Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) f.Visible AndAlso (TypeOf f Is StartPopUp OrElse TypeOf f Is Splash1))
             Assert.True(C(Of Timer)(MainStartup.ControlMain1, "ChartTimer").Enabled)
             Assert.True(Person.WaitFor(Function() C(Of Label)(MainStartup.ControlMain1, "ZoneValue1").Text.StartsWith("151.0"), 20))
+            ' The first user is made in Security and logs in.
+            user.AddUser("Sue Supervisor", "sue", "Oven#2026", "Supervisor")
+            user.LogIn("sue", "Oven#2026")
+            Assert.Equal("Current User: sue", C(Of ToolStripStatusLabel)(main, "UserLoginLbl").Text)
             Choose(main, "ExitToolStripMenuItem")
             Assert.True(Person.WaitFor(Function() main.IsDisposed))
         End Using
