@@ -495,7 +495,8 @@ Partial Public Class MainStartup
 
     ''' <summary>
     ''' Runs only when SettingsF4TM.XML exists. It reads the file into Menus and saves Menus back to
-    ''' the same path. On failure a message box is shown and startup continues with Menus unchanged.
+    ''' the same path, then decrypts the passwords. On failure a message box is shown and startup
+    ''' continues with Menus unchanged.
     ''' </summary>
     Private Sub LoadInitialSettings(settingsPath As String)
         Dim SettingsF4TM As String = Path.Combine(settingsPath, "SettingsF4TM.XML")
@@ -503,6 +504,10 @@ Partial Public Class MainStartup
             Try
                 Menus = GetPasswordMgr.Readfile(Menus, "SettingsF4TM.XML")
                 File1.SaveXML(SettingsF4TM, Menus, GetType(MenuMgr))
+                ' FTP Login, Security and Audit Setup save the two passwords encrypted and keep them
+                ' decrypted (an empty one decrypts to "False"); the other forms save them as kept.
+                Menus.AuditPassword = Decrypt.EncryptText(Menus.AuditPassword)
+                If Decrypt.EncryptText(Menus.FTPPW) <> "False" Then Menus.FTPPW = Decrypt.EncryptText(Menus.FTPPW)
             Catch ex As Exception
                 MessageBox.Show("Error loading initial settings: " & ex.Message)
             End Try

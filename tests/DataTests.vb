@@ -197,3 +197,49 @@ Public Class DataTests
         Controller.Register(1, 16568) = 251
     End Sub
 End Class
+
+' A later start (in a process of its own, as the program starts once a process) on what an earlier session wrote
+' (tests/data/Passwords): FTP Login's site, user and password and the audit trail turned on in Security, saved encrypted in
+' SettingsF4TM.XML, the supervisor sue, and this month's audit file with that session's entry.
+Public Class DataStartTests
+    ' FTP Login shows the password typed there, and an audited action (Graph Setup applied) is added to the audit file,
+    ' which Export Audit Trail loads with the earlier session's entry.
+    <Fact>
+    Public Sub SavedFtpAndAuditPasswordsServeAfterTheRestart()
+        EmptyDataFolder()
+        Directory.CreateDirectory(SettingsFolder)
+        Dim saved = Path.Combine(AppContext.BaseDirectory, "data")
+        File.Copy(Path.Combine(saved, "SettingsWELVIMEX1.XML"), Path.Combine(SettingsFolder, "SettingsWELVIMEX1.XML"))
+        For Each name In {"SettingsF4TM.XML", "Users_sh.xml", "Users_dt.xml"}
+            File.Copy(Path.Combine(saved, "Passwords", name), Path.Combine(SettingsFolder, name))
+        Next
+        Dim audit = Path.Combine(Data, "Audit Trails", Date.Now.ToString("M") & " " & Date.Now.ToString("yyyy") & "  Audit Trail_csv.encrypt")
+        Directory.CreateDirectory(Path.GetDirectoryName(audit))
+        File.Copy(Path.Combine(saved, "Passwords", "Audit Trail_csv.encrypt"), audit)
+        Using oven = StandIn("127.0.0.1")
+            Dim main = Sue.Start()
+            Sue.LogIn("sue", "Oven#2026")
+            C(Of TabControl)(main, "MainTab").SelectedIndex = 1
+            Dim panel = MainStartup.ControlMain1
+            Dim password = ""
+            WithDialog(Of DataLoggingConfigurationDialog)(Sub() Choose(panel, "SetupDataLoggingMenuItem"),
+                Sub(d)
+                    Dim box = C(Of CheckBox)(d, "chkFTPAfterProfile")
+                    box.Checked = Not box.Checked
+                    If Not box.Checked Then box.Checked = True
+                    Dim login = Open(Of FTPLogin)()
+                    password = C(Of TextBox)(login, "FTPPasswordTxBx").Text
+                    login.Close()
+                    C(Of Button)(d, "btnOK").PerformClick()
+                End Sub)
+            Assert.Equal("Kiln#2026", password)
+
+            WithDialog(Of ChartCustomizationDialog)(Sub() Choose(panel, "GraphSetupMenuItem"), Sub(d) C(Of Button)(d, "btnOK").PerformClick())
+            Choose(main, "ExportAuditTrailMenuItem")
+            Dim history = Forms(Of AuditTrailHistory)("AuditTrailHistory")
+            ChooseFile(Sub() C(Of Button)(history, "LoadAuditBtn").PerformClick(), audit)
+            Assert.Equal(2, C(Of DataGridView)(history, "AuditHistoryGridView").Rows.Cast(Of DataGridViewRow).Count(Function(r) CStr(r.Cells("Description").Value) = "Chart Customization Applied"))
+            C(Of Button)(history, "ReturnBtn").PerformClick()
+        End Using
+    End Sub
+End Class
