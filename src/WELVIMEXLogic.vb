@@ -442,13 +442,12 @@ Public Class WELVIMEXLogic
             ControlMain.AlarmHigh8 = AlarmForm2.HighAlarmLabel8.Text
             ControlMain.AlarmLow8 = AlarmForm2.LowAlarmLabel8.Text
 
-            ' Only alarm states 3 to 8 come from the row. They are handled in order, so a "Safe"
-            ' result for alarm 3 is checked against the labels of alarms 4 to 8 as the previous
+            ' Alarm states 1 to 8 come from the row. They are handled in order, so a "Safe"
+            ' result for alarm 1 is checked against the labels of alarms 2 to 8 as the previous
             ' refresh left them. Each state is stored before the grid cell changes, since the change
-            ' sends the alarm notice at once from the stored states; alarms 1 and 2 are shown by
-            ' their bound labels.
-            ControlMain.AlarmStat1 = ControlMain.AlarmStatus1.Text
-            ControlMain.AlarmStat2 = ControlMain.AlarmStatus2.Text
+            ' sends the alarm notice at once from the stored states.
+            UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus1, AlarmForm1.AlarmStatus1, row.Item("AlarmState1"), RowNum, ControlMain.AlarmStat1)
+            UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus2, AlarmForm1.AlarmStatus2, row.Item("AlarmState2"), RowNum, ControlMain.AlarmStat2)
             UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus3, AlarmForm1.AlarmStatus3, row.Item("AlarmState3"), RowNum, ControlMain.AlarmStat3)
             UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus4, AlarmForm1.AlarmStatus4, row.Item("AlarmState4"), RowNum, ControlMain.AlarmStat4)
             UpdateAlarmStatus(ControlMain, ControlMain.AlarmStatus5, AlarmForm2.AlarmStatus5, row.Item("AlarmState5"), RowNum, ControlMain.AlarmStat5)
@@ -742,8 +741,7 @@ Public Class WELVIMEXLogic
     ' Checks whether all alarms and limits are in a safe state.
     Private Shared Function AreAllAlarmsSafe(ByVal ControlMain As Main1) As Boolean
         ' Works on the texts shown on the main window, not on codes. Start-up and blocked count as
-        ' safe for alarms, and "Off" counts as safe for limits. AlarmStatus1 and AlarmStatus2 are
-        ' read as they stand, since nothing in this class writes them.
+        ' safe for alarms, and "Off" counts as safe for limits.
         Dim safeAlarm As String() = {"Safe", "Start Up", "Blocked"}
         Dim safeLimit As String() = {"Safe", "Off"}
 

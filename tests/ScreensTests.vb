@@ -249,6 +249,10 @@ Public Class PanelsTests
         Person.Typed.Enqueue("300")
         Click(alarms, "HighAlarm1")
         Assert.Equal({25.5F, 300.0F}, {Float(Plant.Oven, 1336), Float(Plant.Oven, 1334)})
+        ' Alarm 1's state, as the controller reports it, on the panel and in the window.
+        Plant.Oven.Register(1, 1356) = 7US ' high process
+        Dim state = Person.C(Of Label)(alarms, "AlarmStatus1")
+        Assert.True(Person.WaitFor(Function() state.Text = "High Process" AndAlso Person.C(Of Label)(oven, "AlarmStatus1").Text = state.Text), state.Text)
         Click(alarms, "ReturnBtn")
         Person.Choose(oven, "Alarms58MenuItem")
         Dim alarms58 = Person.Open(Of Alarm2)()
