@@ -336,9 +336,10 @@ Public Class WELVIMEXLogic
             ControlMain.PVValue3.Text = ControlMain.ZoneValue3.Text
 
             ' The row value is converted to Short when passed. A DBNull here throws and ends the
-            ' refresh through the outer handler.
-            UpdateLimitStatus1(ControlMain, LimitForm, row.Item("LimitState1"))
-            UpdateLimitStatus2(ControlMain, LimitForm, row.Item("LimitState2"), RowNum)
+            ' refresh through the outer handler. Only a limit in use (button "YES") is polled, so
+            ' only its state is shown; an unused limit's label keeps "Safe".
+            If SetupInfoTemp.LimitButton1 = "YES" Then UpdateLimitStatus1(ControlMain, LimitForm, row.Item("LimitState1"))
+            If SetupInfoTemp.LimitButton2 = "YES" Then UpdateLimitStatus2(ControlMain, LimitForm, row.Item("LimitState2"), RowNum)
 
             ' The measured limit temperatures use the input decimal format, but the high and low
             ' limit setpoints are rounded to whole numbers. For example, a HighSP1 of 249.6 shows

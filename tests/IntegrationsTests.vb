@@ -116,9 +116,17 @@ Public Class IntegrationsTests
             Assert.Contains("<EmailProfile>true</EmailProfile>", saved)
             Assert.Contains("<SMSAlarm>false</SMSAlarm>", saved)
 
+            For n = 0 To 7
+                Oven.Register(1, 1356 + 100 * n) = 61 ' alarms 1-8: safe
+            Next
             Oven.Register(1, 1556) = 7 ' alarm 3: high process
             Assert.True(Person.WaitFor(Function() smtp.Mails.Any(Function(m) m.Contains("Alarm Status:")), 30), String.Join("|", User.Said))
             Assert.Contains("= High Process", smtp.Mails.First(Function(m) m.Contains("Alarm Status:")))
+            ' Safe again, the oven's alarm mark clears, so the next alarm is mailed too.
+            Oven.Register(1, 1556) = 61
+            Assert.True(Person.WaitFor(Function() CStr(Person.C(Of DataGridView)(main, "DataGridView1").Rows(0).Cells("AlarmState").Value) = "Safe", 20))
+            Oven.Register(1, 1556) = 7
+            Assert.True(Person.WaitFor(Function() smtp.Mails.Where(Function(m) m.Contains("= High Process")).Count() > 1, 30), String.Join("|", User.Said))
 
             Oven.Register(1, 16568) = 149 ' running
             Assert.True(Person.WaitFor(Function() CStr(Person.C(Of DataGridView)(main, "DataGridView1").Rows(0).Cells("ProfileStatus").Value) = "Running", 20))
