@@ -1124,7 +1124,7 @@ Public Class ScanInput
     ''' Sizes the grid control to its content instead of leaving blank area. Width is the sum of the
     ''' visible column widths plus 15, and height is the number of visible rows times row 0's height
     ''' plus 42. For example, visible columns of 65 and 92 give a width of 172, and six rows of 22
-    ''' give a height of 174. Visibility is read from row 0's cells, and at least one row must
+    ''' give a height of 174. Visibility is read from the columns, and at least one row must
     ''' exist.
     ''' </summary>
     Private Sub AutoFitTable()
@@ -1132,8 +1132,7 @@ Public Class ScanInput
         Dim RowHeight As Integer = 0
         BatchEntryGV.RowHeadersVisible = False
         For counterA As Integer = 0 To BatchEntryGV.Columns.Count - 1
-            ' A cell reports Visible False when either its row or its column is hidden.
-            If BatchEntryGV.Rows(0).Cells(counterA).Visible = True Then
+            If BatchEntryGV.Columns(counterA).Visible = True Then
                 ColumnWidth = ColumnWidth + BatchEntryGV.Columns(counterA).Width
             End If
         Next

@@ -368,14 +368,16 @@ Public Class PanelsTests
         Click(limit, "ReturnBtn")
     End Sub
 
-    ' Batch Setup enables the batch entries, Map Product ID maps a product to profile 2, and the product scanned
-    ' into Batch User Input makes profile 2 the panel's profile and the controller's active profile.
+    ' Batch Setup enables the product ID alone, Map Product ID maps a product to profile 2, and the product scanned
+    ' into Batch User Input (its grid wide enough to show the cell) makes profile 2 the panel's profile and the
+    ' controller's active profile.
     <Fact>
     Public Sub ScannedProductMappedToAProfileMakesItTheActiveProfile()
         Dim oven = Panel(1)
         Person.Choose(oven, "BatchSetupMenuItem")
         Dim setup = Person.Open(Of ScanSetup)()
-        Click(setup, "EnableBtn")
+        Click(setup, "DisableBtn")
+        Person.C(Of DataGridView)(setup, "BatchGV1").Rows(2).Cells(1).Value = True ' the product ID's Enable box
         Click(setup, "ReturnBtn")
         Person.Choose(oven, "BatchMapMenuItem")
         Dim map = Person.Open(Of BarcodeMap)()
@@ -387,6 +389,7 @@ Public Class PanelsTests
         Person.Choose(oven, "BatchInputMenuItem")
         Dim input = Person.Open(Of ScanInput)()
         Dim grid = Person.C(Of DataGridView)(input, "BatchEntryGV")
+        Assert.InRange(grid.GetCellDisplayRectangle(1, 2, False).Right, 1, grid.Width)
         grid.CurrentCell = grid.Rows(2).Cells(1) ' the product ID
         grid.BeginEdit(True)
         grid.EditingControl.Text = "P-100"
