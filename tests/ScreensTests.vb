@@ -249,6 +249,10 @@ Public Class PanelsTests
         Person.Typed.Enqueue("300")
         Click(alarms, "HighAlarm1")
         Assert.Equal({25.5F, 300.0F}, {Float(Plant.Oven, 1336), Float(Plant.Oven, 1334)})
+        ' Alarm 1's state, as the controller reports it, on the panel and in the window.
+        Plant.Oven.Register(1, 1356) = 7US ' high process
+        Dim state = Person.C(Of Label)(alarms, "AlarmStatus1")
+        Assert.True(Person.WaitFor(Function() state.Text = "High Process" AndAlso Person.C(Of Label)(oven, "AlarmStatus1").Text = state.Text), state.Text)
         Click(alarms, "ReturnBtn")
         Person.Choose(oven, "Alarms58MenuItem")
         Dim alarms58 = Person.Open(Of Alarm2)()
@@ -364,14 +368,16 @@ Public Class PanelsTests
         Click(limit, "ReturnBtn")
     End Sub
 
-    ' Batch Setup enables the batch entries, Map Product ID maps a product to profile 2, and the product scanned
-    ' into Batch User Input makes profile 2 the panel's profile and the controller's active profile.
+    ' Batch Setup enables the product ID alone, Map Product ID maps a product to profile 2, and the product scanned
+    ' into Batch User Input (its grid wide enough to show the cell) makes profile 2 the panel's profile and the
+    ' controller's active profile.
     <Fact>
     Public Sub ScannedProductMappedToAProfileMakesItTheActiveProfile()
         Dim oven = Panel(1)
         Person.Choose(oven, "BatchSetupMenuItem")
         Dim setup = Person.Open(Of ScanSetup)()
-        Click(setup, "EnableBtn")
+        Click(setup, "DisableBtn")
+        Person.C(Of DataGridView)(setup, "BatchGV1").Rows(2).Cells(1).Value = True ' the product ID's Enable box
         Click(setup, "ReturnBtn")
         Person.Choose(oven, "BatchMapMenuItem")
         Dim map = Person.Open(Of BarcodeMap)()
@@ -383,6 +389,7 @@ Public Class PanelsTests
         Person.Choose(oven, "BatchInputMenuItem")
         Dim input = Person.Open(Of ScanInput)()
         Dim grid = Person.C(Of DataGridView)(input, "BatchEntryGV")
+        Assert.InRange(grid.GetCellDisplayRectangle(1, 2, False).Right, 1, grid.Width)
         grid.CurrentCell = grid.Rows(2).Cells(1) ' the product ID
         grid.BeginEdit(True)
         grid.EditingControl.Text = "P-100"
