@@ -182,6 +182,9 @@ Partial Public Class ChartCustomizationDialog
     ''' </summary>
     Private Sub ChartCustomizationDialog_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ThemeManager.ApplyTheme(Me)
+        ' The theme pass repaints grey, black and white colour swatches as plain buttons; they show
+        ' (and OK reads back) the settings' colours again.
+        PopulateFromSettings()
         ' Scaling runs after theming and in both color modes; the dark-mode branch below only
         ' changes colors.
         FormScaler.ScaleForm(Me)

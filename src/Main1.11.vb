@@ -293,9 +293,6 @@ Partial Public Class Main1
             ' Apply current theme to this control (and all child controls including ChartManager)
             ThemeManager.ApplyTheme(Me)
 
-            ' Apply theme to the chart after the control is loaded and ChartManager is initialized
-            ApplyThemeToChartManager()
-
             ' Update all theme icons
             UpdateAllThemeIcons()
 

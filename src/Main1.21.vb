@@ -318,9 +318,6 @@ Partial Public Class Main1
                 ChartManager.AutoScroll = False
             End If
 
-            ' Apply configurations to the chart
-            ChartManager.ShowGrid = True
-
             ' Only a forced call redraws the chart immediately. Other calls just adjust settings.
             If forceReconfigure Then
                 ChartManager.UpdateChart()

@@ -196,35 +196,35 @@ Partial Public Class Main1
             settings.SeriesColors("Zone 4") = parseColor(setupInfo.Color4)
             settings.SeriesColors("Zone 5") = parseColor(setupInfo.Color5)
             settings.SeriesColors("Zone 6") = parseColor(setupInfo.Color6)
-            ' From Color7 the slots alternate heat and cool power, two per PID, so PID n uses
-            ' Color(5+2n) for heat and Color(6+2n) for cool: PID 1 takes Color7 and Color8, PID 4
-            ' takes Color13 and Color14.
-            settings.SeriesColors("PID 1 Heat PWR") = parseColor(setupInfo.Color7)
-            settings.SeriesColors("PID 1 Cool PWR") = parseColor(setupInfo.Color8)
-            settings.SeriesColors("PID 2 Heat PWR") = parseColor(setupInfo.Color9)
-            settings.SeriesColors("PID 2 Cool PWR") = parseColor(setupInfo.Color10)
-            settings.SeriesColors("PID 3 Heat PWR") = parseColor(setupInfo.Color11)
-            settings.SeriesColors("PID 3 Cool PWR") = parseColor(setupInfo.Color12)
-            settings.SeriesColors("PID 4 Heat PWR") = parseColor(setupInfo.Color13)
-            settings.SeriesColors("PID 4 Cool PWR") = parseColor(setupInfo.Color14)
-            settings.SeriesColors("Current Setpoint") = parseColor(setupInfo.Color15)
-            settings.SeriesColors("Limit 1") = parseColor(setupInfo.Color16)
-            settings.SeriesColors("Limit 2") = parseColor(setupInfo.Color17)
-            ' PID n setpoint uses Color(17+n), so PID 1 takes Color18 and PID 4 takes Color21.
-            settings.SeriesColors("PID 1 Setpoint") = parseColor(setupInfo.Color18)
-            settings.SeriesColors("PID 2 Setpoint") = parseColor(setupInfo.Color19)
-            settings.SeriesColors("PID 3 Setpoint") = parseColor(setupInfo.Color20)
-            settings.SeriesColors("PID 4 Setpoint") = parseColor(setupInfo.Color21)
+            ' From Color9 the slots alternate heat and cool power, two per PID, so PID n uses
+            ' Color(7+2n) for heat and Color(8+2n) for cool: PID 1 takes Color9 and Color10, PID 4
+            ' takes Color15 and Color16.
+            settings.SeriesColors("PID 1 Heat PWR") = parseColor(setupInfo.Color9)
+            settings.SeriesColors("PID 1 Cool PWR") = parseColor(setupInfo.Color10)
+            settings.SeriesColors("PID 2 Heat PWR") = parseColor(setupInfo.Color11)
+            settings.SeriesColors("PID 2 Cool PWR") = parseColor(setupInfo.Color12)
+            settings.SeriesColors("PID 3 Heat PWR") = parseColor(setupInfo.Color13)
+            settings.SeriesColors("PID 3 Cool PWR") = parseColor(setupInfo.Color14)
+            settings.SeriesColors("PID 4 Heat PWR") = parseColor(setupInfo.Color15)
+            settings.SeriesColors("PID 4 Cool PWR") = parseColor(setupInfo.Color16)
+            settings.SeriesColors("Current Setpoint") = parseColor(setupInfo.Color17)
+            settings.SeriesColors("Limit 1") = parseColor(setupInfo.Color18)
+            settings.SeriesColors("Limit 2") = parseColor(setupInfo.Color19)
+            ' PID n setpoint uses Color(19+n), so PID 1 takes Color20 and PID 4 takes Color23.
+            settings.SeriesColors("PID 1 Setpoint") = parseColor(setupInfo.Color20)
+            settings.SeriesColors("PID 2 Setpoint") = parseColor(setupInfo.Color21)
+            settings.SeriesColors("PID 3 Setpoint") = parseColor(setupInfo.Color22)
+            settings.SeriesColors("PID 4 Setpoint") = parseColor(setupInfo.Color23)
 
-            ' Add cascade PID setpoints array (22-25 - reused from analog inputs)
-            settings.SeriesColors("PID 1 Current SP") = parseColor(setupInfo.Color22)
-            settings.SeriesColors("PID 2 Current SP") = parseColor(setupInfo.Color23)
-            settings.SeriesColors("PID 3 Current SP") = parseColor(setupInfo.Color24)
-            settings.SeriesColors("PID 4 Current SP") = parseColor(setupInfo.Color25)
+            ' Add cascade PID setpoints array (25-28 - reused from analog inputs)
+            settings.SeriesColors("PID 1 Current SP") = parseColor(setupInfo.Color25)
+            settings.SeriesColors("PID 2 Current SP") = parseColor(setupInfo.Color26)
+            settings.SeriesColors("PID 3 Current SP") = parseColor(setupInfo.Color27)
+            settings.SeriesColors("PID 4 Current SP") = parseColor(setupInfo.Color28)
 
-            settings.SeriesColors("Current Setpoint 2") = parseColor(setupInfo.Color26)
-            settings.SeriesColors("High Band") = parseColor(setupInfo.Color27)
-            settings.SeriesColors("Low Band") = parseColor(setupInfo.Color28)
+            settings.SeriesColors("Current Setpoint 2") = parseColor(setupInfo.Color24)
+            settings.SeriesColors("High Band") = parseColor(setupInfo.Color7)
+            settings.SeriesColors("Low Band") = parseColor(setupInfo.Color8)
 
             'Band 2
             If Not String.IsNullOrEmpty(setupInfo.Color1) Then settings.SeriesColors("High Band 2") = parseColor(setupInfo.Color1)
@@ -308,37 +308,33 @@ Partial Public Class Main1
             If settings.SeriesColors.ContainsKey("Zone 4") Then setupInfo.Color4 = formatColor(settings.SeriesColors("Zone 4"))
             If settings.SeriesColors.ContainsKey("Zone 5") Then setupInfo.Color5 = formatColor(settings.SeriesColors("Zone 5"))
             If settings.SeriesColors.ContainsKey("Zone 6") Then setupInfo.Color6 = formatColor(settings.SeriesColors("Zone 6"))
-            ' Same slot order as the load method: heat and cool power for each PID go to Color7 to
-            ' Color14, then the setpoints to Color15 onward.
-            If settings.SeriesColors.ContainsKey("PID 1 Heat PWR") Then setupInfo.Color7 = formatColor(settings.SeriesColors("PID 1 Heat PWR"))
-            If settings.SeriesColors.ContainsKey("PID 1 Cool PWR") Then setupInfo.Color8 = formatColor(settings.SeriesColors("PID 1 Cool PWR"))
-            If settings.SeriesColors.ContainsKey("PID 2 Heat PWR") Then setupInfo.Color9 = formatColor(settings.SeriesColors("PID 2 Heat PWR"))
-            If settings.SeriesColors.ContainsKey("PID 2 Cool PWR") Then setupInfo.Color10 = formatColor(settings.SeriesColors("PID 2 Cool PWR"))
-            If settings.SeriesColors.ContainsKey("PID 3 Heat PWR") Then setupInfo.Color11 = formatColor(settings.SeriesColors("PID 3 Heat PWR"))
-            If settings.SeriesColors.ContainsKey("PID 3 Cool PWR") Then setupInfo.Color12 = formatColor(settings.SeriesColors("PID 3 Cool PWR"))
-            If settings.SeriesColors.ContainsKey("PID 4 Heat PWR") Then setupInfo.Color13 = formatColor(settings.SeriesColors("PID 4 Heat PWR"))
-            If settings.SeriesColors.ContainsKey("PID 4 Cool PWR") Then setupInfo.Color14 = formatColor(settings.SeriesColors("PID 4 Cool PWR"))
-            If settings.SeriesColors.ContainsKey("Current Setpoint") Then setupInfo.Color15 = formatColor(settings.SeriesColors("Current Setpoint"))
-            If settings.SeriesColors.ContainsKey("Limit 1") Then setupInfo.Color16 = formatColor(settings.SeriesColors("Limit 1"))
-            If settings.SeriesColors.ContainsKey("Limit 2") Then setupInfo.Color17 = formatColor(settings.SeriesColors("Limit 2"))
-            If settings.SeriesColors.ContainsKey("PID 1 Setpoint") Then setupInfo.Color18 = formatColor(settings.SeriesColors("PID 1 Setpoint"))
-            If settings.SeriesColors.ContainsKey("PID 2 Setpoint") Then setupInfo.Color19 = formatColor(settings.SeriesColors("PID 2 Setpoint"))
-            If settings.SeriesColors.ContainsKey("PID 3 Setpoint") Then setupInfo.Color20 = formatColor(settings.SeriesColors("PID 3 Setpoint"))
-            If settings.SeriesColors.ContainsKey("PID 4 Setpoint") Then setupInfo.Color21 = formatColor(settings.SeriesColors("PID 4 Setpoint"))
+            ' Same slot order as the load method: heat and cool power for each PID go to Color9 to
+            ' Color16, then the setpoints to Color17 onward.
+            If settings.SeriesColors.ContainsKey("PID 1 Heat PWR") Then setupInfo.Color9 = formatColor(settings.SeriesColors("PID 1 Heat PWR"))
+            If settings.SeriesColors.ContainsKey("PID 1 Cool PWR") Then setupInfo.Color10 = formatColor(settings.SeriesColors("PID 1 Cool PWR"))
+            If settings.SeriesColors.ContainsKey("PID 2 Heat PWR") Then setupInfo.Color11 = formatColor(settings.SeriesColors("PID 2 Heat PWR"))
+            If settings.SeriesColors.ContainsKey("PID 2 Cool PWR") Then setupInfo.Color12 = formatColor(settings.SeriesColors("PID 2 Cool PWR"))
+            If settings.SeriesColors.ContainsKey("PID 3 Heat PWR") Then setupInfo.Color13 = formatColor(settings.SeriesColors("PID 3 Heat PWR"))
+            If settings.SeriesColors.ContainsKey("PID 3 Cool PWR") Then setupInfo.Color14 = formatColor(settings.SeriesColors("PID 3 Cool PWR"))
+            If settings.SeriesColors.ContainsKey("PID 4 Heat PWR") Then setupInfo.Color15 = formatColor(settings.SeriesColors("PID 4 Heat PWR"))
+            If settings.SeriesColors.ContainsKey("PID 4 Cool PWR") Then setupInfo.Color16 = formatColor(settings.SeriesColors("PID 4 Cool PWR"))
+            If settings.SeriesColors.ContainsKey("Current Setpoint") Then setupInfo.Color17 = formatColor(settings.SeriesColors("Current Setpoint"))
+            If settings.SeriesColors.ContainsKey("Limit 1") Then setupInfo.Color18 = formatColor(settings.SeriesColors("Limit 1"))
+            If settings.SeriesColors.ContainsKey("Limit 2") Then setupInfo.Color19 = formatColor(settings.SeriesColors("Limit 2"))
+            If settings.SeriesColors.ContainsKey("PID 1 Setpoint") Then setupInfo.Color20 = formatColor(settings.SeriesColors("PID 1 Setpoint"))
+            If settings.SeriesColors.ContainsKey("PID 2 Setpoint") Then setupInfo.Color21 = formatColor(settings.SeriesColors("PID 2 Setpoint"))
+            If settings.SeriesColors.ContainsKey("PID 3 Setpoint") Then setupInfo.Color22 = formatColor(settings.SeriesColors("PID 3 Setpoint"))
+            If settings.SeriesColors.ContainsKey("PID 4 Setpoint") Then setupInfo.Color23 = formatColor(settings.SeriesColors("PID 4 Setpoint"))
 
-            ' Save cascade PID setpoints (22-25) - reused from analog inputs
-            If settings.SeriesColors.ContainsKey("PID 1 Current SP") Then setupInfo.Color22 = formatColor(settings.SeriesColors("PID 1 Current SP"))
-            If settings.SeriesColors.ContainsKey("PID 2 Current SP") Then setupInfo.Color23 = formatColor(settings.SeriesColors("PID 2 Current SP"))
-            If settings.SeriesColors.ContainsKey("PID 3 Current SP") Then setupInfo.Color24 = formatColor(settings.SeriesColors("PID 3 Current SP"))
-            If settings.SeriesColors.ContainsKey("PID 4 Current SP") Then setupInfo.Color25 = formatColor(settings.SeriesColors("PID 4 Current SP"))
+            ' Save cascade PID setpoints (25-28) - reused from analog inputs
+            If settings.SeriesColors.ContainsKey("PID 1 Current SP") Then setupInfo.Color25 = formatColor(settings.SeriesColors("PID 1 Current SP"))
+            If settings.SeriesColors.ContainsKey("PID 2 Current SP") Then setupInfo.Color26 = formatColor(settings.SeriesColors("PID 2 Current SP"))
+            If settings.SeriesColors.ContainsKey("PID 3 Current SP") Then setupInfo.Color27 = formatColor(settings.SeriesColors("PID 3 Current SP"))
+            If settings.SeriesColors.ContainsKey("PID 4 Current SP") Then setupInfo.Color28 = formatColor(settings.SeriesColors("PID 4 Current SP"))
 
-            If settings.SeriesColors.ContainsKey("Current Setpoint 2") Then setupInfo.Color26 = formatColor(settings.SeriesColors("Current Setpoint 2"))
-            If settings.SeriesColors.ContainsKey("High Band") Then setupInfo.Color27 = formatColor(settings.SeriesColors("High Band"))
-            If settings.SeriesColors.ContainsKey("Low Band") Then setupInfo.Color28 = formatColor(settings.SeriesColors("Low Band"))
-
-            '--- Band 2
-            If settings.SeriesColors.ContainsKey("High Band 2") Then setupInfo.Color1 = formatColor(settings.SeriesColors("High Band 2"))
-            If settings.SeriesColors.ContainsKey("Low Band 2") Then setupInfo.Color3 = formatColor(settings.SeriesColors("Low Band 2"))
+            If settings.SeriesColors.ContainsKey("Current Setpoint 2") Then setupInfo.Color24 = formatColor(settings.SeriesColors("Current Setpoint 2"))
+            If settings.SeriesColors.ContainsKey("High Band") Then setupInfo.Color7 = formatColor(settings.SeriesColors("High Band"))
+            If settings.SeriesColors.ContainsKey("Low Band") Then setupInfo.Color8 = formatColor(settings.SeriesColors("Low Band"))
 
             '--- Analog group
             If settings.SeriesColors.ContainsKey("Analog 11") Then setupInfo.AInColor11 = formatColor(settings.SeriesColors("Analog 11"))

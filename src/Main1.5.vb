@@ -185,8 +185,8 @@ Partial Public Class Main1
             ' and the Limit colours (Color16 onwards), so renumbering one group moves another.
             ChartManager.RegisterSeries("Current Setpoint", ColorStringToChartInt(CStr(SetupInfoTemp.Color15)), 0, "") ' PID1 uses Color15
             ChartManager.RegisterSeries("Current Setpoint 2", ColorStringToChartInt(CStr(SetupInfoTemp.Color26)), 0, "")
-            ChartManager.RegisterSeries("High Band", ColorStringToChartInt(CStr(SetupInfoTemp.Color27)), 0, "")
-            ChartManager.RegisterSeries("Low Band", ColorStringToChartInt(CStr(SetupInfoTemp.Color28)), 0, "")
+            ChartManager.RegisterSeries("High Band", ColorStringToChartInt(CStr(SetupInfoTemp.Color7)), 0, "")
+            ChartManager.RegisterSeries("Low Band", ColorStringToChartInt(CStr(SetupInfoTemp.Color8)), 0, "")
 
             ' Register analog series (up to 64)
             For i = 1 To 64

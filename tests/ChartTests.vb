@@ -197,22 +197,36 @@ Public Class ChartTests
         Assert.StartsWith("%PDF", File.ReadAllText(pdf))
     End Sub
 
-    ' Graph Setup's appearance (the chart title) is applied to the trend and kept in the controller's settings file,
-    ' which the panel reads at the next start; Graph Setup opened again shows it.
+    ' Graph Setup's appearance (the chart title, the Vivid pens, the grid off) is applied to the trend and kept in the
+    ' controller's settings file, which the panel reads at the next start: the black title as black (not the swatch
+    ' the dialog's theme pass repainted), each pen in its own slot (PID 1 Current SP where the start reads it, Zone 1
+    ' not overwritten by the second band); the chart's ticks keep the grid off; Graph Setup opened again shows them.
     <Fact>
     Public Sub ChartCustomizationIsKeptWithTheController()
         Dim panel = Ready()
         WithDialog(Of ChartCustomizationDialog)(Sub() Choose(panel, "GraphSetupMenuItem"),
             Sub(d)
                 C(Of TextBox)(d, "txtChartTitle").Text = "Cure Oven Trend"
+                C(Of CheckBox)(d, "chkShowGrid").Checked = False
+                ShowTab(d, "tabParameters")
+                C(Of TabPage)(d, "tabParameters").Controls.OfType(Of GroupBox).SelectMany(Function(g) g.Controls.OfType(Of Button)).First(Function(x) x.Text = "Vivid").PerformClick()
                 C(Of Button)(d, "btnOK").PerformClick()
             End Sub)
-        Assert.Contains("Cure Oven Trend", File.ReadAllText(Path.Combine(SettingsFolder, "SettingsWELVIMEX1.XML")))
+        Dim saved = File.ReadAllText(Path.Combine(SettingsFolder, "SettingsWELVIMEX1.XML"))
+        Assert.Contains("Cure Oven Trend", saved)
+        Assert.Contains(">#F06595</Color25>", saved)
+        Assert.Contains(">#FF6B6B</Color1>", saved)
+        Assert.Contains(">Black</ChartTitleColor>", saved)
+        Pump(9)
+        Assert.False(panel.ChartManager.ShowGrid)
+        Dim shown = ""
         WithDialog(Of ChartCustomizationDialog)(Sub() Choose(panel, "GraphSetupMenuItem"),
             Sub(d)
-                Assert.Equal("Cure Oven Trend", C(Of TextBox)(d, "txtChartTitle").Text)
+                shown = String.Join(" ", C(Of TextBox)(d, "txtChartTitle").Text, C(Of CheckBox)(d, "chkShowGrid").Checked, C(Of Button)(d, "btnChartTitleColor").BackColor.ToArgb().ToString("X8"),
+                    CInt(C(Of DataGridView)(d, "dgvParameters").Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("colInternalName").Value) = "PID 1 Current SP").Tag).ToString("X6"))
                 C(Of Button)(d, "btnCancel").PerformClick()
             End Sub)
+        Assert.Equal("Cure Oven Trend False FF000000 F06595", shown)
     End Sub
 
     ' Historical Data Viewer over the readings logged: the session is listed and loaded (DataLog readings), exported
