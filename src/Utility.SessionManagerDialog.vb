@@ -54,6 +54,10 @@ Public Class SessionManagerDialog
 
         ' Initialize UI
         InitializeComponent()
+        CreateDiskSpacePanel(pnlInfo)
+        AddHandler txtSearch.TextChanged, AddressOf txtSearch_TextChanged
+        AddHandler cboSortBy.SelectedIndexChanged, AddressOf cboSortBy_Changed
+        AddHandler chkSelectAll.CheckedChanged, AddressOf chkSelectAll_Changed
         ' Fills the grid right away so the dialog opens populated; this needs the controls that
         ' InitializeComponent has just created.
         LoadSessionData()
