@@ -55,17 +55,26 @@ Friend Module Oven
     ' Clicks what opens a modal dialog and fills the dialog once it shows (the click returns when it closes).
     Public Sub WithDialog(Of T As Form)(click As Action, fill As Action(Of T), Optional typeName As String = Nothing)
         Dim filled = False
+        ' A failed assertion in the fill closes the dialog and fails the test once the click returns (in the timer's
+        ' tick the program's own thread exception handler would take it).
+        Dim failure As Exception = Nothing
         Dim watch As New Timer With {.Interval = 50}
         AddHandler watch.Tick, Sub()
                                    Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) typeName Is Nothing OrElse x.GetType().Name = typeName)
                                    If filled OrElse f Is Nothing OrElse Not f.Visible Then Return
                                    filled = True
-                                   fill(f)
+                                   Try
+                                       fill(f)
+                                   Catch ex As Exception
+                                       failure = ex
+                                       f.Close()
+                                   End Try
                                End Sub
         watch.Start()
         click()
         Assert.True(Person.WaitFor(Function() filled), GetType(T).Name & " did not show")
         watch.Dispose()
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
         Pump(0.5)
     End Sub
 
