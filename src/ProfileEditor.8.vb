@@ -370,8 +370,9 @@ Partial Public Class ProfileEditor
                             ' then only those named by PV1Number to PV4Number are shown, so this
                             ' layout does not depend on the previous step. Example: PV1Number 1,
                             ' PV2Number 3, PV3Number 0 and PV4Number 0 leave groups 1 and 3
-                            ' visible and groups 2 and 4 hidden.
-                            If SetupInfoTemp.F4ChannelNumber = 0 Then
+                            ' visible and groups 2 and 4 hidden. Off line the groups stay as the
+                            ' step type's off-line rule shows them.
+                            If SetupInfoTemp.F4ChannelNumber = 0 AndAlso OffLineEditorFlag = False Then
                                 ControlGrpBx1.Visible = False
                                 ControlGrpBx2.Visible = False
                                 ControlGrpBx3.Visible = False
@@ -762,7 +763,7 @@ Partial Public Class ProfileEditor
                             ' As in Ramp Time, F4ChannelNumber 0 resets all four control groups
                             ' and then shows only those named by the PV numbers. For example,
                             ' PV1Number 2 with the other three at 0 leaves only group 2 visible.
-                            If SetupInfoTemp.F4ChannelNumber = 0 Then
+                            If SetupInfoTemp.F4ChannelNumber = 0 AndAlso OffLineEditorFlag = False Then
                                 ControlGrpBx1.Visible = False
                                 ControlGrpBx2.Visible = False
                                 ControlGrpBx3.Visible = False
@@ -1078,7 +1079,7 @@ Partial Public Class ProfileEditor
 
                             ' F4ChannelNumber 0 resets the control groups and reapplies the PV
                             ' mapping, as in the ramp cases.
-                            If SetupInfoTemp.F4ChannelNumber = 0 Then
+                            If SetupInfoTemp.F4ChannelNumber = 0 AndAlso OffLineEditorFlag = False Then
                                 ControlGrpBx1.Visible = False
                                 ControlGrpBx2.Visible = False
                                 ControlGrpBx3.Visible = False

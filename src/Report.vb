@@ -811,7 +811,9 @@ Public Class Report
                 End If
 
                 ' With ReportCkBx set, SavePDFFlag is set before PerformClick, so it is already in
-                ' place when the click is raised. Otherwise the flag is cleared.
+                ' place when the click is raised. Otherwise the flag is cleared. Save As PDF is still
+                ' greyed here: the PDF is written by the chart timer's click (ReportGoFlag) once the
+                ' report is shown.
                 If ReportSettingsTemp.ReportCkBx = True Then
                     MainStartup.SavePDFFlag = True
                     PDFBtn.PerformClick()
@@ -846,6 +848,52 @@ Public Class Report
         End Try
 
 
+    End Sub
+
+    ''' <summary>
+    ''' Save As PDF is greyed until the report is on screen, where its texts have their places.
+    ''' </summary>
+    Private Sub Report_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        PDFBtn.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Save As PDF: the report's shown texts at their places on one page. The report opened at a
+    ''' profile's end (ReportFlag, with automatic saving on) goes to the report folder of the
+    ''' settings, ProcessView\Reports when none is set; otherwise the save dialog asks for the file.
+    ''' </summary>
+    Private Sub PDFBtn_Click(sender As Object, e As EventArgs) Handles PDFBtn.Click
+        Try
+            Dim SaveFilePath As String = "Report_" & SetupInfoTemp.WelvimexName & "_" & Date.Now.ToString("yyyyMMdd_HHmmss") & ".pdf"
+            If ReportSettingsTemp.ReportCkBx AndAlso ControlMain.ReportFlag Then
+                Dim ReportPath As String = ReportSettingsTemp.PDFReportFolder
+                If String.IsNullOrEmpty(ReportPath) Then ReportPath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Reports")
+                Directory.CreateDirectory(ReportPath)
+                SaveFilePath = Path.Combine(ReportPath, SaveFilePath)
+                ControlMain.ReportFlag = False
+            Else
+                SaveFD.Filter = "PDF Files (*.pdf)|*.pdf"
+                SaveFD.FileName = SaveFilePath
+                If SaveFD.ShowDialog() <> DialogResult.OK Then Return
+                SaveFilePath = SaveFD.FileName
+            End If
+
+            Dim page As New XYChart(ClientSize.Width, ClientSize.Height)
+            page.setPlotArea(-1, -1, 0, 0)
+            Dim parents As New Stack(Of Control)({Me})
+            Do While parents.Count > 0
+                For Each item As Control In parents.Pop().Controls
+                    If item.Visible AndAlso (TypeOf item Is Label OrElse TypeOf item Is TextBoxBase) Then
+                        Dim at As Point = PointToClient(item.PointToScreen(Point.Empty))
+                        page.addText(at.X, at.Y, item.Text, "Arial", item.Font.SizeInPoints)
+                    End If
+                    parents.Push(item)
+                Next
+            Loop
+            page.makeChart(SaveFilePath)
+        Catch ex As Exception
+            MessageBox.Show("PDF error: " & ex.Message)
+        End Try
     End Sub
 
     ''' <summary>

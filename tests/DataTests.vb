@@ -167,7 +167,8 @@ Public Class DataTests
     End Sub
 
     ' With reports on (Configure Report) and data logging during the profile (Setup Data Logging), the profile's run
-    ' starts a data log at its second step, and its end closes the log and shows the controller's report.
+    ' starts a data log at its second step, and its end closes the log and shows the controller's report, saved as PDF
+    ' into the report folder.
     <Fact>
     Public Sub ProfileEndShowsTheControllersReport()
         Dim panel = Ready()
@@ -193,6 +194,9 @@ Public Class DataTests
         Assert.True(Person.WaitFor(Function() report.Visible, 40), String.Join("|", Sue.Said))
         Assert.Equal("Cure Oven A", C(Of Label)(report, "TitleLbl1").Text)
         Assert.Contains("End of Datalog File", File.ReadAllText(C(Of Label)(Forms(Of ViewData)("IViewData1"), "FileLbl").Text))
+        Dim reports = Path.Combine(Path.GetDirectoryName(SettingsFolder), "Reports")
+        Assert.True(Person.WaitFor(Function() Directory.Exists(reports) AndAlso Directory.GetFiles(reports, "*.pdf").Length > 0, 20))
+        Assert.Contains("(Cure Oven A)", File.ReadAllText(Directory.GetFiles(reports, "*.pdf").Single()))
         report.Close()
         Controller.Register(1, 16568) = 251
     End Sub

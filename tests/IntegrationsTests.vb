@@ -175,7 +175,7 @@ Public Class IntegrationsTests
     End Function
 
     ' Job 2: the Web Server dialog moves the pages to the port typed there; / lists the controllers and /data their
-    ' process values.
+    ' process values and setpoints, as the controller reads them.
     <Fact>
     Public Sub WebPagesListTheControllersAndTheirValuesOnThePortSet()
         Dim main = Started()
@@ -186,8 +186,16 @@ Public Class IntegrationsTests
         Dim controllers = Fetch("http://localhost:50123/")
         Assert.Contains("<td>Oven A</td>", controllers)
         Assert.Contains("<td>" & Address & "</td>", controllers)
-        Dim values = Fetch("http://localhost:50123/data")
-        Assert.Matches("<tr><td>Oven A</td>(<td>[^<]*</td>)*<td>[^<]+=[^<]*</td>", values)
+        ' Loop 1 reads 151.5 (a float, low word first).
+        Dim words = BitConverter.GetBytes(151.5F)
+        Oven.Register(1, 4180) = BitConverter.ToUInt16(words, 0)
+        Oven.Register(1, 4181) = BitConverter.ToUInt16(words, 2)
+        Dim values As String = ""
+        Assert.True(Person.WaitFor(Function()
+                                       values = Fetch("http://localhost:50123/data")
+                                       Return values.Contains("=151.5")
+                                   End Function, 30), values)
+        Assert.Matches("<tr><td>Oven A</td><td>[^<]+ SP=[^<]+</td><td>[^<]*</td><td>[^<]+=151\.5[^<]*</td>", values)
     End Sub
 
     ' Job 3: Remote PC connects to the broker on this machine; the names and a loop's mode set in the Control window

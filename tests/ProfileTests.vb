@@ -251,7 +251,8 @@ Public Class ProfileTests
     End Function
 
     ' The off-line Profile Editor (main menu): a profile of three steps exported to a file and to Excel, then imported
-    ' back with each step's own values; a minute of 75 is refused and lands in no step.
+    ' back with each step's own values, the ramp step's setpoint box shown when it is picked; a minute of 75 is refused
+    ' and lands in no step.
     <Fact>
     Public Sub OffLineProfileIsExportedToFileAndExcelAndImportedBack()
         InDialog(Of ProfileEditSelection)(Function(f)
@@ -299,6 +300,7 @@ Public Class ProfileTests
         Assert.Equal("1 0", shown().Substring(shown().IndexOf(" "c) + 1))
         steps.SelectedIndex = 0
         Assert.Equal("250.00 2 30", shown())
+        Assert.True(Person.C(Of TextBox)(editor, "SP1TxBx").Visible)
         Click(editor, "ReturnBtn")
     End Sub
 End Class
