@@ -486,9 +486,10 @@ Partial Public Class Main1
             End If
 
             ' The steps run in a fixed order: stop the logging display, FTP the log file, set the
-            ' graph buttons, upload to the database, then decide whether the trend freezes.
+            ' graph buttons, upload to the database, then decide whether the trend freezes. A log
+            ' the data timer still has to end is sent once it is ended (ProcessDataLoggingEnd).
             HandleDataLoggingShutdown()
-            HandleFTPUpload()
+            If Not (DataTimer.Enabled AndAlso ShouldStopDataLogging()) Then HandleFTPUpload()
             HandleGraphModeActions(status)
             HandleDatabaseUpload()
             HandleTrendFreezing()
@@ -498,7 +499,10 @@ Partial Public Class Main1
     Private Sub HandleDataLoggingShutdown()
         If DataLogSettingsTemp.DataLogProfCkBx AndAlso (EnableLbl.Text.Contains("ON") OrElse EnableLbl.ForeColor = Color.Green) Then
             ' This writes an unpadded "OFF", unlike the " OFF " that DisableDataLogging sets. Only
-            ' the label and icons change here; DataLogInit is left as it was.
+            ' the label, the icons and a pending autostart (a Running seen at step type 0) change
+            ' here; DataLogInit is left as it was. The autostart goes with the log: the step number
+            ' shown again after ResetStepInformation would switch it back on (StepNumber_TextChanged).
+            AutoStartStep = False
             EnableLbl.Text = "OFF"
             EnableLbl.ForeColor = Color.Gray
             EnableLbl.BackColor = Color.Transparent

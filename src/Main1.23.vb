@@ -410,6 +410,8 @@ Partial Public Class Main1
 
             ProcessEncryption()
 
+            HandleFTPUpload()
+
             ShowReportsIfNeeded()
 
             ' lineNumber is 5 by now, so a failure while printing or making the PDF reports that

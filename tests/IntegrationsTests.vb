@@ -355,6 +355,7 @@ Public Class IntegrationsTests
             Oven.Register(1, 16568) = 252 ' completed
             Assert.True(Person.WaitFor(Function() ftp.Files.Count > 0, 40), String.Join("|", User.Said))
             Assert.Contains("Date,Time,", ftp.Files.First().Value)
+            Assert.Contains("End of Datalog File", ftp.Files.First().Value)
             Assert.DoesNotContain(User.Said.Skip(heard), Function(m) m.Contains("FTP Upload"))
             Oven.Register(1, 16568) = 251
             Assert.True(Person.WaitFor(Function() status.Text = "Idle", 20), status.Text)
