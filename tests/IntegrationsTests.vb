@@ -190,6 +190,42 @@ Public Class IntegrationsTests
         Assert.Matches("<tr><td>Oven A</td>(<td>[^<]*</td>)*<td>[^<]+=[^<]*</td>", values)
     End Sub
 
+    ' A new user's web port (the Web Server dialog's 50001, never changed) is kept across a mail server profile saved
+    ' in Settings > Servers... and a restart: the next start reads the settings saved (My.Settings read again).
+    <Fact>
+    Public Sub WebPortIsKeptAcrossAMailProfileSaveAndARestart()
+        Dim main = Started()
+        ' No settings saved yet, as for a new user (Mono keeps them in the local data folder under the tests' name).
+        Dim saved = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "ProfileUtility.Tests")
+        If Directory.Exists(saved) Then Directory.Delete(saved, True)
+        Dim settings = CType(GetType(MainStartup).Assembly.GetType("Profile.Utility.My.MySettings").GetProperty("Default").GetValue(Nothing), System.Configuration.ApplicationSettingsBase)
+        settings.Reload()
+        ' The Web Server dialog looked at (it reads the port, as the start does) and closed.
+        Person.Choose(main, "WebServerMenuItem")
+        Person.Forms(Of WebServer)("WebServer").Close()
+        Person.Choose(main, "EmailMenuItem")
+        Dim notices = Person.Forms(Of Email1)("Email1")
+        notices.BeginInvoke(Sub()
+                                Dim servers = Application.OpenForms.OfType(Of Emailaddr)().First()
+                                Person.C(Of Button)(servers, "CreateServerBtn").PerformClick()
+                                Person.C(Of TextBox)(servers, "ServerNameTxBx").Text = "Shift"
+                                Person.C(Of TextBox)(servers, "Smtp").Text = "127.0.0.4"
+                                Person.C(Of TextBox)(servers, "email").Text = "shift@localhost"
+                                Person.C(Of TextBox)(servers, "PasswordTxBx").Text = "Shift#pw"
+                                Person.C(Of TextBox)(servers, "PortTxBx").Text = "25"
+                                Person.C(Of Button)(servers, "btn_save").PerformClick()
+                                servers.Close()
+                            End Sub)
+        Person.C(Of Button)(notices, "ServersBtn").PerformClick()
+        Person.C(Of Button)(notices, "ReturnBtn").PerformClick()
+        settings.Reload() ' the restart
+        Person.Choose(main, "WebServerMenuItem")
+        Dim dialog = Person.Forms(Of WebServer)("WebServer")
+        Assert.Equal("50001", Person.C(Of TextBox)(dialog, "PortTxBx").Text)
+        Person.C(Of Button)(dialog, "ExitButton").PerformClick()
+        Assert.Contains("<td>Oven A</td>", Fetch("http://localhost:50001/"))
+    End Sub
+
     ' Job 3: Remote PC connects to the broker on this machine; the names and a loop's mode set in the Control window
     ' are published, and a remote start and stop reach the oven's panel and the controller.
     <Fact>

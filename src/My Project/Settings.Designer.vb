@@ -30,9 +30,9 @@ Namespace My
         <Global.System.Configuration.UserScopedSettingAttribute(),
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("50001")>
-        Public Property Port() As String
+        Public Property Port() As Integer
             Get
-                Return CType(Me("Port"), String)
+                Return CType(Me("Port"), Integer)
             End Get
             Set
                 Me("Port") = Value
