@@ -326,7 +326,10 @@ Partial Public Class Main1
 
                         If MainStartup.CommsPopUpFlag = False Then
                             ' With the flag clear the popup form is shown. With it set, the outage
-                            ' is appended to the popup's grid as a red Off-Line row instead.
+                            ' is appended to the popup's grid as a red Off-Line row instead. A popup
+                            ' left open after an earlier outage came back on line (which cleared the
+                            ' flag) is closed first: Show alone loads nothing, and sets no flag.
+                            CommsPopUp.Close()
                             CommsPopUp.Show()
                         Else
                             Dim statusValue As String = DateTime.Now.ToString("M/dd/yyyy HH:mm:ss tt")

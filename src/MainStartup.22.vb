@@ -1022,8 +1022,8 @@ Partial Public Class MainStartup
 
     ''' <summary>
     ''' Runs when the user is about to change tabs. If the controller tied to the current tab index
-    ''' is disabled and its address reads "Off Line", it switches the selection to NetworkTab
-    ''' instead. Exceptions, such as a missing grid column, are swallowed by the empty Catch.
+    ''' is disabled and its address reads "Off Line", the selection is refused. Exceptions, such as
+    ''' a missing grid column, are swallowed by the empty Catch.
     ''' </summary>
     Private Sub MainTab_Selecting(sender As Object, e As TabControlCancelEventArgs) Handles MainTab.Selecting
         Try
@@ -1039,9 +1039,9 @@ Partial Public Class MainStartup
                 ' selectable.
                 If DataGridView1.Rows(CurrentTab - 1).Cells("Enabled").Value = False And DataGridView1.Rows(CurrentTab - 1).Cells("NetworkAddress").Value = "Off Line" And DataGridView1.Rows(CurrentTab - 1).Cells("NetworkAddress").Value <> "" Then
 
-                    ' Assigning SelectedTab moves the user to the network overview instead of the
-                    ' offline controller's page.
-                    MainTab.SelectedTab = NetworkTab
+                    ' Refused rather than moved to NetworkTab from inside this event: under Mono the
+                    ' selection under way then shows the offline page below the Network View header.
+                    e.Cancel = True
                 End If
             End If
         Catch ex As Exception

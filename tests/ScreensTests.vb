@@ -110,7 +110,8 @@ Public Class PanelsTests
     End Function
 
     ' The panel follows the WELVIMEX's registers; when the controller stops answering its tab goes off line
-    ' (disabled, its menus with it), and when it answers again the tab comes back on line.
+    ' (disabled, its menus with it), and when it answers again the tab comes back on line. So too a second time, watched
+    ' from the Network View with the Communication Log still open: the Network View shows its own page throughout.
     <Fact>
     Public Sub LiveValuesFollowTheControllerAndItsLinkGoesOffLineAndBack()
         Dim oven = Panel(1)
@@ -127,6 +128,16 @@ Public Class PanelsTests
         Assert.True(Person.WaitFor(Function() tab().Text = "Oven A" AndAlso tab().Enabled, 90), tab().Text)
         Assert.Equal("21 OK", status.Text)
         Assert.True(Person.C(Of ToolStripMenuItem)(Panel(1), "ControlMenuItem").Enabled)
+        Dim tabs = Person.C(Of TabControl)(Plant.Main, "MainTab")
+        tabs.SelectedIndex = 0
+        Assert.NotNull(Person.Open(Of CommsPopUp)())
+        Plant.Oven.Stop()
+        Assert.True(Person.WaitFor(Function() Not tab().Enabled, 40), tab().Text)
+        Assert.True(tabs.TabPages(0).Visible And Not tab().Visible)
+        Plant.Oven.Start()
+        SetFloat(Plant.Oven, 4180, 152.5F)
+        Assert.True(Person.WaitFor(Function() tab().Text = "Oven A" AndAlso tab().Enabled AndAlso zone.Text.StartsWith("152.5"), 90), tab().Text)
+        Assert.True(tabs.TabPages(0).Visible And Not tab().Visible)
     End Sub
 
     <Fact>
