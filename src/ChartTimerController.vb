@@ -506,9 +506,9 @@ Public Class ChartTimerController
                     _main1.LastRunState = _main1.RunState
                 Case 3 ' "Pause"
                     If profileStatus <> "Paused" Then
+                        _main1.RemotePauseFlag = True
                         SafeButtonClick(_main1.ButtonPauseProfile)
                         _main1.LastRunState = 3
-                        _main1.RemotePauseFlag = True
                     End If
                 Case 5 ' "Stop"
                     If profileStatus = "Running" Then

@@ -15,10 +15,9 @@ Partial Public Class Main1
 
         Try
             If ButtonPauseProfile.Text = "PAUSE" Then   ' Are we pausing?
-                Dim yn As DialogResult
-                ' Only a local pause with StopNumber 0 asks for confirmation. Otherwise yn keeps
-                ' its default (None), so a remote pause with StopNumber 0 only clears
-                ' RemotePauseFlag and writes nothing.
+                Dim yn As DialogResult = Windows.Forms.DialogResult.Yes
+                ' Only a local pause with StopNumber 0 asks for confirmation. Otherwise yn stays
+                ' Yes, so a remote pause goes ahead and clears RemotePauseFlag.
                 If (RemotePauseFlag = False) And (MainStartup.StopNumber = 0) Then
                     yn = MessageBox.Show("Are you sure you want to pause the Profile?", "Pause Profile", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
                 Else

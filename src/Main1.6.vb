@@ -405,6 +405,31 @@ Partial Public Class Main1
 
     Private Sub ProcessRunStateChanges(profileStatus As String)
         Try
+            ' A remote mode (CMode<loop>) for this controller clicks that loop's Auto, Manual or Off button in its Control
+            ' window, as the operator does (not while its menu is greyed), unless the loop shows that mode already. The
+            ' message that click publishes comes back next, and is passed over.
+            Static modeClicked As Integer = -1
+            If MainStartup.ControlModeNumber <> 0 AndAlso Me.Name = "ControlMain" & MainStartup.ControlNumber Then
+                Dim modeLoop = MainStartup.ControlModeNumber - 1
+                Dim request = modeLoop * 3 + MainStartup.ControlMode
+                MainStartup.ControlModeNumber = 0
+                Dim echo = (request = modeClicked)
+                modeClicked = -1
+                If Not echo AndAlso ControlMenuItem.Enabled AndAlso {Control.Cmode1Label, Control.Cmode2Label, Control.CMode3Label, Control.CMode4Label}(modeLoop).Text <> {"Auto", "Manual", "Off"}(MainStartup.ControlMode) Then
+                    modeClicked = request
+                    ControlMenuItem.PerformClick()
+                    SafeButtonClick({Control.Auto1Btn, Control.Manual1Btn, Control.Off1Btn, Control.Auto2Btn, Control.Manual2Btn, Control.Off2Btn, Control.Auto3Btn, Control.Manual3Btn, Control.OffBtn3, Control.Auto4Btn, Control.Manual4Btn, Control.OffBtn4}(request))
+                End If
+            End If
+            ' A remote active profile (PAct) for this controller is picked in the panel's profile list.
+            If MainStartup.ActiveNumber <> 0 AndAlso Me.Name = "ControlMain" & MainStartup.ActiveNumber Then
+                MainStartup.ActiveNumber = 0
+                Dim index = ProfileCmBx.Items.Cast(Of Object).ToList().FindIndex(Function(p) p.ToString() = MainStartup.RemoteActiveProfile OrElse p.ToString().EndsWith(":" & MainStartup.RemoteActiveProfile))
+                If index >= 0 AndAlso index <> ProfileCmBx.SelectedIndex Then
+                    MainStartup.RemoteProfileFlag = True
+                    ProfileCmBx.SelectedIndex = index
+                End If
+            End If
             ' Only channel 0 follows remote commands, and only when RunState differs from the last
             ' command handled. Otherwise LastRunState is synced and nothing is clicked.
             If RunState = LastRunState OrElse SetupInfoTemp.F4ChannelNumber <> 0 Then
@@ -427,12 +452,12 @@ Partial Public Class Main1
 
                 Case 3 ' Pause Requested
                     If profileStatus <> "Paused" Then
-                        ' Trace: RunState 3 while Running clicks PAUSE once and sets LastRunState
-                        ' to 3 and RemotePauseFlag. On the next tick RunState equals LastRunState,
-                        ' so the method returns early.
+                        ' Trace: RunState 3 while Running raises RemotePauseFlag, so the click asks
+                        ' nothing, clicks PAUSE once and sets LastRunState to 3. On the next tick
+                        ' RunState equals LastRunState, so the method returns early.
+                        RemotePauseFlag = True
                         SafeButtonClick(Me.ButtonPauseProfile)
                         LastRunState = 3
-                        RemotePauseFlag = True
                     End If
 
                 Case 5 ' Control Stopped(finished), ready for new command
@@ -452,21 +477,22 @@ Partial Public Class Main1
 
     ''' <summary>
     ''' Clicks a button on the UI thread. Invoke marshals the call and waits when it comes from
-    ''' another thread. A Nothing button or any exception is ignored.
+    ''' another thread. A Nothing or disabled button or any exception is ignored; a button on a page
+    ''' not shown is clicked too (PerformClick would drop it).
     ''' </summary>
     Private Sub SafeButtonClick(ByVal button As Button)
         Dim localButton As Button = button ' Capture the button instance
 
         Try
             ' Check if the button variable is set (not "nothing")
-            If localButton Is Nothing Then
+            If localButton Is Nothing OrElse Not localButton.Enabled Then
                 Return
             End If
 
             If Me.InvokeRequired Then
-                Me.Invoke(New MethodInvoker(Sub() localButton.PerformClick()))
+                Me.Invoke(New MethodInvoker(Sub() InvokeOnClick(localButton, EventArgs.Empty)))
             Else
-                localButton.PerformClick()
+                InvokeOnClick(localButton, EventArgs.Empty)
             End If
         Catch ex As Exception
 

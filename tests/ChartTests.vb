@@ -27,9 +27,6 @@ Friend Module Oven
         Next
         Controller.Register(1, 16568) = 251 ' profile status Idle
         Dim main = Sue.Start()
-        ' A person looks at the new window a few seconds before adding (an add chosen within about four seconds
-        ' of the start saved no address).
-        Pump(6)
         Sue.AddWelvimex("127.0.0.1", "Oven A")
         Sue.AddUser("Sue Supervisor", "sue", "Oven#2026", "Supervisor")
         ' The panel is shown once before anyone logs in, as the start shows each panel (its first load sets the

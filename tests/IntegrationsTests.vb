@@ -32,11 +32,12 @@ Public Class IntegrationsTests
                 Oven.Register(1, 16886 + i) = CUShort(AscW("Cure"(i)))
             Next
             Oven.Register(1, 16568) = 251
+            For i = 0 To 3 ' profile 4, "Bake"
+                Oven.Register(1, 17006 + i) = CUShort(AscW("Bake"(i)))
+            Next
             Oven.Register(1, 4010) = 10
             Oven.Register(1, 4012) = 10
             Main = User.Start()
-            ' A person looks at the new window a few seconds before adding.
-            Person.Pump(6)
             User.AddWelvimex(Address, "Oven A")
             User.AddUser("Sue Visor", "sue", "Oven#2026", "Supervisor")
             ' The oven's tab chosen, so its panel polls, then the network view again.
@@ -243,10 +244,16 @@ Public Class IntegrationsTests
     End Sub
 
     ' Job 3: Remote PC connects to the broker on this machine; the names and a loop's mode set in the Control window
-    ' are published, and a remote start and stop reach the oven's panel and the controller.
+    ' are published, and a remote mode, active profile, start, pause and stop reach the oven's panel and the controller.
     <Fact>
     Public Sub RemotePcPublishesNamesAndModesAndTakesStartAndStop()
         Dim main = Started()
+        ' A remote PC on the same broker; a mode kept there from an earlier run is cleared first.
+        Dim remote = New MQTTnet.MqttFactory().CreateMqttClient()
+        Dim heard As New ConcurrentQueue(Of String)
+        remote.UseApplicationMessageReceivedHandler(Sub(e) heard.Enqueue(e.ApplicationMessage.Topic & "=" & Text.Encoding.UTF8.GetString(e.ApplicationMessage.Payload)))
+        remote.ConnectAsync(New MQTTnet.Client.Options.MqttClientOptionsBuilder().WithTcpServer("127.0.0.1", 1883).WithClientId("remote" & Guid.NewGuid().ToString("N")).Build()).Wait()
+        remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/CMode1").WithRetainFlag().Build()).Wait()
         Person.Choose(main, "RemotePCMenuItem")
         Dim setup = Person.Forms(Of MqttSetup)("MqttSetup")
         Person.C(Of TextBox)(setup, "ServerTxBx").Text = "127.0.0.1"
@@ -257,12 +264,6 @@ Public Class IntegrationsTests
         Person.C(Of Button)(setup, "TestBtn").PerformClick()
         Assert.Contains(User.Said, Function(m) m.Contains("Client is connected to server!"))
         setup.Close()
-
-        ' A remote PC on the same broker.
-        Dim remote = New MQTTnet.MqttFactory().CreateMqttClient()
-        Dim heard As New ConcurrentQueue(Of String)
-        remote.UseApplicationMessageReceivedHandler(Sub(e) heard.Enqueue(e.ApplicationMessage.Topic & "=" & Text.Encoding.UTF8.GetString(e.ApplicationMessage.Payload)))
-        remote.ConnectAsync(New MQTTnet.Client.Options.MqttClientOptionsBuilder().WithTcpServer("127.0.0.1", 1883).WithClientId("remote" & Guid.NewGuid().ToString("N")).Build()).Wait()
         remote.SubscribeAsync("WELVIMEX/#").Wait()
         Assert.True(Person.WaitFor(Function() heard.Contains("WELVIMEX/C1/NM=Oven A")), String.Join("|", heard))
 
@@ -274,17 +275,26 @@ Public Class IntegrationsTests
         Person.C(Of Button)(control, "Auto1Btn").PerformClick()
         Assert.Equal(10US, Oven.Register(1, 2730))
         Assert.True(Person.WaitFor(Function() heard.Contains("WELVIMEX/C1/CMode1=Auto")), String.Join("|", heard))
-        control.Close()
+        Person.C(Of Button)(control, "ReturnBtn").PerformClick()
 
-        ' Profile 1 chosen on the panel, then started and stopped from the remote PC.
-        Dim profiles = Person.C(Of ComboBox)(panel, "ProfileCmBx")
-        Person.Pick(profiles, 0)
-        remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/Start").WithPayload("True").WithAtLeastOnceQoS().Build()).Wait()
-        Assert.True(Person.WaitFor(Function() panel.RunState = 1))
+        ' From the remote PC: loop 1 to Off through the same window, profile 4 made active, then started, paused and
+        ' stopped (the stop once the controller reports the run: the panel's own start shows Running before that).
+        Dim send = Sub(topic As String, payload As String) remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/" & topic).WithPayload(payload).WithAtLeastOnceQoS().Build()).Wait()
+        send("CMode1", "Off")
+        Assert.True(Person.WaitFor(Function() Oven.Register(1, 2730) = 62US, 20), "the remote mode reached no register")
+        ' The operator's own choice passes over the next remote one (MainStartup.LocalProfileFlag): sent twice.
+        Person.Pick(Person.C(Of ComboBox)(panel, "ProfileCmBx"), 0)
+        send("PAct", "4#Bake")
+        send("PAct", "4#Bake")
+        Assert.True(Person.WaitFor(Function() Oven.Register(1, 16558) = 4US, 20), "the remote profile reached no register")
+        Assert.Equal("4:Bake", Person.C(Of ComboBox)(panel, "ProfileCmBx").SelectedItem)
+        send("Start", "True")
         Assert.True(Person.WaitFor(Function() Oven.Register(1, 16562) = 1782US, 20), "the remote start reached no register")
         Oven.Register(1, 16568) = 149 ' the controller runs it
-        Assert.True(Person.WaitFor(Function() Person.C(Of Label)(panel, "ProfileStatusValue1").Text = "Running", 20))
-        remote.PublishAsync(New MQTTnet.MqttApplicationMessageBuilder().WithTopic("WELVIMEX/C1/Stop").WithPayload("True").WithAtLeastOnceQoS().Build()).Wait()
+        Assert.True(Person.WaitFor(Function() CStr(Person.C(Of DataGridView)(main, "DataGridView1").Rows(0).Cells("ProfileStatus").Value) = "Running", 60))
+        send("Pause", "True") ' a question would be answered OK, not Yes, and nothing written
+        Assert.True(Person.WaitFor(Function() Oven.Register(1, 16566) = 146US, 20), "the remote pause reached no register")
+        send("Stop", "True")
         Assert.True(Person.WaitFor(Function() Oven.Register(1, 16566) = 148US, 20), "the remote stop reached no register")
         remote.DisconnectAsync().Wait()
         Person.C(Of TabControl)(main, "MainTab").SelectedIndex = 0

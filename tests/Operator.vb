@@ -105,7 +105,9 @@ Public Class Person
         If Not main.Visible Then
             main.Show()
             WaitFor(Function() main.Isloaded, 30)
-            Pump(1)
+            ' A person looks at the new window a few seconds before choosing (an add chosen within about four seconds
+            ' of the start saved no address, and the menus may still be greyed).
+            Pump(6)
         End If
         Return main
     End Function
