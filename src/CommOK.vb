@@ -10,10 +10,11 @@ Public Class CommOK
     ''' <summary>
     ''' Handles one successful reply from the Modbus control passed as AxMbaxp. LastSerialComs,
     ''' SerialComsFinished and EHandle are ByRef, so the caller keeps the current serial slot, the
-    ''' poll counter and the previous request handle from one reply to the next. ComError is ByVal,
-    ''' so changing it here does not reach the caller. The reply's request handle comes in e.handle.
+    ''' poll counter and the previous request handle from one reply to the next. ComError is ByRef
+    ''' too, so the caller's error flag is cleared once the connection is open again. The reply's
+    ''' request handle comes in e.handle.
     ''' </summary>
-    Public Shared Sub Values(ByVal AxMbaxp As AxMbaxp, ByVal ComError As Boolean, ByRef LastSerialComs As Integer, ByVal ComPortArray() As Integer, ByRef SerialComsFinished As Integer, e As _DMbaxpEvents_ResultOkEvent, ByVal ProfileTime As ProfileTimes, ByRef EHandle As Short)
+    Public Shared Sub Values(ByVal AxMbaxp As AxMbaxp, ByRef ComError As Boolean, ByRef LastSerialComs As Integer, ByVal ComPortArray() As Integer, ByRef SerialComsFinished As Integer, e As _DMbaxpEvents_ResultOkEvent, ByVal ProfileTime As ProfileTimes, ByRef EHandle As Short)
         ' Apart from ax, these locals start as Nothing and only hold objects if SelectForm.Used
         ' assigns them.
         Dim ax As New AxMbaxp           'These are dummy variables sent to prevent errors

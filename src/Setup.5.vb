@@ -32,6 +32,10 @@ Partial Public Class Setup
             ' Without a settings object, nothing is saved and only the loop check below decides
             ' whether the form closes.
             If SetupInfoTemp IsNot Nothing Then
+                ' The scan timer is stopped before anything is saved: its tick points ComPort and
+                ' SetupInfoTemp at the first slot without a settings file, which once this save
+                ' has written one is the next, empty slot.
+                WELVIMEXScanTimer.Enabled = False
                 Test17 = CShort(SetupInfoTemp.WelvimexNumber)
                 MainStartup.FirstTimeFlag2 = 1
                 ' SetupInfoTemp is passed to SelectForm.Used and then reassigned from this copy,

@@ -278,8 +278,9 @@ Namespace AxMBAXPLib
         Public Function UpdateEnable(handle As Integer) As Boolean
             SyncLock _requests
                 If _requests(handle) Is Nothing Then Return False
+                ' A request enabled again while enabled keeps its schedule; a newly enabled one is due at once.
+                If Not _requests(handle).Enabled Then _requests(handle).NextDue = DateTime.MinValue
                 _requests(handle).Enabled = True
-                _requests(handle).NextDue = DateTime.MinValue
                 If _poller Is Nothing Then
                     _poller = New Thread(AddressOf Poll) With {.IsBackground = True, .Name = "Mbaxp " & Name}
                     _poller.Start()

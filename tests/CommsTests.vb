@@ -149,7 +149,10 @@ Public Class CommsTests
         If Main Is Nothing Then
             EmptyDataFolder()
             Oven = Person.StandIn("127.0.0.75", "F4T1D1AAAAA1AAA")
+            ' Each box of the add read for six seconds, as a person reads "Setup Saved".
+            Sue.ReadFor = 6
             Sue.AddWelvimex("127.0.0.75", "Oven 9")
+            Sue.ReadFor = 0
             Sue.AddUser("Sue Supervisor", "sue", "Oven#2026", "Supervisor")
             Main = Sue.Start()
             Dim tabs = Person.C(Of TabControl)(Main, "MainTab")
@@ -205,6 +208,11 @@ Public Class CommsTests
         Using pm = Person.StandIn("127.0.0.9", ""), mct4 = Person.StandIn("127.0.0.83", ""), d4t = Person.StandIn("127.0.0.82", "D4T1-1234-5678A"), f4 = Person.StandIn("127.0.0.84", "")
             pm.Register(1, 1838) = 30US
             Dim main = Started()
+            ' The WELVIMEX add polls its own slot alone: the next one, still the serial link every slot starts as, has
+            ' reported no error (the add form's scan timer, ticking while "Setup Saved" was read, had pointed the add's
+            ' last steps at it).
+            Person.Pump(6)
+            Assert.False(MainStartup.ComError2, "the slot after Oven 9 was polled")
             Dim grid = Person.C(Of DataGridView)(main, "DataGridView1")
             Dim listed = Function(address As String) grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) CStr(r.Cells("NetworkAddress").Value) = address)
             Sue.AddPM("127.0.0.9", "PM 1")

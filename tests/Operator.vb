@@ -16,6 +16,9 @@ Public Class Person
     Public ReadOnly Said As New List(Of String)
     ' User name and password for the next Login window.
     Private ReadOnly Logins As New Queue(Of String())
+    ' Seconds a message box is read before it is answered, and when each open one was first seen.
+    Public ReadFor As Double
+    Private ReadOnly Seen As New Dictionary(Of Form, Date)
     Private WithEvents Poll As New Timer With {.Interval = 50}
 
     Public Sub New()
@@ -38,6 +41,9 @@ Public Class Person
                                   If f.Visible Then f.DialogResult = DialogResult.Cancel
                               End Sub)
             ElseIf f.GetType().Name.Contains("MessageBox") AndAlso f.Visible Then
+                If Not Seen.ContainsKey(f) Then Seen(f) = Date.Now
+                If (Date.Now - Seen(f)).TotalSeconds < ReadFor Then Continue For
+                Seen.Remove(f)
                 Said.Add(String.Join(" ", f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))))
                 f.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.OK)
             End If
