@@ -700,9 +700,9 @@ Public Class SessionManagerDialog
             Case 1 ' Date Oldest
                 dgvSessions.Sort(dgvSessions.Columns("StartDate"), System.ComponentModel.ListSortDirection.Ascending)
             Case 2 ' Size Largest
-                dgvSessions.Sort(dgvSessions.Columns("SizeMB"), System.ComponentModel.ListSortDirection.Descending)
+                dgvSessions.Sort(Comparer(Of DataGridViewRow).Create(Function(x, y) CDbl(y.Cells("SizeMB").Value).CompareTo(CDbl(x.Cells("SizeMB").Value))))
             Case 3 ' Size Smallest
-                dgvSessions.Sort(dgvSessions.Columns("SizeMB"), System.ComponentModel.ListSortDirection.Ascending)
+                dgvSessions.Sort(Comparer(Of DataGridViewRow).Create(Function(x, y) CDbl(x.Cells("SizeMB").Value).CompareTo(CDbl(y.Cells("SizeMB").Value))))
             Case 4 ' Name A-Z
                 dgvSessions.Sort(dgvSessions.Columns("SessionName"), System.ComponentModel.ListSortDirection.Ascending)
             Case 5 ' Name Z-A

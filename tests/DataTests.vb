@@ -32,8 +32,9 @@ Public Class DataTests
     End Function
 
     ' Setup Data Logging keeps every reading at the saved interval (2 s) in ProcessData.db: View Log Activity shows
-    ' them with the polled value, and Historical Data Viewer > Manage Sessions lists the session with its records, its
-    ' controls apart and readable, its search filtering the list.
+    ' them with the polled value, and Historical Data Viewer > Manage Sessions lists the session with its records (and
+    ' the newer, smaller one that unticking and ticking Enable Data Logging starts) by size either way, its controls
+    ' apart and readable, its search filtering the list.
     <Fact>
     Public Sub LoggedReadingsAtTheSavedIntervalShowInLogActivityAndTheSessionManager()
         Dim panel = Ready()
@@ -50,15 +51,28 @@ Public Class DataTests
         Dim times = rows.Take(5).Select(Function(r) Date.Parse(CStr(r.Cells("Timestamp").Value))).ToList()
         Assert.True(Enumerable.Range(0, times.Count - 1).Min(Function(i) Math.Abs((times(i) - times(i + 1)).TotalSeconds)) < 8)
         activity.Close()
+        WithDialog(Of DataLoggingConfigurationDialog)(Sub() Choose(panel, "SetupDataLoggingMenuItem"),
+            Sub(d)
+                ShowTab(d, "tabSession")
+                C(Of CheckBox)(d, "chkLogOnPowerOn").Checked = False
+                C(Of Button)(d, "btnApply").PerformClick()
+                C(Of CheckBox)(d, "chkLogOnPowerOn").Checked = True
+                C(Of Button)(d, "btnOK").PerformClick()
+            End Sub)
 
         Choose(panel, "HistoricalDataViewerMenuItem")
         Dim viewer = Open(Of HistoricalViewerForm)()
         ' What the window shows is read while it is open and checked once it is closed (the program's own handler takes
         ' what a dialog's timer tick throws).
-        Dim session = "", misplaced As New List(Of String), found = True
+        Dim session = "", misplaced As New List(Of String), found = True, largest, smallest As New List(Of Double)
         WithDialog(Of SessionManagerDialog)(Sub() C(Of Button)(viewer, "btnManageSessions").PerformClick(),
             Sub(d)
-                Dim listed = C(Of DataGridView)(d, "dgvSessions").Rows(0)
+                Dim table = C(Of DataGridView)(d, "dgvSessions"), sizes = Function() table.Rows.Cast(Of DataGridViewRow).Select(Function(r) CDbl(r.Cells("SizeMB").Value)).ToList()
+                C(Of ComboBox)(d, "cboSortBy").SelectedItem = "Size (Largest)"
+                largest = sizes()
+                Dim listed = table.Rows(0)
+                C(Of ComboBox)(d, "cboSortBy").SelectedItem = "Size (Smallest)"
+                smallest = sizes()
                 session = CStr(listed.Cells("SessionName").Value) & " " & CStr(listed.Cells("RecordCount").Value)
                 For Each box As Control In {d, C(Of Panel)(d, "pnlInfo"), C(Of Panel)(d, "pnlFilter"), C(Of Panel)(d, "pnlDeleteOld")}
                     Dim parts = box.Controls.Cast(Of Control).ToList()
@@ -69,6 +83,9 @@ Public Class DataTests
                 d.Close()
             End Sub)
         viewer.Close()
+        Assert.Equal(largest.OrderByDescending(Function(s) s), largest)
+        Assert.Equal(largest.OrderBy(Function(s) s), smallest)
+        Assert.True(largest.First() > largest.Last())
         Assert.StartsWith("Oven A_", session)
         Assert.True(CInt(session.Split(" "c).Last()) > 0)
         Assert.Empty(misplaced)
