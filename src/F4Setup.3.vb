@@ -1677,7 +1677,7 @@ Partial Public Class F4Setup
                     ' Copies the typed name into the settings. It is used for the web grid and the
                     ' tab caption below.
                     SetupInfoTemp.WelvimexName = F4NameTxtBx.Text
-                    ' WebGridView2 may not have a row at WELVIMEXRowNumber. Any exception is swallowed,
+                    ' StartPolling gave WebGridView2 the row at WELVIMEXRowNumber. Any exception is swallowed,
                     ' and the tab is still created.
                     Try
                         MainStartup.WebGridView2.Rows(CInt(SetupInfoTemp.WELVIMEXRowNumber)).Cells("ControllerName").Value = SetupInfoTemp.WelvimexName

@@ -103,26 +103,38 @@ Public Class ShellTests
         Next
     End Sub
 
-    ' A second controller is listed with its own tab; Remove Selected takes it off the network again.
+    ' A second controller is listed with its own tab, and so is each further one up to the seventh, the web pages' grid
+    ' (/data) naming each too; Remove Selected takes them off the network again.
     <Fact>
     Public Sub SecondControllerIsListedAndRemovedThroughItsMenu()
         Ready()
+        Dim names = {"Oven B", "Oven C", "Oven D", "Oven E", "Oven F", "Oven G"}
+        Dim ovens = names.Skip(1).Select(Function(n, i) StandIn("127.0.0." & (i + 13))).ToList()
         Using second = StandIn("127.0.0.2")
             Sue.LogIn("sue", "Oven#2026")
-            Sue.AddWelvimex("127.0.0.2", "Oven B")
+            For i = 0 To names.Length - 1
+                Sue.AddWelvimex(If(i = 0, "127.0.0.2", "127.0.0." & (i + 12)), names(i))
+            Next
             Dim tabs = C(Of TabControl)(Main, "MainTab").TabPages.Cast(Of TabPage)
-            Assert.Equal({"Oven A", "Oven B"}, tabs.Skip(1).Select(Function(p) p.Text))
+            Assert.Equal({"Oven A"}.Concat(names), tabs.Skip(1).Select(Function(p) p.Text))
             Assert.Equal("127.0.0.2", CStr(Row("Oven B").Cells("NetworkAddress").Value))
             Assert.Equal("Oven B", Saved(2).WelvimexName)
-            SelectRow("Oven B")
-            Sue.Answers.Enqueue(DialogResult.Yes)
-            Choose(Main, "RemoveWELVIMEXMenuItem")
-            Assert.False(File.Exists(Path.Combine(SettingsFolder, "SettingsWELVIMEX2.XML")))
-            Assert.Null(Row("Oven B"))
+            Assert.Equal("Oven G", Saved(7).WelvimexName)
+            Dim web = C(Of DataGridView)(Main, "WebGridView2").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("ControllerName").Value))
+            Assert.Equal({"Oven A"}.Concat(names), web.Where(Function(n) n <> ""))
+            For slot = 7 To 2 Step -1
+                SelectRow(names(slot - 2))
+                Sue.Answers.Enqueue(DialogResult.Yes)
+                Choose(Main, "RemoveWELVIMEXMenuItem")
+                Assert.False(File.Exists(Path.Combine(SettingsFolder, "SettingsWELVIMEX" & slot & ".XML")))
+                Assert.Null(Row(names(slot - 2)))
+            Next
             Assert.DoesNotContain(C(Of TabControl)(Main, "MainTab").TabPages.Cast(Of TabPage), Function(p) p.Text = "Oven B")
             Assert.NotNull(Row("Oven A"))
+            Assert.DoesNotContain(Sue.Said, Function(s) s.Contains("Web Grid Error"))
             Choose(Main, "LogoutMenuItem")
         End Using
+        ovens.ForEach(Sub(o) o.Dispose())
     End Sub
 
     ' Edit Communications moves a controller to another address: it is listed, saved and polled there.
