@@ -1,6 +1,8 @@
 Imports System.Reflection
 Imports System.Windows.Forms
 
+<Assembly: OnTheProgramsThread>
+
 ' A person at the program, for the tests: the program started as Program.Main starts it (the tests' process has no
 ' command-line arguments, see Runner.vb), its message boxes answered and kept, its keypad typed, controllers added
 ' through Add Controller, users made through Security and logged in through Login, each by the program's own menus
@@ -191,5 +193,18 @@ Public Class Person
     Public Sub LogIn(userName As String, password As String)
         Logins.Enqueue({userName, password})
         Choose(Start(), "LoginMenuItem1")
+    End Sub
+End Class
+
+' Under Program.Main the program's thread keeps the Windows Forms synchronization context its first form installed,
+' which brings each Await in the program back to that thread. Each test starts with none, and xunit's own context then
+' hands those continuations to its worker threads, where the program made its forms again (default instances are per
+' thread) beside the real ones; this gives each test the program's context.
+<AttributeUsage(AttributeTargets.Assembly)>
+Public Class OnTheProgramsThread
+    Inherits Xunit.Sdk.BeforeAfterTestAttribute
+
+    Public Overrides Sub Before(methodUnderTest As MethodInfo)
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
     End Sub
 End Class
