@@ -185,21 +185,16 @@ Partial Public Class MCT4Setup
     ''' <summary>
     ''' Picks the slot for the new unit, takes an IP address from the on-screen keyboard, stores it
     ''' on the control and in MainStartup.TempIPAddress, then runs the connection check. Any
-    ''' exception along the way, such as an empty grid with no row 0, ends in the Communication
-    ''' Error message.
+    ''' exception along the way ends in the Communication Error message.
     ''' </summary>
     Private Sub IPaddressBtn_Click(sender As Object, e As EventArgs) Handles IPaddressBtn.Click
         Try
             Dim NumF4ts As Short = MainStartup.DataGridView1.RowCount
-            Dim Temp As Short = 0
+            Dim Temp As Short = 1
 
-            ' An empty name in the first row marks a placeholder row, so the new unit reuses its
-            ' position. One placeholder row gives slot 1, while three named rows give slot 4.
-            If MainStartup.DataGridView1.Rows(0).Cells("WelvimexName").Value = "" Then
-                Temp = MainStartup.DataGridView1.RowCount
-            Else
-                Temp = MainStartup.DataGridView1.RowCount + 1
-            End If
+            ' The new unit takes the first slot without a settings file, the one the scan tick claims and the save
+            ' writes (a D4T takes a settings file but no network-view row, so the rows don't count the slots).
+            Do While File.Exists(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings\SettingsWELVIMEX" & Temp & ".XML")) : Temp += 1 : Loop
 
 
             ' Slot n maps to AxMbaxpn and, for slots 1–25, to SetupInfon as well; from slot 26 on

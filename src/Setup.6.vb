@@ -207,12 +207,10 @@ Partial Public Class Setup
     ''' </summary>
     Private Sub IPaddressBtn_Click(sender As Object, e As EventArgs) Handles IPaddressBtn.Click
         Try
-            Dim I As Short
-            I = MainStartup.DataGridView1.RowCount + 1
-            ' A first row with no name is the placeholder of a start with no controller listed: the
-            ' new controller takes its place, as in MCT4Setup. Otherwise it uses the slot one past
-            ' the current number of rows.
-            If I > 1 AndAlso MainStartup.DataGridView1.Rows(0).Cells("WelvimexName").Value = "" Then I -= 1
+            Dim I As Short = 1
+            ' The new controller takes the first slot without a settings file, the one the scan tick claims and the
+            ' save writes (a D4T takes a settings file but no network-view row, so the rows don't count the slots).
+            Do While File.Exists(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings\SettingsWELVIMEX" & I & ".XML")) : I += 1 : Loop
             Select Case I
                 Case 1
                     ComPort = MainStartup.AxMbaxp1

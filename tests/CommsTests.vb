@@ -205,7 +205,7 @@ Public Class CommsTests
     ' is saved but not listed), an F4 row naming its serial server and unit.
     <Fact>
     Public Sub ControllersOfEachFamilyAreAddedThroughTheirSetupForms()
-        Using pm = Person.StandIn("127.0.0.9", ""), mct4 = Person.StandIn("127.0.0.83", ""), d4t = Person.StandIn("127.0.0.82", "D4T1-1234-5678A"), f4 = Person.StandIn("127.0.0.84", "")
+        Using pm = Person.StandIn("127.0.0.9", ""), mct4 = Person.StandIn("127.0.0.83", ""), d4t = Person.StandIn("127.0.0.82", "D4T1-1234-5678A"), f4 = Person.StandIn("127.0.0.84", ""), oven = Person.StandIn("127.0.0.86")
             pm.Register(1, 1838) = 30US
             Dim main = Started()
             ' The WELVIMEX add polls its own slot alone: the next one, still the serial link every slot starts as, has
@@ -218,11 +218,17 @@ Public Class CommsTests
             Sue.AddPM("127.0.0.9", "PM 1")
             Assert.Contains(Sue.Said, Function(s) s.Contains("PM or RUI Connection Sucessful"))
             Assert.Equal(ChrW(176) & "F", Saved("127.0.0.9").Unit1)
+            ' A D4T takes a settings file but no network-view row: the add after it connects and reads on the slot it
+            ' saves (the MCT4's panel polled the serial link, the WELVIMEX saved no configuration).
+            Sue.AddD4T("127.0.0.82")
+            Assert.Equal(8, CInt(Saved("127.0.0.82").F4ChannelNumber))
             Sue.AddMCT4("127.0.0.83", "MCT4 1")
             Assert.Equal(20, CInt(Saved("127.0.0.83").F4ChannelNumber))
             Sue.AddF4("127.0.0.84", "F4 1")
+            Assert.False(MainStartup.ComError4, "MCT4 1 was polled on the serial link")
             Sue.AddD4T("127.0.0.82")
-            Assert.Equal(8, CInt(Saved("127.0.0.82").F4ChannelNumber))
+            Sue.AddWelvimex("127.0.0.86", "Oven 10")
+            Assert.Equal("6", Saved("127.0.0.86").WELVIMEXConfig)
             Assert.Equal({1, 1, 1}, {listed("127.0.0.9"), listed("127.0.0.83"), listed("Server #:127.0.0.84 .ID:1")})
             Assert.Equal(0, listed("127.0.0.82"))
             Assert.DoesNotContain(Sue.Said, Function(s) s.Contains("Already Exists") OrElse s.Contains("Communication Error"))
