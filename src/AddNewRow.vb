@@ -848,15 +848,13 @@ Public Class AddNewRow
     ''' pop-up is pending and the newest log row belongs to this controller.
     ''' </summary>
     Private Shared Sub AddComOK(ByRef SetupInfoTemp As SetupInfo)
-        ' The flag is cleared before the controller check. A call for a different controller
-        ' therefore uses up the pending notice without logging anything, and later calls do
-        ' nothing until the flag is set again.
+        ' The flag is cleared only by the controller the notice is for, so a refresh that reaches
+        ' an earlier slot first leaves it pending for the one that went off line.
         If MainStartup.CommsPopUpFlag = True Then
-            MainStartup.CommsPopUpFlag = False
             ' Compares against the newest row only, so an older off-line row for this controller
-            ' is never matched. An empty CommsDataTable gives index -1 and throws. Since the flag
-            ' is already cleared, that notice is lost.
+            ' is never matched. An empty CommsDataTable gives index -1 and throws.
             If MainStartup.CommsDataTable.Rows(MainStartup.CommsDataTable.Rows.Count - 1)("Controller") = SetupInfoTemp.WelvimexName Then
+                MainStartup.CommsPopUpFlag = False
                 Dim LogRow As DataRow = MainStartup.CommsDataTable.NewRow()
                 ' The pattern writes a 24-hour time followed by the AM/PM designator. The "/"
                 ' separators follow the current culture.

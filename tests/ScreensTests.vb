@@ -138,6 +138,16 @@ Public Class PanelsTests
         SetFloat(Plant.Oven, 4180, 152.5F)
         Assert.True(Person.WaitFor(Function() tab().Text = "Oven A" AndAlso tab().Enabled AndAlso zone.Text.StartsWith("152.5"), 90), tab().Text)
         Assert.True(tabs.TabPages(0).Visible And Not tab().Visible)
+        ' The PM's (a later slot) link back at once after its tab went off: the tab comes back on line, its panel live,
+        ' and the Communication Log says so.
+        Dim pmTab = CType(MainStartup.ControlMain2.Parent, TabPage)
+        Plant.Pm.Stop()
+        Assert.True(Person.WaitFor(Function() Not pmTab.Enabled, 40), pmTab.Text)
+        Plant.Pm.Start()
+        SetFloat(Plant.Pm, 360, 153)
+        Assert.True(Person.WaitFor(Function() pmTab.Enabled AndAlso Person.C(Of Label)(MainStartup.ControlMain2, "ZoneValue1").Text.StartsWith("153"), 90), pmTab.Text)
+        Dim log = MainStartup.CommsDataTable.Rows
+        Assert.Equal("PM B On-Line", log(log.Count - 1)("Controller") & " " & log(log.Count - 1)("Status"))
     End Sub
 
     <Fact>
