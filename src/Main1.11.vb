@@ -39,11 +39,6 @@ Partial Public Class Main1
         Try
             Chart.setLicenseCode("YOUR-CHARTDIRECTOR-LICENSE-CODE")
             Dim avaliableColors As ThemeManager.ThemeColors = ThemeManager.Colors
-            ' If the selected tab on the startup form is disabled, the load stops here and nothing
-            ' below runs, including the toggle array, timers and the logging service.
-            If My.Forms.MainStartup.MainTab.SelectedTab.Enabled = False Then
-                Exit Sub
-            End If
 
             ' Collapsible layout will be initialized in InitializeCollapsibleLayout()
             ' after all controls are properly positioned

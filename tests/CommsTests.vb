@@ -235,3 +235,27 @@ Public Class CommsTests
         End Using
     End Sub
 End Class
+
+' A later start with the controller file an earlier Add New WELVIMEX Online wrote (tests/data) and the oven off (in a
+' process of its own, as the program starts once a process).
+Public Class CommsStartTests
+    ' Its outage is logged and, once the oven is turned on, its tab, row and panel come back on line.
+    <Fact>
+    Public Sub ControllerOffAtTheStartComesBackOnLine()
+        EmptyDataFolder()
+        IO.Directory.CreateDirectory(Person.SettingsFolder)
+        For Each name In {"SettingsWELVIMEX1.XML", "SettingsF4TM.XML"}
+            IO.File.Copy(IO.Path.Combine(AppContext.BaseDirectory, "data", name), IO.Path.Combine(Person.SettingsFolder, name))
+        Next
+        Using user As New Person(), oven = Person.StandIn("127.0.0.1")
+            PresetFloat(oven, 4180, 151.0F)
+            oven.Stop()
+            Dim main = user.Start()
+            Assert.True(Person.WaitFor(Function() Person.Open(Of CommsPopUp)() IsNot Nothing, 90))
+            oven.Start()
+            Assert.True(Person.WaitFor(Function() MainStartup.WELVIMEX1.Enabled AndAlso Person.C(Of Label)(MainStartup.ControlMain1, "ZoneValue1").Text.StartsWith("151.0"), 30))
+            Assert.Equal("Oven A", MainStartup.WELVIMEX1.Text)
+            Assert.Equal("Oven A", CStr(Person.C(Of DataGridView)(main, "DataGridView1").Rows(0).Cells("WelvimexName").Value))
+        End Using
+    End Sub
+End Class
