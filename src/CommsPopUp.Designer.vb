@@ -72,6 +72,7 @@ Partial Class CommsPopUp
         DataGridViewCellStyle2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.ComLogDGV.RowsDefaultCellStyle = DataGridViewCellStyle2
+        Me.ComLogDGV.RowTemplate.Height = 26
         Me.ComLogDGV.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.ComLogDGV.Size = New System.Drawing.Size(706, 240)
         Me.ComLogDGV.TabIndex = 0

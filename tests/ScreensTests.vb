@@ -130,7 +130,8 @@ Public Class PanelsTests
         Assert.True(Person.C(Of ToolStripMenuItem)(Panel(1), "ControlMenuItem").Enabled)
         Dim tabs = Person.C(Of TabControl)(Plant.Main, "MainTab")
         tabs.SelectedIndex = 0
-        Assert.NotNull(Person.Open(Of CommsPopUp)())
+        Dim row = Person.C(Of DataGridView)(Person.Open(Of CommsPopUp)(), "ComLogDGV").Rows(0) ' tall enough to show its text
+        Assert.True(row.Height >= row.Cells(0).InheritedStyle.Font.Height + 4, row.Height.ToString()) ' the font, its margins, a border
         Plant.Oven.Stop()
         Assert.True(Person.WaitFor(Function() Not tab().Enabled, 40), tab().Text)
         Assert.True(tabs.TabPages(0).Visible And Not tab().Visible)
