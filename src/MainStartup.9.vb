@@ -1,4 +1,4 @@
-Imports System.Collections.Concurrent
+﻿Imports System.Collections.Concurrent
 Imports System.Configuration.ConfigurationManager
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
@@ -204,8 +204,9 @@ Partial Public Class MainStartup
         ' Populate.GridView runs.
         ConfigureUpdateRates()
         Populate.GridView()
-        ' With no controller listed, the menus take their no-controller state, as after the last removal.
-        If DataGridView1.Rows.Count = 0 OrElse (DataGridView1.Rows.Count = 1 And DataGridView1.Rows(0).Cells(0).Value = "") Then Display.FirstTimeMenus()
+        ' With no controller tab (a controller off line has a tab but a blank row), the menus take their no-controller
+        ' state, as after the last removal.
+        If MainTab.TabPages.Count = 1 Then Display.FirstTimeMenus()
         SetupInfoScan = GetSetupInfo.ReadFile(SetupInfoScan, "SettingsWELVIMEXScan.XML")
     End Sub
 

@@ -1,4 +1,4 @@
-Imports System.Drawing
+﻿Imports System.Drawing
 Imports System.Windows.Forms
 Imports AxMBAXPLib
 Imports ControllerStandIn
@@ -239,7 +239,8 @@ End Class
 ' A later start with the controller file an earlier Add New WELVIMEX Online wrote (tests/data) and the oven off (in a
 ' process of its own, as the program starts once a process).
 Public Class CommsStartTests
-    ' Its outage is logged and, once the oven is turned on, its tab, row and panel come back on line.
+    ' Its first user is made and logs in, its outage is logged and, once the oven is turned on, its tab, row and panel
+    ' come back on line.
     <Fact>
     Public Sub ControllerOffAtTheStartComesBackOnLine()
         EmptyDataFolder()
@@ -251,6 +252,9 @@ Public Class CommsStartTests
             PresetFloat(oven, 4180, 151.0F)
             oven.Stop()
             Dim main = user.Start()
+            user.AddUser("Sue Supervisor", "sue", "Oven#2026", "Supervisor") ' Security and Login stay offered
+            user.LogIn("sue", "Oven#2026")
+            Assert.Equal("Current User: sue", Person.C(Of ToolStripStatusLabel)(main, "UserLoginLbl").Text)
             Assert.True(Person.WaitFor(Function() Person.Open(Of CommsPopUp)() IsNot Nothing, 90))
             oven.Start()
             Assert.True(Person.WaitFor(Function() MainStartup.WELVIMEX1.Enabled AndAlso Person.C(Of Label)(MainStartup.ControlMain1, "ZoneValue1").Text.StartsWith("151.0"), 30))
