@@ -190,6 +190,8 @@ Public Class CommsTests
         Sue.Typed.Enqueue("123.5")
         Person.C(Of Button)(control, "SPBtn1").PerformClick()
         Dim bytes = BitConverter.GetBytes(123.5F)
+        ' The write may still be on its way when the click returns (its wait counts passes, not time).
+        Person.WaitFor(Function() Oven.Register(1, 2783) <> 0, 5)
         Assert.Equal({BitConverter.ToUInt16(bytes, 0), BitConverter.ToUInt16(bytes, 2)}, {Oven.Register(1, 2782), Oven.Register(1, 2783)})
         Person.Pick(Person.C(Of ComboBox)(control, "RampScaleCmboBx1"), 1)
         Person.Pick(Person.C(Of ComboBox)(control, "RampActionCmboBx1"), 2)
