@@ -1,4 +1,4 @@
-﻿Imports System.Collections.Concurrent
+Imports System.Collections.Concurrent
 Imports System.Configuration.ConfigurationManager
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
