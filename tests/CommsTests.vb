@@ -238,10 +238,11 @@ Public Class CommsTests
     End Sub
 End Class
 
-' A later start with the controller file an earlier Add New WELVIMEX Online wrote (tests/data) and the oven off (in a
-' process of its own, as the program starts once a process).
+' A later start with the controller files earlier Adds New WELVIMEX Online wrote (tests/data's for Oven A at 127.0.0.1,
+' the same made for Oven B at 127.0.0.2 in slot 2) and the last oven, Oven B, off (in a process of its own, as the
+' program starts once a process).
 Public Class CommsStartTests
-    ' Its first user is made and logs in, its outage is logged and, once the oven is turned on, its tab, row and panel
+    ' The first user is made and logs in, Oven B's outage is logged and, once it is turned on, its tab, row and panel
     ' come back on line.
     <Fact>
     Public Sub ControllerOffAtTheStartComesBackOnLine()
@@ -250,18 +251,29 @@ Public Class CommsStartTests
         For Each name In {"SettingsWELVIMEX1.XML", "SettingsF4TM.XML"}
             IO.File.Copy(IO.Path.Combine(AppContext.BaseDirectory, "data", name), IO.Path.Combine(Person.SettingsFolder, name))
         Next
-        Using user As New Person(), oven = Person.StandIn("127.0.0.1")
+        IO.File.WriteAllText(IO.Path.Combine(Person.SettingsFolder, "SettingsWELVIMEX2.XML"), IO.File.ReadAllText(IO.Path.Combine(Person.SettingsFolder, "SettingsWELVIMEX1.XML")).
+            Replace(">Oven A<", ">Oven B<").Replace(">127.0.0.1<", ">127.0.0.2<").Replace("<int>1</int>", "<int>2</int>").
+            Replace("WELVIMEXRowNumber xsi:type=""xsd:short"">0<", "WELVIMEXRowNumber xsi:type=""xsd:short"">1<").
+            Replace("WelvimexNumber xsi:type=""xsd:short"">1<", "WelvimexNumber xsi:type=""xsd:short"">2<").Replace("<ComPortNumber>1<", "<ComPortNumber>2<"))
+        Using user As New Person(), oven = Person.StandIn("127.0.0.1"), ovenB = Person.StandIn("127.0.0.2")
             PresetFloat(oven, 4180, 151.0F)
-            oven.Stop()
+            PresetFloat(ovenB, 4180, 152.0F)
+            ovenB.Stop()
             Dim main = user.Start()
             user.AddUser("Sue Supervisor", "sue", "Oven#2026", "Supervisor") ' Security and Login stay offered
             user.LogIn("sue", "Oven#2026")
             Assert.Equal("Current User: sue", Person.C(Of ToolStripStatusLabel)(main, "UserLoginLbl").Text)
-            Assert.True(Person.WaitFor(Function() Person.Open(Of CommsPopUp)() IsNot Nothing, 90))
-            oven.Start()
-            Assert.True(Person.WaitFor(Function() MainStartup.WELVIMEX1.Enabled AndAlso Person.C(Of Label)(MainStartup.ControlMain1, "ZoneValue1").Text.StartsWith("151.0"), 30))
-            Assert.Equal("Oven A", MainStartup.WELVIMEX1.Text)
-            Assert.Equal("Oven A", CStr(Person.C(Of DataGridView)(main, "DataGridView1").Rows(0).Cells("WelvimexName").Value))
+            Dim log = Function() Application.OpenForms.OfType(Of CommsPopUp).SelectMany(Function(f) Person.C(Of DataGridView)(f, "ComLogDGV").Rows.Cast(Of DataGridViewRow)).
+                Select(Function(r) r.Cells("Controller").Value & " " & r.Cells("Status").Value).ToList()
+            Assert.True(Person.WaitFor(Function() log().Contains("Oven B Off-Line"), 90))
+            ovenB.Start()
+            Dim tabs = Person.C(Of TabControl)(main, "MainTab").TabPages
+            Dim live = Function(i As Integer, zone As String) tabs(i).Enabled AndAlso Person.C(Of Label)(tabs(i).Controls(0), "ZoneValue1").Text.StartsWith(zone)
+            Assert.True(Person.WaitFor(Function() live(1, "151.0") AndAlso live(2, "152.0"), 30))
+            Assert.Equal({"Oven A", "Oven B"}, {tabs(1).Text, tabs(2).Text})
+            Dim grid = Person.C(Of DataGridView)(main, "DataGridView1")
+            Assert.Equal({"Oven A", "Oven B"}, grid.Rows.Cast(Of DataGridViewRow).Take(2).Select(Function(r) CStr(r.Cells("WelvimexName").Value)))
+            Assert.Contains("Oven B On-Line", log())
         End Using
     End Sub
 End Class
