@@ -187,11 +187,14 @@ Public Class CommsTests
         Person.C(Of Button)(control, "Auto1Btn").PerformClick()
         Assert.Equal(10US, Oven.Register(1, 2730))
         Assert.Equal("Auto", Person.C(Of Label)(control, "Cmode1Label").Text)
+        ' The panel's refresh sets the label from the mode it last polled (register 2730, read every few seconds), so the
+        ' setpoint went to manual power when the refresh came before the poll; a person sees the window keep showing Auto
+        ' before typing (its ControlMode1 mirrors the label).
+        Dim mode = GetType(Main1).GetField("ControlMode1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Assert.True(Person.WaitFor(Function() CStr(mode.GetValue(panel)) = "Auto", 30), "the panel never polled the Auto mode")
         Sue.Typed.Enqueue("123.5")
         Person.C(Of Button)(control, "SPBtn1").PerformClick()
         Dim bytes = BitConverter.GetBytes(123.5F)
-        ' The write may still be on its way when the click returns (its wait counts passes, not time).
-        Person.WaitFor(Function() Oven.Register(1, 2783) <> 0, 5)
         Assert.Equal({BitConverter.ToUInt16(bytes, 0), BitConverter.ToUInt16(bytes, 2)}, {Oven.Register(1, 2782), Oven.Register(1, 2783)})
         Person.Pick(Person.C(Of ComboBox)(control, "RampScaleCmboBx1"), 1)
         Person.Pick(Person.C(Of ComboBox)(control, "RampActionCmboBx1"), 2)
