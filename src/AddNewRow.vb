@@ -630,10 +630,12 @@ Public Class AddNewRow
                     ' controller is pending. AddComOK also re-enables the controller's tab.
                     AddComOK(SetupInfoTemp)
                 Else
-                    ' Failure path. The controller's row is named, so Populate's trim of unnamed rows at the
-                    ' bottom keeps it for the panel's writes to it. The last tab is first re-enabled and the
-                    ' "Off-Line" marker is removed, so a controller that had been marked off-line starts clean.
-                    ' The log entry, chart timer, parameter read and form display then proceed as on success.
+                    ' Failure path. The last tab is first re-enabled and the "Off-Line" marker is
+                    ' removed, so a controller that had been marked off-line starts clean. The log
+                    ' entry, chart timer, parameter read and form display then proceed as on
+                    ' success.
+                    ' The controller's row is named, so Populate's trim of unnamed rows at the
+                    ' bottom keeps it for the panel's writes to it.
                     MainStartup.DataGridView1.Rows(Index).Cells("WelvimexName").Value = SetupInfoTemp.WelvimexName
                     Dim TabCount As Integer = MainStartup.MainTab.TabPages.Count
                     MainStartup.MainTab.TabPages.Item(TabCount - 1).Enabled = True
