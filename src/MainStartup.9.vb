@@ -204,8 +204,7 @@ Partial Public Class MainStartup
         ' Populate.GridView runs.
         ConfigureUpdateRates()
         Populate.GridView()
-        ' With no controller tab (a controller off line has a tab but a blank row), the menus take their no-controller
-        ' state, as after the last removal.
+        ' With no controller tab, the menus take their no-controller state, as after the last removal.
         If MainTab.TabPages.Count = 1 Then Display.FirstTimeMenus()
         SetupInfoScan = GetSetupInfo.ReadFile(SetupInfoScan, "SettingsWELVIMEXScan.XML")
     End Sub
