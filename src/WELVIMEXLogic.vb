@@ -212,8 +212,7 @@ Public Class WELVIMEXLogic
             Dim ControlLoopErr(3) As Short
 
             ' Only the cascade configs "6" to "C" fill these. The second pair is filled only by
-            ' "A", "B" and "C". Under a standard config they stay 0, yet zone 1 below still
-            ' displays CascadeOuter1.
+            ' "A", "B" and "C". Under a standard config they stay 0.
             Dim CascadeOuter1 As Double = 0
             Dim CascadeInner1 As Double = 0
             Dim CascadeOuter2 As Double = 0
@@ -281,21 +280,31 @@ Public Class WELVIMEXLogic
             Catch
             End Try
 
+            'Write all info if the DB is available
+            If ControlMain._processDataStore IsNot Nothing Then
+                ' The data store is written before the screens, since the zone displays below read
+                ' the zone values it numbers (AnalogCurrent1 to 6). Its own errors are swallowed
+                ' inside the call. The LimitTemp arguments, however, are converted to Double here
+                ' under the outer handler, so a DBNull ends the refresh with a message.
+                PopulateProcessDataStore(ControlMain, SetupInfoTemp, row, CascadeOuter1, CascadeInner1, CascadeOuter2, CascadeInner2, PV(0), PV(1), PV(2), PV(3), HeatPower(0), HeatPower(1), HeatPower(2), HeatPower(3), CoolPower(0), CoolPower(1), CoolPower(2), CoolPower(3), Setpoint(0), Setpoint(1), Setpoint(2), Setpoint(3), CurrentSetpoint(0), CurrentSetpoint(1), CurrentSetpoint(2), CurrentSetpoint(3), row.Item("LimitTemp1"), row.Item("LimitTemp2"))
+            End If
+
             'Zone Value 1 PV Display
             Try
-                ' Zone 1 always shows CascadeOuter1, whatever the config. When ZoneLoopComboBox1
-                ' is 8 the text is still set, but no sparkline point is added.
+                ' Zone 1 shows the data store's zone 1: CascadeOuter1 under a cascade loop 1, else the
+                ' first standard loop's PV. When ZoneLoopComboBox1 is 8 the text is still set, but no
+                ' sparkline point is added.
                 If ControlMain.AnalogError1 = OPENLOOP_MONITORING OrElse ControlMain.AnalogError1 = 0 Then
                     If SetupInfoTemp.ZoneLoopComboBox1 <> 8 Then
-                        ControlMain.ZoneValue1.Text = FormatWithUnit(InputFormat, CascadeOuter1, SetupInfoTemp.Unit1)
-                        ControlMain.ZonePanel1.AddSparklinePoint(CascadeOuter1)
+                        ControlMain.ZoneValue1.Text = FormatWithUnit(InputFormat, ControlMain.AnalogCurrent1, SetupInfoTemp.Unit1)
+                        ControlMain.ZonePanel1.AddSparklinePoint(ControlMain.AnalogCurrent1)
                     Else
-                        ControlMain.ZoneValue1.Text = FormatWithUnit(InputFormat, CascadeOuter1, SetupInfoTemp.Unit1)
+                        ControlMain.ZoneValue1.Text = FormatWithUnit(InputFormat, ControlMain.AnalogCurrent1, SetupInfoTemp.Unit1)
                     End If
 
                     ' ZonePV1 holds the number without a unit, so TrackMinMax can parse it;
                     ' ZoneValue1 ends in a unit string and would not parse.
-                    ControlMain.ZonePV1 = String.Format(InputFormat, CascadeOuter1)
+                    ControlMain.ZonePV1 = String.Format(InputFormat, ControlMain.AnalogCurrent1)
                     ControlMain.PVValue1.Text = ControlMain.ZoneValue1.Text
                 Else
                     SetAnalogErrorText(ControlMain.ZoneValue1, ControlMain.AnalogError1)
@@ -316,8 +325,7 @@ Public Class WELVIMEXLogic
             'Zone Value 2 PV Display
             If ControlMain.AnalogError2 = OPENLOOP_MONITORING OrElse ControlMain.AnalogError2 = 0 Then
                 ' Under cascade configs this writes the inner-loop reading CascadeInner1. Under
-                ' configs "2" to "4" it writes ControlMain.AnalogCurrent2 instead of anything the
-                ' loader read from the row.
+                ' configs "2" to "4" it writes ControlMain.AnalogCurrent2, the data store's zone 2.
                 UpdateZone2Display(ControlMain, ControlForm, TuneForm, SetupInfoTemp, InputFormat, ComPort, CascadeInner1)
             Else
                 SetAnalogErrorText(ControlMain.ZoneValue2, ControlMain.AnalogError2)
@@ -549,14 +557,6 @@ Public Class WELVIMEXLogic
 
             ' Open Loop & Fault Status
             UpdateOpenLoopStatus(ControlMain, OpenLoop, InputFormat, ControlLoopErr(0), ControlLoopErr(1), ControlLoopErr(2), ControlLoopErr(3))
-
-            'Write all info if the DB is available
-            If ControlMain._processDataStore IsNot Nothing Then
-                ' The data store is written last, after all screens. Its own errors are swallowed
-                ' inside the call. The LimitTemp arguments, however, are converted to Double here
-                ' under the outer handler, so a DBNull ends the refresh with a message.
-                PopulateProcessDataStore(ControlMain, SetupInfoTemp, row, CascadeOuter1, CascadeInner1, CascadeOuter2, CascadeInner2, PV(0), PV(1), PV(2), PV(3), HeatPower(0), HeatPower(1), HeatPower(2), HeatPower(3), CoolPower(0), CoolPower(1), CoolPower(2), CoolPower(3), Setpoint(0), Setpoint(1), Setpoint(2), Setpoint(3), CurrentSetpoint(0), CurrentSetpoint(1), CurrentSetpoint(2), CurrentSetpoint(3), row.Item("LimitTemp1"), row.Item("LimitTemp2"))
-            End If
 
         Catch ex As Exception
             ' Only the message is shown. The next call reloads everything from the table; only the
@@ -1491,7 +1491,7 @@ Public Class WELVIMEXLogic
         AutoStatus(1) = row.Item("AutoTuneStatus3")
         ControlLoopErr(1) = row.Item("ControlLoopErr3")
         ' The loop 3 source value goes into PV(0), not PV(1). For this config, UpdateZone3Display
-        ' does not read it.
+        ' reads it as AnalogCurrent3, the data store's zone 3.
         PV(0) = row.Item("SourceValA3")
     End Sub
 
@@ -2596,6 +2596,13 @@ Public Class WELVIMEXLogic
                 zoneIdx += 1
                 pvIdx += 1
             End If
+            ' The zone displays read zone N as AnalogCurrentN; a zone never numbered reads 0.
+            ControlMain.AnalogCurrent1 = ControlMain._processDataStore.GetZoneValue(1)
+            ControlMain.AnalogCurrent2 = ControlMain._processDataStore.GetZoneValue(2)
+            ControlMain.AnalogCurrent3 = ControlMain._processDataStore.GetZoneValue(3)
+            ControlMain.AnalogCurrent4 = ControlMain._processDataStore.GetZoneValue(4)
+            ControlMain.AnalogCurrent5 = ControlMain._processDataStore.GetZoneValue(5)
+            ControlMain.AnalogCurrent6 = ControlMain._processDataStore.GetZoneValue(6)
 
             ' PID values go to loops 1 to 4 by slot, whether or not a loop is in use. Unloaded
             ' slots send 0.

@@ -205,6 +205,29 @@ Public Class CommsTests
         tabs.SelectedIndex = 0
     End Sub
 
+    ' Job: the panel of a one-loop (standard) WELVIMEX shows the loop's process value (2820-2821, a float, low word
+    ' first) as its zone 1, and the Control window copies it; each new reading follows.
+    <Fact>
+    Public Sub StandardLoopsZoneFollowsItsProcessValue()
+        Dim main = Started()
+        Dim tabs = Person.C(Of TabControl)(main, "MainTab")
+        Dim page = tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text = "Oven 9")
+        tabs.SelectedTab = page
+        Dim panel = page.Controls.OfType(Of Main1).Single()
+        Person.Choose(panel, "ControlMenuItem")
+        Dim control = Application.OpenForms.OfType(Of Control1).Single(Function(f) f.Visible)
+        Dim zone = Person.C(Of Label)(panel, "ZoneValue1")
+        For Each value In {175.5F, 182.5F}
+            Dim bytes = BitConverter.GetBytes(value)
+            Oven.Register(1, 2820) = BitConverter.ToUInt16(bytes, 0)
+            Oven.Register(1, 2821) = BitConverter.ToUInt16(bytes, 2)
+            Assert.True(Person.WaitFor(Function() zone.Text.StartsWith(CStr(value)), 20), zone.Text)
+            Assert.Equal(zone.Text, Person.C(Of Label)(control, "PV1").Text)
+        Next
+        control.Hide()
+        tabs.SelectedIndex = 0
+    End Sub
+
     ' Job: Add Controller for each other family, each over Ethernet with its address typed on the keypad (a PM
     ' answering its units register 1838): each is saved and listed in the network view in its own row (a D4T recorder
     ' is saved but not listed), an F4 row naming its serial server and unit.
