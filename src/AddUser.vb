@@ -16,8 +16,8 @@ Public Class AddUser
     Private Const DataLogNotesColumn As String = "Data_Log_Notes" ' Adjust this as necessary to match the notes column in the csv
 
     ''' <summary>
-    ''' All work sits in one Try with an empty Catch. Any failure, including the missing-column
-    ''' exception below, ends the call silently, keeping whatever controlMain fields were already
+    ''' All work sits in one Try. Any failure, including the missing-column exception below, ends
+    ''' the call with a message to the operator, keeping whatever controlMain fields were already
     ''' set.
     ''' </summary>
     Public Shared Sub Note(eventString As String, controlMain As Main1, viewData As ViewData, dataLogSetup As DataLogSetup, dataLogSettingsTemp As DataLogSettings)
@@ -144,6 +144,7 @@ Public Class AddUser
             End If
 
         Catch ex As Exception
+            MessageBox.Show($"The note could not be saved: {ex.Message}", "Add Note", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

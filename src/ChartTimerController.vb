@@ -242,7 +242,7 @@ Public Class ChartTimerController
             ' The click then starts that profile.
             _main1.ProfileCmBx.SelectedItem = _main1.NextProfile
             _main1.ButtonStartProfile.PerformClick()
-            AddUser.Note("Profile " & _main1.NextProfile & "Started Next In Profile Sequence", _main1, _main1.ViewData, _main1.DataLogSetup, _main1.DataLogSettingsTemp)
+            If _main1.DataTimer.Enabled Then AddUser.Note("Profile " & _main1.NextProfile & "Started Next In Profile Sequence", _main1, _main1.ViewData, _main1.DataLogSetup, _main1.DataLogSettingsTemp)
             Return True
         End If
         Return False

@@ -160,7 +160,7 @@ Partial Public Class Main1
             ' run.
             ProfileCmBx.SelectedItem = NextProfile
             ButtonStartProfile.PerformClick()
-            AddUser.Note("Profile " & NextProfile & "Started Next In Profile Sequence", Me, ViewData, DataLogSetup, DataLogSettingsTemp)
+            If DataTimer.Enabled Then AddUser.Note("Profile " & NextProfile & "Started Next In Profile Sequence", Me, ViewData, DataLogSetup, DataLogSettingsTemp)
             Return True ' Request the timer tick to stop
         End If
         Return False ' Continue execution
