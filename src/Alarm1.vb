@@ -241,13 +241,13 @@ Public Class Alarm1
         ' Captured before any write so the audit entry can show the value the label held before
         ' this edit.
         TempValue = CStr(LowAlarmLabel1.Text)
-        ' The parse result is ignored: non-numeric text such as "abc" leaves Buffer1 at 0 and
-        ' still takes the Case Else path, so 0 is written. Parsing uses the current culture's
+        ' Non-numeric text such as "abc" clears the keypad display, so the abort case below is
+        ' taken and nothing is written. Parsing uses the current culture's
         ' number format.
-        Single.TryParse(tempStr, Buffer1)
+        If Not Single.TryParse(tempStr, Buffer1) Then Keyboard1.Display1.Text = ""
 
-        ' Compares the raw keypad text, not the parsed number, so only a truly empty entry aborts;
-        ' a space or any other non-empty text goes on to the write.
+        ' Compares the keypad text, not the parsed number, so an empty entry, or one cleared
+        ' above because it did not parse, aborts.
         Select Case Keyboard1.Display1.Text
             Case "" 'abort
                 Keyboard1.Dispose()
@@ -315,10 +315,16 @@ Public Class Alarm1
                     ' register 302 and high is 303, alarm 2 uses 321 and 322.
                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 302, MainStartup.UpdateRate0)
                     ' The typed value is multiplied by F4AlarmDivisor1 and rounded to a Short:
-                    ' with divisor 10, 12.34 becomes 123.4 and is sent as 123. CShort rounds
-                    ' halves to the even integer and throws OverflowException outside -32768 to
-                    ' 32767, for example 4000 with divisor 10.
-                    ComPort.Register(0, 0) = CShort(Buffer1 * ControlMain.F4AlarmDivisor1)
+                    ' with divisor 10, 12.34 becomes 123.4 and is sent as 123. Rounding takes
+                    ' halves to the even integer, and a result outside -32768 to 32767, for
+                    ' example 4000 with divisor 10, is reported and nothing is sent.
+                    Dim Scaled1 As Double = Math.Round(Buffer1 * ControlMain.F4AlarmDivisor1)
+                    If Not (Scaled1 >= Short.MinValue And Scaled1 <= Short.MaxValue) Then
+                        MessageBox.Show("Setpoint out of range")
+                        Keyboard1.Dispose()
+                        Exit Sub
+                    End If
+                    ComPort.Register(0, 0) = CShort(Scaled1)
                     ComPort.UpdateOnce(0)
                     Dim loopcounter2 As Integer = 0
                     Do While ComPort.IsBusy(0) And loopcounter2 < MainStartup.TimeoutCount And Not ControlMain.CommError
@@ -390,10 +396,10 @@ Public Class Alarm1
                         ' above, this line is skipped and the label keeps its previous text.
                         LowAlarmLabel1.Text = String.Format("{0:0.0}", ComPort.Float(0, 0))
                     End If
-                    ' Logs the old label text and the label text after read-back; if the write or
-                    ' read-back failed, the label is unchanged and both logged values match.
-                    AddAudit.Controller(ControlMain, TempValue, LowAlarmLabel1.Text, "Change Low Alarm Setpoint " & SetupInfoTemp.AlarmText1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
+                ' Logs the old label text and the label text after read-back; if the write or
+                ' read-back failed, the label is unchanged and both logged values match.
+                AddAudit.Controller(ControlMain, TempValue, LowAlarmLabel1.Text, "Change Low Alarm Setpoint " & SetupInfoTemp.AlarmText1, SetupInfoTemp, DataLogSettingsTemp)
                 ' Runs on both exits of the Select so the keypad form is released after every use;
                 ' the abort case disposes it as well.
                 Keyboard1.Dispose()
@@ -416,9 +422,8 @@ Public Class Alarm1
         Keyboard1.ShowDialog()
         tempStr = Keyboard1.Display1.Text
         TempValue = CStr(LowAlarmLabel2.Text)
-        ' A failed parse leaves Buffer2 at 0, so non-numeric text that is not empty writes 0 to
-        ' the controller.
-        Single.TryParse(tempStr, Buffer2)
+        ' Non-numeric text clears the keypad display, so the abort case below is taken.
+        If Not Single.TryParse(tempStr, Buffer2) Then Keyboard1.Display1.Text = ""
 
         Select Case Keyboard1.Display1.Text
             Case "" 'abort
@@ -464,7 +469,13 @@ Public Class Alarm1
                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 321, MainStartup.UpdateRate0)
                     ' Scaled with alarm 2's own divisor: divisor 100 and an entry of 5.5 send 550,
                     ' and the read-back 550 / 100 shows "5.5".
-                    ComPort.Register(0, 0) = CShort(Buffer2 * ControlMain.F4AlarmDivisor2)
+                    Dim Scaled2 As Double = Math.Round(Buffer2 * ControlMain.F4AlarmDivisor2)
+                    If Not (Scaled2 >= Short.MinValue And Scaled2 <= Short.MaxValue) Then
+                        MessageBox.Show("Setpoint out of range")
+                        Keyboard1.Dispose()
+                        Exit Sub
+                    End If
+                    ComPort.Register(0, 0) = CShort(Scaled2)
                     ComPort.UpdateOnce(0)
                     Dim loopcounter2 As Integer = 0
                     Do While ComPort.IsBusy(0) And loopcounter2 < MainStartup.TimeoutCount And Not ControlMain.CommError
@@ -527,16 +538,16 @@ Public Class Alarm1
                         End If
                         LowAlarmLabel2.Text = String.Format("{0:0.0}", ComPort.Float(0, 0))
                     End If
-                    ' Writes the audit entry with alarm 2's custom text appended to the action
-                    ' name, so an empty AlarmText2 leaves just "Change Low Alarm Setpoint ".
-                    AddAudit.Controller(ControlMain, TempValue, LowAlarmLabel2.Text, "Change Low Alarm Setpoint " & SetupInfoTemp.AlarmText2, SetupInfoTemp, DataLogSettingsTemp)
                 End If
+                ' Writes the audit entry with alarm 2's custom text appended to the action
+                ' name, so an empty AlarmText2 leaves just "Change Low Alarm Setpoint ".
+                AddAudit.Controller(ControlMain, TempValue, LowAlarmLabel2.Text, "Change Low Alarm Setpoint " & SetupInfoTemp.AlarmText2, SetupInfoTemp, DataLogSettingsTemp)
                 Keyboard1.Dispose()
         End Select
     End Sub
     ''' <summary>
-    ''' Alarm 3 low setpoint; only F4ChannelNumber 0 (register 1536) and values above 9 (register
-    ''' 2002) define a request here, because the load handler hides this tab on the 1 to 3 map.
+    ''' Alarm 3 low setpoint; F4ChannelNumber 0 uses register 1536 and any other value register
+    ''' 2002, because the load handler hides this tab on the 1 to 3 map.
     ''' </summary>
     Private Sub AlarmLow3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LowAlarm3.Click
         Dim Buffer3 As Single
@@ -550,7 +561,7 @@ Public Class Alarm1
         ' the keypad does not touch the label.
         TempValue = CStr(LowAlarmLabel3.Text)
         tempStr = Keyboard1.Display1.Text
-        Single.TryParse(tempStr, Buffer3)
+        If Not Single.TryParse(tempStr, Buffer3) Then Keyboard1.Display1.Text = ""
 
         Select Case Keyboard1.Display1.Text
             Case "" 'abort
@@ -560,7 +571,7 @@ Public Class Alarm1
                 ' branches share one write and wait sequence.
                 If SetupInfoTemp.F4ChannelNumber = 0 Then
                     ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1536, 2, MainStartup.UpdateRate0)
-                ElseIf SetupInfoTemp.F4ChannelNumber > 9 Then
+                Else
                     ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 2002, 2, 2002)
                 End If
                 ' Fills slot 0 with the Single regardless of which register block was defined
@@ -581,12 +592,12 @@ Public Class Alarm1
                 ' A zero result leads to the second exchange and the label update; otherwise the
                 ' label keeps its old text, but the audit below still runs.
                 If ComPort.GetResult(0) = 0 Then
-                    ' Defines slot 0 again on the same register pair before the second UpdateOnce;
+                    ' Redefines slot 0 as a read of the same register pair before the second UpdateOnce;
                     ' the label is then filled from slot 0's float after that exchange.
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
-                        ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1536, 2, MainStartup.UpdateRate0)
-                    ElseIf SetupInfoTemp.F4ChannelNumber > 9 Then
-                        ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 2002, 2, 2002)
+                        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 1536, 2, MainStartup.UpdateRate0)
+                    Else
+                        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 2002, 2, 2002)
                     End If
                     ComPort.UpdateOnce(0)
                     Dim loopcounter1 As Integer = 0
@@ -625,18 +636,17 @@ Public Class Alarm1
         Keyboard1.ShowDialog()
         TempValue = CStr(LowAlarmLabel4.Text)
         tempStr = Keyboard1.Display1.Text
-        ' Non-numeric input leaves Buffer4 at 0, which is then written like any other value.
-        Single.TryParse(tempStr, Buffer4)
+        ' Non-numeric input clears the keypad display, so the abort case below is taken.
+        If Not Single.TryParse(tempStr, Buffer4) Then Keyboard1.Display1.Text = ""
 
         Select Case Keyboard1.Display1.Text
             Case "" 'abort
                 Keyboard1.Dispose()
             Case Else
-                ' Only F4ChannelNumber 0 and values above 9 define a request; values 1 to 9 skip
-                ' both branches.
+                ' F4ChannelNumber 0 uses register 1636 and any other value register 2062.
                 If SetupInfoTemp.F4ChannelNumber = 0 Then
                     ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1636, 2, MainStartup.UpdateRate0)
-                ElseIf SetupInfoTemp.F4ChannelNumber > 9 Then
+                Else
                     ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 2062, 2, 2002)
                 End If
                 ComPort.Float(0, 0) = Buffer4
@@ -656,9 +666,9 @@ Public Class Alarm1
                 ' exchange.
                 If ComPort.GetResult(0) = 0 Then
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
-                        ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1636, 2, MainStartup.UpdateRate0)
-                    ElseIf SetupInfoTemp.F4ChannelNumber > 9 Then
-                        ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 2062, 2, 2002)
+                        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 1636, 2, MainStartup.UpdateRate0)
+                    Else
+                        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 2062, 2, 2002)
                     End If
                     ComPort.UpdateOnce(0)
                     Dim loopcounter1 As Integer = 0
@@ -697,8 +707,8 @@ Public Class Alarm1
         ' anything is sent.
         tempStr = Keyboard1.Display1.Text
         TempValue = CStr(HighAlarmLabel1.Text)
-        ' An unparsable entry leaves Buffer1 at 0, so a high setpoint of 0 is sent.
-        Single.TryParse(tempStr, Buffer1)
+        ' An unparsable entry clears the keypad display, so the abort case below is taken.
+        If Not Single.TryParse(tempStr, Buffer1) Then Keyboard1.Display1.Text = ""
 
         Select Case Keyboard1.Display1.Text
             Case "" 'abort
@@ -742,9 +752,14 @@ Public Class Alarm1
                 ElseIf SetupInfoTemp.F4ChannelNumber < 4 And SetupInfoTemp.F4ChannelNumber <> 0 Then
                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 303, MainStartup.UpdateRate0)
                     ' Scaled by F4AlarmDivisor1 like the low setpoint: divisor 10 and 150 send
-                    ' 1500; 3300 with divisor 10 exceeds the Short range and throws
-                    ' OverflowException.
-                    ComPort.Register(0, 0) = CShort(Buffer1 * ControlMain.F4AlarmDivisor1)
+                    ' 1500; 3300 with divisor 10 exceeds the Short range and is reported unsent.
+                    Dim Scaled1 As Double = Math.Round(Buffer1 * ControlMain.F4AlarmDivisor1)
+                    If Not (Scaled1 >= Short.MinValue And Scaled1 <= Short.MaxValue) Then
+                        MessageBox.Show("Setpoint out of range")
+                        Keyboard1.Dispose()
+                        Exit Sub
+                    End If
+                    ComPort.Register(0, 0) = CShort(Scaled1)
                     ComPort.UpdateOnce(0)
                     Dim loopcounter2 As Integer = 0
                     Do While ComPort.IsBusy(0) And loopcounter2 < MainStartup.TimeoutCount And Not ControlMain.CommError
@@ -832,8 +847,8 @@ Public Class Alarm1
         Keyboard1.ShowDialog()
 
         tempStr = Keyboard1.Display1.Text
-        ' A failed parse leaves Buffer2 at 0 and that value is written.
-        Single.TryParse(tempStr, Buffer2)
+        ' A failed parse clears the keypad display, so the abort case below is taken.
+        If Not Single.TryParse(tempStr, Buffer2) Then Keyboard1.Display1.Text = ""
 
         Select Case Keyboard1.Display1.Text
             Case "" 'abort
@@ -875,7 +890,13 @@ Public Class Alarm1
                 ElseIf SetupInfoTemp.F4ChannelNumber < 4 And SetupInfoTemp.F4ChannelNumber <> 0 Then
                     ' 322 sits one register after alarm 2's low register 321 on the integer map.
                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 322, MainStartup.UpdateRate0)
-                    ComPort.Register(0, 0) = CShort(Buffer2 * ControlMain.F4AlarmDivisor2)
+                    Dim Scaled2 As Double = Math.Round(Buffer2 * ControlMain.F4AlarmDivisor2)
+                    If Not (Scaled2 >= Short.MinValue And Scaled2 <= Short.MaxValue) Then
+                        MessageBox.Show("Setpoint out of range")
+                        Keyboard1.Dispose()
+                        Exit Sub
+                    End If
+                    ComPort.Register(0, 0) = CShort(Scaled2)
                     ComPort.UpdateOnce(0)
                     Dim loopcounter2 As Integer = 0
                     Do While ComPort.IsBusy(0) And loopcounter2 < MainStartup.TimeoutCount And Not ControlMain.CommError
@@ -938,17 +959,17 @@ Public Class Alarm1
                         HighAlarmLabel2.Text = String.Format("{0:0.0}", ComPort.Float(0, 0))
                     End If
 
-                    ' Logs alarm 2's old and new high value with AlarmText2 appended to the action
-                    ' name.
-                    AddAudit.Controller(ControlMain, TempValue, HighAlarmLabel2.Text, "Change High Alarm Setpoint " & SetupInfoTemp.AlarmText2, SetupInfoTemp, _
-                                        DataLogSettingsTemp)
-                    ' Releases the keypad form after the write and read-back in this branch.
-                    Keyboard1.Dispose()
                 End If
+                ' Logs alarm 2's old and new high value with AlarmText2 appended to the action
+                ' name.
+                AddAudit.Controller(ControlMain, TempValue, HighAlarmLabel2.Text, "Change High Alarm Setpoint " & SetupInfoTemp.AlarmText2, SetupInfoTemp, _
+                                    DataLogSettingsTemp)
+                ' Releases the keypad form after whichever branch ran.
+                Keyboard1.Dispose()
         End Select
     End Sub
     ''' <summary>
-    ''' Alarm 3 high setpoint; F4ChannelNumber 0 uses 1534 and values above 9 use 2000 plus
+    ''' Alarm 3 high setpoint; F4ChannelNumber 0 uses 1534 and any other value uses 2000 plus
     ''' RuiOffset, sharing one write and wait sequence.
     ''' </summary>
     Private Sub HighAlarm3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HighAlarm3.Click
@@ -961,8 +982,8 @@ Public Class Alarm1
         Keyboard1.ShowDialog()
         TempValue = CStr(HighAlarmLabel3.Text)
         tempStr = Keyboard1.Display1.Text
-        ' A failed parse leaves Buffer3 at 0, which is written.
-        Single.TryParse(tempStr, Buffer3)
+        ' A failed parse clears the keypad display, so the abort case below is taken.
+        If Not Single.TryParse(tempStr, Buffer3) Then Keyboard1.Display1.Text = ""
 
         Select Case Keyboard1.Display1.Text
             Case "" 'abort
@@ -970,7 +991,7 @@ Public Class Alarm1
             Case Else  'set
                 If SetupInfoTemp.F4ChannelNumber = 0 Then
                     ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1534, 2, MainStartup.UpdateRate0)
-                ElseIf SetupInfoTemp.F4ChannelNumber > 9 Then
+                Else
                     ' 2000 plus RuiOffset is 1880 plus 2 × 60, alarm 3's place on the second float
                     ' map.
                     ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 2000 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
@@ -993,9 +1014,9 @@ Public Class Alarm1
                 ' The second exchange and the label update run only after a zero result.
                 If ComPort.GetResult(0) = 0 Then
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
-                        ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1534, 2, MainStartup.UpdateRate0)
-                    ElseIf SetupInfoTemp.F4ChannelNumber > 9 Then
-                        ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 2000 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 1534, 2, MainStartup.UpdateRate0)
+                    Else
+                        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 2000 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                     End If
                     ComPort.UpdateOnce(0)
                     Dim loopcounter1 As Integer = 0
@@ -1034,8 +1055,8 @@ Public Class Alarm1
         Keyboard1.ShowDialog()
         TempValue = CStr(HighAlarmLabel4.Text)
         tempStr = Keyboard1.Display1.Text
-        ' Unparsable input leaves Buffer4 at 0.
-        Single.TryParse(tempStr, Buffer4)
+        ' Unparsable input clears the keypad display, so the abort case below is taken.
+        If Not Single.TryParse(tempStr, Buffer4) Then Keyboard1.Display1.Text = ""
 
         Select Case Keyboard1.Display1.Text
             Case "" 'abort
@@ -1043,7 +1064,7 @@ Public Class Alarm1
             Case Else  'set
                 If SetupInfoTemp.F4ChannelNumber = 0 Then
                     ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1634, 2, MainStartup.UpdateRate0)
-                ElseIf SetupInfoTemp.F4ChannelNumber > 9 Then
+                Else
                     ' 2060 plus RuiOffset is 1880 plus 3 × 60; with offset 0 the float occupies
                     ' 2060 and 2061.
                     ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 2060 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
@@ -1064,9 +1085,9 @@ Public Class Alarm1
                 ' The second exchange and the label update are gated on a zero result.
                 If ComPort.GetResult(0) = 0 Then
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
-                        ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1634, 2, MainStartup.UpdateRate0)
-                    ElseIf SetupInfoTemp.F4ChannelNumber > 9 Then
-                        ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 2060 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 1634, 2, MainStartup.UpdateRate0)
+                    Else
+                        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 2060 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                     End If
                     ComPort.UpdateOnce(0)
                     Dim loopcounter1 As Integer = 0
