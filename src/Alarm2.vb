@@ -96,8 +96,8 @@ Public Class Alarm2
     End Sub
 
     Private Sub Alarm2_Load(sender As Object, e As EventArgs) Handles Me.Load
-        ' The empty Catch swallows any failure here. If SetupInfoTemp is Nothing, for example, the
-        ' tabs already removed stay hidden and the form still opens.
+        ' Any failure here is reported in a message box. If SetupInfoTemp is Nothing, for example,
+        ' the tabs already removed stay hidden, the message shows and the form still opens.
         Try
             ' === dark mode ===
             ThemeManager.ApplyTheme(Me)
@@ -152,14 +152,15 @@ Public Class Alarm2
             End If
 
         Catch ex As Exception
+            MessageBox.Show("Alarm screen setup error: " & ex.Message)
         End Try
     End Sub
 
     ''' <summary>
     ''' Edits the high setpoint of alarm 5. It clears and shows the modal keypad, then writes the
-    ''' entered number as a Single to the controller. It waits for the write to finish and always
-    ''' records an audit entry. The other setpoint handlers follow the same steps and differ only in
-    ''' label, register, message number and audit text.
+    ''' entered number as a Single to the controller. It waits for the write to finish and records
+    ''' an audit entry when it succeeds in time. The other setpoint handlers follow the same steps
+    ''' and differ only in label, register, message number and audit text.
     ''' </summary>
     Private Sub HighAlarm1_Click(sender As Object, e As EventArgs) Handles HighAlarm5.Click
         Dim ValueTemp As Single
@@ -171,10 +172,8 @@ Public Class Alarm2
         ' Captured after the keypad closes but before any write, as the old value for the audit
         ' entry.
         TempValue = HighAlarmLabel5.Text
-        ' On text that does not parse, TryParse leaves ValueTemp at 0. Only empty text is filtered
-        ' out below, so any other unparsable entry writes 0.
-        Call Single.TryParse(Keyboard1.Display1.Text, ValueTemp)
-        If Keyboard1.Display1.Text <> "" Then
+        ' The check below skips the write for empty or unparsable entries.
+        If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ' A Single spans two 16-bit registers, hence the count of 2 starting at 1734 in slot
             ' 0. The addresses of alarms 5 to 8 step by 100: high setpoints are 1734, 1834, 1934,
             ' 2034, and lows sit 2 above them, e.g. alarm 7 low = 1734 + 200 + 2 = 1936.
@@ -184,10 +183,9 @@ Public Class Alarm2
             ComPort.Float(0, 0) = CSng(ValueTemp)
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
+            ControlMain.CommError = False
             ' A busy-wait with no sleep. It counts loop passes rather than time and ends when the
-            ' port is idle, when TimeoutCount is reached, or when CommError is already set. If
-            ' CommError was True on entry, the loop never runs, Count0 stays 0, and the check
-            ' below clears the flag.
+            ' port is idle, when TimeoutCount is reached, or when a timeout sets CommError.
             While ComPort.IsBusy(0) And Count0 < MainStartup.TimeoutCount And ControlMain.CommError = False
                 Count0 += 1
                 ' With TimeoutCount of 500, the 500th busy pass sets the shared error flag and
@@ -200,15 +198,14 @@ Public Class Alarm2
                     MessageBox.Show("179-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                 End If
             End While
-            ' Any finish before the limit counts as success and clears the shared flag in
-            ' ControlMain, which other screens also read.
-            If Count0 < MainStartup.TimeoutCount Then
+            ' A finish before the limit with the port idle and a zero result counts as success and
+            ' clears the shared flag in ControlMain, which other screens also read. Only then is the
+            ' change audited, with TempValue as the old value and the entered value as the new value.
+            If Count0 < MainStartup.TimeoutCount And Not ComPort.IsBusy(0) And ComPort.GetResult(0) = 0 Then
                 ControlMain.CommError = False
+                AddAudit.Controller(ControlMain, TempValue, ValueTemp.ToString(), "Change High Alarm Setpoint 5", SetupInfoTemp, DataLogSettingsTemp)
             End If
         End If
-        ' Runs on every click, including an empty keypad entry or a timeout. TempValue is passed
-        ' as the old value and the label's current text as the new value.
-        AddAudit.Controller(ControlMain, TempValue, HighAlarmLabel5.Text, "Change High Alarm Setpoint 5", SetupInfoTemp, DataLogSettingsTemp)
 
     End Sub
 
@@ -237,6 +234,7 @@ Public Class Alarm2
             ComPort.Register(0, 0) = CShort(129)
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
+            ControlMain.CommError = False
             While ComPort.IsBusy(0) And Count0 < MainStartup.TimeoutCount And ControlMain.CommError = False
                 Count0 += 1
                 If Count0 = MainStartup.TimeoutCount Then
@@ -244,7 +242,7 @@ Public Class Alarm2
                     MessageBox.Show("180-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                 End If
             End While
-            If Count0 < MainStartup.TimeoutCount Then
+            If Count0 < MainStartup.TimeoutCount And Not ComPort.IsBusy(0) And ComPort.GetResult(0) = 0 Then
                 ControlMain.CommError = False
             End If
         End If
@@ -260,13 +258,13 @@ Public Class Alarm2
         Keyboard1.Display1.Text = ""
         Keyboard1.ShowDialog()
         TempValue = LowAlarmLabel5.Text
-        Call Single.TryParse(Keyboard1.Display1.Text, ValueTemp)
 
-        If Keyboard1.Display1.Text <> "" Then
+        If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1736, 2, MainStartup.UpdateRate0)
             ComPort.Float(0, 0) = CSng(ValueTemp)
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
+            ControlMain.CommError = False
             While ComPort.IsBusy(0) And Count0 < MainStartup.TimeoutCount And ControlMain.CommError = False
                 Count0 += 1
                 If Count0 = MainStartup.TimeoutCount Then
@@ -274,11 +272,11 @@ Public Class Alarm2
                     MessageBox.Show("181-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                 End If
             End While
-            If Count0 < MainStartup.TimeoutCount Then
+            If Count0 < MainStartup.TimeoutCount And Not ComPort.IsBusy(0) And ComPort.GetResult(0) = 0 Then
                 ControlMain.CommError = False
+                AddAudit.Controller(ControlMain, TempValue, ValueTemp.ToString(), "Change Low Alarm Setpoint 5", SetupInfoTemp, DataLogSettingsTemp)
             End If
         End If
-        AddAudit.Controller(ControlMain, TempValue, LowAlarmLabel5.Text, "Change Low Alarm Setpoint 5", SetupInfoTemp, DataLogSettingsTemp)
 
     End Sub
 
@@ -291,12 +289,12 @@ Public Class Alarm2
         Keyboard1.Display1.Text = ""
         Keyboard1.ShowDialog()
         TempValue = LowAlarmLabel6.Text
-        Call Single.TryParse(Keyboard1.Display1.Text, ValueTemp)
-        If Keyboard1.Display1.Text <> "" Then
+        If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1836, 2, MainStartup.UpdateRate0)
             ComPort.Float(0, 0) = CSng(ValueTemp)
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
+            ControlMain.CommError = False
             While ComPort.IsBusy(0) And Count0 < MainStartup.TimeoutCount And ControlMain.CommError = False
                 Count0 += 1
                 If Count0 = MainStartup.TimeoutCount Then
@@ -304,11 +302,11 @@ Public Class Alarm2
                     MessageBox.Show("182-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                 End If
             End While
-            If Count0 < MainStartup.TimeoutCount Then
+            If Count0 < MainStartup.TimeoutCount And Not ComPort.IsBusy(0) And ComPort.GetResult(0) = 0 Then
                 ControlMain.CommError = False
+                AddAudit.Controller(ControlMain, TempValue, ValueTemp.ToString(), "Change Low Alarm Setpoint 6", SetupInfoTemp, DataLogSettingsTemp)
             End If
         End If
-        AddAudit.Controller(ControlMain, TempValue, LowAlarmLabel6.Text, "Change Low Alarm Setpoint 6", SetupInfoTemp, DataLogSettingsTemp)
 
     End Sub
 
@@ -321,12 +319,12 @@ Public Class Alarm2
         Keyboard1.Display1.Text = ""
         Keyboard1.ShowDialog()
         TempValue = LowAlarmLabel7.Text
-        Call Single.TryParse(Keyboard1.Display1.Text, ValueTemp)
-        If Keyboard1.Display1.Text <> "" Then
+        If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1936, 2, MainStartup.UpdateRate0)
             ComPort.Float(0, 0) = CSng(ValueTemp)
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
+            ControlMain.CommError = False
             While ComPort.IsBusy(0) And Count0 < MainStartup.TimeoutCount And ControlMain.CommError = False
                 Count0 += 1
                 If Count0 = MainStartup.TimeoutCount Then
@@ -334,11 +332,11 @@ Public Class Alarm2
                     MessageBox.Show("183-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                 End If
             End While
-            If Count0 < MainStartup.TimeoutCount Then
+            If Count0 < MainStartup.TimeoutCount And Not ComPort.IsBusy(0) And ComPort.GetResult(0) = 0 Then
                 ControlMain.CommError = False
+                AddAudit.Controller(ControlMain, TempValue, ValueTemp.ToString(), "Change Low Alarm Setpoint 7", SetupInfoTemp, DataLogSettingsTemp)
             End If
         End If
-        AddAudit.Controller(ControlMain, TempValue, LowAlarmLabel7.Text, "Change Low Alarm Setpoint 7", SetupInfoTemp, DataLogSettingsTemp)
 
     End Sub
 
@@ -351,12 +349,12 @@ Public Class Alarm2
         Keyboard1.Display1.Text = ""
         Keyboard1.ShowDialog()
         TempValue = LowAlarmLabel8.Text
-        Call Single.TryParse(Keyboard1.Display1.Text, ValueTemp)
-        If Keyboard1.Display1.Text <> "" Then
+        If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 2036, 2, MainStartup.UpdateRate0)
             ComPort.Float(0, 0) = CSng(ValueTemp)
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
+            ControlMain.CommError = False
             While ComPort.IsBusy(0) And Count0 < MainStartup.TimeoutCount And ControlMain.CommError = False
                 Count0 += 1
                 If Count0 = MainStartup.TimeoutCount Then
@@ -364,11 +362,11 @@ Public Class Alarm2
                     MessageBox.Show("184-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                 End If
             End While
-            If Count0 < MainStartup.TimeoutCount Then
+            If Count0 < MainStartup.TimeoutCount And Not ComPort.IsBusy(0) And ComPort.GetResult(0) = 0 Then
                 ControlMain.CommError = False
+                AddAudit.Controller(ControlMain, TempValue, ValueTemp.ToString(), "Change Low Alarm Setpoint 8", SetupInfoTemp, DataLogSettingsTemp)
             End If
         End If
-        AddAudit.Controller(ControlMain, TempValue, LowAlarmLabel8.Text, "Change Low Alarm Setpoint 8", SetupInfoTemp, DataLogSettingsTemp)
 
     End Sub
 
@@ -381,12 +379,12 @@ Public Class Alarm2
         Keyboard1.Display1.Text = ""
         Keyboard1.ShowDialog()
         TempValue = HighAlarmLabel6.Text
-        Call Single.TryParse(Keyboard1.Display1.Text, ValueTemp)
-        If Keyboard1.Display1.Text <> "" Then
+        If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1834, 2, MainStartup.UpdateRate0)
             ComPort.Float(0, 0) = CSng(ValueTemp)
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
+            ControlMain.CommError = False
             While ComPort.IsBusy(0) And Count0 < MainStartup.TimeoutCount And ControlMain.CommError = False
                 Count0 += 1
                 If Count0 = MainStartup.TimeoutCount Then
@@ -394,11 +392,11 @@ Public Class Alarm2
                     MessageBox.Show("185-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                 End If
             End While
-            If Count0 < MainStartup.TimeoutCount Then
+            If Count0 < MainStartup.TimeoutCount And Not ComPort.IsBusy(0) And ComPort.GetResult(0) = 0 Then
                 ControlMain.CommError = False
+                AddAudit.Controller(ControlMain, TempValue, ValueTemp.ToString(), "Change High Alarm Setpoint 6", SetupInfoTemp, DataLogSettingsTemp)
             End If
         End If
-        AddAudit.Controller(ControlMain, TempValue, HighAlarmLabel6.Text, "Change High Alarm Setpoint 6", SetupInfoTemp, DataLogSettingsTemp)
 
     End Sub
 
@@ -411,12 +409,12 @@ Public Class Alarm2
         Keyboard1.Display1.Text = ""
         Keyboard1.ShowDialog()
         TempValue = HighAlarmLabel7.Text
-        Call Single.TryParse(Keyboard1.Display1.Text, ValueTemp)
-        If Keyboard1.Display1.Text <> "" Then
+        If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1934, 2, MainStartup.UpdateRate0)
             ComPort.Float(0, 0) = CSng(ValueTemp)
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
+            ControlMain.CommError = False
             While ComPort.IsBusy(0) And Count0 < MainStartup.TimeoutCount And ControlMain.CommError = False
                 Count0 += 1
                 If Count0 = MainStartup.TimeoutCount Then
@@ -424,11 +422,11 @@ Public Class Alarm2
                     MessageBox.Show("186-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                 End If
             End While
-            If Count0 < MainStartup.TimeoutCount Then
+            If Count0 < MainStartup.TimeoutCount And Not ComPort.IsBusy(0) And ComPort.GetResult(0) = 0 Then
                 ControlMain.CommError = False
+                AddAudit.Controller(ControlMain, TempValue, ValueTemp.ToString(), "Change High Alarm Setpoint 7", SetupInfoTemp, DataLogSettingsTemp)
             End If
         End If
-        AddAudit.Controller(ControlMain, TempValue, HighAlarmLabel7.Text, "Change High Alarm Setpoint 7", SetupInfoTemp, DataLogSettingsTemp)
 
     End Sub
 
@@ -441,12 +439,12 @@ Public Class Alarm2
         Keyboard1.Display1.Text = ""
         Keyboard1.ShowDialog()
         TempValue = HighAlarmLabel8.Text
-        Call Single.TryParse(Keyboard1.Display1.Text, ValueTemp)
-        If Keyboard1.Display1.Text <> "" Then
+        If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 2034, 2, MainStartup.UpdateRate0)
             ComPort.Float(0, 0) = CSng(ValueTemp)
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
+            ControlMain.CommError = False
             While ComPort.IsBusy(0) And Count0 < MainStartup.TimeoutCount And ControlMain.CommError = False
                 Count0 += 1
                 If Count0 = MainStartup.TimeoutCount Then
@@ -454,11 +452,11 @@ Public Class Alarm2
                     MessageBox.Show("187-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                 End If
             End While
-            If Count0 < MainStartup.TimeoutCount Then
+            If Count0 < MainStartup.TimeoutCount And Not ComPort.IsBusy(0) And ComPort.GetResult(0) = 0 Then
                 ControlMain.CommError = False
+                AddAudit.Controller(ControlMain, TempValue, ValueTemp.ToString(), "Change High Alarm Setpoint 8", SetupInfoTemp, DataLogSettingsTemp)
             End If
         End If
-        AddAudit.Controller(ControlMain, TempValue, HighAlarmLabel8.Text, "Change High Alarm Setpoint 8", SetupInfoTemp, DataLogSettingsTemp)
 
     End Sub
 
@@ -477,6 +475,7 @@ Public Class Alarm2
             ComPort.Register(0, 0) = CShort(129)
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
+            ControlMain.CommError = False
             While ComPort.IsBusy(0) And Count0 < MainStartup.TimeoutCount And ControlMain.CommError = False
                 Count0 += 1
                 If Count0 = MainStartup.TimeoutCount Then
@@ -484,7 +483,7 @@ Public Class Alarm2
                     MessageBox.Show("188-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                 End If
             End While
-            If Count0 < MainStartup.TimeoutCount Then
+            If Count0 < MainStartup.TimeoutCount And Not ComPort.IsBusy(0) And ComPort.GetResult(0) = 0 Then
                 ControlMain.CommError = False
             End If
         End If
@@ -504,6 +503,7 @@ Public Class Alarm2
             ComPort.Register(0, 0) = CShort(129)
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
+            ControlMain.CommError = False
             While ComPort.IsBusy(0) And Count0 < MainStartup.TimeoutCount And ControlMain.CommError = False
                 Count0 += 1
                 If Count0 = MainStartup.TimeoutCount Then
@@ -511,7 +511,7 @@ Public Class Alarm2
                     MessageBox.Show("189-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                 End If
             End While
-            If Count0 < MainStartup.TimeoutCount Then
+            If Count0 < MainStartup.TimeoutCount And Not ComPort.IsBusy(0) And ComPort.GetResult(0) = 0 Then
                 ControlMain.CommError = False
             End If
         End If
@@ -532,6 +532,7 @@ Public Class Alarm2
             ComPort.Register(0, 0) = CShort(129)
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
+            ControlMain.CommError = False
             While ComPort.IsBusy(0) And Count0 < MainStartup.TimeoutCount And ControlMain.CommError = False
                 Count0 += 1
                 If Count0 = MainStartup.TimeoutCount Then
@@ -539,7 +540,7 @@ Public Class Alarm2
                     MessageBox.Show("190-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                 End If
             End While
-            If Count0 < MainStartup.TimeoutCount Then
+            If Count0 < MainStartup.TimeoutCount And Not ComPort.IsBusy(0) And ComPort.GetResult(0) = 0 Then
                 ControlMain.CommError = False
             End If
         End If
