@@ -75,8 +75,8 @@ Public Class AlarmHandler
 
     ''' <summary>
     ''' The comparison is strict: with HighAlarm 100, a value of 100.5 alarms but 100 does not.
-    ''' Clearing runs only while HighAlarmClearFlag is True, and HandleAlarmCondition sets it False,
-    ''' so a clear needs the flag set True again after the last alarm.
+    ''' Clearing runs only while HighAlarmClearFlag is True; HandleAlarmCondition sets it True and
+    ''' ClearAlarmCondition sets it False, so a clear runs once after each alarm.
     ''' </summary>
     Private Sub CheckHighAlarm(zone As ZoneState)
         If zone.ProcessValue > zone.HighAlarm Then
@@ -105,10 +105,10 @@ Public Class AlarmHandler
     Private Sub HandleAlarmCondition(zone As ZoneState, isHighAlarm As Boolean)
         ' Set alarm flags
         If isHighAlarm Then
-            zone.HighAlarmClearFlag = False
+            zone.HighAlarmClearFlag = True
             zone.LogHighAlarmFlag = True
         Else
-            zone.LowAlarmClearFlag = False
+            zone.LowAlarmClearFlag = True
             zone.LogLowAlarmFlag = True
         End If
 
@@ -160,7 +160,7 @@ Public Class AlarmHandler
 
         ' Reset visual indicators
         zone.AlarmGroup.BackColor = SystemColors.Control
-        _alarmGraphic.Visible = True
+        _alarmGraphic.Visible = _zoneStates.Values.Any(Function(z) z.LogHighAlarmFlag OrElse z.LogLowAlarmFlag)
         zone.IsSilenced = False
 
         ' Log alarm clearance
