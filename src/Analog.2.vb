@@ -621,8 +621,8 @@ Partial Public Class Analog
                 UnitLbl32.Visible = True
             End If
             ' CInt throws OverflowException for a stored size beyond the Integer range. That
-            ' exception is caught by the outer Catch, so the remaining slots, the title label, the
-            ' resizing steps and FinalizeFormLayout are all skipped for this load.
+            ' exception is caught by the outer Catch, so the remaining slots, the title label and
+            ' the resizing steps are skipped for this load, and the outer Catch reports it.
             If SetupInfoTemp.SlotCkBx33 = True Then
                 ValidateSavedPosition(SetupInfoTemp.AInLeftPos33, SetupInfoTemp.AInTopPos33, "AInLbl33")
                 ValidateSavedPosition(SetupInfoTemp.AinValueLeftPos33, SetupInfoTemp.AinValueTopPos33, "AinValueLbl33")
@@ -657,7 +657,7 @@ Partial Public Class Analog
             End If
             ' Only an exact 0 triggers the fallback. A stored 0.4 is not 0, so CInt turns it into
             ' 0 points. The font constructor rejects a size of zero or less with
-            ' ArgumentException, which lands in the outer Catch and abandons the rest of the load.
+            ' ArgumentException, which lands in the outer Catch and abandons the remaining setup.
             If SetupInfoTemp.SlotCkBx34 = True Then
                 ValidateSavedPosition(SetupInfoTemp.AInLeftPos34, SetupInfoTemp.AInTopPos34, "AInLbl34")
                 ValidateSavedPosition(SetupInfoTemp.AinValueLeftPos34, SetupInfoTemp.AinValueTopPos34, "AinValueLbl34")
@@ -1216,12 +1216,17 @@ Partial Public Class Analog
             End Try
 
             ' This is the last step inside the main Try. Any exception raised earlier in that
-            ' block means this is never called for this load.
+            ' block skips this call here, and the outer Catch calls it instead.
             FinalizeFormLayout()
 
 
         Catch ex As Exception
-
+            MessageBox.Show("Analog input setup could not be fully applied: " & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Try
+                SetInitialMinimumSize()
+                FinalizeFormLayout()
+            Catch
+            End Try
         End Try
 
 
