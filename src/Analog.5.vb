@@ -84,14 +84,14 @@ Partial Public Class Analog
     ' Resize event handlers
 
     ''' <summary>
-    ''' Marks the span of a user drag; ResizeTimer_Tick does nothing unless this is True.
+    ''' Marks the span of a user drag.
     ''' </summary>
     Private Sub Analog_ResizeBegin(sender As Object, e As EventArgs) Handles Me.ResizeBegin
         isResizing = True
     End Sub
 
     ''' <summary>
-    ''' Clearing the flag here means a ResizeTimer tick that comes after the drag has ended skips
+    ''' Clears the drag flag once the user finishes resizing; a later ResizeTimer tick still runs
     ''' the overlap check.
     ''' </summary>
     Private Sub Analog_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd
@@ -119,8 +119,8 @@ Partial Public Class Analog
         ' ONLY perform resize stuff if it's a MAXIMIZE or RESTORE, not a MINIMIZE
         If Me.WindowState <> FormWindowState.Minimized AndAlso Not (Me.Width <= 0 Or Me.Height <= 0) AndAlso Me.Visible Then
 
-            ' Only perform resize actions while a resize is in progress and the client area is usable.
-            If isResizing And Me.ClientSize.Width > 100 And Me.ClientSize.Height > 100 Then
+            ' Only perform resize actions when the client area is usable.
+            If Me.ClientSize.Width > 100 And Me.ClientSize.Height > 100 Then
                 ' A client area of 100 or less on either side, for example 640 by 90, skips the
                 ' check. Positions are logged before CheckForLabelOverlaps so that the log shows
                 ' the layout as it was before anything moves.
