@@ -236,6 +236,7 @@ Public Class AppendData
             viewData.EndDataLogBtn.Enabled = False
             viewData.StartDataLogBtn.Enabled = True
         Catch ex As Exception
+            MessageBox.Show("The end of the data log could not be written: " & ex.Message, "Data Log", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
