@@ -333,6 +333,7 @@ Public Class ApplicationSettingsManager
                                     ' Nothing here covers both NULL values and failed parses. A
                                     ' warning is logged only for types other than Object.
                                     If convertedValue IsNot Nothing Then
+                                        If prop.PropertyType.IsEnum Then convertedValue = [Enum].Parse(prop.PropertyType, settingValue)
                                         prop.SetValue(menus, convertedValue)
                                         loadedCount += 1
 
@@ -495,6 +496,7 @@ Public Class ApplicationSettingsManager
                                 If prop IsNot Nothing AndAlso prop.CanWrite Then
                                     Dim convertedValue = ConvertFromString(value, typeName)
                                     If convertedValue IsNot Nothing Then
+                                        If prop.PropertyType.IsEnum Then convertedValue = [Enum].Parse(prop.PropertyType, value)
                                         prop.SetValue(settingsObject, convertedValue)
                                         loadedCount += 1
                                     End If
@@ -541,6 +543,15 @@ Public Class ApplicationSettingsManager
                 Case "Int64", "Long"
                     Return Long.Parse(value)
 
+                Case "Byte"
+                    Return Byte.Parse(value)
+
+                Case "Decimal"
+                    Return Decimal.Parse(value)
+
+                Case "DateTime"
+                    Return DateTime.Parse(value)
+
                 ' Single.Parse and Double.Parse use the current culture, as ToString did when the
                 ' value was saved.
                 Case "Single"
@@ -584,9 +595,9 @@ Public Class ApplicationSettingsManager
                     If typeName <> "Object" Then
                         DebugLog($"WARNING: Unknown type '{typeName}', returning as string")
                     End If
-                    ' Other type names, such as an enum's name, also return the raw text. SetValue
-                    ' then throws unless the property takes a string, and the caller's row catch
-                    ' counts that as an error.
+                    ' Other type names, such as an enum's name, also return the raw text. The
+                    ' loaders parse enums from it; for other types SetValue throws unless the
+                    ' property takes a string, and the caller's row catch counts that as an error.
                     Return value
             End Select
         Catch ex As Exception
