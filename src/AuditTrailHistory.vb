@@ -88,11 +88,15 @@ Public Class AuditTrailHistory
                 ' Key and IV both come from Menus.AuditPassword, built the same way as in
                 ' ExportBtn_Click, so viewing and exporting decrypt a given file identically.
                 Dim encryptIV() As Byte = IVector.CreateIV(CStr(Menus.AuditPassword))
-                Security.AuditEncryptOrDecryptFile(filename, System.IO.Path.GetFullPath(TempFileName), encryptKey, encryptIV, Security.CryptoAction.ActionDecrypt, AuditfsInput, AuditfsOutput)
+                Try
+                    Security.AuditEncryptOrDecryptFile(filename, System.IO.Path.GetFullPath(TempFileName), encryptKey, encryptIV, Security.CryptoAction.ActionDecrypt, AuditfsInput, AuditfsOutput)
 
-                Dim Header As Boolean = False
-                'Get the Decrypted Audit CSV log
-                AuditDataTable = ReadData.GetCsvData(TempPath, baseFileName, Header)
+                    Dim Header As Boolean = False
+                    'Get the Decrypted Audit CSV log
+                    AuditDataTable = ReadData.GetCsvData(TempPath, baseFileName, Header)
+                Finally
+                    If File.Exists(TempFileName) AndAlso Not String.Equals(Path.GetFullPath(TempFileName), Path.GetFullPath(filename), StringComparison.OrdinalIgnoreCase) Then File.Delete(TempFileName)
+                End Try
 
                 'Clear out the table
                 AuditHistoryGridView.Rows.Clear()
@@ -102,7 +106,7 @@ Public Class AuditTrailHistory
                 'Display the decrypted Audit log in the table. 
                 AuditHistoryGridView.DataSource = AuditDataTable
                 ' Indexes 0 through 8 assume the table has at least nine columns; with fewer,
-                ' Columns(n) throws and the Catch discards it, leaving the grid cleared and the
+                ' Columns(n) throws and the Catch reports it, leaving the grid cleared and the
                 ' buttons unchanged.
                 AuditHistoryGridView.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
                 AuditHistoryGridView.Columns(1).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
@@ -129,7 +133,7 @@ Public Class AuditTrailHistory
 
             OpenAuditFileDialog.Dispose()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -157,6 +161,11 @@ Public Class AuditTrailHistory
             Dim AuditPath As String = AuditFolderPath.Replace("Audit Trails", "CSV Audit Trails")
 
             OpenAuditFileDialog.Dispose()
+
+            If String.Equals(Path.GetFullPath(exportFilename), Path.GetFullPath(filename), StringComparison.OrdinalIgnoreCase) Then
+                MessageBox.Show("The selected file cannot be exported because the CSV file would replace it.")
+                Return
+            End If
 
             'Create the path to the file if it does not exist yet' 
             If Not Directory.Exists(AuditPath) Then
@@ -394,14 +403,19 @@ Public Class AuditTrailHistory
                 ' After moving down by this row's height, the test asks whether one more row of
                 ' the same height would cross the bottom margin; if so the page ends. When the
                 ' loop finishes, HasMorePages stays False and the job ends.
-                If iTopMargin + h > e.MarginBounds.Bottom Then
+                If iTopMargin + 75 + h > e.MarginBounds.Bottom Then
                     e.HasMorePages = True
                     newpage = True
+                    MainFont.Dispose()
+                    sf.Dispose()
                     Return
 
                 End If
 
             Next
+
+            MainFont.Dispose()
+            sf.Dispose()
 
         Catch
         End Try
