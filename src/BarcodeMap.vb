@@ -58,9 +58,9 @@ Public Class BarcodeMap
     Dim ProductTable As New DataTable
     ''' <summary>
     ''' Sets the form up in a fixed order: theme and scaling, then the shared objects, then the
-    ''' profile list, then ProductTable, then the first profile's products. Any exception inside is
-    ''' swallowed by the outer Catch, so the form can open partly filled, and Isloaded is still set
-    ''' to True at the end.
+    ''' profile list, then ProductTable, then the first profile's products. Any exception inside
+    ''' reaches the outer Catch, which reports it and closes the form so it never opens partly
+    ''' filled.
     ''' </summary>
     Private Sub BarcodeMap_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
@@ -112,6 +112,12 @@ Public Class BarcodeMap
                     dataSet.ReadXml(stringReader)
                 End Using
                 ProductTable = dataSet.Tables(0)
+                For i = ProductTable.Columns.Count To ProfileLstBx.Items.Count - 1
+                    ProductTable.Columns.Add()
+                    For j = 0 To ProductTable.Rows.Count - 1
+                        ProductTable.Rows(j)(i) = ""
+                    Next
+                Next
             Else
                 ' Builds a blank grid with one column per listed profile and 24 rows of "". For
                 ' example, 3 profiles give a 3 by 24 table.
@@ -146,18 +152,30 @@ Public Class BarcodeMap
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Me.Close()
         End Try
         Isloaded = True
     End Sub
 
     ''' <summary>
-    ''' The new text becomes the last item in ProductLstBx, and that position is used as the row.
-    ''' For example, with three products shown, the fourth is stored in row 3 of the selected
-    ''' profile's column. Text is not checked, so empty or duplicate entries are stored as they are.
+    ''' The new text is stored in the first blank row of the selected profile's column and shown at
+    ''' the matching list position. When no blank row is left, nothing is added.
+    ''' Text is not checked, so empty or duplicate entries are stored as they are.
     ''' </summary>
     Private Sub AddBtn_Click(sender As Object, e As EventArgs) Handles AddBtn.Click
-        ProductLstBx.Items.Add(ProductNameTxBx.Text)
-        Dim zz As Integer = ProductLstBx.Items.Count - 1
+        Dim zz As Integer = -1
+        For i = 0 To ProductTable.Rows.Count - 1
+            If ProductTable.Rows(i)(ProfileLstBx.SelectedIndex) = "" Then
+                zz = i
+                Exit For
+            End If
+        Next
+        If zz = -1 Then
+            MessageBox.Show("All product slots for this profile are in use.")
+            Exit Sub
+        End If
+        ProductLstBx.Items.Insert(zz, ProductNameTxBx.Text)
         ProductTable.Rows(zz)(ProfileLstBx.SelectedIndex) = ProductNameTxBx.Text
         ProductNameTxBx.Text = ""
 
@@ -180,12 +198,19 @@ Public Class BarcodeMap
     End Sub
 
     ''' <summary>
-    ''' Blanks the cell at the row equal to the selected list position in the current profile's
-    ''' column, then removes that item. Nothing happens when no product is selected.
+    ''' Blanks the cell of the non-blank row that matches the selected list position in the current
+    ''' profile's column, then removes that item. Nothing happens when no product is selected.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles DeleteBtn.Click
         If ProductLstBx.SelectedIndex <> -1 Then
-            ProductTable.Rows(ProductLstBx.SelectedIndex)(ProfileLstBx.SelectedIndex) = ""
+            Dim n As Integer = -1
+            For i = 0 To ProductTable.Rows.Count - 1
+                If ProductTable.Rows(i)(ProfileLstBx.SelectedIndex) <> "" Then n += 1
+                If n = ProductLstBx.SelectedIndex Then
+                    ProductTable.Rows(i)(ProfileLstBx.SelectedIndex) = ""
+                    Exit For
+                End If
+            Next
             ProductLstBx.Items.RemoveAt(ProductLstBx.SelectedIndex)
         End If
     End Sub
@@ -432,7 +457,8 @@ Public Class BarcodeMap
         Dim XmlFullPath As String = Path.Combine(XmlPath, FileName)
 
         ' Copies 24 entries from each setup array into the menu settings. This matches the 24 rows
-        ' of a table built in Load.
+        ' of a table built in Load. The menu settings hold Product1 to Product39 only, so profile
+        ' 40's products stay in the setup file alone.
         For c = 0 To 23
             MainStartup.Menus.Product1(c) = SetupInfoTemp.Product1(c)
             MainStartup.Menus.Product2(c) = SetupInfoTemp.Product2(c)
@@ -473,7 +499,6 @@ Public Class BarcodeMap
             MainStartup.Menus.Product37(c) = SetupInfoTemp.Product37(c)
             MainStartup.Menus.Product38(c) = SetupInfoTemp.Product38(c)
             MainStartup.Menus.Product39(c) = SetupInfoTemp.Product39(c)
-            MainStartup.Menus.Product39(c) = SetupInfoTemp.Product40(c)
 
         Next
         ' Ensures the folder exists, because SaveXML is given a full path inside it.
