@@ -8,7 +8,7 @@ Public Class BatchInput
             BatchGV1.Rows.Add(New String() {"Load Operator", False, "Product 1 Rev", False, "Product 2 Rev", False, "Product 3 Rev", False, "Product 4 Rev", False})
             BatchGV1.Rows.Add(New String() {"Unload Operator", False, "Job Order #1", False, "Job Order #2", False, "Job Order #3", False, "Job Order #4", False})
             BatchGV1.Rows.Add(New String() {"Furnace ID", False, "Misc 1-A", False, "Misc 2-A", False, "Misc 3-A", False, "Misc 4-A", False})
-            BatchGV1.Rows.Add(New String() {"Specification", False, "Misc 1-B", False, "Misc 2-B", False, "Misc 3-A", False, "Misc 4-B", False})
+            BatchGV1.Rows.Add(New String() {"Specification", False, "Misc 1-B", False, "Misc 2-B", False, "Misc 3-B", False, "Misc 4-B", False})
             BatchGV1.Rows.Add(New String() {"Specification Rev", False, "Misc 1-C", False, "Misc 2-C", False, "Misc 3-C", False, "Misc 4-C", False})
             ' Adding rows selects the first cell, so the selection is cleared.
             BatchGV1.ClearSelection()
