@@ -36,7 +36,7 @@ Public Class ChangePassword
 
         If Me.ValidatePassword(NewPWTxBx.Text, 8, 1, 1, 1, 1) Then
             If NewPWTxBx.Text = ConfirmPWTxBx.Text And
-                CurrentPinTxBx.Text = NewPinTxBx.Text Then
+                CurrentPinTxBx.Text = MainStartup.CurrentPIN Then
 
                 Dim folderPath As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
 
@@ -130,7 +130,7 @@ Public Class ChangePassword
             ConfirmPWTxBx.UseSystemPasswordChar = False
             NewPWTxBx.UseSystemPasswordChar = False
         Else
-            NewPWTxBx.UseSystemPasswordChar = True
+            NewPinTxBx.UseSystemPasswordChar = True
             ShowPWBtn.BackColor = Color.Transparent
             ConfirmPWTxBx.UseSystemPasswordChar = True
             NewPWTxBx.UseSystemPasswordChar = True
