@@ -68,12 +68,12 @@ Partial Public Class ChartCustomizationDialog
 
     ''' <summary>
     ''' Font names carry their style as suffixes, so "Arial Bold" seeds the dialog with Arial in
-    ''' bold. Only the Bold suffix sets a style; an Italic suffix is just removed from the name.
+    ''' bold. The Bold and Italic suffixes set the matching styles and are removed from the name.
     ''' </summary>
     Private Sub PickFontFor(currentFontName As String, currentFontSize As Single, setter As Action(Of String, Single))
         Using dlg As New FontDialog()
             Try
-                Dim fs As FontStyle = If(currentFontName.Contains("Bold"), FontStyle.Bold, FontStyle.Regular)
+                Dim fs As FontStyle = If(currentFontName.Contains("Bold"), FontStyle.Bold, FontStyle.Regular) Or If(currentFontName.Contains("Italic"), FontStyle.Italic, FontStyle.Regular)
                 Dim baseName As String = currentFontName.Replace(" Bold", "").Replace(" Italic", "").Trim()
                 dlg.Font = New Font(baseName, currentFontSize, fs)
             Catch
@@ -493,6 +493,9 @@ Partial Public Class ChartCustomizationDialog
             UpdateGraph.SettingsFromDialog(_setupInfo, _originalSettings, _controlMain)
             Check.RightAxis(_setupInfo, _controlMain) ' Update axis visibility based on assigned parameters
         End If
+
+        ' Notify session config changed to update the archive graph
+        NotifySessionParameterConfigChanged()
 
         Me.DialogResult = DialogResult.Cancel
         Me.Close()
