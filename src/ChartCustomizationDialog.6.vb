@@ -382,10 +382,10 @@ Partial Public Class ChartCustomizationDialog
         If TypeOf value Is String Then
             ' Trimming and upper-casing make " yes ", "Yes" and "YES" compare the same.
             Dim s As String = CStr(value).Trim().ToUpper()
-            ' Any non-empty text other than "NO" counts as enabled, so the "YES", "TRUE" and "Y"
-            ' tests never change the outcome. For example, " no " gives False and a blank string
-            ' gives False, while "FALSE" or "0" gives True.
-            Return s = "YES" OrElse s = "TRUE" OrElse s = "Y" OrElse (s <> "NO" AndAlso s.Length > 0)
+            ' Any non-empty text other than "NO", "N", "FALSE", "OFF" or "0" counts as enabled, so
+            ' the "YES", "TRUE" and "Y" tests never change the outcome. For example, " no ",
+            ' "FALSE", "0" and a blank string all give False.
+            Return s = "YES" OrElse s = "TRUE" OrElse s = "Y" OrElse (s <> "NO" AndAlso s <> "N" AndAlso s <> "FALSE" AndAlso s <> "OFF" AndAlso s <> "0" AndAlso s.Length > 0)
         End If
         ' This is reached for any value that is neither Boolean nor String.
         Return False
