@@ -250,13 +250,17 @@ Public Class ChartInitializer
 
             ' PID Heat/Cool Power Series
             If IsEnabled(setupInfo.ZoneButton1) Then
-                ' The four PID 1 series are touched only when ZoneButton1 is enabled. When it is
-                ' not, nothing in this method shows or hides them, so they keep whatever enabled
-                ' and legend state they already had.
+                ' The four PID 1 series follow their pen check boxes only when ZoneButton1 is
+                ' enabled. When it is not, the Else branch hides them and their legend entries.
                 SetSeriesVisibility(controlMain, "PID 1 Heat PWR", setupInfo.PenCkBx9)
                 SetSeriesVisibility(controlMain, "PID 1 Cool PWR", setupInfo.PenCkBx10)
                 SetSeriesVisibility(controlMain, "PID 1 Setpoint", setupInfo.PenCkBx20)
                 SetSeriesVisibility(controlMain, "PID 1 Current SP", setupInfo.PIDCurSPCkBx1)
+            Else
+                SetSeriesVisibility(controlMain, "PID 1 Heat PWR", False)
+                SetSeriesVisibility(controlMain, "PID 1 Cool PWR", False)
+                SetSeriesVisibility(controlMain, "PID 1 Setpoint", False)
+                SetSeriesVisibility(controlMain, "PID 1 Current SP", False)
             End If
             If IsEnabled(setupInfo.ZoneButton2) Then
                 ' PID 2 follows ZoneButton2 the same way. PID N is gated by the zone button of the
@@ -265,18 +269,33 @@ Public Class ChartInitializer
                 SetSeriesVisibility(controlMain, "PID 2 Cool PWR", setupInfo.PenCkBx12)
                 SetSeriesVisibility(controlMain, "PID 2 Setpoint", setupInfo.PenCkBx21)
                 SetSeriesVisibility(controlMain, "PID 2 Current SP", setupInfo.PIDCurSPCkBx2)
+            Else
+                SetSeriesVisibility(controlMain, "PID 2 Heat PWR", False)
+                SetSeriesVisibility(controlMain, "PID 2 Cool PWR", False)
+                SetSeriesVisibility(controlMain, "PID 2 Setpoint", False)
+                SetSeriesVisibility(controlMain, "PID 2 Current SP", False)
             End If
             If IsEnabled(setupInfo.ZoneButton3) Then
                 SetSeriesVisibility(controlMain, "PID 3 Heat PWR", setupInfo.PenCkBx13)
                 SetSeriesVisibility(controlMain, "PID 3 Cool PWR", setupInfo.PenCkBx14)
                 SetSeriesVisibility(controlMain, "PID 3 Setpoint", setupInfo.PenCkBx22)
                 SetSeriesVisibility(controlMain, "PID 3 Current SP", setupInfo.PIDCurSPCkBx3)
+            Else
+                SetSeriesVisibility(controlMain, "PID 3 Heat PWR", False)
+                SetSeriesVisibility(controlMain, "PID 3 Cool PWR", False)
+                SetSeriesVisibility(controlMain, "PID 3 Setpoint", False)
+                SetSeriesVisibility(controlMain, "PID 3 Current SP", False)
             End If
             If IsEnabled(setupInfo.ZoneButton4) Then
                 SetSeriesVisibility(controlMain, "PID 4 Heat PWR", setupInfo.PenCkBx15)
                 SetSeriesVisibility(controlMain, "PID 4 Cool PWR", setupInfo.PenCkBx16)
                 SetSeriesVisibility(controlMain, "PID 4 Setpoint", setupInfo.PenCkBx23)
                 SetSeriesVisibility(controlMain, "PID 4 Current SP", setupInfo.PIDCurSPCkBx4)
+            Else
+                SetSeriesVisibility(controlMain, "PID 4 Heat PWR", False)
+                SetSeriesVisibility(controlMain, "PID 4 Cool PWR", False)
+                SetSeriesVisibility(controlMain, "PID 4 Setpoint", False)
+                SetSeriesVisibility(controlMain, "PID 4 Current SP", False)
             End If
 
             ' Setpoint Series (global, both PID 1 and PID 2)
