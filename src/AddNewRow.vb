@@ -859,9 +859,8 @@ Public Class AddNewRow
             If MainStartup.CommsDataTable.Rows(MainStartup.CommsDataTable.Rows.Count - 1)("Controller") = SetupInfoTemp.WelvimexName Then
                 MainStartup.CommsPopUpFlag = False
                 Dim LogRow As DataRow = MainStartup.CommsDataTable.NewRow()
-                ' The pattern writes a 24-hour time followed by the AM/PM designator. The "/"
-                ' separators follow the current culture.
-                LogRow("Time Stamp") = Date.Now.ToString("M/dd/yyyy HH:mm:ss tt")
+                ' The "/" separators follow the current culture.
+                LogRow("Time Stamp") = Date.Now.ToString("M/dd/yyyy hh:mm:ss tt")
                 Dim TimeIn As Date
                 ' The newest row's time stamp is converted back to a Date so the outage length can
                 ' be computed. T is the time from that entry until now.

@@ -142,7 +142,7 @@ Public Class ChartTimerController
             ' and ProcessAutoSave read it again themselves.
             OutputDiagnostics(profileStatus)
 
-            _lngStart = GetTickCount()
+            _lngStart = GetTickCount() And &HFFFFFFFFL
             ' Timing starts after diagnostics and covers the form, report, communication and chart
             ' work.
             _stopWatch.Restart()
@@ -184,7 +184,7 @@ Public Class ChartTimerController
             _stopWatch.Stop()
             ' MaxTime holds the duration of the last full pass, not a running maximum.
             _main1.MaxTime = _stopWatch.ElapsedMilliseconds
-            _lngFinish = GetTickCount()
+            _lngFinish = GetTickCount() And &HFFFFFFFFL
             _main1.ProcessLoggingServiceTick()
 
         Catch ex As Exception
@@ -439,7 +439,7 @@ Public Class ChartTimerController
         Dim buttonEnabled = (_main1.EnableLbl.Text = " ON ")
         ' Every offline event is stored in CommsDataTable, whether or not the popup is open.
         Dim dr As DataRow = MainStartup.CommsDataTable.NewRow()
-        dr("Time Stamp") = DateTime.Now.ToString("M/dd/yyyy HH:mm:ss tt")
+        dr("Time Stamp") = DateTime.Now.ToString("M/dd/yyyy hh:mm:ss tt")
         dr("Controller") = _main1.SetupInfoTemp.WelvimexName
         dr("Status") = "Off-Line"
         dr("DataOn") = buttonEnabled
@@ -449,7 +449,7 @@ Public Class ChartTimerController
             ' straight to its grid instead.
             CommsPopUp.Show()
         Else
-            Dim timestamp As String = DateTime.Now.ToString("M/dd/yyyy HH:mm:ss tt")
+            Dim timestamp As String = DateTime.Now.ToString("M/dd/yyyy hh:mm:ss tt")
 
             ' Add new row to CommsPopUp ComLogDGV
             CommsPopUp.ComLogDGV.Rows.Add()

@@ -313,8 +313,7 @@ Partial Public Class Main1
                         Dim isEnableOn As Boolean = (EnableLbl.Text = " ON ")
                         '' Add a row to the DataTable with the status
                         Dim newRow As System.Data.DataRow = MainStartup.CommsDataTable.NewRow()
-                        ' The pattern combines a 24-hour hour with an AM/PM designator.
-                        newRow("Time Stamp") = DateTime.Now.ToString("M/dd/yyyy HH:mm:ss tt")
+                        newRow("Time Stamp") = DateTime.Now.ToString("M/dd/yyyy hh:mm:ss tt")
                         newRow("Controller") = SetupInfoTemp.WelvimexName
                         newRow("Status") = "Off-Line"
                         ' DataOn is true only when EnableLbl reads exactly " ON ", including its
@@ -332,7 +331,7 @@ Partial Public Class Main1
                             CommsPopUp.Close()
                             CommsPopUp.Show()
                         Else
-                            Dim statusValue As String = DateTime.Now.ToString("M/dd/yyyy HH:mm:ss tt")
+                            Dim statusValue As String = DateTime.Now.ToString("M/dd/yyyy hh:mm:ss tt")
 
                             CommsPopUp.ComLogDGV.Rows.Add()
                             Dim newRowDGV As DataGridViewRow = CommsPopUp.ComLogDGV.Rows(CommsPopUp.ComLogDGV.Rows.Count - 1)
