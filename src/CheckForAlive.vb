@@ -25,6 +25,7 @@ Public Class CheckForAlive
     Public Shared Sub F4Ts(ByVal ScanAddress As String)
 
         'Set up socket for Broadcasting
+        Dim udpClient As UdpClient = Nothing
         Try
             ' An empty address returns before any socket is opened.
             If ScanAddress = "" Then
@@ -39,7 +40,7 @@ Public Class CheckForAlive
             Dim OctetArray() As String = ScanAddress.Split(".")
             ' The same local port is bound for sending and receiving. If that port is already in
             ' use, the constructor throws into the outer Catch.
-            Dim udpClient As New UdpClient(44819)
+            udpClient = New UdpClient(44819)
 
             Dim groupEP As New IPEndPoint(IPAddress.Parse(OctetArray(0) & "." & OctetArray(1) & "." & OctetArray(2) & ".255"), 44819)
 
@@ -63,7 +64,7 @@ Public Class CheckForAlive
             Dim IpCount = 0
             Dim Position3 = 0
             ' At most 50 replies are read. A timeout ends the loop normally. Any other socket
-            ' error shows a message and moves on to the next slot.
+            ' error shows a message and ends the loop.
             For Position3 = 0 To 49
                 Try
 
@@ -81,6 +82,7 @@ Public Class CheckForAlive
                         Exit For
                     Else
                         System.Windows.Forms.MessageBox.Show("There was a problem polling the WELVIMEX network: " & err2.Message)
+                        Exit For
                     End If
                 End Try
             Next
@@ -123,6 +125,10 @@ Public Class CheckForAlive
             ' Any other failure, including a bad address or a failed bind, shows the full
             ' exception text.
             MessageBox.Show(ex.ToString())
+        Finally
+            If udpClient IsNot Nothing Then
+                udpClient.Close()
+            End If
         End Try
     End Sub
 
