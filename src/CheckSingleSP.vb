@@ -39,7 +39,7 @@ Public Class CheckSingleSP
                     ControlMain.CommError = False
                 End If
 
-                Dim Value As Integer = ComPort.Register(0, 0)
+                Dim Value As Integer = If(ComPort.IsBusy(0) OrElse ComPort.GetResult(0) <> 0, 0, CInt(ComPort.Register(0, 0)))
                 ' Only 62 and 63 are acted on: 62 clears and 63 sets both the checkbox and
                 ' SingleSP1. Any other value leaves SingleSP1 as it was, so the branch below
                 ' follows the previous state.
@@ -305,7 +305,7 @@ Public Class CheckSingleSP
                 ControlMain.CommError = False
             End If
 
-            Dim Value As Integer = ComPort.Register(0, 0)
+            Dim Value As Integer = If(ComPort.IsBusy(0) OrElse ComPort.GetResult(0) <> 0, 0, CInt(ComPort.Register(0, 0)))
             ' Same mapping as loop 1: 62 unchecks and 63 checks, and any other value keeps
             ' SingleSP2's prior state.
             Select Case Value
@@ -345,9 +345,13 @@ Public Class CheckSingleSP
                 ' Only the secondary branch sets ControlLoopName2, taking it from ZoneName2.
                 ControlMain.ControlLoopName2 = CStr(SetupInfoTemp.ZoneName2)
 
-                ' SPLbl2 gets the Target SP wording here with no check of its current text or of a
-                ' ramp setting, unlike SPLbl1 in Status1.
-                ControlMain.SPLbl2.Text = ControlMain.CascadeSecInput2 & " Target SP"
+                ' SPLbl2 keeps its current wording and only swaps the prefix, as SPLbl1 does in
+                ' Status1.
+                If ControlMain.SPLbl2.Text.Contains("Target SP") Then
+                    ControlMain.SPLbl2.Text = ControlMain.CascadeSecInput2 & " Target SP"
+                Else
+                    ControlMain.SPLbl2.Text = ControlMain.CascadeSecInput2 & " Setpoint"
+                End If
                 ControlMain.CurSPLbl2.Text = ControlMain.CascadeSecInput2 & " Current SP"
                 ControlMain.PIDHeatLbl2.Text = ControlMain.CascadeSecInput2 & " Heat PWR"
                 ControlMain.PIDCoolLbl2.Text = ControlMain.CascadeSecInput2 & " Cool PWR"
@@ -375,8 +379,12 @@ Public Class CheckSingleSP
                 SetupGraph.PID2Heat.Text = ControlMain.CascadePriInput2 & " Heat PWR"
                 SetupGraph.PID2Cool.Text = ControlMain.CascadePriInput2 & " Cool PWR"
 
-                ' Same fixed Target SP wording, with the primary input prefix.
-                ControlMain.SPLbl2.Text = ControlMain.CascadePriInput2 & " Target SP"
+                ' Same wording check, with the primary input prefix.
+                If ControlMain.SPLbl2.Text.Contains("Target SP") Then
+                    ControlMain.SPLbl2.Text = ControlMain.CascadePriInput2 & " Target SP"
+                Else
+                    ControlMain.SPLbl2.Text = ControlMain.CascadePriInput2 & " Setpoint"
+                End If
                 ControlMain.CurSPLbl2.Text = ControlMain.CascadePriInput2 & " Current SP"
                 ControlMain.PIDHeatLbl2.Text = ControlMain.CascadePriInput2 & " Heat PWR"
                 ControlMain.PIDCoolLbl2.Text = ControlMain.CascadePriInput2 & " Cool PWR"
