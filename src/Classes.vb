@@ -185,7 +185,7 @@ Public Class DataTableProgramConverter
                     Case "MM:SS"
                         programStep.RampTime = (minutes * 100) + seconds
                     Case Else
-                        programStep.RampTime = (hours * 100) + minutes ' Default
+                        programStep.RampTime = (minutes * 100) + seconds ' Default
                 End Select
             Else
                 programStep.RampTime = (hours * 100) + minutes ' Default
@@ -205,7 +205,7 @@ Public Class DataTableProgramConverter
                     Case "MM:SS"
                         programStep.DwellTime = (minutes * 100) + seconds
                     Case Else
-                        programStep.DwellTime = (hours * 100) + minutes ' Default
+                        programStep.DwellTime = (minutes * 100) + seconds ' Default
                 End Select
             Else
                 programStep.DwellTime = (hours * 100) + minutes ' Default
