@@ -78,7 +78,7 @@ Public Class Configure
         ' ones write. Slot highlighting compares against the PV source labels, the connection
         ' steps write into set point labels that SetCheckboxStates has just blanked, and
         ' FinalizeLoopStates reads the final captions and visibility. An exception in any step
-        ' stops the remaining steps. The Catch block does nothing further, so the form is left
+        ' stops the remaining steps. The Catch block reports the error, and the form is left
         ' exactly as far as it got.
         Try
             ' Read WELVIMEX part number
@@ -134,6 +134,7 @@ Public Class Configure
             FinalizeLoopStates(SetupEdit)
 
         Catch ex As Exception
+            MsgBox("Configuration did not complete: " + ex.Message, MsgBoxStyle.Exclamation)
 
         End Try
 
@@ -468,6 +469,8 @@ Public Class Configure
         SetupEdit.LoopLbl1.Text = "Cascade Loop 1"
         SetupEdit.LoopLbl2.Text = "Cascade Loop 2"
         ClearLoopLabels(SetupEdit, 3, 4)
+        ControlMain.Cascade1Used = True
+        ControlMain.Cascade2Used = True
         SetupEdit.SPLbl1.Text = "Cascade Loop is not connected" + vbCrLf + "to Profile Block"
         SetupEdit.SPLbl2.Text = "Cascade Loop is not connected" + vbCrLf + "to Profile Block"
         SetupEdit.LPBtn1.Text = "NO"
@@ -500,6 +503,8 @@ Public Class Configure
         SetupEdit.LoopLbl2.Text = "Cascade Loop 2"
         SetupEdit.LoopLbl3.Text = "Control Loop 1"
         SetupEdit.LoopLbl4.Text = ""
+        ControlMain.Cascade1Used = True
+        ControlMain.Cascade2Used = True
         SetupEdit.SPLbl1.Text = "Cascade Loop is not connected" + vbCrLf + "to Profile Block"
         SetupEdit.SPLbl2.Text = "Cascade Loop is not connected" + vbCrLf + "to SP1 or SP2 of Profile Block"
         SetupEdit.LPBtn1.Text = "NO"
@@ -534,6 +539,8 @@ Public Class Configure
         SetupEdit.LoopLbl2.Text = "Cascade Loop 2"
         SetupEdit.LoopLbl3.Text = "Control Loop 1"
         SetupEdit.LoopLbl4.Text = "Control Loop 2"
+        ControlMain.Cascade1Used = True
+        ControlMain.Cascade2Used = True
         SetupEdit.SPLbl1.Text = "Cascade Loop is not connected" + vbCrLf + "to Profile Block"
         SetupEdit.SPLbl2.Text = "Cascade Loop is not connected" + vbCrLf + "to Profile Block"
         SetupEdit.LPBtn1.Text = "NO"
