@@ -7,9 +7,9 @@ Partial Public Class Control1
     ''' <summary>
     ''' Switches loop 3 to automatic mode. On a non-20 channel it writes 10 to Mode3Addr, reads
     ''' Mode3ActiveAddr back, updates the label and optionally audits the change. On channel 20 it
-    ''' only prepares a preset of register 9. In both cases it then publishes "Auto" over MQTT. Any
-    ''' exception, including one from the awaited publish, ends in the message box of the Catch
-    ''' block.
+    ''' only sends a preset of register 9. In both cases, when the last exchange succeeded and the
+    ''' label shows Auto (always on channel 20), it then publishes "Auto" over MQTT. Any exception,
+    ''' including one from the awaited publish, ends in the message box of the Catch block.
     ''' </summary>
     Private Async Sub Auto3Btn_Click(sender As Object, e As EventArgs) Handles Auto3Btn.Click
         Dim pid As Integer
@@ -45,9 +45,9 @@ Partial Public Class Control1
                     ComPort.Register(0, 0) = 10
                     ComPort.UpdateOnce(0)
                     pid = 0
+                    ControlMain.CommError = False
                     ' This counts passes while the port is busy. If pid reaches TimeoutCount, the
                     ' message is shown once and CommError becomes True, which also ends the loop.
-                    ' If CommError is already True on entry, the loop never runs and pid stays 0.
                     Do While ComPort.IsBusy(0) And (pid < MainStartup.TimeoutCount) And (ControlMain.CommError = False)
                         pid += 1
                         If pid = MainStartup.TimeoutCount Then
@@ -55,9 +55,8 @@ Partial Public Class Control1
                             ControlMain.CommError = True
                         End If
                     Loop
-                    ' When pid stays below TimeoutCount, CommError is cleared again, including a
-                    ' True that was carried in on entry. With TimeoutCount 500 and 500 busy
-                    ' passes, pid ends at 500 and the error stays set.
+                    ' When pid stays below TimeoutCount, CommError is cleared again. With
+                    ' TimeoutCount 500 and 500 busy passes, pid ends at 500 and the error stays set.
                     If pid < MainStartup.TimeoutCount Then
                         ControlMain.CommError = False
                     Else
@@ -65,7 +64,7 @@ Partial Public Class Control1
 
                     x = ComPort.GetResult(0)
                     ' The read-back runs only when the write result is 0. Otherwise the label and
-                    ' audit are left as they were, but the MQTT publish below still happens.
+                    ' audit are left as they were, and the MQTT publish below is skipped.
                     If x = 0 Then
                         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode3ActiveAddr, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
@@ -108,17 +107,17 @@ Partial Public Class Control1
 
                     End If
                 Else
-                    ' Channel 20 uses register 9 instead of Mode3Addr. No UpdateOnce, wait,
+                    ' Channel 20 uses register 9 instead of Mode3Addr. No wait,
                     ' read-back, label change or audit follows here.
                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 9, MainStartup.UpdateRate0)
                     ' The Auto value depends on ManualStatus. For example, 5 gives 1, 6 gives 2,
-                    ' and 1 or 4 gives 0. A status outside 0–7 leaves slot (0,0) holding whatever
+                    ' and 4 gives 0. A status outside 0–7 leaves slot (0,0) holding whatever
                     ' it had.
                     Select Case ControlMain.ManualStatus
                         Case 0
                             ComPort.Register(0, 0) = 0
                         Case 1
-                            ComPort.Register(0, 0) = 0
+                            ComPort.Register(0, 0) = 1
                         Case 2
                             ComPort.Register(0, 0) = 2
                         Case 3
@@ -132,15 +131,16 @@ Partial Public Class Control1
                         Case 7
                             ComPort.Register(0, 0) = 3
                     End Select
+                    ComPort.UpdateOnce(0)
 
 
                 End If
 
                 Login1.Dispose()
-                ' The payload is the fixed text "Auto", whatever the read-back showed. It is
+                ' The payload is the fixed text "Auto", sent only when the label shows Auto. It is
                 ' retained with at-least-once QoS, so the broker hands the last mode to new
                 ' subscribers. For example, WelvimexNumber 2 gives topic "WELVIMEX/C2/CMode3".
-                If (MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected) Then
+                If (MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 AndAlso (SetupInfoTemp.F4ChannelNumber = 20 Or CMode3Label.Text = "Auto")) Then
                     Dim v As String = "Auto"
                     Dim v4 As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/" & "CMode3"
                     Dim m As MqttApplicationMessage = (New MqttApplicationMessageBuilder).WithTopic(v4).WithPayload(v).WithAtLeastOnceQoS().WithRetainFlag(True).Build
@@ -190,6 +190,7 @@ Partial Public Class Control1
                     ComPort.Register(0, 0) = 54
                     ComPort.UpdateOnce(0)
                     pid = 0
+                    ControlMain.CommError = False
                     ' A bounded busy wait. Reaching TimeoutCount shows error 71 and sets
                     ' CommError, which stops the loop.
                     Do While ComPort.IsBusy(0) And (pid < MainStartup.TimeoutCount) And (ControlMain.CommError = False)
@@ -266,13 +267,14 @@ Partial Public Class Control1
                         Case 7
                             ComPort.Register(0, 0) = 7
                     End Select
+                    ComPort.UpdateOnce(0)
                 End If
 
                 Login1.Dispose()
 
-                If (MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected) Then
-                    ' "Man" is published even when the channel 20 branch ran, or when the
-                    ' read-back did not confirm manual mode.
+                If (MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 AndAlso (SetupInfoTemp.F4ChannelNumber = 20 Or CMode3Label.Text = "Manual")) Then
+                    ' "Man" is published after a successful exchange, on the channel 20 branch or
+                    ' when the read-back confirmed manual mode.
                     Dim v As String = "Man"
                     Dim v4 As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/" & "CMode3"
                     Dim m As MqttApplicationMessage = (New MqttApplicationMessageBuilder).WithTopic(v4).WithPayload(v).WithAtLeastOnceQoS().WithRetainFlag(True).Build
