@@ -27,9 +27,10 @@ Partial Public Class Control1
                 ComPort.Register(0, 0) = 62 'Off Mode
                 ComPort.UpdateOnce(0)
                 Dim n As Integer = 0
+                ControlMain.CommError = False
                 ' Busy-waits on slot 0. For example, with TimeoutCount = 500, a request still busy
                 ' after 500 passes sets n to 500, shows the error and sets CommError, which ends
-                ' the loop. If CommError is already True on entry, the loop is skipped entirely.
+                ' the loop.
                 Do While ComPort.IsBusy(0) And n < MainStartup.TimeoutCount And Not (ControlMain.CommError)
                     n = n + 1
                     If n = MainStartup.TimeoutCount Then
@@ -37,12 +38,11 @@ Partial Public Class Control1
                         ControlMain.CommError = True
                     End If
                 Loop
-                ' Clears CommError whenever the wait finished early. This includes the
-                ' skipped-loop case, where n is 0, so a stale error is cleared before the next
-                ' request.
+                ' Clears CommError whenever the wait finished early.
                 If n < MainStartup.TimeoutCount Then ControlMain.CommError = False
+                Dim modeWritten As Boolean = n < MainStartup.TimeoutCount AndAlso ComPort.GetResult(0) = 0
                 ' Only a zero result from the write leads to the readback, label update and audit.
-                ' The MQTT publish sits outside this block and runs either way.
+                ' The MQTT publish sits outside this block and runs only when the write succeeded.
                 If ComPort.GetResult(0) = 0 Then
 
 
@@ -91,7 +91,7 @@ Partial Public Class Control1
                 '////////////////////////////////////////////////////////////////////////////
                 'MQTT Publish
                 '/////////////////////////////////////////////////////////////////////////////
-                If MainStartup.mqClient Is Nothing OrElse Not MainStartup.mqClient.IsConnected Then
+                If MainStartup.mqClient Is Nothing OrElse Not MainStartup.mqClient.IsConnected OrElse Not modeWritten Then
                 Else
                     ' The payload is fixed by the button, not taken from the readback. A retained
                     ' "Off" can therefore differ from what the label shows.
@@ -143,6 +143,7 @@ Partial Public Class Control1
                 ComPort.Register(0, 0) = 10 'Auto Mode
                 ComPort.UpdateOnce(0)
                 Dim n As Integer = 0
+                ControlMain.CommError = False
                 ' Uses the same bounded wait and CommError handling as the other handlers. Only
                 ' the message number differs.
                 Do While ComPort.IsBusy(0) And n < MainStartup.TimeoutCount And Not (ControlMain.CommError)
@@ -153,8 +154,9 @@ Partial Public Class Control1
                     End If
                 Loop
                 If n < MainStartup.TimeoutCount Then ControlMain.CommError = False
+                Dim modeWritten As Boolean = n < MainStartup.TimeoutCount AndAlso ComPort.GetResult(0) = 0
                 ' Here too, the readback and audit only run on a zero write result. The MQTT
-                ' publish still runs either way.
+                ' publish also runs only when the write succeeded.
                 If ComPort.GetResult(0) = 0 Then
 
                     'Confirm A/M status
@@ -197,7 +199,7 @@ Partial Public Class Control1
                 '////////////////////////////////////////////////////////////////////////////
                 'MQTT Publish
                 '/////////////////////////////////////////////////////////////////////////////
-                If MainStartup.mqClient Is Nothing OrElse Not MainStartup.mqClient.IsConnected Then
+                If MainStartup.mqClient Is Nothing OrElse Not MainStartup.mqClient.IsConnected OrElse Not modeWritten Then
                 Else
                     ' The retained payload is always "Auto", whatever the readback showed.
                     Dim payload = "Auto"
@@ -244,8 +246,9 @@ Partial Public Class Control1
                 ComPort.Register(0, 0) = 54 'Manual Mode
                 ComPort.UpdateOnce(0)
                 Dim n As Integer = 0
+                ControlMain.CommError = False
                 ' With TimeoutCount = 500, the loop gives up after 500 busy passes and marks
-                ' CommError. Later requests then skip their waits until a wait finishes early.
+                ' CommError.
                 Do While ComPort.IsBusy(0) And n < MainStartup.TimeoutCount And Not (ControlMain.CommError)
                     n = n + 1
                     If n = MainStartup.TimeoutCount Then
@@ -254,7 +257,8 @@ Partial Public Class Control1
                     End If
                 Loop
                 If n < MainStartup.TimeoutCount Then ControlMain.CommError = False
-                ' A nonzero write result leaves the label and audit untouched, but "Man" is still
+                Dim modeWritten As Boolean = n < MainStartup.TimeoutCount AndAlso ComPort.GetResult(0) = 0
+                ' A nonzero write result leaves the label and audit untouched, and "Man" is not
                 ' published.
                 If ComPort.GetResult(0) = 0 Then
 
@@ -299,7 +303,7 @@ Partial Public Class Control1
                 '////////////////////////////////////////////////////////////////////////////
                 'MQTT Publish
                 '/////////////////////////////////////////////////////////////////////////////
-                If MainStartup.mqClient Is Nothing OrElse Not MainStartup.mqClient.IsConnected Then
+                If MainStartup.mqClient Is Nothing OrElse Not MainStartup.mqClient.IsConnected OrElse Not modeWritten Then
                 Else
                     ' The payload text is "Man", while the label and audit use "Manual".
                     ' Subscribers therefore see a different string than the screen does.
