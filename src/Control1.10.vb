@@ -13,8 +13,8 @@ Partial Public Class Control1
     ''' ComPort channel 0. It then polls until the transfer ends or TimeoutCount passes, and reads
     ''' the active-mode register back into Cmode2Label. The old and new label go to the audit trail
     ''' when auditing is on, and a retained MQTT message with the requested mode is sent when a
-    ''' broker client is connected. Both handlers share ControlMain.CommError: a timeout sets it,
-    ''' which makes the next poll skip its loop, and the flag is then cleared again.
+    ''' broker client is connected and the last exchange succeeded. Both handlers share
+    ''' ControlMain.CommError: a timeout sets it, and each handler clears it before its first wait.
     ''' </summary>
     Private Async Sub Manual2_Click(sender As Object, e As EventArgs) Handles Manual2Btn.Click
         Dim newMode As String
@@ -44,6 +44,7 @@ Partial Public Class Control1
                     ComPort.Register(0, 0) = 54
                     ComPort.UpdateOnce(0)
                     i = 0
+                    ControlMain.CommError = False
                     ' Polls with no delay. i counts busy passes, and reaching TimeoutCount shows
                     ' the error once and sets CommError, which ends the loop. Example: with
                     ' TimeoutCount 500 and the port busy for 12 passes, i ends at 12, so CommError
@@ -60,7 +61,7 @@ Partial Public Class Control1
                     End If
 
                     ' Only a zero result from the write leads to the readback and audit; otherwise
-                    ' the label stays as it was, yet the MQTT message below is still sent.
+                    ' the label stays as it was.
                     If ComPort.GetResult(0) = 0 Then  ' read active register to yesterday value to toggle back and forth
                         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode2ActiveAddr + SetupInfoTemp.RuiOffset, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
@@ -133,7 +134,7 @@ Partial Public Class Control1
                 ' retain flag makes the broker hand the last mode to later subscribers, and QoS 1
                 ' means at-least-once delivery.
                 If Not (MainStartup.mqClient Is Nothing) Then
-                    If MainStartup.mqClient.IsConnected Then
+                    If MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 Then
                         newMode = "Man"
                         ' Example: WelvimexNumber 3 gives the topic WELVIMEX/C3/CMode2.
                         Dim topic As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/CMode2"
@@ -179,6 +180,7 @@ Partial Public Class Control1
                 ComPort.Register(0, 0) = 62 'next line toggles the activate register to read back
                 ComPort.UpdateOnce(0)
                 i = 0
+                ControlMain.CommError = False
                 ' Same polling rule as above; whether the readback runs is decided by GetResult
                 ' alone.
                 Do While ComPort.IsBusy(0) And i < MainStartup.TimeoutCount And ControlMain.CommError = False
@@ -227,9 +229,9 @@ Partial Public Class Control1
                 ' Disposed whatever the write or readback result was.
                 Login1.Dispose()
                 If Not (MainStartup.mqClient Is Nothing) Then
-                    If MainStartup.mqClient.IsConnected Then
-                        ' Published whenever the broker client is connected, even if the readback
-                        ' showed another mode or Error.
+                    If MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 Then
+                        ' Published when the broker client is connected and the exchange succeeded,
+                        ' even if the readback showed another mode or Error.
                         newMode = "Off"
                         Dim topic As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/CMode2"
                         Dim msg As MqttApplicationMessage =

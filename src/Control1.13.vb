@@ -34,6 +34,7 @@ Partial Public Class Control1
                 ComPort.Register(0, 0) = 62
                 ComPort.UpdateOnce(0)
                 Dim temp1 As Integer = 0
+                ControlMain.CommError = False
                 ' Counts polling passes, not elapsed time; reaching TimeoutCount shows error 79
                 ' once and sets CommError, which ends the loop.
                 While ComPort.IsBusy(0) And temp1 < MainStartup.TimeoutCount And Not ControlMain.CommError
@@ -81,10 +82,10 @@ Partial Public Class Control1
                 End If
 
                 Login1.Dispose()
-                ' Publishes the literal Off whenever the login gate passed and the client is
-                ' connected, even if the write failed; the retain flag makes the broker hand this
+                ' Publishes the literal Off when the client is connected, the exchange succeeded and
+                ' the read-back shows Off; the retain flag makes the broker hand this
                 ' value to later subscribers, e.g. WelvimexNumber 2 gives topic WELVIMEX/C2/CMode4.
-                If MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected Then
+                If MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 AndAlso Me.CMode4Label.Text = "Off" Then
                     Dim payload As String = "Off"
                     Dim topic As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/CMode4"
                     Dim message = New MqttApplicationMessageBuilder().WithTopic(topic).WithPayload(payload).WithAtLeastOnceQoS().WithRetainFlag(True).Build()

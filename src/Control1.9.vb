@@ -33,10 +33,9 @@ Partial Public Class Control1
                     ComPort.Register(0, 0) = 54
                     ComPort.UpdateOnce(0)
                     Dim Timeout As Integer = 0
+                    ControlMain.CommError = False
                     ' Timeout counts polls, not time. The loop ends when the port is no longer
-                    ' busy, when the count reaches TimeoutCount, or when CommError is already set.
-                    ' If CommError is set on entry, the body never runs, Timeout stays 0 and the
-                    ' next check clears the flag.
+                    ' busy, when the count reaches TimeoutCount, or when CommError is set.
                     While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount And Not ControlMain.CommError
                         Timeout = Timeout + 1
                         ' With TimeoutCount 1000, the message appears on the 1000th busy poll and
@@ -123,9 +122,9 @@ Partial Public Class Control1
                 ' successful write, or the write itself after a failed one.
                 ComPort.UpdateOnce(0)
                 Login1.Dispose()
-                ' The publish is skipped when there is no client or it is disconnected. The
-                ' payload is always "Man", whatever mode was read back.
-                If MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected Then
+                ' The publish is skipped when there is no client, it is disconnected or the last
+                ' exchange failed. The payload is always "Man", whatever mode was read back.
+                If MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 Then
                     Dim jsonPayload As String = "Man"
                     ' With WelvimexNumber 3 the topic becomes "WELVIMEX/C3/CMode1".
                     Dim topicPath As String = $"WELVIMEX/C{SetupInfoTemp.WelvimexNumber.ToString()}/CMode1"
@@ -170,8 +169,8 @@ Partial Public Class Control1
                     ComPort.Register(0, 0) = 10
                     ComPort.UpdateOnce(0)
                     Dim Timeout As Integer = 0
-                    ' Same poll-count loop as in the manual handler. A CommError already set on
-                    ' entry skips it, and the line after then clears the flag.
+                    ControlMain.CommError = False
+                    ' Same poll-count loop as in the manual handler.
                     While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount And Not ControlMain.CommError
                         Timeout = Timeout + 1
                         If Timeout = MainStartup.TimeoutCount Then
@@ -246,7 +245,7 @@ Partial Public Class Control1
 
                 ComPort.UpdateOnce(0)
                 Login1.Dispose()
-                If MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected Then
+                If MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 Then
                     ' The payload "Auto" is published whether or not the controller reported auto.
                     Dim jsonPayload As String = "Auto"
                     Dim topicPath As String = $"WELVIMEX/C{SetupInfoTemp.WelvimexNumber.ToString()}/CMode2"
