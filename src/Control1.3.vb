@@ -99,7 +99,7 @@ Partial Public Class Control1
     ''' Lets the operator change loop 1's setpoint or manual power. The steps are an optional
     ''' re-login, keypad entry, a Modbus write chosen by F4ChannelNumber, a read-back into
     ''' ClosedLoopSP1 on most paths, then an audit entry. Any exception from these steps is caught
-    ''' and dropped without a message.
+    ''' and its message shown to the operator.
     ''' </summary>
     Private Sub SPButton1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SPBtn1.Click
         Try
@@ -129,11 +129,8 @@ Partial Public Class Control1
                 Keyboard1.ShowDialog()
                 Dim SingleValue As Single
 
-                ' TryParse leaves SingleValue at 0 for non-numeric text, so text like "abc" is
-                ' written as 0. An empty display skips the write entirely.
-                Single.TryParse(Keyboard1.Display1.Text, SingleValue) 'String to single value
-
-                If Keyboard1.Display1.Text = "" Then
+                ' Text that does not parse, an empty display included, skips the write entirely.
+                If Not Single.TryParse(Keyboard1.Display1.Text, SingleValue) Then 'String to single value
                     Keyboard1.Dispose()
                 Else
                     ' Routing by F4ChannelNumber. 0 uses the float setpoint or manual-power
@@ -143,9 +140,9 @@ Partial Public Class Control1
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
 
                         ' Either test sends the value to the setpoint register; otherwise it goes
-                        ' to the manual-power register. The texts are compared as written: "OFF"
-                        ' here and "Off" in the later branches.
-                        If Cmode1Label.Text = "Auto" Or Auto1Btn.Text = "OFF" Then 'control loop running is in auto, then change setpoint
+                        ' to the manual-power register. The texts are compared as written: "Off"
+                        ' here and in the later branches.
+                        If Cmode1Label.Text = "Auto" Or Auto1Btn.Text = "Off" Then 'control loop running is in auto, then change setpoint
                             ' Configures slot 0 to write two registers, carrying the 32-bit float
                             ' set through Float(0, 0), starting at SetPoint1Addr plus RuiOffset.
                             ' For example, 100 plus 20 targets register 120.
@@ -253,9 +250,8 @@ Partial Public Class Control1
                                 If timeout2 < MainStartup.TimeoutCount Then ControlMain.CommError = False
 
 
-                                ' The manual read-back is shown as a percentage rather than in
-                                ' Unit1, and it still goes into ClosedLoopSP1.
-                                ClosedLoopSP1.Text = String.Format("{0:0.0}", ComPort.Float(0, 0)) & " %"
+                                ' The manual read-back is shown as a percentage in PowerSP1.
+                                PowerSP1.Text = String.Format("{0:0.0}", ComPort.Float(0, 0)) & " %"
                                 ControlMain.ControlSP1 = ClosedLoopSP1.Text
                             End If
                         End If
@@ -313,7 +309,7 @@ Partial Public Class Control1
 
                     ElseIf SetupInfoTemp.F4ChannelNumber > 9 And SetupInfoTemp.F4ChannelNumber < 11 Then 'F4 Rotary
                         ' Channel 10 path. It uses the same float registers and sequence as
-                        ' channel 0, but shows Unit1 for both setpoint and manual results.
+                        ' channel 0; the manual result goes to PowerSP1 as a percentage.
                         If Cmode1Label.Text = "Auto" Or Auto1Btn.Text = "Off" Then  'auto
                             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.SetPoint1Addr + SetupInfoTemp.RuiOffset, 2, My.Forms.MainStartup.UpdateRate0)
 
@@ -359,8 +355,8 @@ Partial Public Class Control1
                                 ControlMain.ControlSP1 = ClosedLoopSP1.Text
                             End If
                         Else 'Manual
-                            ' Manual power write for channel 10, read back and shown with Unit1
-                            ' rather than a percent sign.
+                            ' Manual power write for channel 10, read back and shown in PowerSP1
+                            ' as a percentage.
                             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.ManualPwrAddr1 + SetupInfoTemp.RuiOffset, 2, My.Forms.MainStartup.UpdateRate0)
 
                             ComPort.Float(0, 0) = SingleValue
@@ -401,7 +397,7 @@ Partial Public Class Control1
                                 If timeout2 < MainStartup.TimeoutCount Then ControlMain.CommError = False
 
 
-                                ClosedLoopSP1.Text = (String.Format("{0:0.0}", ComPort.Float(0, 0)) & SetupInfoTemp.Unit1)
+                                PowerSP1.Text = (String.Format("{0:0.0}", ComPort.Float(0, 0)) & " %")
                                 ControlMain.ControlSP1 = ClosedLoopSP1.Text
                             End If
                         End If
@@ -423,8 +419,7 @@ Partial Public Class Control1
                         End If
 
                         ' One UpdateOnce serves whichever register was configured above. This path
-                        ' has no GetResult check or read-back, so ClosedLoopSP1 keeps its old
-                        ' text.
+                        ' has no read-back, so the labels are set from the value written.
                         ComPort.UpdateOnce(0)
 
                         Dim timeout As Integer
@@ -440,11 +435,18 @@ Partial Public Class Control1
                         Loop
 
                         If timeout < MainStartup.TimeoutCount Then ControlMain.CommError = False
+                        If ComPort.GetResult(0) = 0 Then
+                            If Cmode1Label.Text = "Auto" Or Auto1Btn.Text = "Off" Then
+                                ClosedLoopSP1.Text = String.Format("{0:0.0}", SingleValue / (SetupInfoTemp.InputScale * 10)) & SetupInfoTemp.Unit1
+                            Else
+                                PowerSP1.Text = String.Format("{0:0.0}", SingleValue / (SetupInfoTemp.InputScale * 10)) & " %"
+                            End If
+                        End If
                     End If
 
                     ' The mode label picks which before-and-after pair goes to the audit. The
                     ' after values are the label texts as they now stand, and this method itself
-                    ' only rewrites ClosedLoopSP1.
+                    ' rewrites ClosedLoopSP1 or PowerSP1.
                     If Cmode1Label.Text = "Manual" Then
                         AddAudit.Controller(ControlMain, TempPowerSP, PowerSP1.Text, "Change Setpoint " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                     Else
@@ -462,6 +464,7 @@ Partial Public Class Control1
             ' Runs on every path that reaches here, whether or not the login dialog was shown.
             Login1.Dispose()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
 
         End Try
 
