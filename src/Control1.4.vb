@@ -6,7 +6,7 @@ Partial Public Class Control1
     ''' <summary>
     ''' Zone 2 button: authenticates if required, reads a number from the keypad, writes it using
     ''' one of four register layouts chosen by F4ChannelNumber, then audits the change; any
-    ''' exception is swallowed by the empty Catch.
+    ''' exception is reported by the Catch.
     ''' </summary>
     Private Sub SPButton2_Click(sender As Object, e As EventArgs) Handles SPBtn2.Click
 
@@ -33,13 +33,9 @@ Partial Public Class Control1
                 Keyboard1.ShowDialog()
 
                 Dim Entry As Single
-                ' The return value is ignored: text that does not parse leaves Entry at 0, so for
-                ' example "abc" would be sent as 0.
-                Single.TryParse(Keyboard1.Display1.Text, Entry)
-
-                ' An empty entry disposes the keypad and skips the write and the audit; the login
-                ' dialog is still disposed below.
-                If Keyboard1.Display1.Text = "" Then
+                ' Text that does not parse, an empty entry included, disposes the keypad and skips
+                ' the write and the audit; the login dialog is still disposed below.
+                If Not Single.TryParse(Keyboard1.Display1.Text, Entry) Then
                     Keyboard1.Dispose()
                 Else
                     ' Channel 0 uses 32-bit float setpoints at ControlMain addresses shifted by
@@ -115,8 +111,8 @@ Partial Public Class Control1
                             If cnt < TimeoutCount Then ControlMain.CommError = False
                             If ComPort.GetResult(0) = 0 Then
                                 'Readback
-                                ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.ManualPwrAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
-                                ComPort.Float(0, 0) = Entry
+                                ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.ManualPwrAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
+                                ComPort.UpdateOnce(0)
                                 Dim cnt2 As Integer = 0
                                 Do While ComPort.IsBusy(0) And cnt2 < TimeoutCount And ControlMain.CommError = False
                                     cnt2 = cnt2 + 1
@@ -126,7 +122,7 @@ Partial Public Class Control1
                                     End If
                                 Loop
                                 If cnt2 < TimeoutCount Then ControlMain.CommError = False
-                                ClosedLoopSP2.Text = String.Format("{0:0.0}", ComPort.Float(0, 0)) & " %"
+                                PowerSP2.Text = String.Format("{0:0.0}", ComPort.Float(0, 0)) & " %"
                                 ControlMain.ControlSP2 = ClosedLoopSP2.Text
                             End If
                         End If
@@ -136,7 +132,7 @@ Partial Public Class Control1
                         ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 319, MainStartup.UpdateRate0)
                         ' Scales by F4Divisor2; with a divisor of 10, 25.5 becomes 255. CShort
                         ' rounds halves to even and throws OverflowException outside
-                        ' −32768..32767, which the empty Catch absorbs, so nothing further runs.
+                        ' −32768..32767, which the Catch reports, so nothing further runs.
                         ComPort.Register(0, 0) = CShort(Entry * ControlMain.F4Divisor2)
                         ComPort.UpdateOnce(0)
                         Dim cnt As Integer = 0
@@ -217,8 +213,8 @@ Partial Public Class Control1
                             If cnt < TimeoutCount Then ControlMain.CommError = False
                             If ComPort.GetResult(0) = 0 Then
                                 'Readback
-                                ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.ManualPwrAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
-                                ComPort.Float(0, 0) = Entry
+                                ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.ManualPwrAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
+                                ComPort.UpdateOnce(0)
                                 Dim cnt2 As Integer = 0
                                 Do While ComPort.IsBusy(0) And cnt2 < TimeoutCount And ControlMain.CommError = False
                                     cnt2 = cnt2 + 1
@@ -228,7 +224,7 @@ Partial Public Class Control1
                                     End If
                                 Loop
                                 If cnt2 < TimeoutCount Then ControlMain.CommError = False
-                                ClosedLoopSP2.Text = String.Format("{0:0.0}", ComPort.Float(0, 0)) & SetupInfoTemp.Unit2
+                                PowerSP2.Text = String.Format("{0:0.0}", ComPort.Float(0, 0)) & " %"
                                 ControlMain.ControlSP2 = ClosedLoopSP2.Text
                             End If
                         End If
@@ -246,8 +242,8 @@ Partial Public Class Control1
                             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 42, 1, MainStartup.UpdateRate0)
                             ComPort.Register(0, 0) = CShort(Entry)
                         End If
-                        ' No readback follows in this branch, so the labels keep their old text
-                        ' and the audit after value is unchanged.
+                        ' No readback follows in this branch, so the labels are set from the value
+                        ' written.
                         ComPort.UpdateOnce(0)
                         Dim cnt As Integer = 0
                         Do While ComPort.IsBusy(0) And cnt < TimeoutCount And ControlMain.CommError = False
@@ -258,6 +254,13 @@ Partial Public Class Control1
                             End If
                         Loop
                         If cnt < TimeoutCount Then ControlMain.CommError = False
+                        If ComPort.GetResult(0) = 0 Then
+                            If Cmode2Label.Text = "Auto" Or Auto2Btn.Text = "Off" Then
+                                ClosedLoopSP2.Text = String.Format("{0:0.0}", Entry / (SetUpInfoTemp.InputScale * 10)) & SetupInfoTemp.Unit2
+                            Else
+                                PowerSP2.Text = String.Format("{0:0.0}", Entry / (SetUpInfoTemp.InputScale * 10)) & " %"
+                            End If
+                        End If
                     End If
                     ' Only the exact text "Manual" audits the power label; any other mode text
                     ' audits the closed-loop label.
@@ -281,6 +284,8 @@ Partial Public Class Control1
                 Login1.Dispose()
             End If
         Catch ex As Exception
+            MessageBox.Show("Parameter could not be changed! " & ex.Message)
+            Keyboard1.Dispose()
         End Try
 
     End Sub
@@ -309,10 +314,8 @@ Partial Public Class Control1
                 Keyboard1.ShowDialog()
 
                 Dim Entry As Single
-                ' Unparsable text leaves Entry at 0, which is then written.
-                Single.TryParse(Keyboard1.Display1.Text, Entry)
-
-                If Keyboard1.Display1.Text = "" Then
+                ' Text that does not parse, an empty entry included, skips the write.
+                If Not Single.TryParse(Keyboard1.Display1.Text, Entry) Then
                     Keyboard1.Dispose()
                 Else
                     ' Auto mode, or the button reading "OFF", writes the closed-loop setpoint at
@@ -382,14 +385,14 @@ Partial Public Class Control1
                             ControlMain.ControlSP4 = PowerSP4.Text
                         End If
                     End If
+                    ' The mode label decides whether the power text or the setpoint text is audited,
+                    ' with the zone 4 name in the description.
+                    If CMode4Label.Text = "Manual" Then
+                        AddAudit.Controller(ControlMain, TempPowerSP, PowerSP4.Text, "Change Setpoint " & SetupInfoTemp.ZoneName4, SetupInfoTemp, DataLogSettingsTemp)
+                    Else
+                        AddAudit.Controller(ControlMain, TempSP, ClosedLoopSP4.Text, "Change Setpoint " & SetupInfoTemp.ZoneName4, SetupInfoTemp, DataLogSettingsTemp)
+                    End If
                     Keyboard1.Dispose()
-                End If
-                ' The mode label decides whether the power text or the setpoint text is audited,
-                ' with the zone 4 name in the description.
-                If CMode4Label.Text = "Manual" Then
-                    AddAudit.Controller(ControlMain, TempPowerSP, PowerSP4.Text, "Change Setpoint " & SetupInfoTemp.ZoneName4, SetupInfoTemp, DataLogSettingsTemp)
-                Else
-                    AddAudit.Controller(ControlMain, TempSP, ClosedLoopSP4.Text, "Change Setpoint " & SetupInfoTemp.ZoneName4, SetupInfoTemp, DataLogSettingsTemp)
                 End If
                 ' Login1 is disposed on every accepted path.
                 Login1.Dispose()
@@ -400,6 +403,8 @@ Partial Public Class Control1
                 Login1.Dispose()
             End If
         Catch ex As Exception
+            MessageBox.Show("Parameter could not be changed! " & ex.Message)
+            Keyboard1.Dispose()
         End Try
     End Sub
 

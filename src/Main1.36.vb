@@ -27,12 +27,10 @@ Partial Public Class Main1
             ' ShowDialog blocks until the keypad closes, so the text read next is the final entry.
             Keyboard1.ShowDialog()
             TempValue = SP1Value.Text()
-            ' If parsing fails, Temp stays 0, so non-empty text that does not parse is written to
-            ' the controller as 0. Parsing uses the current culture and allows group separators,
-            ' so "1,5" becomes 15 under an English culture.
-            Single.TryParse(Keyboard1.Display1.Text, Temp)
-            ' Empty text ends the handler before any Modbus traffic or audit entry.
-            If Keyboard1.Display1.Text = "" Then
+            ' Parsing uses the current culture and allows group separators, so "1,5" becomes 15
+            ' under an English culture. Text that does not parse, empty text included, ends the
+            ' handler before any Modbus traffic or audit entry.
+            If Not Single.TryParse(Keyboard1.Display1.Text, Temp) Then
                 Keyboard1.Dispose()
                 Exit Sub
             End If
@@ -135,7 +133,7 @@ Partial Public Class Main1
                             CommError = False
                         End If
 
-                        Control.ClosedLoopSP1.Text = String.Format("{0:0.0}", ComPort.Float(0, 0)) & SetupInfoTemp.Unit1
+                        Control.PowerSP1.Text = String.Format("{0:0.0}", ComPort.Float(0, 0)) & " %"
                         ControlSP1 = Control.ClosedLoopSP1.Text
                     End If
                 End If
@@ -252,7 +250,7 @@ Partial Public Class Main1
                             CommError = False
                         End If
 
-                        Control.ClosedLoopSP1.Text = String.Format("{0:0.0}", ComPort.Float(0, 0)) & SetupInfoTemp.Unit1
+                        Control.PowerSP1.Text = String.Format("{0:0.0}", ComPort.Float(0, 0)) & " %"
                         ControlSP1 = Control.ClosedLoopSP1.Text
                     End If
                 End If
@@ -290,8 +288,7 @@ Partial Public Class Main1
             ' still SetupInfoTemp.NetworkAddr.
             NetworkAddr = SetupInfoTemp.RuiOffset
 
-            Single.TryParse(Keyboard1.Display1.Text, Temp)
-            If Keyboard1.Display1.Text = "" Then
+            If Not Single.TryParse(Keyboard1.Display1.Text, Temp) Then
                 Keyboard1.Dispose()
                 Exit Sub
             End If
@@ -360,8 +357,8 @@ Partial Public Class Main1
 
                     If ComPort.GetResult(0) = 0 Then
 
-                        ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ManualPwrAddr2 + NetworkAddr, 2, MainStartup.UpdateRate0)
-                        ComPort.Float(0, 0) = Temp
+                        ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ManualPwrAddr2 + NetworkAddr, 2, MainStartup.UpdateRate0)
+                        ComPort.UpdateOnce()
 
                         Dim i12 As Integer = 0
                         While (ComPort.IsBusy(0) And i12 < MainStartup.TimeoutCount And CommError = False)
@@ -376,7 +373,7 @@ Partial Public Class Main1
                             CommError = False
                         End If
 
-                        Control.ClosedLoopSP2.Text = String.Format("{0:0.0}", ComPort.Float(0, 0)) & SetupInfoTemp.Unit2
+                        Control.PowerSP2.Text = String.Format("{0:0.0}", ComPort.Float(0, 0)) & " %"
                         ControlSP2 = Control.ClosedLoopSP2.Text
                     End If
                 End If
@@ -487,8 +484,8 @@ Partial Public Class Main1
 
                     If ComPort.GetResult(0) = 0 Then
 
-                        ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ManualPwrAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
-                        ComPort.Float(0, 0) = Temp
+                        ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ManualPwrAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
+                        ComPort.UpdateOnce()
 
                         Dim i18 As Integer = 0
                         While (ComPort.IsBusy(0) And i18 < MainStartup.TimeoutCount And CommError = False)
@@ -503,7 +500,7 @@ Partial Public Class Main1
                             CommError = False
                         End If
 
-                        Control.ClosedLoopSP2.Text = String.Format("{0:0.0}", ComPort.Float(0, 0)) & SetupInfoTemp.Unit2
+                        Control.PowerSP2.Text = String.Format("{0:0.0}", ComPort.Float(0, 0)) & " %"
                         ControlSP2 = Control.ClosedLoopSP2.Text
                     End If
                 End If
