@@ -81,10 +81,8 @@ Partial Public Class Control1
                 Keyboard1.ShowDialog()
 
                 Dim Setpoint3 As Single
-                ' Text that does not parse leaves Setpoint3 at 0, and that zero is what gets
-                ' written; only a blank entry skips the write.
-                Single.TryParse(Keyboard1.Display1.Text, Setpoint3)
-                If Keyboard1.Display1.Text = "" Then
+                ' Text that does not parse, a blank entry included, skips the write.
+                If Not Single.TryParse(Keyboard1.Display1.Text, Setpoint3) Then
                     Keyboard1.Dispose()
                 Else
                     'Write Setpoint to controller
@@ -211,8 +209,8 @@ Partial Public Class Control1
                                      CInt(MainStartup.UpdateRate0))
                             ComPort.Register(0, 0) = CShort(Setpoint3)
                         End If
-                        ' There is no read-back on this path, so the labels are not refreshed from
-                        ' the controller.
+                        ' There is no read-back on this path, so the labels are set from the value
+                        ' written.
                         ComPort.UpdateOnce(0)
 
                         Dim Counter As Integer = 0
@@ -227,6 +225,13 @@ Partial Public Class Control1
                         If Counter < MainStartup.TimeoutCount Then
                             ControlMain.CommError = False
                         End If
+                        If ComPort.GetResult(0) = 0 Then
+                            If CMode3Label.Text = "Auto" Or Auto3Btn.Text = "Off" Then
+                                ClosedLoopSP3.Text = String.Concat(String.Format("{0:0.0}", Setpoint3 / (SetupInfoTemp.InputScale * 10)), SetupInfoTemp.Unit3)
+                            Else
+                                PowerSP3.Text = String.Format("{0:0.0}", Setpoint3 / (SetupInfoTemp.InputScale * 10)) & " %"
+                            End If
+                        End If
                     End If
                     ' Manual mode audits the power label and any other mode the closed-loop label,
                     ' each against the text saved before the edit.
@@ -239,14 +244,6 @@ Partial Public Class Control1
                     Keyboard1.Dispose()
                 End If
 
-                ' Runs whether or not a value was entered, with the same mode-based choice of
-                ' label.
-                If CMode3Label.Text = "Manual" Then
-                    AddAudit.Controller(ControlMain, TempPowerSP, Me.PowerSP3.Text, "Change Setpoint " & SetupInfoTemp.ZoneName3, SetupInfoTemp, DataLogSettingsTemp)
-                Else
-                    AddAudit.Controller(ControlMain, TempSP, Me.ClosedLoopSP3.Text, "Change Setpoint " & SetupInfoTemp.ZoneName3, SetupInfoTemp, DataLogSettingsTemp)
-                End If
-
                 Login1.Dispose()
 
             Else
@@ -256,6 +253,9 @@ Partial Public Class Control1
                 Login1.Dispose()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Keyboard1.Dispose()
+            Login1.Dispose()
         End Try
     End Sub
 
