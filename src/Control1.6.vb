@@ -185,11 +185,9 @@ Partial Public Class Control1
                                     End If
                                 End While
 
-                                ' Only the ticked path sets SingleSP1 to True here, and only when
-                                ' the wait ended before the limit.
+                                ' SingleSP1 is set after the send below rather than here.
                                 If i < MainStartup.TimeoutCount Then
                                     ControlMain.CommError = False
-                                    ControlMain.SingleSP1 = True
                                 End If
 
                             Else
@@ -227,8 +225,7 @@ Partial Public Class Control1
                             Dim k As Integer = 0
 
                             ' A further wait with error number 114. When it ends before the limit
-                            ' it clears CommError and sets SingleSP1 to False, whichever branch
-                            ' ran above.
+                            ' it clears CommError and sets SingleSP1 to match the box.
                             While ComPort.IsBusy(0) And k < MainStartup.TimeoutCount And ControlMain.CommError = False
                                 k = k + 1
                                 If k = MainStartup.TimeoutCount Then
@@ -239,7 +236,7 @@ Partial Public Class Control1
 
                             If k < MainStartup.TimeoutCount Then
                                 ControlMain.CommError = False
-                                ControlMain.SingleSP1 = False
+                                ControlMain.SingleSP1 = SingleSPCkBx1.Checked
                             End If
 
                         End If
@@ -566,9 +563,12 @@ Partial Public Class Control1
                     Login1.Dispose()
                 Else
                     ' Reached only when re-authentication is on and the login did not return OK
-                    ' with LoginFlag set. The box stays in its new checked state even though
-                    ' nothing was written.
+                    ' with LoginFlag set. The box is returned to its previous state without
+                    ' raising this handler again.
                     MessageBox.Show("Invalid Login Attempt, Parameter will not be changed!")
+                    RemoveHandler SingleSPCkBx1.CheckedChanged, AddressOf SingleSPCkBx1_CheckedChanged
+                    SingleSPCkBx1.Checked = Not SingleSPCkBx1.Checked
+                    AddHandler SingleSPCkBx1.CheckedChanged, AddressOf SingleSPCkBx1_CheckedChanged
                     Login1.Dispose()
                 End If
             End If
