@@ -51,21 +51,20 @@ Partial Public Class Control1
                         Else
 
                         End If
+                        ' Do you want to add an audit trail for this event?
+                        If TempValue IsNot RampActionCmboBx2.SelectedItem.ToString And TempValue IsNot "" Then
+                            ' The audit gets the captured old text, the newly selected text and a
+                            ' description built from zone 2's name.
+                            AddAudit.Controller(ControlMain, TempValue, RampActionCmboBx2.SelectedItem.ToString, "Change Ramp Action " & SetupInfoTemp.ZoneName2, SetupInfoTemp, DataLogSettingsTemp)
+                        End If
                         Login1.Dispose()
                     Else : MessageBox.Show("Invalid Login Attempt, Parameter will not be changed!")
                         Login1.Dispose()
                     End If
-
-                    ' Do you want to add an audit trail for this event?
-                    If TempValue IsNot RampActionCmboBx2.SelectedItem.ToString And TempValue IsNot "" Then
-                        ' The audit gets the captured old text, the newly selected text and a
-                        ' description built from zone 2's name.
-                        AddAudit.Controller(ControlMain, TempValue, RampActionCmboBx2.SelectedItem.ToString, "Change Ramp Action " & SetupInfoTemp.ZoneName2, SetupInfoTemp, DataLogSettingsTemp)
-                    End If
                 End If
             End If
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show("Ramp Action change failed: " & ex.Message)
         End Try
     End Sub
 
@@ -110,15 +109,16 @@ Partial Public Class Control1
                     ComPort.set_Register(0, 0, Codes(Box.SelectedIndex))
                     ComPort.UpdateOnce(0)
                     WaitFor.F4CommOK(ComPort)
+                    If TempValue IsNot Box.SelectedItem.ToString And TempValue IsNot "" Then
+                        AddAudit.Controller(ControlMain, TempValue, Box.SelectedItem.ToString, AuditText, SetupInfoTemp, DataLogSettingsTemp)
+                    End If
                     Login1.Dispose()
                 Else : MessageBox.Show("Invalid Login Attempt, Parameter will not be changed!")
                     Login1.Dispose()
                 End If
-                If TempValue IsNot Box.SelectedItem.ToString And TempValue IsNot "" Then
-                    AddAudit.Controller(ControlMain, TempValue, Box.SelectedItem.ToString, AuditText, SetupInfoTemp, DataLogSettingsTemp)
-                End If
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -154,6 +154,9 @@ Partial Public Class Control1
                 Login1.Dispose()
             Else
                 MessageBox.Show("Invalid Login Attempt, Parameter will not be changed!")
+                RemoveHandler SingleSPCkBx2.CheckedChanged, AddressOf SingleSPCkBx2_CheckedChanged
+                SingleSPCkBx2.Checked = Not SingleSPCkBx2.Checked
+                AddHandler SingleSPCkBx2.CheckedChanged, AddressOf SingleSPCkBx2_CheckedChanged
                 Login1.Dispose()
             End If
         Catch
@@ -232,9 +235,9 @@ Partial Public Class Control1
                     Else
                     End If
                     ' Do you want to add an audit trail for this event?
-                    If TempValue IsNot RampRateLbl1.Text And TempValue IsNot "" Then
-                        ' value1 supplies the new value text. When parsing failed, value1 is still
-                        ' 0 at this point, so the text would be "0".
+                    If Double.TryParse(Keyboard1.Display1.Text, value1) AndAlso TempValue <> String.Format("{0:0.00}", value1) AndAlso TempValue <> "" Then
+                        ' value1 supplies the new value text; an entry that did not parse is not
+                        ' audited.
                         AddAudit.Controller(ControlMain, TempValue, value1.ToString, "Change Ramp Rate " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                     End If
                     ' On this path the keyboard is disposed here; on the empty-input path it was
@@ -247,7 +250,8 @@ Partial Public Class Control1
             Else : MessageBox.Show("Invalid Login Attempt, Parameter will not be changed!")
                 Login1.Dispose()
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Ramp Rate change failed: " & ex.Message)
         End Try
     End Sub
 
@@ -284,7 +288,7 @@ Partial Public Class Control1
                     Else
                     End If
                     ' Do you want to add an audit trail for this event?
-                    If TempValue IsNot RampRateLbl2.Text And TempValue IsNot "" Then
+                    If Double.TryParse(Keyboard1.Display1.Text, value1) AndAlso TempValue <> String.Format("{0:0.00}", value1) AndAlso TempValue <> "" Then
                         ' The audit description uses ZoneName2, which matches the label and
                         ' address used in this handler.
                         AddAudit.Controller(ControlMain, TempValue, value1.ToString, "Change Ramp Rate " & SetupInfoTemp.ZoneName2, SetupInfoTemp, DataLogSettingsTemp)
@@ -295,7 +299,8 @@ Partial Public Class Control1
             Else : MessageBox.Show("Invalid Login Attempt, Parameter will not be changed!")
                 Login1.Dispose()
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Ramp Rate change failed: " & ex.Message)
         End Try
     End Sub
 
@@ -332,7 +337,7 @@ Partial Public Class Control1
                     Else
                     End If
                     ' Do you want to add an audit trail for this event?
-                    If TempValue IsNot RampRateLbl3.Text And TempValue IsNot "" Then
+                    If Double.TryParse(Keyboard1.Display1.Text, value1) AndAlso TempValue <> String.Format("{0:0.00}", value1) AndAlso TempValue <> "" Then
                         ' The audit for zone 3 pairs RampRateLbl3's previous text with the entered
                         ' value.
                         AddAudit.Controller(ControlMain, TempValue, value1.ToString, "Change Ramp Rate " & SetupInfoTemp.ZoneName3, SetupInfoTemp, DataLogSettingsTemp)
@@ -343,7 +348,8 @@ Partial Public Class Control1
             Else : MessageBox.Show("Invalid Login Attempt, Parameter will not be changed!")
                 Login1.Dispose()
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Ramp Rate change failed: " & ex.Message)
         End Try
     End Sub
 
@@ -380,7 +386,7 @@ Partial Public Class Control1
                     Else
                     End If
                     ' Do you want to add an audit trail for this event?
-                    If TempValue IsNot RampRateLbl4.Text And TempValue IsNot "" Then
+                    If Double.TryParse(Keyboard1.Display1.Text, value1) AndAlso TempValue <> String.Format("{0:0.00}", value1) AndAlso TempValue <> "" Then
                         ' The audit for zone 4 pairs RampRateLbl4's previous text with the entered
                         ' value.
                         AddAudit.Controller(ControlMain, TempValue, value1.ToString, "Change Ramp Rate " & SetupInfoTemp.ZoneName4, SetupInfoTemp, DataLogSettingsTemp)
@@ -391,7 +397,8 @@ Partial Public Class Control1
             Else : MessageBox.Show("Invalid Login Attempt, Parameter will not be changed!")
                 Login1.Dispose()
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Ramp Rate change failed: " & ex.Message)
         End Try
     End Sub
 
