@@ -13,8 +13,9 @@ Partial Public Class Control1
     ''' ComPort channel 0. It then polls until the transfer ends or TimeoutCount passes, and reads
     ''' the active-mode register back into Cmode2Label. The old and new label go to the audit trail
     ''' when auditing is on, and a retained MQTT message with the requested mode is sent when a
-    ''' broker client is connected and the last exchange succeeded. Both handlers share
-    ''' ControlMain.CommError: a timeout sets it, and each handler clears it before its first wait.
+    ''' broker client is connected, the last exchange succeeded and the label shows that mode. Both
+    ''' handlers share ControlMain.CommError: a timeout sets it, and each handler clears it before
+    ''' its first wait.
     ''' </summary>
     Private Async Sub Manual2_Click(sender As Object, e As EventArgs) Handles Manual2Btn.Click
         Dim newMode As String
@@ -130,11 +131,11 @@ Partial Public Class Control1
                 ' shown.
                 Login1.Dispose()
 
-                ' The payload is the requested mode and does not depend on the readback. The
+                ' The payload is the requested mode, sent only when the label shows it. The
                 ' retain flag makes the broker hand the last mode to later subscribers, and QoS 1
                 ' means at-least-once delivery.
                 If Not (MainStartup.mqClient Is Nothing) Then
-                    If MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 Then
+                    If MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 AndAlso (SetupInfoTemp.F4ChannelNumber = 20 Or Cmode2Label.Text = "Manual") Then
                         newMode = "Man"
                         ' Example: WelvimexNumber 3 gives the topic WELVIMEX/C3/CMode2.
                         Dim topic As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/CMode2"
@@ -229,9 +230,9 @@ Partial Public Class Control1
                 ' Disposed whatever the write or readback result was.
                 Login1.Dispose()
                 If Not (MainStartup.mqClient Is Nothing) Then
-                    If MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 Then
-                        ' Published when the broker client is connected and the exchange succeeded,
-                        ' even if the readback showed another mode or Error.
+                    If MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 AndAlso Cmode2Label.Text = "Off" Then
+                        ' Published only when the broker client is connected, the exchange succeeded
+                        ' and the readback showed off mode.
                         newMode = "Off"
                         Dim topic As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/CMode2"
                         Dim msg As MqttApplicationMessage =

@@ -15,8 +15,9 @@ Partial Public Class Control1
 
     ''' <summary>
     ''' Writes automatic mode for loop 1 and reads the active mode back, unless the setup's channel
-    ''' number is 20, where it instead sends a manual-state code to register 9. Either way it ends
-    ''' by publishing "Auto" to the broker when a client is connected. Any exception, including one
+    ''' number is 20, where it instead sends a manual-state code to register 9. It ends by
+    ''' publishing "Auto" to the broker when a client is connected and, off channel 20, the label
+    ''' shows Auto. Any exception, including one
     ''' from the awaited publish, is caught and shown in a message box.
     ''' </summary>
     Private Async Sub Auto1_Click(sender As Object, e As EventArgs) Handles Auto1Btn.Click
@@ -55,10 +56,10 @@ Partial Public Class Control1
                     ComPort.Register(0, 0) = 10                ' Auto Mode
                     ComPort.UpdateOnce(0)
                     Dim CommTimeOut As Integer = 0
+                    ControlMain.CommError = False
                     ' The wait counts loop passes, not time. It stops when the port is idle, or
                     ' when the count reaches TimeoutCount, which shows the error once and sets
-                    ' CommError. It also stops at once if CommError is already True, leaving the
-                    ' count at 0.
+                    ' CommError.
                     While ComPort.IsBusy(0) And CommTimeOut < MainStartup.TimeoutCount And ControlMain.CommError = False
                         CommTimeOut += 1
                         If CommTimeOut = MainStartup.TimeoutCount Then
@@ -66,14 +67,13 @@ Partial Public Class Control1
                             ControlMain.CommError = True
                         End If
                     End While
-                    ' Any finish short of the limit clears CommError, including the case where the
-                    ' loop never ran because the flag was already set.
+                    ' Any finish short of the limit clears CommError.
                     If CommTimeOut < MainStartup.TimeoutCount Then
                         ControlMain.CommError = False
                     End If
 
                     ' A zero result from the write gates the readback. Otherwise the label, axis
-                    ' and audit are left as they were, though the broker message is still sent.
+                    ' and audit are left as they were.
                     If ComPort.GetResult(0) = 0 Then
                         ' Reads one holding register from Mode1ActiveAddr plus the same offset
                         ' into Register(0, 0), replacing the value just written.
@@ -168,8 +168,8 @@ Partial Public Class Control1
                 ' With no client the handler ends here, after the port and audit work is done.
                 If MainStartup.mqClient Is Nothing Then Exit Sub
 
-                If MainStartup.mqClient.IsConnected = True Then
-                    ' The payload is fixed at "Auto" whatever the readback showed.
+                If MainStartup.mqClient.IsConnected = True And (SetupInfoTemp.F4ChannelNumber = 20 Or Cmode1Label.Text = "Auto") Then
+                    ' The payload is fixed at "Auto" and is sent only when the label shows that mode.
                     Dim messagePayload As String = "Auto"
                     ' For WelvimexNumber 3 the topic is "WELVIMEX/C3/CMode1".
                     Dim messageTopic As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/CMode1"
@@ -197,7 +197,8 @@ Partial Public Class Control1
 
     ''' <summary>
     ''' Follows the same sequence as the Auto handler but writes 62 for off mode. It has no
-    ''' channel-20 branch, leaves the setpoint controls' visibility unchanged, and publishes "Off".
+    ''' channel-20 branch, leaves the setpoint controls' visibility unchanged, and publishes "Off"
+    ''' when the label shows Off.
     ''' </summary>
     Private Async Sub Off1_Click(sender As Object, e As EventArgs) Handles Off1Btn.Click
 
@@ -224,6 +225,7 @@ Partial Public Class Control1
                 ComPort.Register(0, 0) = 62         ' Off Mode
                 ComPort.UpdateOnce(0)
                 Dim CommTimeOut As Integer = 0
+                ControlMain.CommError = False
                 ' Uses the same pass-counted wait as the Auto handler, with error 59 on reaching
                 ' TimeoutCount.
                 While ComPort.IsBusy(0) And CommTimeOut < MainStartup.TimeoutCount And ControlMain.CommError = False
@@ -237,8 +239,7 @@ Partial Public Class Control1
                     ControlMain.CommError = False
                 End If
 
-                ' A non-zero result skips the readback, label and audit, but the publish below
-                ' still runs.
+                ' A non-zero result skips the readback, label and audit.
                 If ComPort.GetResult(0) = 0 Then
                     ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode1ActiveAddr + SetupInfoTemp.RuiOffset, 1, MainStartup.UpdateRate0)
                     ComPort.UpdateOnce(0)
@@ -283,9 +284,9 @@ Partial Public Class Control1
                 ' Login1 was already disposed above, so leaving here skips only the publish.
                 If MainStartup.mqClient Is Nothing Then Exit Sub
 
-                If MainStartup.mqClient.IsConnected = True Then
+                If MainStartup.mqClient.IsConnected = True And Cmode1Label.Text = "Off" Then
                     ' The fixed "Off" payload goes to the same retained topic as the Auto handler,
-                    ' even when the readback showed another mode.
+                    ' only when the label shows off mode.
                     Dim messagePayload As String = "Off"
                     Dim messageTopic As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/CMode1"
 

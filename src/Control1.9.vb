@@ -123,8 +123,8 @@ Partial Public Class Control1
                 ComPort.UpdateOnce(0)
                 Login1.Dispose()
                 ' The publish is skipped when there is no client, it is disconnected or the last
-                ' exchange failed. The payload is always "Man", whatever mode was read back.
-                If MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 Then
+                ' exchange failed. The payload "Man" is sent only when the label shows manual mode.
+                If MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 AndAlso (SetupInfoTemp.F4ChannelNumber = 20 Or Cmode1Label.Text = "Manual") Then
                     Dim jsonPayload As String = "Man"
                     ' With WelvimexNumber 3 the topic becomes "WELVIMEX/C3/CMode1".
                     Dim topicPath As String = $"WELVIMEX/C{SetupInfoTemp.WelvimexNumber.ToString()}/CMode1"
@@ -245,8 +245,8 @@ Partial Public Class Control1
 
                 ComPort.UpdateOnce(0)
                 Login1.Dispose()
-                If MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 Then
-                    ' The payload "Auto" is published whether or not the controller reported auto.
+                If MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 AndAlso (SetupInfoTemp.F4ChannelNumber = 20 Or Cmode2Label.Text = "Auto") Then
+                    ' The payload "Auto" is published only when the label shows auto mode.
                     Dim jsonPayload As String = "Auto"
                     Dim topicPath As String = $"WELVIMEX/C{SetupInfoTemp.WelvimexNumber.ToString()}/CMode2"
                     Dim message As MQTTnet.MqttApplicationMessage = New MqttApplicationMessageBuilder().WithTopic(topicPath).WithPayload(jsonPayload).WithAtLeastOnceQoS().WithRetainFlag(True).Build()
