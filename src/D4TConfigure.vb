@@ -17,8 +17,8 @@ Public Class D4TConfigure
         ' Six entries, one presence word for each group of four sensor slots: entry C4 covers
         ' slots 4*C4+1 to 4*C4+4.
         Dim D4T_Configure(5) As Integer
-        ' Only element 0 is ever written; every units read overwrites it just before its Select
-        ' Case matches it, so the value never carries a meaning from one sensor to the next.
+        ' Only element 0 is ever written; it is set to 0 before every units read and overwritten
+        ' by a read that succeeds, so the value never carries from one sensor to the next.
         Dim D4T_Units(7) As Integer
         Dim ErrMssge(3) As Integer
 
@@ -247,14 +247,15 @@ Public Class D4TConfigure
                         ' Units register for slot 1. The units registers of consecutive slots are
                         ' &H6E (110) apart, so slot n uses &H6BDE + (n - 1) * &H6E; slot 1 is
                         ' 27614.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H6BDE, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
                         End If
                         ' Only codes 73, 75, 1538 and 1540 set the text. Any other code, including
-                        ' a value kept from a failed read, leaves the now visible box with
-                        ' whatever Text it already held.
+                        ' the 0 left by a failed read, leaves the now visible box with whatever
+                        ' Text it already held.
                         Select Case D4T_Units(0)
 
                             Case 73
@@ -284,6 +285,7 @@ Public Class D4TConfigure
                         SetupEdit.NameTxBx5.Visible = True
                         SetupEdit.UnitsTxBx5.Visible = True
                         ' Slot 5: &H6BDE + 4 * &H6E = 27614 + 440 = 28054, which is &H6D96.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H6D96, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -318,6 +320,7 @@ Public Class D4TConfigure
                         SetupEdit.NameTxBx9.Visible = True
                         SetupEdit.UnitsTxBx9.Visible = True
                         ' Slot 9: 27614 + 8 * 110 = 28494, which is &H6F4E.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H6F4E, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -351,6 +354,7 @@ Public Class D4TConfigure
                         SetupEdit.NameTxBx13.Visible = True
                         SetupEdit.UnitsTxBx13.Visible = True
                         ' Slot 13: 27614 + 12 * 110 = 28934, which is &H7106.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H7106, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -384,6 +388,7 @@ Public Class D4TConfigure
                         SetupEdit.NameTxBx17.Visible = True
                         SetupEdit.UnitsTxBx17.Visible = True
                         ' Slot 17: 27614 + 16 * 110 = 29374, which is &H72BE.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H72BE, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -417,6 +422,7 @@ Public Class D4TConfigure
                         SetupEdit.NameTxBx21.Visible = True
                         SetupEdit.UnitsTxBx21.Visible = True
                         ' Slot 21: 27614 + 20 * 110 = 29814, which is &H7476.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H7476, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -472,6 +478,7 @@ Public Class D4TConfigure
                         SetupEdit.UnitsTxBx4.Visible = True
                         ' Same slot 1 address as in the single-sensor branch, because both
                         ' branches start at the group's first slot.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H6BDE, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -500,6 +507,7 @@ Public Class D4TConfigure
                         End Select
 
                         ' Slot 2: 27614 + 110 = 27724, which is &H6C4C.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H6C4C, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -525,6 +533,7 @@ Public Class D4TConfigure
                         End Select
 
                         ' Slot 3: 27614 + 2 * 110 = 27834, which is &H6CBA.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H6CBA, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -551,6 +560,7 @@ Public Class D4TConfigure
 
                         ' Slot 4: 27614 + 3 * 110 = 27944, which is &H6D28; this is the last read
                         ' for group 0.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H6D28, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -603,6 +613,7 @@ Public Class D4TConfigure
                         SetupEdit.UnitsTxBx8.Visible = True
                         ' Slot 5 again at &H6D96, the same register as in the single-sensor
                         ' branch.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H6D96, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -629,6 +640,7 @@ Public Class D4TConfigure
                         End Select
 
                         ' Slot 6: 27614 + 5 * 110 = 28164, which is &H6E04.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H6E04, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -655,6 +667,7 @@ Public Class D4TConfigure
                         End Select
 
                         ' Slot 7: 27614 + 6 * 110 = 28274, which is &H6E72.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H6E72, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -682,6 +695,7 @@ Public Class D4TConfigure
 
                         ' Slot 8: 27614 + 7 * 110 = 28384, which is &H6EE0; this is the last read
                         ' for group 1.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H6EE0, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -733,6 +747,7 @@ Public Class D4TConfigure
 
                         ' Slot 9 again at &H6F4E, the same register as in the single-sensor
                         ' branch.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H6F4E, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -758,6 +773,7 @@ Public Class D4TConfigure
                         End Select
 
                         ' Slot 10: 27614 + 9 * 110 = 28604, which is &H6FBC.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H6FBC, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -783,6 +799,7 @@ Public Class D4TConfigure
                         End Select
 
                         ' Slot 11: 27614 + 10 * 110 = 28714, which is &H702A.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H702A, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -809,6 +826,7 @@ Public Class D4TConfigure
 
                         ' Slot 12: 27614 + 11 * 110 = 28824, which is &H7098; this is the last
                         ' read for group 2.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H7098, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -857,6 +875,7 @@ Public Class D4TConfigure
                         SetupEdit.UnitsTxBx16.Visible = True
                         ' Slot 13 again at &H7106, the same register as in the single-sensor
                         ' branch.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H7106, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -882,6 +901,7 @@ Public Class D4TConfigure
                         End Select
 
                         ' Slot 14: 27614 + 13 * 110 = 29044, which is &H7174.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H7174, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -907,6 +927,7 @@ Public Class D4TConfigure
                         End Select
 
                         ' Slot 15: 27614 + 14 * 110 = 29154, which is &H71E2.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H71E2, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -933,6 +954,7 @@ Public Class D4TConfigure
 
                         ' Slot 16: 27614 + 15 * 110 = 29264, which is &H7250; this is the last
                         ' read for group 3.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H7250, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -981,6 +1003,7 @@ Public Class D4TConfigure
                         SetupEdit.UnitsTxBx20.Visible = True
                         ' Slot 17 again at &H72BE, the same register as in the single-sensor
                         ' branch.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H72BE, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -1006,6 +1029,7 @@ Public Class D4TConfigure
                         End Select
 
                         ' Slot 18: 27614 + 17 * 110 = 29484, which is &H732C.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H732C, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -1031,6 +1055,7 @@ Public Class D4TConfigure
                         End Select
 
                         ' Slot 19: 27614 + 18 * 110 = 29594, which is &H739A.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H739A, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -1057,6 +1082,7 @@ Public Class D4TConfigure
 
                         ' Slot 20: 27614 + 19 * 110 = 29704, which is &H7408; this is the last
                         ' read for group 4.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H7408, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -1105,6 +1131,7 @@ Public Class D4TConfigure
                         SetupEdit.UnitsTxBx24.Visible = True
                         ' Slot 21 again at &H7476, the same register as in the single-sensor
                         ' branch.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H7476, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -1131,6 +1158,7 @@ Public Class D4TConfigure
 
 
                         ' Slot 22: 27614 + 21 * 110 = 29924, which is &H74E4.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H74E4, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -1157,6 +1185,7 @@ Public Class D4TConfigure
 
 
                         ' Slot 23: 27614 + 22 * 110 = 30034, which is &H7552.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H7552, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -1183,6 +1212,7 @@ Public Class D4TConfigure
 
                         ' Slot 24: 27614 + 23 * 110 = 30144, which is &H75C0. This is the highest
                         ' register the method reads, so a slot 25 would need 30254.
+                        D4T_Units(0) = 0
                         ComPort.ReadHoldingRegisters(0, C2, &H75C0, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then

@@ -28,9 +28,9 @@ Public Class D4TInitConfig
         ' Passed as the second argument of every read in this routine. It is set to 1 once and
         ' never changed, so all requests go out with the same value.
         Dim StartReg As Integer
-        ' Holds the last units code read and is shared by every row. When a row's read fails, that
-        ' row is labelled from the previous row's code. Before the first successful read it is 0,
-        ' which matches no Case, so the label keeps its text.
+        ' Holds the units code for the row being labelled and is shared by every row. It is set to
+        ' 0 before each units read, so when that read fails it stays 0, which matches no Case, and
+        ' the label keeps its text.
         Dim ScratchPad As Integer
 
         StartReg = 1
@@ -243,6 +243,7 @@ Public Class D4TInitConfig
                         ' Units registers are 440 apart per slot and 110 apart per channel,
                         ' starting at 27614 for slot 0, channel 0. Here slot 0 reads 27614 + 0 *
                         ' 440 = 27614.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 27614, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -271,13 +272,14 @@ Public Class D4TInitConfig
                         SetupEdit.SensorCkBx5.Visible = True
                         SetupEdit.NameTxBx5.Visible = True
                         SetupEdit.UnitsTxBx5.Visible = True
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 28054, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             ScratchPad = ComPort.Register(0, 0)
                         End If
                         ' Same four-code mapping as for slot 0. If the read just above failed,
-                        ' ScratchPad still holds slot 0's code.
+                        ' ScratchPad is 0 and the label keeps its text.
                         Select Case ScratchPad
                             Case 73
                                 SetupEdit.UnitsTxBx5.Text = "%"
@@ -295,6 +297,7 @@ Public Class D4TInitConfig
                         SetupEdit.SensorCkBx9.Visible = True
                         SetupEdit.NameTxBx9.Visible = True
                         SetupEdit.UnitsTxBx9.Visible = True
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 28494, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -317,6 +320,7 @@ Public Class D4TInitConfig
                         SetupEdit.SensorCkBx13.Visible = True
                         SetupEdit.NameTxBx13.Visible = True
                         SetupEdit.UnitsTxBx13.Visible = True
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 28934, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -339,6 +343,7 @@ Public Class D4TInitConfig
                         SetupEdit.SensorCkBx17.Visible = True
                         SetupEdit.NameTxBx17.Visible = True
                         SetupEdit.UnitsTxBx17.Visible = True
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 29374, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -363,6 +368,7 @@ Public Class D4TInitConfig
                         SetupEdit.SensorCkBx21.Visible = True
                         SetupEdit.NameTxBx21.Visible = True
                         SetupEdit.UnitsTxBx21.Visible = True
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 29814, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -405,6 +411,7 @@ Public Class D4TInitConfig
                         ' Channel 0 of slot 0 uses the same address as the single-channel case, so
                         ' the first row's units come from the same register whichever Case
                         ' applies.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 27614, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -424,6 +431,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx1.Text = ControlMain.Units
                         End Select
                         ' Channel 1 of slot 0 is at 27614 + 1 * 110 = 27724.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 27724, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -440,6 +448,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx2.Text = ControlMain.Units
                         End Select
                         ' Channel 2 of slot 0 is at 27614 + 2 * 110 = 27834.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 27834, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -458,6 +467,7 @@ Public Class D4TInitConfig
                         ' Channel 3 of slot 0 is at 27614 + 3 * 110 = 27944. The next slot starts
                         ' 110 further on at 28054, so the 440 step per slot equals four channel
                         ' steps.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 27944, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -494,6 +504,7 @@ Public Class D4TInitConfig
                         SetupEdit.UnitsTxBx8.Visible = True
                         ' Channel 0 of slot 1 is at 27614 + 440 = 28054, the same register the
                         ' single-channel branch reads for this slot.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 28054, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -510,6 +521,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx5.Text = ControlMain.Units
                         End Select
                         ' Channel 1 of slot 1 is at 28054 + 110 = 28164.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 28164, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -526,6 +538,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx6.Text = ControlMain.Units
                         End Select
                         ' Channel 2 of slot 1 is at 28054 + 2 * 110 = 28274.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 28274, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -542,6 +555,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx7.Text = ControlMain.Units
                         End Select
                         ' Channel 3 of slot 1 is at 28054 + 3 * 110 = 28384.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 28384, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -577,6 +591,7 @@ Public Class D4TInitConfig
                         SetupEdit.UnitsTxBx11.Visible = True
                         SetupEdit.UnitsTxBx12.Visible = True
                         ' Channel 0 of slot 2 is at 27614 + 2 * 440 = 28494.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 28494, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -593,6 +608,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx9.Text = ControlMain.Units
                         End Select
                         ' Channel 1 of slot 2 is at 28494 + 110 = 28604.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 28604, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -609,6 +625,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx10.Text = ControlMain.Units
                         End Select
                         ' Channel 2 of slot 2 is at 28494 + 2 * 110 = 28714.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 28714, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -625,6 +642,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx11.Text = ControlMain.Units
                         End Select
                         ' Channel 3 of slot 2 is at 28494 + 3 * 110 = 28824.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 28824, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -660,6 +678,7 @@ Public Class D4TInitConfig
                         SetupEdit.UnitsTxBx15.Visible = True
                         SetupEdit.UnitsTxBx16.Visible = True
                         ' Channel 0 of slot 3 is at 27614 + 3 * 440 = 28934.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 28934, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -676,6 +695,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx13.Text = ControlMain.Units
                         End Select
                         ' Channel 1 of slot 3 is at 28934 + 110 = 29044.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 29044, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -692,6 +712,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx14.Text = ControlMain.Units
                         End Select
                         ' Channel 2 of slot 3 is at 28934 + 2 * 110 = 29154.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 29154, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -708,6 +729,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx15.Text = ControlMain.Units
                         End Select
                         ' Channel 3 of slot 3 is at 28934 + 3 * 110 = 29264.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 29264, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -744,6 +766,7 @@ Public Class D4TInitConfig
                         SetupEdit.UnitsTxBx19.Visible = True
                         SetupEdit.UnitsTxBx20.Visible = True
                         ' Channel 0 of slot 4 is at 27614 + 4 * 440 = 29374.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 29374, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -760,6 +783,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx17.Text = ControlMain.Units
                         End Select
                         ' Channel 1 of slot 4 is at 29374 + 110 = 29484.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 29484, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -776,6 +800,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx18.Text = ControlMain.Units
                         End Select
                         ' Channel 2 of slot 4 is at 29374 + 2 * 110 = 29594.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 29594, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -792,6 +817,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx19.Text = ControlMain.Units
                         End Select
                         ' Channel 3 of slot 4 is at 29374 + 3 * 110 = 29704.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 29704, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -828,6 +854,7 @@ Public Class D4TInitConfig
                         SetupEdit.UnitsTxBx23.Visible = True
                         SetupEdit.UnitsTxBx24.Visible = True
                         ' Channel 0 of slot 5 is at 27614 + 5 * 440 = 29814.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 29814, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -844,6 +871,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx21.Text = ControlMain.Units
                         End Select
                         ' Channel 1 of slot 5 is at 29814 + 110 = 29924.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 29924, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -860,6 +888,7 @@ Public Class D4TInitConfig
                                 SetupEdit.UnitsTxBx22.Text = ControlMain.Units
                         End Select
                         ' Channel 2 of slot 5 is at 29814 + 2 * 110 = 30034.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 30034, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
@@ -877,6 +906,7 @@ Public Class D4TInitConfig
                         End Select
                         ' The last units register read by the routine: 27614 + 5 * 440 + 3 * 110 =
                         ' 30144, for channel 3 of slot 5.
+                        ScratchPad = 0
                         ComPort.ReadHoldingRegisters(0, StartReg, 30144, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
