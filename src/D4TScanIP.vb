@@ -10,13 +10,14 @@ Public Class D4TScanIP
     ''' </summary>
     Public Shared Sub Adresses(ByVal ScanAddress As String)
         Dim bytes As [Byte]()
+        Dim UdpClientobj As UdpClient = Nothing
         Try
             Dim sleep As Integer = 500
             Dim stringArray As String()
             stringArray = ScanAddress.Split(New Char() {"."c})
             ' Binds local port 44819, the same port the probe targets. If another socket already
             ' holds that port, the constructor throws and the outer handler reports it.
-            Dim UdpClientobj As UdpClient = New UdpClient(44819)
+            UdpClientobj = New UdpClient(44819)
 
             Dim sendIP As String = stringArray(0) + "." + stringArray(1) + "." + stringArray(2) + ".255"
             Dim sendEndpoint As IPEndPoint = New IPEndPoint(IPAddress.Parse(sendIP), 44819)
@@ -51,10 +52,11 @@ Public Class D4TScanIP
                     If excep.SocketErrorCode = SocketError.TimedOut Then
                         Exit For
                     Else
-                        ' Any other socket error stops the scan timer and shows a message, but the
-                        ' loop still goes on to the next Receive.
+                        ' Any other socket error stops the scan timer, shows a message and ends
+                        ' the loop.
                         D4TSetup.D4TScanTimer.Enabled = False
                         MessageBox.Show("There was a problem polling the WELVIMEX network: " & excep.Message)
+                        Exit For
                     End If
                 End Try
             Next
@@ -122,6 +124,8 @@ Public Class D4TScanIP
         Catch ex As Exception
 
             MessageBox.Show(ex.ToString())
+        Finally
+            If UdpClientobj IsNot Nothing Then UdpClientobj.Close()
         End Try
 
     End Sub
