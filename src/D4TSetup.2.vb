@@ -154,9 +154,9 @@ Partial Public Class D4TSetup
             ' strings.
             For Each ip In obj.IPAddress
                 ipadd = ip
-                ' An address is appended only when its text is not already found in the
-                ' accumulated string.
-                If retval.IndexOf(ipadd) < 0 Then
+                ' An address is appended only when it is not already one of the
+                ' accumulated addresses.
+                If ("," & retval & ",").IndexOf("," & ipadd & ",") < 0 Then
                     If retval <> "" Then
                         retval = retval & ","
                     End If
