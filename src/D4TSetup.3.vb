@@ -293,6 +293,7 @@ Partial Public Class D4TSetup
             If SlotFoundFlag = False Then
                 If File.Exists(NewProfileSCADAPath & "\" & "SettingsWELVIMEX37.XML") = False Then
                     i = 37
+                    SlotFoundFlag = True
                 End If
             End If
 
@@ -657,8 +658,11 @@ Partial Public Class D4TSetup
             ComPort.ConnectTimeout = 5000
             ComPort.Connection = MBAXPLib.enumConnection.Ethernet
             ComPort.LicenseKey("YOUR-LICENSE-KEY")
-            ' OpenConnection is called only when the control is not already connected. A
-            ' connection that is already open is reused with whatever address it was opened on.
+            ' A connection that is already open is closed first, so OpenConnection always uses
+            ' the address loaded above.
+            If ComPort.IsConnected = True Then
+                ComPort.CloseConnection()
+            End If
             If ComPort.IsConnected = False Then
                 If ComPort.OpenConnection = True Then
                 End If
@@ -743,7 +747,7 @@ Partial Public Class D4TSetup
             For y = 0 To MainStartup.DataGridView1.Rows.Count - 1
                 ' The duplicate test is an exact string match against every existing row, so
                 ' differently formatted text for the same address is not caught.
-                If temp = MainStartup.DataGridView1.Rows(y).Cells("NetworkAddress").Value.ToString Then
+                If temp = MainStartup.DataGridView1.Rows(y).Cells("NetworkAddress").Value?.ToString Then
                     MessageBox.Show("Duplicate IP Address Selected that is already installed!  Select a different one!")
                     Duplicate = True
                     Exit For
@@ -779,13 +783,14 @@ Partial Public Class D4TSetup
             If Keyboard1.Display1.Text <> "" Then
                 ' IPAddress.TryParse also accepts forms with fewer than four dotted parts. For
                 ' example, a single number parses, but the split below then has no fourth part.
-                ' That throws inside the inner Try, which shows the format message and restarts
-                ' the scan timer.
+                ' That is refused inside the inner Try before any octet is stored, which shows the
+                ' format message and restarts the scan timer.
                 If System.Net.IPAddress.TryParse(Keyboard1.Display1.Text, IPaddress) = False Then
                     MsgBox("Invalid Address, Enter IP format as XXX.XXX.XXX.XXX")
                 Else
                     TempIPArray = Keyboard1.Display1.Text.Split(".")
                     Try
+                        If TempIPArray.Length < 4 Then Throw New FormatException()
                         ComPort.IPAddr1 = CShort(TempIPArray(0))
                         ComPort.IPAddr2 = CShort(TempIPArray(1))
                         ComPort.IPAddr3 = CShort(TempIPArray(2))
@@ -804,7 +809,11 @@ Partial Public Class D4TSetup
                         ' The label text starts with the PC's name and then spans three lines,
                         ' using CR/LF pairs.
                         IPNoteLbl.Text = mypc & Chr(13) & Chr(10) & "List of IP Addresses" & Chr(13) & Chr(10) & "on this PC:" 'Allows Multi line text to fit into label.
-                        CheckWELVIMEXConnection(ComPort, Keyboard1.Display1.Text)
+                        If ListBoxFlag = False Then
+                            ListBoxFlag = True
+                            IPAddressLstBx_SelectedIndexChanged(IPAddressLstBx, EventArgs.Empty)
+                            ListBoxFlag = False
+                        End If
 
                         ' The list is hidden after the connection attempt, whatever the result.
                         IPAddressLstBx.Visible = False

@@ -350,10 +350,14 @@ Partial Public Class Setup
                         Dim Name As String = My.Computer.Name
                         IPNoteLblF.Text = Name + vbCrLf + "List of IP Addresses" + vbCrLf + "on this PC:"
 
-                        ' Runs only after all four octets were stored. It passes the control, the
-                        ' raw text and SetupInfoTemp, and the Modbus RTU checkbox then chooses
-                        ' serial or Ethernet handling.
-                        CheckWELVIMEXConnection(ComPort, Keyboard1.Display1.Text, SetupInfoTemp)
+                        ' Runs only after all four octets were stored. The list's selection handler
+                        ' checks the address against the installed ones and connects; it has already
+                        ' run on the selection above when ListBoxFlag is set.
+                        If ListBoxFlag = False Then
+                            ListBoxFlag = True
+                            IPAddressLstBx_SelectedIndexChanged(IPAddressLstBx, EventArgs.Empty)
+                            ListBoxFlag = False
+                        End If
                         ' The list is hidden once a connection check has been started from this
                         ' entry.
                         IPAddressLstBx.Visible = False
