@@ -56,21 +56,18 @@ Partial Public Class D4TSetup
         IPaddr = IPLabel.Text
         IPLabel.Text = IPaddr
 
-        ' The setup record takes the label text before the default address below is applied, so a
-        ' blank label stores a blank IPAddress here while the connection and monitor settings get
-        ' the default.
-        SetupInfoTemp.IPAddress = IPLabel.Text
-
+        ' The setup record takes the label text after the default address below is applied, so a
+        ' blank label stores the same default address that the connection and monitor settings get.
         If IPLabel.Text = "" Then
             IPLabel.Text = "192.168.0.222"
         End If
 
+        SetupInfoTemp.IPAddress = IPLabel.Text
+
         Dim IPlist As String() = IPLabel.Text.Split(".")
 
         ' With fewer than four parts or a non-numeric part, the exception is caught, the message
-        ' is shown and the method carries on. Fields assigned before the failure keep their new
-        ' values; for "10.0.5" the first three are set, while the fourth, the timeout and the
-        ' connection type are not.
+        ' is shown and the method returns without reading the controller.
         Try
             ComPort.IPAddr1 = Integer.Parse(IPlist(0))
             ComPort.IPAddr2 = Integer.Parse(IPlist(1))
@@ -81,6 +78,7 @@ Partial Public Class D4TSetup
 
         Catch ex As Exception
             MessageBox.Show("IPAddress was entered in the wrong format XXX.XXX.XXX.XXX")
+            Exit Sub
         End Try
 
         ' The device number is used as the port number, the first entry of the port array and the
@@ -120,9 +118,9 @@ Partial Public Class D4TSetup
         SetupInfoTemp.WelvimexName = NameTxtBx.Text
 
         SetupInfoTemp.SaveFlag = GlobalVariables.Version
-        ' Recomputed from the row count alone, ignoring the first-row check above. With 3 rows it
-        ' is 4, and this value places the new tab and appears in the save error message.
-        WELVIMEXMax = MainStartup.DataGridView1.RowCount + 1
+        ' Taken from the device number saved in the setup record. This value places the new tab
+        ' and appears in the save error message.
+        WELVIMEXMax = SetupInfoTemp.WelvimexNumber
 
         ' Monitor settings go into the working menu object, which is also assigned back to
         ' MainStartup.Menus before the controller is read.
