@@ -434,7 +434,7 @@ Public Class DataLogConfigurationManager
             Using conn As New SQLite.SQLiteConnection(_connectionString)
                 conn.Open()
 
-                Using cmd As New SQLite.SQLiteCommand("DELETE FROM DataLogConfigurations WHERE WELVIMEXNumber = @welvimex", conn)
+                Using cmd As New SQLite.SQLiteCommand("PRAGMA foreign_keys = ON; DELETE FROM DataLogConfigurations WHERE WELVIMEXNumber = @welvimex", conn)
                     cmd.Parameters.AddWithValue("@welvimex", welvimexNumber)
                     cmd.ExecuteNonQuery()
 
