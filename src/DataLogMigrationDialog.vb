@@ -254,6 +254,7 @@ Public Class DataLogMigrationDialog
             Dim successCount = 0
             Dim errorCount = 0
             Dim filesToDelete As New List(Of String)
+            Dim deletedCount = 0
 
             progressBar.Maximum = totalCount
             progressBar.Value = 0
@@ -293,11 +294,12 @@ Public Class DataLogMigrationDialog
             If chkDeleteXml.Checked AndAlso filesToDelete.Count > 0 Then
                 For Each filePath In filesToDelete
                     Try
-                        ' A failed delete is ignored, and the summary still counts that file among
-                        ' the deleted ones.
+                        ' A failed delete does not stop the loop, and the summary counts only the
+                        ' files actually deleted.
                         File.Delete(filePath)
+                        deletedCount += 1
                     Catch ex As Exception
-                        ' Silently ignore delete errors
+                        ' Reported in the summary as a file that could not be deleted
                     End Try
                 Next
             End If
@@ -313,7 +315,10 @@ Public Class DataLogMigrationDialog
                               $"Errors: {errorCount}"
 
             If chkDeleteXml.Checked AndAlso filesToDelete.Count > 0 Then
-                resultMessage &= vbCrLf & vbCrLf & $"Deleted {filesToDelete.Count} XML file(s)"
+                resultMessage &= vbCrLf & vbCrLf & $"Deleted {deletedCount} XML file(s)"
+                If deletedCount < filesToDelete.Count Then
+                    resultMessage &= vbCrLf & $"Could not delete {filesToDelete.Count - deletedCount} XML file(s)"
+                End If
             End If
 
             MessageBox.Show(resultMessage, "Migration Complete",
