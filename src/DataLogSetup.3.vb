@@ -777,9 +777,8 @@ Partial Public Class DataLogSetup
                             DataLogPathLbl.Text = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Data Log Files")
                             ControlMain.FolderPath = DataLogPathLbl.Text
                         End If
-                        ' Only the placeholder text triggers the default here. A Nothing backup
-                        ' path compares unequal to "File Path", so it takes the first branch.
-                        If DataLogSettingsTemp.BackUpFile <> "File Path" Then
+                        ' The placeholder text or a missing backup path triggers the default here.
+                        If DataLogSettingsTemp.BackUpFile <> "File Path" And DataLogSettingsTemp.BackUpFile IsNot Nothing Then
 
                             BackupFileLbl.Text = DataLogSettingsTemp.BackUpFile
                             ControlMain.BackupPath = BackupFileLbl.Text
@@ -869,16 +868,17 @@ Partial Public Class DataLogSetup
 
                     SaveDataLog.SettingsRead(Me, DataLogSettingsTemp)
                     BackupCkBx.Checked = DataLogSettingsTemp.BackUpCkBx
-                    BackupFileLbl.Text = DataLogSettingsTemp.BackUpFile
+                    ' A missing backup path keeps the folder the label already shows.
+                    If DataLogSettingsTemp.BackUpFile IsNot Nothing Then BackupFileLbl.Text = DataLogSettingsTemp.BackUpFile
                     PermissionCkBx.Checked = DataLogSettingsTemp.PermissionCkBx
-                    ' The data log path is copied directly here, with no placeholder check or
-                    ' default folder like the one applied in the earlier block.
-                    DataLogPathLbl.Text = DataLogSettingsTemp.DataFileFolderPath
+                    ' A missing or placeholder data log path shows the folder ControlMain already
+                    ' uses instead.
+                    DataLogPathLbl.Text = If(DataLogSettingsTemp.DataFileFolderPath <> "File Path" And DataLogSettingsTemp.DataFileFolderPath IsNot Nothing, DataLogSettingsTemp.DataFileFolderPath, ControlMain.FolderPath)
                     FTPChkBx.Checked = DataLogSettingsTemp.FTPChkBx
                 End If
 
             Catch ex As Exception
-
+                MessageBox.Show("Error loading DataLog settings from database: " & ex.Message, "Database Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             ' Reached only after every step above finished without an exception escaping to the
             ' outer Catch.
