@@ -133,13 +133,13 @@ Partial Public Class DataLogSetup
                     End If
                 ElseIf UnitsCmboBx.Text = "Min" Then
                     ' For example, "2" minutes becomes 2 * 1000 * 60 = 120000 ms.
-                    LogIntervalValue.Text = Keyboard1.Display1.Text
                     ControlMain.DataTimer.Interval = CLng(CDbl(Keyboard1.Display1.Text) * 1000 * 60)
+                    LogIntervalValue.Text = Keyboard1.Display1.Text
                 Else
                     ' Any unit other than Sec or Min is treated as hours, so "1" becomes 1 * 1000
                     ' * 60 * 60 = 3600000 ms.
-                    LogIntervalValue.Text = Keyboard1.Display1.Text
                     ControlMain.DataTimer.Interval = CLng(CDbl(Keyboard1.Display1.Text) * 1000 * 60 * 60)
+                    LogIntervalValue.Text = Keyboard1.Display1.Text
                 End If
                 Dim Interval As Single = Convert.ToSingle(Convert.ToDecimal(LogIntervalValue.Text))
                 ' The space in the format is a literal, so an interval of 10 is shown as " 10.0".
@@ -147,6 +147,7 @@ Partial Public Class DataLogSetup
                 AddAudit.Controller(ControlMain, TempText, LogIntervalValue.Text, "Changed Data Log Interval ", SetupInfoTemp, DataLogSettingsTemp)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
 
@@ -215,7 +216,10 @@ Partial Public Class DataLogSetup
             PromptUserCkBx.Checked = False
         Else
             ' The old user value is removed from the preview name before the text box is cleared.
-            DateLbl.Text = DateLbl.Text.Replace(UserValueTxBx.Text, "")
+            Dim Suffix As String = UserValueTxBx.Text & ".csv"
+            If UserValueTxBx.Text <> "" AndAlso DateLbl.Text.EndsWith(Suffix) Then
+                DateLbl.Text = DateLbl.Text.Substring(0, DateLbl.Text.Length - Suffix.Length) & ".csv"
+            End If
 
             UserValueTxBx.Text = ""
         End If
