@@ -16,8 +16,8 @@ Partial Public Class DataLogSetup
             Call MoveListViewItemUp(FileListView)
 
             ' Each dateN holds the fragment for list position N-1 and starts empty. Text that
-            ' matches no Case, or a Batch ID with no batch rows, leaves that position contributing
-            ' nothing.
+            ' matches no Case, or a Batch ID with fewer than three batch rows, leaves that position
+            ' contributing nothing.
             Dim date1 As String = ""
             Dim date2 As String = ""
             Dim date3 As String = ""
@@ -29,7 +29,7 @@ Partial Public Class DataLogSetup
             Dim date9 As String = ""
 
             ' Date and time parts are formatted from DateTime.Now with two-digit or four-digit
-            ' fields plus a trailing separator. At 14:05:09, "Hours" gives "14_", "Minutes" gives
+            ' fields plus a trailing separator. At 14:05:09, "Hours" gives "14-", "Minutes" gives
             ' "05-" and "Seconds" gives "09_". Each part calls DateTime.Now separately.
             Select Case FileListView.Items(0).Text
                 Case "Month"
@@ -39,16 +39,16 @@ Partial Public Class DataLogSetup
                 Case "Year"
                     date1 = DateTime.Now.ToString("yyyy") & "-"
                 Case "Hours"
-                    date1 = DateTime.Now.ToString("HH") & "_"
+                    date1 = DateTime.Now.ToString("HH") & "-"
                 Case "Minutes"
                     date1 = DateTime.Now.ToString("mm") & "-"
                 Case "Seconds"
                     date1 = DateTime.Now.ToString("ss") & "_"
                 Case "Batch ID"
                     ' Batch ID is the cell at row index 2, column index 1 of
-                    ' ControlMain.BatchInfo, converted with ToString. When that table has no rows,
-                    ' the fragment stays empty.
-                    If ControlMain.BatchInfo.Rows.Count > 0 Then date1 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
+                    ' ControlMain.BatchInfo, converted with ToString. When that table has fewer
+                    ' than three rows, the fragment stays empty.
+                    If ControlMain.BatchInfo.Rows.Count > 2 Then date1 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
                 Case "Controller Name"
                     ' The controller name fragment is SetupInfoTemp.WelvimexName followed by an
                     ' underscore. The same value is appended again after the ticked parts when the
@@ -61,7 +61,7 @@ Partial Public Class DataLogSetup
             End Select
 
             ' Each position has its own separator table, so a part's trailing character depends on
-            ' the slot it lands in. Here "Hours" ends in "-", while in position 0 it ends in "_".
+            ' the slot it lands in. Here "Hours" ends in "-", as in position 0.
             Select Case FileListView.Items(1).Text
                 Case "Month"
                     date2 = DateTime.Now.ToString("MM") & "-"
@@ -76,7 +76,7 @@ Partial Public Class DataLogSetup
                 Case "Seconds"
                     date2 = DateTime.Now.ToString("ss") & "_"
                 Case "Batch ID"
-                    If ControlMain.BatchInfo.Rows.Count > 0 Then date2 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
+                    If ControlMain.BatchInfo.Rows.Count > 2 Then date2 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
                 Case "Controller Name"
                     date2 = SetupInfoTemp.WelvimexName & "_"
                 Case "Active Profile"
@@ -99,7 +99,7 @@ Partial Public Class DataLogSetup
                 Case "Seconds"
                     date3 = DateTime.Now.ToString("ss") & "_"
                 Case "Batch ID"
-                    If ControlMain.BatchInfo.Rows.Count > 0 Then date3 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
+                    If ControlMain.BatchInfo.Rows.Count > 2 Then date3 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
                 Case "Controller Name"
                     date3 = SetupInfoTemp.WelvimexName & "_"
                 Case "Active Profile"
@@ -122,7 +122,7 @@ Partial Public Class DataLogSetup
                 Case "Seconds"
                     date4 = DateTime.Now.ToString("ss") & "_"
                 Case "Batch ID"
-                    If ControlMain.BatchInfo.Rows.Count > 0 Then date4 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
+                    If ControlMain.BatchInfo.Rows.Count > 2 Then date4 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
                 Case "Controller Name"
                     date4 = SetupInfoTemp.WelvimexName & "_"
                 Case "Active Profile"
@@ -143,15 +143,15 @@ Partial Public Class DataLogSetup
                 Case "Seconds"
                     date5 = DateTime.Now.ToString("ss") & "_"
                 Case "Batch ID"
-                    If ControlMain.BatchInfo.Rows.Count > 0 Then date5 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
+                    If ControlMain.BatchInfo.Rows.Count > 2 Then date5 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
                 Case "Controller Name"
                     date5 = SetupInfoTemp.WelvimexName & "_"
                 Case "Active Profile"
                     date5 = ControlMain.ProfileCmBx.SelectedItem & "_"
             End Select
 
-            ' Positions 5 through 8 share the table of position 0, where Hours ends in "_" and the
-            ' other date and time parts except Seconds end in "-".
+            ' Positions 5 through 8 share the table of position 0, except that Hours ends in "_";
+            ' the other date and time parts except Seconds end in "-".
             Select Case FileListView.Items(5).Text
                 Case "Month"
                     date6 = DateTime.Now.ToString("MM") & "-"
@@ -166,7 +166,7 @@ Partial Public Class DataLogSetup
                 Case "Seconds"
                     date6 = DateTime.Now.ToString("ss") & "_"
                 Case "Batch ID"
-                    If ControlMain.BatchInfo.Rows.Count > 0 Then date6 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
+                    If ControlMain.BatchInfo.Rows.Count > 2 Then date6 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
                 Case "Controller Name"
                     date6 = SetupInfoTemp.WelvimexName & "_"
                 Case "Active Profile"
@@ -187,7 +187,7 @@ Partial Public Class DataLogSetup
                 Case "Seconds"
                     date7 = DateTime.Now.ToString("ss") & "_"
                 Case "Batch ID"
-                    If ControlMain.BatchInfo.Rows.Count > 0 Then date7 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
+                    If ControlMain.BatchInfo.Rows.Count > 2 Then date7 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
                 Case "Controller Name"
                     date7 = SetupInfoTemp.WelvimexName & "_"
                 Case "Active Profile"
@@ -208,7 +208,7 @@ Partial Public Class DataLogSetup
                 Case "Seconds"
                     date8 = DateTime.Now.ToString("ss") & "_"
                 Case "Batch ID"
-                    If ControlMain.BatchInfo.Rows.Count > 0 Then date8 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
+                    If ControlMain.BatchInfo.Rows.Count > 2 Then date8 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
                 Case "Controller Name"
                     date8 = SetupInfoTemp.WelvimexName & "_"
                 Case "Active Profile"
@@ -229,7 +229,7 @@ Partial Public Class DataLogSetup
                 Case "Seconds"
                     date9 = DateTime.Now.ToString("ss") & "_"
                 Case "Batch ID"
-                    If ControlMain.BatchInfo.Rows.Count > 0 Then date9 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
+                    If ControlMain.BatchInfo.Rows.Count > 2 Then date9 = ControlMain.BatchInfo.Rows(2)(1).ToString & "_"
                 Case "Controller Name"
                     date9 = SetupInfoTemp.WelvimexName & "_"
                 Case "Active Profile"
@@ -241,6 +241,8 @@ Partial Public Class DataLogSetup
             ' used.
             If FileListView.Items(0).Checked Then
                 DateLbl.Text = date1
+            Else
+                DateLbl.Text = ""
             End If
             ' The order of these checks follows list positions, not part names, so moving an entry
             ' up changes where its fragment sits in the name.
@@ -274,16 +276,15 @@ Partial Public Class DataLogSetup
             End If
             ' SetupInfoTemp.WelvimexName and ".csv" are always appended after the ticked parts. With
             ' only positions 0 to 2 ticked, holding Hours, Minutes and Seconds at 14:05:09, the
-            ' label ends as "14_05-09_" followed by WelvimexName and ".csv".
+            ' label ends as "14-05-09_" followed by WelvimexName and ".csv".
             DateLbl.Text = DateLbl.Text & SetupInfoTemp.WelvimexName & ".csv"
 
 
             ' Both conditions are evaluated because And does not short-circuit. The user text
-            ' counts only when the box is ticked and the text is non-empty. In that case, WelvimexName,
-            ' an underscore, the user text and another ".csv" are appended after the text built so
-            ' far.
+            ' counts only when the box is ticked and the text is non-empty. In that case, the trailing
+            ' ".csv" is replaced by an underscore, the user text and ".csv".
             If UserValueChkbx.Checked And UserValueTxBx.Text <> "" Then
-                DateLbl.Text = DateLbl.Text & SetupInfoTemp.WelvimexName & "_" & UserValueTxBx.Text & ".csv"
+                DateLbl.Text = DateLbl.Text.Substring(0, DateLbl.Text.Length - 4) & "_" & UserValueTxBx.Text & ".csv"
             End If
         Catch ex As Exception
 
