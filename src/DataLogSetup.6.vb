@@ -40,7 +40,7 @@ Partial Public Class DataLogSetup
                 ' Each date or time piece calls Date.Now on its own, so pieces can come from
                 ' slightly different instants, for example when the seconds roll over between two
                 ' reads. The separator after a piece depends on the slot as well as the part. In
-                ' this slot, Hours and Seconds end in "_" and the other date parts end in "-".
+                ' this slot, Seconds ends in "_" and the other date parts end in "-".
                 Select Case FileListView.Items.Item(0).Text
                     Case "Month"
                         Item1Str = Date.Now.ToString("MM") & "-"
@@ -49,16 +49,15 @@ Partial Public Class DataLogSetup
                     Case "Year"
                         Item1Str = Date.Now.ToString("yyyy") & "-"
                     Case "Hours"
-                        Item1Str = Date.Now.ToString("HH") & "_"
+                        Item1Str = Date.Now.ToString("HH") & "-"
                     Case "Minutes"
                         Item1Str = Date.Now.ToString("mm") & "-"
                     Case "Seconds"
                         Item1Str = Date.Now.ToString("ss") & "_"
                     Case "Batch ID"
-                        ' Only a nonzero row count is checked before row index 2, column index 1
-                        ' is read, so this read needs the table to hold at least three rows. With
-                        ' zero rows, the piece stays empty.
-                        If (ControlMain.BatchInfo.Rows.Count > 0) Then
+                        ' The row count is checked before row index 2, column index 1 is read,
+                        ' so with fewer than three rows the piece stays empty.
+                        If (ControlMain.BatchInfo.Rows.Count > 2) Then
                             Item1Str = ControlMain.BatchInfo.Rows(2).Item(1).ToString & "_"
                         End If
                     Case "Controller Name"
@@ -91,7 +90,7 @@ Partial Public Class DataLogSetup
                     Case "Seconds"
                         Item2Str = Date.Now.ToString("ss") & "_"
                     Case "Batch ID"
-                        If (ControlMain.BatchInfo.Rows.Count > 0) Then
+                        If (ControlMain.BatchInfo.Rows.Count > 2) Then
                             Item2Str = ControlMain.BatchInfo.Rows(2).Item(1).ToString & "_"
                         End If
                     Case "Controller Name"
@@ -119,7 +118,7 @@ Partial Public Class DataLogSetup
                     Case "Seconds"
                         Item3Str = Date.Now.ToString("ss") & "_"
                     Case "Batch ID"
-                        If (ControlMain.BatchInfo.Rows.Count > 0) Then
+                        If (ControlMain.BatchInfo.Rows.Count > 2) Then
                             Item3Str = ControlMain.BatchInfo.Rows(2).Item(1).ToString & "_"
                         End If
                     Case "Controller Name"
@@ -146,7 +145,7 @@ Partial Public Class DataLogSetup
                     Case "Seconds"
                         Item4Str = Date.Now.ToString("ss") & "_"
                     Case "Batch ID"
-                        If (ControlMain.BatchInfo.Rows.Count > 0) Then
+                        If (ControlMain.BatchInfo.Rows.Count > 2) Then
                             Item4Str = ControlMain.BatchInfo.Rows(2).Item(1).ToString & "_"
                         End If
                     Case "Controller Name"
@@ -171,7 +170,7 @@ Partial Public Class DataLogSetup
                     Case "Seconds"
                         Item5Str = Date.Now.ToString("ss") & "_"
                     Case "Batch ID"
-                        If (ControlMain.BatchInfo.Rows.Count > 0) Then
+                        If (ControlMain.BatchInfo.Rows.Count > 2) Then
                             Item5Str = ControlMain.BatchInfo.Rows(2).Item(1).ToString & "_"
                         End If
                     Case "Controller Name"
@@ -182,7 +181,7 @@ Partial Public Class DataLogSetup
             End If
 
             If (Not FileListView.Items.Item(5) Is Nothing) Then
-                ' Slots 5 through 8 follow slot 0, where Hours ends in "_". With Hours and Minutes
+                ' Slots 5 through 8 put "_" after Hours. With Hours and Minutes
                 ' in slots 5 and 6 at 14:05, the pieces give "14_05-".
                 Select Case FileListView.Items.Item(5).Text
                     Case "Month"
@@ -198,7 +197,7 @@ Partial Public Class DataLogSetup
                     Case "Seconds"
                         Item6Str = Date.Now.ToString("ss") & "_"
                     Case "Batch ID"
-                        If (ControlMain.BatchInfo.Rows.Count > 0) Then
+                        If (ControlMain.BatchInfo.Rows.Count > 2) Then
                             Item6Str = ControlMain.BatchInfo.Rows(2).Item(1).ToString & "_"
                         End If
                     Case "Controller Name"
@@ -223,7 +222,7 @@ Partial Public Class DataLogSetup
                     Case "Seconds"
                         Item7Str = Date.Now.ToString("ss") & "_"
                     Case "Batch ID"
-                        If (ControlMain.BatchInfo.Rows.Count > 0) Then
+                        If (ControlMain.BatchInfo.Rows.Count > 2) Then
                             Item7Str = ControlMain.BatchInfo.Rows(2).Item(1).ToString & "_"
                         End If
                     Case "Controller Name"
@@ -248,7 +247,7 @@ Partial Public Class DataLogSetup
                     Case "Seconds"
                         Item8Str = Date.Now.ToString("ss") & "_"
                     Case "Batch ID"
-                        If (ControlMain.BatchInfo.Rows.Count > 0) Then
+                        If (ControlMain.BatchInfo.Rows.Count > 2) Then
                             Item8Str = ControlMain.BatchInfo.Rows(2).Item(1).ToString & "_"
                         End If
                     Case "Controller Name"
@@ -274,7 +273,7 @@ Partial Public Class DataLogSetup
                     Case "Seconds"
                         Item9Str = Date.Now.ToString("ss") & "_"
                     Case "Batch ID"
-                        If (ControlMain.BatchInfo.Rows.Count > 0) Then
+                        If (ControlMain.BatchInfo.Rows.Count > 2) Then
                             Item9Str = ControlMain.BatchInfo.Rows(2).Item(1).ToString & "_"
                         End If
                     Case "Controller Name"
@@ -284,9 +283,8 @@ Partial Public Class DataLogSetup
                 End Select
             End If
 
-            ' Only slot 0 replaces the label text, and every other slot appends to it. If row 0 is
-            ' unchecked, the label is never cleared, so the checked pieces are added after the
-            ' text left by the previous rebuild.
+            ' The label is cleared first, and every checked slot then appends to it.
+            DateLbl.Text = ""
             If FileListView.Items(0).Checked = True Then
                 DateLbl.Text = Item1Str
             End If
@@ -327,18 +325,18 @@ Partial Public Class DataLogSetup
             End If
 
 
-            ' The controller name and ".csv" are added on every rebuild, whichever rows are
-            ' checked. For example, if only Controller Name is checked and WelvimexName is "Oven1", the
-            ' preview becomes "Oven1_Oven1.csv".
-            DateLbl.Text &= SetupInfoTemp.WelvimexName & ".csv"
+            ' The controller name is added on every rebuild, whichever rows are checked, as the
+            ' log file name gets it. For example, if only Controller Name is checked and
+            ' WelvimexName is "Oven1", the preview becomes "Oven1_Oven1.csv".
+            DateLbl.Text &= SetupInfoTemp.WelvimexName
 
             ' And evaluates both of its operands, and the user value is used only when the box is
-            ' ticked and the text is not empty. The extra text goes after the first ".csv" instead
-            ' of replacing it. With WelvimexName "Oven1" and the value "RunA", the end of the preview
-            ' reads "Oven1.csvOven1_RunA.csv".
+            ' ticked and the text is not empty. With WelvimexName "Oven1" and the value "RunA", the
+            ' end of the preview reads "Oven1_RunA.csv".
             If UserValueChkbx.Checked And UserValueTxBx.Text <> "" Then
-                DateLbl.Text &= SetupInfoTemp.WelvimexName & "_" & UserValueTxBx.Text & ".csv"
+                DateLbl.Text &= "_" & UserValueTxBx.Text
             End If
+            DateLbl.Text &= ".csv"
 
         Catch
 
