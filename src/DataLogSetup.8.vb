@@ -27,6 +27,8 @@ Partial Public Class DataLogSetup
         ' ActiveProfile is scratch space shared by every "Active Profile" case below; it receives
         ' the combo box text and is then cut down to the part after the first colon.
         Dim ActiveProfile As String = ""
+        ' The clock is read once here, so every time part of the name comes from the same moment.
+        Dim Now As DateTime = DateTime.Now
 
         ' Any exception raised while building the name ends the handler through the empty Catch at
         ' the bottom, so DateLbl keeps whatever text it held at that moment.
@@ -47,8 +49,8 @@ Partial Public Class DataLogSetup
                         Case "Month"
 
                             ' The character after each part depends on both the part and the
-                            ' position: in position 0, Month, Day, Year and Minutes get "-" while
-                            ' Hours and Seconds get "_".
+                            ' position: in position 0, Month, Day, Year, Hours and Minutes get "-"
+                            ' while Seconds gets "_".
                             Month = Format(Now, "MM") + "-"
 
                         Case "Day"
@@ -62,8 +64,8 @@ Partial Public Class DataLogSetup
                         Case "Hours"
 
                             ' "HH" is the 24-hour clock, so at 14 o'clock this position becomes
-                            ' "14_".
-                            Month = Format(Now, "HH") + "_"
+                            ' "14-".
+                            Month = Format(Now, "HH") + "-"
 
                         Case "Minutes"
 
@@ -76,8 +78,9 @@ Partial Public Class DataLogSetup
                         Case "Batch ID"
 
                             ' The batch ID is read from the third row, second column of
-                            ' ControlMain.BatchInfo and converted with ToString.
-                            Month = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
+                            ' ControlMain.BatchInfo and converted with ToString; with fewer rows
+                            ' the component stays empty.
+                            If ControlMain.BatchInfo.Rows.Count > 2 Then Month = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
 
                         Case "Controller Name"
 
@@ -97,7 +100,7 @@ Partial Public Class DataLogSetup
                             ' Split on ":" keeps the text between the first and any second colon,
                             ' without trimming; a selected item "2: Soak" gives " Soak", so this
                             ' position becomes " Soak_".
-                            ActiveProfile = ActiveProfile.Split(":"c)(1)
+                            ActiveProfile = If(ActiveProfile.Contains(":"), ActiveProfile.Split(":"c)(1), ActiveProfile)
 
                             Month = ActiveProfile + "_"
 
@@ -141,7 +144,7 @@ Partial Public Class DataLogSetup
 
                         Case "Batch ID"
 
-                            Day = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
+                            If ControlMain.BatchInfo.Rows.Count > 2 Then Day = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
 
                         Case "Controller Name"
 
@@ -153,7 +156,7 @@ Partial Public Class DataLogSetup
                                 ActiveProfile = ControlMain.ProfileCmBx.SelectedItem.ToString()
                             End If
 
-                            ActiveProfile = ActiveProfile.Split(":"c)(1)
+                            ActiveProfile = If(ActiveProfile.Contains(":"), ActiveProfile.Split(":"c)(1), ActiveProfile)
 
                             Day = ActiveProfile + "_"
 
@@ -194,7 +197,7 @@ Partial Public Class DataLogSetup
 
                         Case "Batch ID"
 
-                            Year = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
+                            If ControlMain.BatchInfo.Rows.Count > 2 Then Year = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
 
                         Case "Controller Name"
 
@@ -206,7 +209,7 @@ Partial Public Class DataLogSetup
                                 ActiveProfile = ControlMain.ProfileCmBx.SelectedItem.ToString()
                             End If
 
-                            ActiveProfile = ActiveProfile.Split(":"c)(1)
+                            ActiveProfile = If(ActiveProfile.Contains(":"), ActiveProfile.Split(":"c)(1), ActiveProfile)
 
                             Year = ActiveProfile + "_"
 
@@ -247,7 +250,7 @@ Partial Public Class DataLogSetup
 
                         Case "Batch ID"
 
-                            Hour = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
+                            If ControlMain.BatchInfo.Rows.Count > 2 Then Hour = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
 
                         Case "Controller Name"
 
@@ -259,7 +262,7 @@ Partial Public Class DataLogSetup
                                 ActiveProfile = ControlMain.ProfileCmBx.SelectedItem.ToString()
                             End If
 
-                            ActiveProfile = ActiveProfile.Split(":"c)(1)
+                            ActiveProfile = If(ActiveProfile.Contains(":"), ActiveProfile.Split(":"c)(1), ActiveProfile)
 
                             Hour = ActiveProfile + "_"
 
@@ -299,7 +302,7 @@ Partial Public Class DataLogSetup
 
                         Case "Batch ID"
 
-                            Min = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
+                            If ControlMain.BatchInfo.Rows.Count > 2 Then Min = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
 
                         Case "Controller Name"
 
@@ -311,7 +314,7 @@ Partial Public Class DataLogSetup
                                 ActiveProfile = ControlMain.ProfileCmBx.SelectedItem.ToString()
                             End If
 
-                            ActiveProfile = ActiveProfile.Split(":"c)(1)
+                            ActiveProfile = If(ActiveProfile.Contains(":"), ActiveProfile.Split(":"c)(1), ActiveProfile)
 
                             Min = ActiveProfile + "_"
 
@@ -319,8 +322,9 @@ Partial Public Class DataLogSetup
 
                 End If
 
-                ' Positions 5 to 8 use the separators of position 0: "_" after Hours and Seconds,
-                ' "-" after Month, Day, Year and Minutes, and "_" after the non-time components.
+                ' Positions 5 to 8 use the separators of position 0, except "_" after Hours: "_"
+                ' after Seconds, "-" after Month, Day, Year and Minutes, and "_" after the non-time
+                ' components.
                 If FileListView.Items(5) IsNot Nothing Then
 
                     'cheacks for month, day, year, hour, etc.
@@ -352,7 +356,7 @@ Partial Public Class DataLogSetup
 
                         Case "Batch ID"
 
-                            Sec = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
+                            If ControlMain.BatchInfo.Rows.Count > 2 Then Sec = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
 
                         Case "Controller Name"
 
@@ -364,7 +368,7 @@ Partial Public Class DataLogSetup
                                 ActiveProfile = ControlMain.ProfileCmBx.SelectedItem.ToString()
                             End If
 
-                            ActiveProfile = ActiveProfile.Split(":"c)(1)
+                            ActiveProfile = If(ActiveProfile.Contains(":"), ActiveProfile.Split(":"c)(1), ActiveProfile)
 
                             Sec = ActiveProfile + "_"
 
@@ -403,7 +407,7 @@ Partial Public Class DataLogSetup
 
                         Case "Batch ID"
 
-                            Batch = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
+                            If ControlMain.BatchInfo.Rows.Count > 2 Then Batch = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
 
                         Case "Controller Name"
 
@@ -415,7 +419,7 @@ Partial Public Class DataLogSetup
                                 ActiveProfile = ControlMain.ProfileCmBx.SelectedItem.ToString()
                             End If
 
-                            ActiveProfile = ActiveProfile.Split(":"c)(1)
+                            ActiveProfile = If(ActiveProfile.Contains(":"), ActiveProfile.Split(":"c)(1), ActiveProfile)
 
                             Batch = ActiveProfile + "_"
 
@@ -454,7 +458,7 @@ Partial Public Class DataLogSetup
 
                         Case "Batch ID"
 
-                            Controller = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
+                            If ControlMain.BatchInfo.Rows.Count > 2 Then Controller = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
 
                         Case "Controller Name"
 
@@ -466,7 +470,7 @@ Partial Public Class DataLogSetup
                                 ActiveProfile = ControlMain.ProfileCmBx.SelectedItem.ToString()
                             End If
 
-                            ActiveProfile = ActiveProfile.Split(":"c)(1)
+                            ActiveProfile = If(ActiveProfile.Contains(":"), ActiveProfile.Split(":"c)(1), ActiveProfile)
 
                             Controller = ActiveProfile + "_"
 
@@ -507,7 +511,7 @@ Partial Public Class DataLogSetup
 
                         Case "Batch ID"
 
-                            ActProfile = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
+                            If ControlMain.BatchInfo.Rows.Count > 2 Then ActProfile = ControlMain.BatchInfo.Rows(2).Item(1).ToString() + "_"
 
                         Case "Controller Name"
 
@@ -519,7 +523,7 @@ Partial Public Class DataLogSetup
                                 ActiveProfile = ControlMain.ProfileCmBx.SelectedItem.ToString()
                             End If
 
-                            ActiveProfile = ActiveProfile.Split(":"c)(1)
+                            ActiveProfile = If(ActiveProfile.Contains(":"), ActiveProfile.Split(":"c)(1), ActiveProfile)
 
                             ActProfile = ActiveProfile + "_"
 
