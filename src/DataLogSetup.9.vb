@@ -50,7 +50,7 @@ Partial Public Class DataLogSetup
                 Dim DataTimerNew As Double = (ControlMain.DataTimer.Interval) / 1000
 
                 ' Text that is not numeric throws before any interval is assigned. The Catch below
-                ' swallows it, so the timer keeps its old value and no audit entry is written.
+                ' shows the error, so the timer keeps its old value and no audit entry is written.
                 Dim num1F2 As Single = Convert.ToSingle(Convert.ToDecimal(LogIntervalValue.Text))
                 ' The custom format keeps its leading space literally and shows one decimal place,
                 ' so "7" becomes " 7.0" and "12.34" becomes " 12.3".
@@ -59,7 +59,7 @@ Partial Public Class DataLogSetup
 
                 AddAudit.Controller(ControlMain, DataTimerOld.ToString, DataTimerNew.ToString, "Changed Data Interval (seconds) ", SetupInfoTemp, DataLogSettingsTemp)
             Catch ex As Exception
-
+                MessageBox.Show("Enter a numeric interval value" & vbNewLine & ex.Message, "Data Interval Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
 
         End If
@@ -140,13 +140,11 @@ Partial Public Class DataLogSetup
                                             Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
 
         Dim DataFilePath As String = System.IO.Path.Combine(settingsFolder, FileName)
-        ' A failed data log save is ignored and the report save below still runs. Only the report
-        ' save reports failure, through SaveXML's Boolean result.
-        Try
-            File1.SaveXML(DataFilePath, DataLogSettingsTemp, GetType(DataLogSettings))
-        Catch ex As Exception
-
-        End Try
+        ' A failed data log save is shown and the report save below still runs. Both saves
+        ' report failure through SaveXML's Boolean result.
+        If Not File1.SaveXML(DataFilePath, DataLogSettingsTemp, GetType(DataLogSettings)) Then
+            MessageBox.Show("Data Log Settings Save Error!")
+        End If
 
         Dim ReportFileName As String = "ReportSettings" & SetupInfoTemp.WelvimexNumber & ".XML"
         DataFilePath = Path.Combine(folderPath, ReportFileName)
