@@ -114,8 +114,8 @@ Public Class DataLogViewerDialog
 
     ''' <summary>
     ''' Rebuilds the session list newest first and selects a default. Any exception, including a
-    ''' StartTime that DateTime.Parse cannot read, ends the loop silently: the sessions added so far
-    ''' stay and the default selection is skipped.
+    ''' StartTime that DateTime.Parse cannot read, ends the loop and is reported in a message box:
+    ''' the sessions added so far stay and the default selection is skipped.
     ''' </summary>
     Private Sub LoadSessions()
         Try
@@ -196,7 +196,8 @@ Public Class DataLogViewerDialog
                 cmbSession.SelectedIndex = defaultIndex
             End If
         Catch ex As Exception
-            ' Silent failure for session loading
+            ' Report session loading failure
+            MessageBox.Show("Error loading sessions: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -207,8 +208,8 @@ Public Class DataLogViewerDialog
     ''' <summary>
     ''' The single path for showing data. It reads the current session and control values, loads a
     ''' fresh DataTable, rebinds it, relabels the Frequency column, then recomputes the rate, status
-    ''' text and activity light. Exceptions raised here, as opposed to those LoadSessionData
-    ''' swallows, turn the indicator red and stop its blink.
+    ''' text and activity light. Exceptions raised here, including those from LoadSessionData,
+    ''' turn the indicator red and stop its blink.
     ''' </summary>
     Private Sub UpdateDataGrid()
         If _isRefreshing Then Return
@@ -242,15 +243,17 @@ Public Class DataLogViewerDialog
 
             ' Update statistics
             Dim recordCount As Long = dataTable.Rows.Count
-            ' The rate is the change in displayed rows per second since the previous pass. For
-            ' example, 40 rows then 50 rows two seconds later gives (50 - 40) / 2 = 5.0. Once the
-            ' table holds maxRows rows the count stops changing and the rate reads 0. On the first
-            ' pass _lastRecordCount is 0 and the elapsed time runs from construction.
+            Dim totalCount As Long = GetSessionGroupCount(sessionId, _selectedFrequency)
+            ' The rate is the change in stored rows (timestamp and frequency groups) per second
+            ' since the previous pass. For example, 40 rows then 50 rows two seconds later gives
+            ' (50 - 40) / 2 = 5.0. The stored count keeps growing even when the table is capped at
+            ' maxRows. On the first pass _lastRecordCount is 0 and the elapsed time runs from
+            ' construction.
             Dim timeSinceLastCount As Double = DateTime.Now.Subtract(_lastCountTime).TotalSeconds
             If timeSinceLastCount > 0 Then
-                _recordsPerSecond = Math.Round((recordCount - _lastRecordCount) / timeSinceLastCount, 1)
+                _recordsPerSecond = Math.Round((totalCount - _lastRecordCount) / timeSinceLastCount, 1)
             End If
-            _lastRecordCount = recordCount
+            _lastRecordCount = totalCount
             _lastCountTime = DateTime.Now
 
             Dim sessionTypeLabel As String = If(selectedItem.IsTrendSession, "Trend", "Permanent")
@@ -286,8 +289,8 @@ Public Class DataLogViewerDialog
     ''' or "Frequency (4s)" when only one type is active.
     ''' </summary>
     Private Sub UpdateFrequencyColumnHeader(ByVal session As DataLogSessionItem)
-        ' The column exists only if LoadSessionData got past its parameter query. After a failure
-        ' there, the bound table has no columns.
+        ' The column exists only if LoadSessionData got past its parameter query. A failure there
+        ' is raised to the caller before the grid is rebound.
         If Not dgvData.Columns.Contains("Frequency") Then Return
 
         Dim headerText As String
@@ -311,7 +314,7 @@ Public Class DataLogViewerDialog
     ''' Pivots TimeSeriesData, which stores one reading per row keyed by ParameterId, into a table
     ''' with Timestamp, Frequency and one text column per parameter. It first builds the
     ''' parameter-to-header map, then reads up to maxRows * 100 readings in the requested order and
-    ''' groups them. Any failure returns whatever the table holds so far, possibly with no columns.
+    ''' groups them. Any failure is raised to the caller.
     ''' </summary>
     Private Function LoadSessionData(sessionId As Integer, frequencyType As String, maxRows As Integer, newestFirst As Boolean) As DataTable
         Dim result As New DataTable()
@@ -489,10 +492,23 @@ Public Class DataLogViewerDialog
             End Using
 
         Catch ex As Exception
-            ' Silent failure for data loading
+            ' Pass data loading failures to the caller
+            Throw
         End Try
 
         Return result
+    End Function
+
+    Private Function GetSessionGroupCount(sessionId As Integer, frequencyType As String) As Long
+        Dim whereClause As String = If(frequencyType <> "Both", " AND FrequencyType = @FrequencyType", "")
+        Using conn As New SQLiteConnection(_connectionString)
+            conn.Open()
+            Using cmd As New SQLiteCommand("SELECT COUNT(*) FROM (SELECT DISTINCT Timestamp, FrequencyType FROM TimeSeriesData WHERE SessionId = @SessionId" & whereClause & ")", conn)
+                cmd.Parameters.AddWithValue("@SessionId", sessionId)
+                cmd.Parameters.AddWithValue("@FrequencyType", frequencyType)
+                Return Convert.ToInt64(cmd.ExecuteScalar())
+            End Using
+        End Using
     End Function
 
     ''' <summary>
@@ -729,7 +745,7 @@ Public Class DataLogViewerDialog
             btnPause.Text = "⏸ Pause"
             ' Re-checking raises ChkAutoRefresh_CheckedChanged, which restarts the two-second
             ' timer. The indicator is first reset from the old rate. UpdateDataGrid then measures
-            ' the rate over the whole paused span, so 30 more displayed rows after a 60 s pause
+            ' the rate over the whole paused span, so 30 more stored rows after a 60 s pause
             ' gives 0.5/s.
             chkAutoRefresh.Checked = True
 
