@@ -244,6 +244,7 @@ Public Class DataLoggingService
     ''' Callers test for 0 to learn that the session did not start.
     ''' </summary>
     Public Function StartSession(sessionName As String) As Integer
+        Dim sessionStarted As Boolean = False
         Try
             ' Create session in database
             _currentSessionId = _databaseManager.CreateSession(sessionName, _config.EquipmentName, _config.ChartFrequencySeconds, _config.DataLogFrequencySeconds)
@@ -253,6 +254,7 @@ Public Class DataLoggingService
                 _currentSessionName = sessionName
                 _sessionStartTime = DateTime.Now
                 _isLogging = True
+                sessionStarted = True
                 ' The indicator is turned on as soon as the session exists, before any data log
                 ' tick has run.
                 UpdateDataLogIndicators(True)
@@ -279,6 +281,16 @@ Public Class DataLoggingService
 
         Catch ex As Exception
             ' Any exception is swallowed and reported only as 0.
+            If sessionStarted Then
+                Try
+                    _databaseManager.EndSession(_currentSessionId)
+                Catch
+                End Try
+                _isLogging = False
+                UpdateDataLogIndicators(False)
+                _currentSessionId = 0
+                _currentSessionName = ""
+            End If
             Return 0
         End Try
     End Function
@@ -933,16 +945,22 @@ Public Class DataLoggingService
     ''' after logging stops.
     ''' </summary>
     Public Sub StopSession()
-        ' The outer Try swallows database errors from flushing or from ending the session.
+        ' The outer Try swallows database errors from ending the session.
         Try
             ' Stop timers
             _dataLogTimer.Stop()
 
             ' Flush any remaining buffered data
-            FlushChartBuffer()
+            Try
+                FlushChartBuffer()
+            Catch
+            End Try
             ' Both buffers are flushed before statistics are calculated, so the last rows are in
             ' the database when CalculateAndSaveStatistics runs.
-            FlushDataLogBuffer()
+            Try
+                FlushDataLogBuffer()
+            Catch
+            End Try
 
             If _currentSessionId > 0 Then
                 ' Calculate and save statistics
@@ -1213,7 +1231,7 @@ Public Class DataLoggingService
         ' Time elapsed since StartSession. A session started 1 hour, 5 minutes and 3 seconds ago
         ' shows "1h 5m 3s".
         Dim duration = DateTime.Now.Subtract(_sessionStartTime)
-        Return $"Session: {_currentSessionName} (ID: {_currentSessionId}), Duration: {duration.Hours}h {duration.Minutes}m {duration.Seconds}s"
+        Return $"Session: {_currentSessionName} (ID: {_currentSessionId}), Duration: {CInt(Math.Floor(duration.TotalHours))}h {duration.Minutes}m {duration.Seconds}s"
     End Function
 
     Public Function GetBufferStatus() As String
