@@ -29,8 +29,8 @@ Public Class Database
     Public DBExists As Byte = 0
     Public DatabaseName As String
     ''' <summary>
-    ''' Shared server connection. It is created on each login, reused by uploads, closed by logout
-    ''' and by the cloud upload branch, and repointed by ExecuteSQLStmt. It is Nothing until the
+    ''' Shared server connection. It is created on each login, reused by uploads, closed by logout,
+    ''' and repointed by ExecuteSQLStmt. It is Nothing until the
     ''' first login, so handlers that reach it earlier depend on their Try blocks.
     ''' </summary>
     Public conn As SqlConnection
@@ -157,6 +157,7 @@ Public Class Database
             If Me.DataNameTxBx.Text <> "" Then
 
                 Dim ConnectString As String = GetConnectionString(Me.DatabaseName)
+                If conn IsNot Nothing Then conn.Dispose()
                 conn = New SqlConnection(ConnectString)
 
                 ' A failed Open only shows the message. The state check below then reports the
@@ -228,7 +229,7 @@ Public Class Database
                         'the new table
 
 
-                        If conn.State = ConnectionState.Open Then
+                        If conn IsNot Nothing AndAlso conn.State = ConnectionState.Open Then
 
                             ' Existence is checked with the box text, while CREATE DATABASE below
                             ' uses DatabaseName. The two match after load because
@@ -268,7 +269,7 @@ Public Class Database
                             ' Switches the open session from master to the target database, so the
                             ' unqualified OBJECT_ID, CREATE TABLE and bulk copy below act inside
                             ' it. It throws if the database does not exist, and the outer catch
-                            ' then ends the branch silently.
+                            ' then shows the error and ends the branch.
                             conn.ChangeDatabase(ServerdbName)
 
 
@@ -334,13 +335,12 @@ Public Class Database
                                 MessageBox.Show(ex.Message)
                             End Try
 
-                            ' Each DataTable column is mapped to a destination column of the same
-                            ' name, so the table's column names must match the DataTable's
-                            ' exactly.
+                            ' Each DataTable column is mapped to the destination column created
+                            ' from its name, with the same "_%" and "*_" removals applied.
                             Using bulkCopy As New SqlBulkCopy(conn)
                                 bulkCopy.DestinationTableName = _tableName
                                 For Each col In dtResults.Columns
-                                    bulkCopy.ColumnMappings.Add(col.ToString(), col.ToString())
+                                    bulkCopy.ColumnMappings.Add(col.ToString(), col.ToString().Replace("_%", "").Replace("*_", ""))
                                 Next
                                 AddHandler bulkCopy.SqlRowsCopied, AddressOf OnSqlRowsCopied
 
@@ -385,6 +385,7 @@ Public Class Database
                             MessageBox.Show("Please Connect To SQL Server first!")
                         End If
                     Catch ex As Exception
+                        MessageBox.Show(ex.Message)
                     End Try
                 ' Access path. It asks for a new .accdb file, creates it with ADOX, creates a
                 ' table named after the data log file and inserts the rows through a data adapter.
@@ -425,7 +426,7 @@ Public Class Database
                             End If
 
 
-                            dtResults = ControlMain.SQLDataTable
+                            dtResults = ControlMain.SQLDataTable.Copy()
                             Dim AccessConn As New OleDbConnection
 
                             ' This string is overwritten below by the builder, which sets the same
@@ -556,8 +557,9 @@ Public Class Database
                     End Try
 
                 ' Cloud path for formats 2 and 3. It checks for and creates the database over the
-                ' login connection, then closes that connection and reconnects with the database
-                ' as the initial catalog to create the table and bulk-copy the rows.
+                ' login connection, which stays open for later uploads, then opens a second
+                ' connection with the database as the initial catalog to create the table and
+                ' bulk-copy the rows.
                 Case 2, 3
                     'upload data to online database created through one of our servers, currently using MS Azure (Case 2) or Amazon AWS (Case 3)
 
@@ -588,13 +590,6 @@ Public Class Database
                                 DatabaseCopy.Close()
                             End If
 
-
-                            Try
-                                ' Closing conn here ends the login session, so the next upload
-                                ' needs a fresh login. The empty catch ignores a failure to close.
-                                conn.Close()
-                            Catch
-                            End Try
 
                             ' GetConnectionString2 chooses its encryption settings from the server
                             ' text, not from the format box.
@@ -658,7 +653,7 @@ Public Class Database
                                 bulkCopy.DestinationTableName = dataLogFileName
 
                                 For Each col In dtResults.Columns
-                                    bulkCopy.ColumnMappings.Add(col.ToString(), col.ToString())
+                                    bulkCopy.ColumnMappings.Add(col.ToString(), col.ToString().Replace("_%", "").Replace("*_", ""))
                                 Next
 
                                 AddHandler bulkCopy.SqlRowsCopied, AddressOf OnSqlRowsCopied
@@ -757,9 +752,9 @@ Public Class Database
     Private Function GetConnectionString2(ByVal DatabaseName As String) As String
 
         If Me.ServerTxBx.Text.Contains("amazonaws.com") Then
-            Return $"Data Source={Me.ServerTxBx.Text},1433;TrustServerCertificate=True;Connection Timeout=300;User ID={Me.UsernameTxtBx.Text};Password={Me.PasswordTxtBx.Text};Initial Catalog={DatabaseName};"
+            Return $"Data Source={Me.ServerTxBx.Text},1433;TrustServerCertificate=True;Connection Timeout=300;User ID={QuoteConnectionValue(Me.UsernameTxtBx.Text)};Password={QuoteConnectionValue(Me.PasswordTxtBx.Text)};Initial Catalog={DatabaseName};"
         Else
-            Return $"Server = tcp:{Me.ServerTxBx.Text}, 1433;Persist Security Info=False;MultipleActiveResultSets=False;Encrypt=True;TrustServerCertificate=False;Connection Timeout=300;User ID={Me.UsernameTxtBx.Text};Password={Me.PasswordTxtBx.Text};Initial Catalog={DatabaseName};"
+            Return $"Server = tcp:{Me.ServerTxBx.Text}, 1433;Persist Security Info=False;MultipleActiveResultSets=False;Encrypt=True;TrustServerCertificate=False;Connection Timeout=300;User ID={QuoteConnectionValue(Me.UsernameTxtBx.Text)};Password={QuoteConnectionValue(Me.PasswordTxtBx.Text)};Initial Catalog={DatabaseName};"
         End If
 
 
@@ -790,6 +785,14 @@ Public Class Database
             Throw New ArgumentException("Invalid name: " & name)
         End If
         Return "[" & name & "]"
+    End Function
+
+    ''' <summary>
+    ''' Encloses a connection string value in double quotes and doubles any double quote inside it,
+    ''' so ; and = in the value are read as part of the value.
+    ''' </summary>
+    Private Shared Function QuoteConnectionValue(ByVal value As String) As String
+        Return """" & If(value, "").Replace("""", """""") & """"
     End Function
 
     ''' <summary>
