@@ -213,6 +213,28 @@ Public Class DatabaseManager
                 ' Serves the per-session reads, deletes and the copy check on configuration rows.
                 cmd.ExecuteNonQuery()
 
+                ' Migration: Add trend columns to LoggingSessions if they don't exist (for existing databases)
+                Dim hasTrendFlag = False
+                Dim hasTrendName = False
+                cmd.CommandText = "PRAGMA table_info(LoggingSessions)"
+                Using reader = cmd.ExecuteReader()
+                    While reader.Read()
+                        Dim colName = reader("name").ToString()
+                        If colName.Equals("IsTrendSession", StringComparison.OrdinalIgnoreCase) Then hasTrendFlag = True
+                        If colName.Equals("TrendName", StringComparison.OrdinalIgnoreCase) Then hasTrendName = True
+                    End While
+                End Using
+
+                If Not hasTrendFlag Then
+                    cmd.CommandText = "ALTER TABLE LoggingSessions ADD COLUMN IsTrendSession INTEGER NOT NULL DEFAULT 0"
+                    cmd.ExecuteNonQuery()
+                End If
+
+                If Not hasTrendName Then
+                    cmd.CommandText = "ALTER TABLE LoggingSessions ADD COLUMN TrendName TEXT"
+                    cmd.ExecuteNonQuery()
+                End If
+
                 ' Index for trend session queries
                 cmd.CommandText = "CREATE INDEX IF NOT EXISTS idx_sessions_trend ON LoggingSessions(IsTrendSession)"
                 ' Serves the IsTrendSession filters in GetTrendSessions, both purges and
@@ -1388,8 +1410,7 @@ Public Class DatabaseManager
     Public Function GetSessionDataForAnalytics(sessionId As Long,
                                                 Optional frequencyType As String = Nothing) As List(Of AnalyticsDataPoint)
         ' Returns every stored value of the session in timestamp order, optionally narrowed to one
-        ' exact FrequencyType string. Any exception is swallowed, and the points read up to that
-        ' moment are returned, so a failure looks like a shorter or empty result.
+        ' exact FrequencyType string. Any exception is passed on to the caller.
         Dim points As New List(Of AnalyticsDataPoint)
 
         Try
@@ -1432,6 +1453,7 @@ Public Class DatabaseManager
             End Using
 
         Catch ex As Exception
+            Throw
         End Try
 
         Return points
@@ -1568,6 +1590,7 @@ Public Class DatabaseManager
             End Using
 
         Catch ex As Exception
+            Throw
         End Try
 
         ' Only return zone maps that have PVParameterId set
@@ -1774,6 +1797,7 @@ Public Class DatabaseManager
             End Using
 
         Catch ex As Exception
+            Throw
         End Try
 
         ' Only return zone maps that have PVParameterId set
