@@ -43,10 +43,10 @@ Public Class DecryptPW
                 ControlMain = MainStartup.ControlMain12
         End Select
         ' Opens the dialog in the controller's current data log folder when one is set.
-        If ControlMain.DataLogFile IsNot "" Then
+        If ControlMain.DataLogFile <> "" Then
             OpenFD.InitialDirectory = IO.Path.GetDirectoryName(ControlMain.DataLogFile)
         Else
-            OpenFD.InitialDirectory = IO.Path.GetDirectoryName(My.Computer.FileSystem.SpecialDirectories.MyDocuments)
+            OpenFD.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
         End If
 
         OpenFD.Title = "Open  Encrypted WELVIMEX Data Log File"

@@ -327,11 +327,11 @@ Partial Public Class Main1
         OpenFD.Dispose()
 
         ' set the folder and file filters to match your project file types
-        If DataLogFile IsNot "" Then
+        If DataLogFile <> "" Then
             OpenFD.InitialDirectory = Path.GetDirectoryName(DataLogFile)
 
         Else
-            OpenFD.InitialDirectory = Path.GetDirectoryName(My.Computer.FileSystem.SpecialDirectories.MyDocuments)
+            OpenFD.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
 
         End If
 
