@@ -85,6 +85,10 @@ Public Class DigitalSignature
         ' XmlNodeList object.
         Dim nodeList As XmlNodeList = xmlDoc.GetElementsByTagName("Signature", SignedXml.XmlDsigNamespaceUrl)
         ' Load the signature node.
+        If nodeList.Count = 0 Then
+            MessageBox.Show("Invalid signature!!!")
+            Return
+        End If
         xmlSigner.LoadXml(CType(nodeList(0), XmlElement))
         ' Check the signature and return the result.
 
