@@ -310,7 +310,7 @@ Public Class Display
             SetupInfoTemp.AlarmsNode = True
         Else
             Try
-                If Security1.DetailTreeVw.Nodes.ContainsKey("SoftwareAlarms") = True Then
+                If Security1.DetailTreeVw.Nodes.Item("Alarms").Nodes.ContainsKey("SoftwareAlarms") = True Then
                     Security1.DetailTreeVw.Nodes.Item("Alarms").Nodes.Item("SoftwareAlarms").Remove()
                 End If
             Catch
@@ -324,7 +324,7 @@ Public Class Display
             SetupInfoTemp.AlarmsNode = True
         Else
             Try
-                If Security1.DetailTreeVw.Nodes.ContainsKey("Alarms14") = True Then
+                If Security1.DetailTreeVw.Nodes.Item("Alarms").Nodes.ContainsKey("Alarms14") = True Then
                     Security1.DetailTreeVw.Nodes.Item("Alarms").Nodes.Item("Alarms14").Remove()
                 End If
             Catch
@@ -337,24 +337,31 @@ Public Class Display
             SetupInfoTemp.SoakNode = True
         Else
             Try
-                ' The parent key is "Soak Timer " with a trailing space. Lookups must use that
-                ' exact key text; otherwise Item returns Nothing and the removal ends in the
-                ' Catch.
-                If Security1.DetailTreeVw.Nodes.ContainsKey("SoakAdd") = True Then
-                    Security1.DetailTreeVw.Nodes.Item("Soak Timer ").Nodes.Item("SoakAdd").Remove()
+                ' The parent key is "SoakTimer"; its text "Soak Timer  " is not a key.
+                If Security1.DetailTreeVw.Nodes.Item("SoakTimer").Nodes.ContainsKey("SoakAdd") = True Then
+                    Security1.DetailTreeVw.Nodes.Item("SoakTimer").Nodes.Item("SoakAdd").Remove()
                 End If
             Catch
             End Try
         End If
 
-        ' Either soak child raises SoakNode. However, no step in this method removes the Soak
-        ' Timer parent, so it stays even when both children are taken out.
+        ' Either soak child raises SoakNode. The Soak Timer parent is removed below when SoakNode
+        ' is still not True.
         If SetupInfoTemp.SoakSetNode = True Then
             SetupInfoTemp.SoakNode = True
         Else
             Try
-                If Security1.DetailTreeVw.Nodes.ContainsKey("SoakSet") = True Then
-                    Security1.DetailTreeVw.Nodes.Item("Soak Timer ").Nodes.Item("SoakSet").Remove()
+                If Security1.DetailTreeVw.Nodes.Item("SoakTimer").Nodes.ContainsKey("SoakSet") = True Then
+                    Security1.DetailTreeVw.Nodes.Item("SoakTimer").Nodes.Item("SoakSet").Remove()
+                End If
+            Catch
+            End Try
+        End If
+
+        If SetupInfoTemp.SoakNode <> True Then
+            Try
+                If Security1.DetailTreeVw.Nodes.ContainsKey("SoakTimer") = True Then
+                    Security1.DetailTreeVw.Nodes.Item("SoakTimer").Remove()
                 End If
             Catch
             End Try
@@ -367,7 +374,7 @@ Public Class Display
             SetupInfoTemp.AlarmsNode = True
         Else
             Try
-                If Security1.DetailTreeVw.Nodes.ContainsKey("Limit1") = True Then
+                If Security1.DetailTreeVw.Nodes.Item("Alarms").Nodes.ContainsKey("Limit1") = True Then
                     Security1.DetailTreeVw.Nodes.Item("Alarms").Nodes.Item("Limit1").Remove()
                 End If
             Catch
@@ -381,7 +388,7 @@ Public Class Display
             SetupInfoTemp.AlarmsNode = True
         Else
             Try
-                If Security1.DetailTreeVw.Nodes.ContainsKey("OpenLoop") = True Then
+                If Security1.DetailTreeVw.Nodes.Item("Alarms").Nodes.ContainsKey("OpenLoop") = True Then
                     Security1.DetailTreeVw.Nodes.Item("Alarms").Nodes.Item("OpenLoop").Remove()
                 End If
             Catch
@@ -470,7 +477,7 @@ Public Class Display
         ' parent is never removed by this method.
         If SetupInfoTemp.TolNode <> True Then
             Try
-                If Security1.DetailTreeVw.Nodes.ContainsKey("Tolerance") = True Then
+                If Security1.DetailTreeVw.Nodes.Item("Report").Nodes.ContainsKey("Tolerance") = True Then
                     Security1.DetailTreeVw.Nodes.Item("Report").Nodes.Item("Tolerance").Remove()
                 End If
             Catch
@@ -479,24 +486,23 @@ Public Class Display
 
         '*** DataLog *****
         If SetupInfoTemp.HistNode = True Then
-            SetupInfoTemp.HistNode = True
+            SetupInfoTemp.DataLogNode = True
         Else
             Try
-                If Security1.DetailTreeVw.Nodes.ContainsKey("Historical") = True Then
+                If Security1.DetailTreeVw.Nodes.Item("DataLog").Nodes.ContainsKey("Historical") = True Then
                     Security1.DetailTreeVw.Nodes.Item("DataLog").Nodes.Item("Historical").Remove()
                 End If
             Catch
             End Try
         End If
 
-        ' DataSetup and ViewData raise DataLogNode, which the parent check below reads. HistNode
-        ' above does not, so Historical alone keeps the DataLog parent only when DataLogNode was
-        ' already True.
+        ' Historical, DataSetup and ViewData each raise DataLogNode, which the parent check below
+        ' reads.
         If SetupInfoTemp.DataSetupNode = True Then
             SetupInfoTemp.DataLogNode = True
         Else
             Try
-                If Security1.DetailTreeVw.Nodes.ContainsKey("DataSetup") = True Then
+                If Security1.DetailTreeVw.Nodes.Item("DataLog").Nodes.ContainsKey("DataSetup") = True Then
                     Security1.DetailTreeVw.Nodes.Item("DataLog").Nodes.Item("DataSetup").Remove()
                 End If
             Catch
@@ -507,7 +513,7 @@ Public Class Display
             SetupInfoTemp.DataLogNode = True
         Else
             Try
-                If Security1.DetailTreeVw.Nodes.ContainsKey("ViewData") = True Then
+                If Security1.DetailTreeVw.Nodes.Item("DataLog").Nodes.ContainsKey("ViewData") = True Then
                     Security1.DetailTreeVw.Nodes.Item("DataLog").Nodes.Item("ViewData").Remove()
                 End If
             Catch
