@@ -192,20 +192,25 @@ Public Class Emailaddr
                     DeleteSetting("EmailContacts", "ServerName", ServerNameTxBx.Text)
                     DeleteSetting("EmailContacts", ServerNameTxBx.Text)
                 Catch
-                    CBocontacts.Items.Remove(CBocontacts.SelectedIndex)
-                    CBocontacts.SelectedIndex = 0
-                    ServerNameTxBx.Text = CBocontacts.SelectedItem
-                    CBocontacts.SelectedIndex = -1
-                    CBocontacts.SelectedIndex = 0
+                    CBocontacts.Items.Remove(CBocontacts.SelectedItem)
+                    If CBocontacts.Items.Count > 0 Then
+                        CBocontacts.SelectedIndex = 0
+                        ServerNameTxBx.Text = CBocontacts.SelectedItem
+                        CBocontacts.SelectedIndex = -1
+                        CBocontacts.SelectedIndex = 0
+                    End If
                     MessageBox.Show("No Contacts to Delete")
+                    Return
                 End Try
-                CBocontacts.Items.Remove(CBocontacts.SelectedIndex)
+                CBocontacts.Items.Remove(CBocontacts.SelectedItem)
 
                 ' Moving the selection to -1 and back to 0 raises the change events again, so the
                 ' fields and buttons refresh for the first remaining entry.
-                CBocontacts.SelectedIndex = 0
-                CBocontacts.SelectedIndex = -1
-                CBocontacts.SelectedIndex = 0
+                If CBocontacts.Items.Count > 0 Then
+                    CBocontacts.SelectedIndex = 0
+                    CBocontacts.SelectedIndex = -1
+                    CBocontacts.SelectedIndex = 0
+                End If
 
                 MsgBox("Deleted Successfully", MsgBoxStyle.Information, "deleting....")
             End If
