@@ -217,7 +217,9 @@ Public Class EnableDataLog
         If WaitFor.F4CommOK(axmbapTemp1) = True Then
             ProfileRunStt = axmbapTemp1.Register(0, 0)
         End If
-        If ProfileRunStt = 149 Or ProfileRunStt = 2 And ControlMain.EnableLbl.Text = "OFF" Then
+        ' A running profile (149) starts logging unless it is already ON, also from the startup
+        ' "Autostart" label; status 2 starts it only from OFF.
+        If (ProfileRunStt = 149 And ControlMain.EnableLbl.Text <> " ON ") Or (ProfileRunStt = 2 And ControlMain.EnableLbl.Text = "OFF") Then
             ' temp00 starts as "Active Profile" and keeps that text whenever a branch below sets
             ' nothing or a character conversion throws inside its Try.
             Dim temp00 As String = "Active Profile"
