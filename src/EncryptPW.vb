@@ -26,7 +26,7 @@ Public Class EncryptPW
 
         ' The text box opens with the designer text "Password". A user who presses Submit without
         ' editing therefore stores that literal word as the password.
-        If Password.Text IsNot "" Then
+        If Password.Text <> "" Then
 
             ' Maps the window title to a channel. For example, the title "Password 7" selects
             ' ControlMain7 and IDataLogSetup7. A title outside the fifty strings matches no case
@@ -93,7 +93,7 @@ Public Class EncryptPW
                     ControlMain = ControlMain20
                     DataLogSetup = IDataLogSetup20
                 Case "Password 21"
-                    ControlMain = ControlMain2
+                    ControlMain = ControlMain21
                     DataLogSetup = IDataLogSetup21
                 Case "Password 22"
                     ControlMain = ControlMain22
@@ -269,7 +269,7 @@ Public Class EncryptPW
                 ControlMain = ControlMain20
                 DataLogSetup = IDataLogSetup20
             Case "Password 21"
-                ControlMain = ControlMain2
+                ControlMain = ControlMain21
                 DataLogSetup = IDataLogSetup21
             Case "Password 22"
                 ControlMain = ControlMain22
