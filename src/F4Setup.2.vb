@@ -34,7 +34,7 @@ Partial Public Class F4Setup
 			Else
 				ScanErrorFlag = False
 			End If
-			' Needs at least two items in the list, or it throws into the empty Catch below.
+			' Needs at least two items in the list, or it throws into the Catch below.
 			InputScaleCmBx.SelectedIndex = 1
 			Dim i As Integer
 			Dim j As Integer = 0
@@ -90,7 +90,9 @@ Partial Public Class F4Setup
 				OutButton8.Text = "Not Used"
 				AlarmButton1.Text = "Not Used"
 				AlarmButton2.Text = "Not Used"
-		Catch
+		Catch ex As Exception
+			MessageBox.Show("Exception 1: " + ex.Message)
+			MessageBox.Show("Stack Trace 1: " + vbNewLine + ex.StackTrace)
 		End Try
 
 
