@@ -726,7 +726,7 @@ Public Class AddComm
                         RowNumber = 36
                         Loader = False
                         ControllerExists36 = True
-                        ControlMain3.Name = "ControlMain36"
+                        ControlMain36.Name = "ControlMain36"
                     End If
                 Else
                     ' RowNumber 36 and ControllerExists36 for a missing file.
@@ -777,7 +777,7 @@ Public Class AddComm
                         RowNumber = 39
                         Loader = False
                         ControllerExists39 = True
-                        ControlMain3.Name = "ControlMain39"
+                        ControlMain39.Name = "ControlMain39"
                     End If
                 Else
                     ' Slot 39 claimed on a missing file.
@@ -966,7 +966,7 @@ Public Class AddComm
                         RowNumber = 50
                         Loader = False
                         ControllerExists50 = True
-                        ControlMain4.Name = "ControlMain50"
+                        ControlMain50.Name = "ControlMain50"
                     End If
                 Else
                     ' A missing SettingsWELVIMEX50.XML claims the final slot, RowNumber 50.
@@ -1859,7 +1859,7 @@ Public Class AddComm
                 ' Channel 48: sets ControllerExists48, then scans and copies ComPortArray48.
                 Case 48
                     ControllerExists48 = True
-                    LastSerialComs14 = RowNumber
+                    LastSerialComs48 = RowNumber
                     ComArrayNumber = 0
                     Do While ComArrayNumber <= ComPortArray48.Length - 1
                         If ComPortArray48(ComArrayNumber) = RowNumber Then
@@ -1876,7 +1876,7 @@ Public Class AddComm
                 ' Channel 49: sets ControllerExists49, then scans and copies ComPortArray49.
                 Case 49
                     ControllerExists49 = True
-                    LastSerialComs14 = RowNumber
+                    LastSerialComs49 = RowNumber
                     ComArrayNumber = 0
                     Do While ComArrayNumber <= ComPortArray49.Length - 1
                         If ComPortArray49(ComArrayNumber) = RowNumber Then
@@ -2586,7 +2586,7 @@ Public Class AddComm
                         RowNumber = 36
                         Loader = False
                         ControllerExists36 = True
-                        ControlMain3.Name = "ControlMain36"
+                        ControlMain36.Name = "ControlMain36"
                     End If
                 Else
                     ' Returns RowNumber 36 with ControllerExists36 set.
@@ -2637,7 +2637,7 @@ Public Class AddComm
                         RowNumber = 39
                         Loader = False
                         ControllerExists39 = True
-                        ControlMain3.Name = "ControlMain39"
+                        ControlMain39.Name = "ControlMain39"
                     End If
                 Else
                     ' Slot 39 claimed.
@@ -2825,7 +2825,7 @@ Public Class AddComm
                         RowNumber = 50
                         Loader = False
                         ControllerExists50 = True
-                        ControlMain4.Name = "ControlMain50"
+                        ControlMain50.Name = "ControlMain50"
                     End If
                 Else
                     ' Missing SettingsWELVIMEX50.XML claims slot 50.
@@ -3700,7 +3700,7 @@ Public Class AddComm
                 ' Channel 48: raises ControllerExists48, then scans and copies ComPortArray48.
                 Case 48
                     ControllerExists48 = True
-                    LastSerialComs14 = RowNumber
+                    LastSerialComs48 = RowNumber
                     ComArrayNumber = 0
                     Do While ComArrayNumber <= ComPortArray48.Length - 1
                         If ComPortArray48(ComArrayNumber) = RowNumber Then
@@ -3717,7 +3717,7 @@ Public Class AddComm
                 ' Channel 49: raises ControllerExists49, then scans and copies ComPortArray49.
                 Case 49
                     ControllerExists49 = True
-                    LastSerialComs14 = RowNumber
+                    LastSerialComs49 = RowNumber
                     ComArrayNumber = 0
                     Do While ComArrayNumber <= ComPortArray49.Length - 1
                         If ComPortArray49(ComArrayNumber) = RowNumber Then

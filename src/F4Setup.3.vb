@@ -658,7 +658,7 @@ Partial Public Class F4Setup
                     ComPort1 = 36
                     LookF4Tx = False
                     MainStartup.ControllerExists36 = True
-                    MainStartup.ControlMain3.Name = "ControlMain36"
+                    MainStartup.ControlMain36.Name = "ControlMain36"
                 End If
             Else
                 ComPort1 = 36
@@ -706,7 +706,7 @@ Partial Public Class F4Setup
                     ComPort1 = 39
                     LookF4Tx = False
                     MainStartup.ControllerExists39 = True
-                    MainStartup.ControlMain3.Name = "ControlMain39"
+                    MainStartup.ControlMain39.Name = "ControlMain39"
                 End If
             Else
                 ComPort1 = 39
@@ -883,7 +883,7 @@ Partial Public Class F4Setup
                     ComPort1 = 50
                     LookF4Tx = False
                     MainStartup.ControllerExists50 = True
-                    MainStartup.ControlMain4.Name = "ControlMain50"
+                    MainStartup.ControlMain50.Name = "ControlMain50"
                 End If
             Else
                 ComPort1 = 50
@@ -909,8 +909,7 @@ Partial Public Class F4Setup
             ' NullReferenceException.
             Dim ComPortStr As String = PortCmboBx.SelectedItem.ToString().Replace("COM", "") 'Change COMX to numbers only
 
-            ' ComType True records RTU. The TCP branch does not touch it, so it keeps whatever
-            ' value it had.
+            ' ComType True records RTU. The TCP branch sets it False.
             SetupInfoTemp.ComType = True
             ' CInt("3") gives 3, which is handed to Duplicate.PortCheck. A non-zero result becomes
             ' ComPortNumber; zero falls back to the slot number, e.g. slot 4 with result 0 gives
@@ -927,8 +926,12 @@ Partial Public Class F4Setup
             ' Clears the IP label so that RTU setups carry no address text.
             IPLabel.Text = ""
         Else 'TCP/IP
+            SetupInfoTemp.ComType = False
             ' Splits the label on dots. The code that follows indexes parts 0 to 3, so the text
             ' must have exactly four parts.
+            If IPLabel.Text = "" Then
+                IPLabel.Text = "000.000.000.000"
+            End If
             CurrentIParray = IPLabel.Text.Split(".")
             NewPortNumber = Duplicate.IPCheck(CInt(CurrentIParray(3)))
             If NewPortNumber <> 0 Then
@@ -1474,6 +1477,7 @@ Partial Public Class F4Setup
                 Next
                 Array.Copy(MainStartup.ComPortArray45, SetupInfoTemp.ComPortArray, SetupInfoTemp.ComPortArray.Length)
             Case 46
+                NewTab = MainStartup.WELVIMEX46
                 MainStartup.ControllerExists46 = True
                 MainStartup.LastSerialComs46 = ComPort1
                 For i As Integer = 0 To MainStartup.ComPortArray46.Length - 1
@@ -1497,7 +1501,7 @@ Partial Public Class F4Setup
             Case 48
                 NewTab = MainStartup.WELVIMEX48
                 MainStartup.ControllerExists48 = True
-                MainStartup.LastSerialComs14 = ComPort1
+                MainStartup.LastSerialComs48 = ComPort1
                 For i As Integer = 0 To MainStartup.ComPortArray48.Length - 1
                     If MainStartup.ComPortArray48(i) = 0 Then
                         MainStartup.ComPortArray48(i) = ComPort1
@@ -1508,7 +1512,7 @@ Partial Public Class F4Setup
             Case 49
                 NewTab = MainStartup.WELVIMEX49
                 MainStartup.ControllerExists49 = True
-                MainStartup.LastSerialComs14 = ComPort1
+                MainStartup.LastSerialComs49 = ComPort1
                 For i As Integer = 0 To MainStartup.ComPortArray49.Length - 1
                     If MainStartup.ComPortArray49(i) = 0 Then
                         MainStartup.ComPortArray49(i) = ComPort1
@@ -1605,8 +1609,10 @@ Partial Public Class F4Setup
         If SensorPresentBtn1.Text = "YES" Then
             ' Channel count: a present sensor 1 sets the count to 1, and each further present
             ' sensor adds 1, so YES/NO/YES gives 2. If sensor 1 is not YES, the count starts from
-            ' whatever F4ChannelNumber already held.
+            ' 0.
             SetupInfoTemp.F4ChannelNumber = 1
+        Else
+            SetupInfoTemp.F4ChannelNumber = 0
         End If
         If SensorPresentBtn2.Text = "YES" Then
             SetupInfoTemp.F4ChannelNumber += 1
@@ -1829,9 +1835,11 @@ Partial Public Class F4Setup
             End Select
             ' Slot and port number differ, so the settings file of the controller numbered like
             ' the port is read again, given the updated list and saved back, and that file also
-            ' lists the new slot. From here on SetupInfoTemp holds that other controller's
-            ' settings, which ReadAllParameters.StartPolling and the chart limits below use.
+            ' lists the new slot. SetupInfoTemp holds that other controller's settings only for
+            ' this save and then gets the new controller's settings back, which
+            ' ReadAllParameters.StartPolling and the chart limits below use.
             If SetupInfoTemp.WelvimexNumber <> SetupInfoTemp.ComPortNumber Then
+                Dim NewSetupInfo As SetupInfo = SetupInfoTemp
                 ' Example: slot 3 on port 1 reads SettingsWELVIMEX1.XML into SetupInfoTemp.
                 SetupInfoTemp = GetSetupInfo.ReadFile(SetupInfoTemp, "SettingsWELVIMEX" & SetupInfoTemp.ComPortNumber & ".XML")
                 Array.Copy(tmpArray, SetupInfoTemp.ComPortArray, SetupInfoTemp.ComPortArray.Length)
@@ -1842,6 +1850,7 @@ Partial Public Class F4Setup
                 If File1.SaveXML(Path.Combine(SettingsPath, SettingsF4xml), SetupInfoTemp, GetType(SetupInfo)) = True Then
                     'Nothing to do just saving
                 End If
+                SetupInfoTemp = NewSetupInfo
             End If
 
             '************************************************************************************************

@@ -788,7 +788,7 @@ Partial Public Class PM_Setup
                     F4channel = 36
                     ControllerExists = False
                     ControllerExists36 = True
-                    ControlMain3.Name = "ControlMain36"
+                    ControlMain36.Name = "ControlMain36"
 
                     NewTab = WELVIMEX36
                 End If
@@ -848,7 +848,7 @@ Partial Public Class PM_Setup
                     F4channel = 39
                     ControllerExists = False
                     ControllerExists39 = True
-                    ControlMain3.Name = "ControlMain39"
+                    ControlMain39.Name = "ControlMain39"
 
                     NewTab = WELVIMEX39
                 End If
@@ -1072,7 +1072,7 @@ Partial Public Class PM_Setup
                     F4channel = 50
                     ControllerExists = False
                     ControllerExists50 = True
-                    ControlMain4.Name = "ControlMain50"
+                    ControlMain50.Name = "ControlMain50"
 
                     NewTab = WELVIMEX50
                 End If
@@ -1674,7 +1674,7 @@ Partial Public Class PM_Setup
                 Array.Copy(ComPortArray47, SetupInfoTemp.ComPortArray, SetupInfoTemp.ComPortArray.Length)
             Case 48
                 ControllerExists48 = True
-                LastSerialComs14 = F4channel
+                LastSerialComs48 = F4channel
                 Dim Loopie As Integer = 0
                 For Loopie = 0 To ComPortArray48.Length - 1
                     If ComPortArray48(Loopie) = Nothing Then
@@ -1685,7 +1685,7 @@ Partial Public Class PM_Setup
                 Array.Copy(ComPortArray48, SetupInfoTemp.ComPortArray, SetupInfoTemp.ComPortArray.Length)
             Case 49
                 ControllerExists49 = True
-                LastSerialComs14 = F4channel
+                LastSerialComs49 = F4channel
                 Dim Loopie As Integer = 0
                 For Loopie = 0 To ComPortArray49.Length - 1
                     If ComPortArray49(Loopie) = Nothing Then
