@@ -197,12 +197,13 @@ Partial Public Class F4Setup
             If y < 248 And y > 0 Then
 
                 Dim ExistedFlag As Boolean = False
+                Dim cellAddr As Integer
 
                 For x As Integer = 0 To MainStartup.DataGridView1.Rows.Count - 1
                     ' Grid cells hold text such as "Slave #: 12". Removing the prefix leaves "12",
-                    ' which is compared with the keyboard text as a string, so an entry of 12
+                    ' which is compared with the entered address as a number, so an entry of 12
                     ' matches that row.
-                    If MainStartup.DataGridView1.Item("NetworkAddress", x).Value.ToString.Replace("Slave #: ", "") = Keyboard1.Display1.Text Then
+                    If Integer.TryParse(MainStartup.DataGridView1.Item("NetworkAddress", x).Value.ToString.Replace("Slave #: ", ""), cellAddr) AndAlso cellAddr = y Then
                         MessageBox.Show("Duplicate Modbus network address found!  Please enter a new and unique address for the network.")
                         ExistedFlag = True
                         Exit For
@@ -426,7 +427,7 @@ Partial Public Class F4Setup
                 tmpIP = CStr(ip)
                 ' An address is added only if its text does not already appear in the list, which
                 ' keeps an address reported by two adapters from showing twice.
-                If ipList.IndexOf(tmpIP) < 0 Then
+                If ("," & ipList & ",").IndexOf("," & tmpIP & ",") < 0 Then
                     If ipList <> "" Then ipList &= ","
                     ipList &= tmpIP
                 End If
@@ -546,6 +547,7 @@ Partial Public Class F4Setup
                 PCComLbl.Visible = True
                 PortCmboBx.Visible = True
                 BaudRateLbl.Visible = True
+                BaudRateCmboBx.Visible = True
                 SerialTitleLbl.Visible = True
                 CommsTitle.Visible = False
 

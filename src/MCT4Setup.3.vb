@@ -152,9 +152,9 @@ Partial Public Class MCT4Setup
             ' addresses, IPv4 and IPv6 alike.
             For Each Item In IPObjects.IPAddress
                 IPAddress = Item
-                ' An address is added only if its text is not already in the joined string, so an
+                ' An address is added only if it is not already one of the joined addresses, so an
                 ' address reported by two adapters is listed once.
-                If IPString.IndexOf(IPAddress) < 0 Then
+                If ("," & IPString & ",").IndexOf("," & IPAddress & ",") < 0 Then
                     If IPString <> "" Then IPString &= ","
                     IPString &= IPAddress
                 End If

@@ -397,12 +397,13 @@ Partial Public Class MCT4Setup
             If (Temp5 < 248) And (Temp5 > 0) Then
                 'Check for duplicate
                 Dim IsDuplicate As Boolean = False
+                Dim CellAddr As Integer
 
                 For RowIndex As Integer = 0 To MainStartup.DataGridView1.Rows.Count - 1
                     ' Grid cells store the address as "Slave #: " followed by the number.
                     ' Stripping that prefix turns "Slave #: 5" into "5" so it can be compared with
-                    ' the typed text.
-                    If MainStartup.DataGridView1.Item("NetworkAddress", RowIndex).Value.ToString.Replace("Slave #: ", "") = Keyboard1.Display1.Text Then
+                    ' the typed number.
+                    If Integer.TryParse(MainStartup.DataGridView1.Item("NetworkAddress", RowIndex).Value.ToString.Replace("Slave #: ", ""), CellAddr) AndAlso CellAddr = Temp5 Then
                         MessageBox.Show("Duplicate Modbus network address found!  Please enter a new and unique address for the network.")
                         IsDuplicate = True
                         Exit For ' No need to continue checking

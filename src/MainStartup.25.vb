@@ -525,9 +525,9 @@ Partial Public Class MainStartup
         For Each wobjInstance In wobjObjectSet
             For Each wobjIP In wobjInstance.IPAddress
                 tmpIPTmp = wobjIP
-                ' Skips an address whose text already appears in the accumulated comma-joined
-                ' string, so it is not added twice.
-                If tmpIP.IndexOf(tmpIPTmp) < 0 Then
+                ' Skips an address that is already one of the accumulated comma-joined
+                ' addresses, so it is not added twice.
+                If ("," & tmpIP & ",").IndexOf("," & tmpIPTmp & ",") < 0 Then
                     If tmpIP <> "" Then
                         tmpIP = tmpIP & ","
                     End If

@@ -436,7 +436,7 @@ Partial Public Class PM_Setup
             ' Loop through the IP Addresses associated with each enabled network interface.
             ' Use For Each, in case an interface has more than one IP.
             For Each strLine In objAdapterConfig.IPAddress
-                If strIPs.IndexOf(strLine) < 0 Then
+                If ("," & strIPs & ",").IndexOf("," & strLine & ",") < 0 Then
                     If strIPs <> "" Then
                         strIPs &= ","
                     End If

@@ -253,12 +253,13 @@ Partial Public Class PM_Setup
             ' Only values from 1 to 247 pass; 0 and 248 or above show the range message.
             If tempNetwork < 248 And tempNetwork > 0 Then
                 Dim DupFlag As Boolean = False
+                Dim CellAddr As Integer
                 'search for duplicates
                 For i As Integer = 0 To MainStartup.DataGridView1.Rows.Count - 1
-                    ' Strips the "Slave #: " prefix from each grid cell and compares the rest as
-                    ' text with the entry. A cell "Slave #: 12" matches an entry of "12", but not
+                    ' Strips the "Slave #: " prefix from each grid cell and compares the rest as a
+                    ' number with the entry. A cell "Slave #: 12" matches an entry of "12" or
                     ' "012".
-                    If MainStartup.DataGridView1.Item("NetworkAddress", i).Value.ToString.Replace("Slave #: ", "") = Keyboard1.Display1.Text Then
+                    If Integer.TryParse(MainStartup.DataGridView1.Item("NetworkAddress", i).Value.ToString.Replace("Slave #: ", ""), CellAddr) AndAlso CellAddr = tempNetwork Then
                         MessageBox.Show("Duplicate Modbus network address found!  Please enter a new and unique address for the network.")
                         DupFlag = True
                         Exit For

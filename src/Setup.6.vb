@@ -393,8 +393,8 @@ Partial Public Class Setup
         Keyboard1.Display1.Text = ""
         Keyboard1.ShowDialog()
         If Keyboard1.Display1.Text <> "" Then
-            ' The keyboard text is parsed as a whole number. The text is then used unchanged for
-            ' the duplicate comparison and for the label.
+            ' The keyboard text is parsed as a whole number, which the duplicate comparison uses;
+            ' the text is used unchanged for the label.
             Dim enteredAddress As Integer = Integer.Parse(Keyboard1.Display1.Text)
 
             ' The valid range is 1 to 247. For example, 247 is accepted, while 0 and 248 both fall
@@ -402,10 +402,11 @@ Partial Public Class Setup
             If enteredAddress < 248 And enteredAddress > 0 Then
                 ' Check for duplicate Modbus network addresses
                 Dim duplicateFound As Boolean = False
+                Dim cellAddr As Integer
                 For RowIndex As Integer = 0 To MainStartup.DataGridView1.Rows.Count - 1
                     ' Grid cells hold text such as "Slave #: 5". The prefix is removed and the
-                    ' rest is compared as text with the entered string, not as a number.
-                    If MainStartup.DataGridView1.Item("NetworkAddress", RowIndex).Value.ToString.Replace("Slave #: ", "") = Keyboard1.Display1.Text Then
+                    ' rest is compared as a number with the entered address.
+                    If Integer.TryParse(MainStartup.DataGridView1.Item("NetworkAddress", RowIndex).Value.ToString.Replace("Slave #: ", ""), cellAddr) AndAlso cellAddr = enteredAddress Then
                         MessageBox.Show("Duplicate Modbus network address found!  Please enter a new and unique address for the network.")
                         duplicateFound = True
                         Exit For
