@@ -129,10 +129,11 @@ Partial Public Class F4Setup
             Else
                 Dim ipSplit4() As String = Keyboard1.Display1.Text.Split(".")
 
-                ' If the text has fewer than four parts, indexing ipSplit4 throws and the Catch
-                ' shows the format message. In that case IPLabel is not updated, though any octets
-                ' assigned before the throw stay on ComPort.
+                ' If the text has fewer than four parts, a FormatException is thrown before any
+                ' octet is stored and the Catch shows the format message. In that case neither
+                ' IPLabel nor ComPort is updated.
                 Try
+                    If ipSplit4.Length < 4 Then Throw New FormatException()
                     ComPort.IPAddr1 = ipSplit4(0)
                     ComPort.IPAddr2 = ipSplit4(1)
                     ComPort.IPAddr3 = ipSplit4(2)
@@ -147,8 +148,10 @@ Partial Public Class F4Setup
                     ' address note.
                     IPNoteLbl.Text = hostName & vbCrLf & "List of IP Addresses" & vbCrLf & "on this PC:"
 
-                Catch
+                Catch ex As FormatException
                     MessageBox.Show("IPAddress was entered in the wrong format XXX.XXX.XXX.XXX")
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
 
 
@@ -219,20 +222,20 @@ Partial Public Class F4Setup
                 End If
             End While
 
-            ' On a timeout nothing below runs, so no message is shown and the indicator keeps its
-            ' previous state.
+            ' On a timeout the Else at the end of this block hides the indicator and shows a
+            ' timeout message.
             If ReadOK Then
                 Dim PMCheck As Integer = ComPort.Register(0, 0)
-                ' A read error shows "Read Timeout" but does not stop the PMCheck test below,
-                ' which still decides which message follows.
+                ' A read error shows "Read Timeout" and clears ReadOK, which sends the test below
+                ' to the failure branch.
                 If ComPort.GetLastError <> enumErrorCodes.ecsNoErr Then
                     ComPort.GetLastError()
                     MessageBox.Show("Read Timeout")
                     ReadOK = False
                 End If
-                ' Success needs both a loop count under the fixed 50000 and a nonzero register
+                ' Success needs ReadOK, a loop count under the fixed 50000 and a nonzero register
                 ' value. A value of 0 always falls to the failure branch.
-                If Count1 < 50000 And PMCheck <> 0 Then
+                If ReadOK And Count1 < 50000 And PMCheck <> 0 Then
                     ThumbsUpPxBx.Visible = True
                     ConnectLbl.Visible = True
                     ConnectLbl.ForeColor = Color.Green
@@ -264,6 +267,10 @@ Partial Public Class F4Setup
 
                 End If
 
+            Else
+                ThumbsUpPxBx.Visible = False
+                ConnectLbl.Visible = False
+                MessageBox.Show("Read Timeout")
             End If
         Else
             ' Here the open itself failed, so the indicator is hidden without any register read.

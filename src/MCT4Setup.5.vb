@@ -125,7 +125,7 @@ Partial Public Class MCT4Setup
         If Keyboard1.Display1.Text <> "" Then
             Dim parsedAddress As IPAddress = Nothing
             ' TryParse also accepts shorthand such as "10.1", which splits into fewer than four
-            ' parts. The Try below catches the resulting index error and reports the wrong format.
+            ' parts. The Try below refuses it before any octet is stored and reports the wrong format.
             If Not IPAddress.TryParse(Keyboard1.Display1.Text, parsedAddress) Then
                 MsgBox("Invalid Address, Enter IP format as XXX.XXX.XXX.XXX")
                 Exit Sub
@@ -134,7 +134,7 @@ Partial Public Class MCT4Setup
                 ' IPAddr property in order.
                 Dim parts() As String = Keyboard1.Display1.Text.Split(".")
                 Try
-
+                    If parts.Length < 4 Then Throw New FormatException()
                     ComPort.IPAddr1 = parts(0)
                     ComPort.IPAddr2 = parts(1)
                     ComPort.IPAddr3 = parts(2)
@@ -335,11 +335,11 @@ Partial Public Class MCT4Setup
                     MsgBox("Invalid Address, Enter IP format as XXX.XXX.XXX.XXX")
                 Else
                     ' The octets go onto the control before the label and TempIPAddress are set. A
-                    ' short address like "10.1" therefore fails at parts(2), and the label keeps
-                    ' its previous text.
+                    ' short address like "10.1" is refused before any octet is stored, and the label
+                    ' keeps its previous text.
                     Dim parts() As String = Keyboard1.Display1.Text.Split(".")
                     Try
-
+                        If parts.Length < 4 Then Throw New FormatException()
 
                         ComPort.IPAddr1 = parts(0)
                         ComPort.IPAddr2 = parts(1)

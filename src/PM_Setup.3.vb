@@ -163,11 +163,13 @@ Partial Public Class PM_Setup
         If (Keyboard1.Display1.Text <> "") Then
             Dim parsedAddress As IPAddress = Nothing
             ' TryParse also accepts short forms such as "10.1" and IPv6 text. These split into
-            ' fewer than four parts, so indexing Address throws and the Catch reports the format.
+            ' fewer than four parts, which are refused before any part is stored and the Catch
+            ' reports the format.
             If (IPAddress.TryParse(Keyboard1.Display1.Text, parsedAddress)) Then
                 Dim Address() As String
                 Address = Keyboard1.Display1.Text.Split(".")
                 Try
+                    If Address.Length < 4 Then Throw New FormatException()
                     ComPort.IPAddr1 = Address(0)
                     ComPort.IPAddr2 = Address(1)
                     ComPort.IPAddr3 = Address(2)

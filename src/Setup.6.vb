@@ -144,15 +144,16 @@ Partial Public Class Setup
         If Keyboard1.Display1.Text <> "" Then
             Dim IP As System.Net.IPAddress = Nothing
             ' TryParse accepts more than dotted quads. An entry like "10.1" passes here but splits
-            ' into only two parts, so s1(2) throws and the Catch shows the format message.
+            ' into only two parts, which are refused before any octet is stored and the Catch
+            ' shows the format message.
             If System.Net.IPAddress.TryParse(Keyboard1.Display1.Text, IP) = False Then
                 MsgBox("Invalid Address, Enter IP format as XXX.XXX.XXX.XXX")
                 Exit Sub
             End If
             Dim s1 As String() = Keyboard1.Display1.Text.Split(CChar(".")) 'Splits the IP address leaving the proceding part
             Try
-                ' Each octet is stored as a Short on the control. The octets are assigned in
-                ' order, so an exception part way through leaves the earlier ones already set.
+                ' Each octet is stored as a Short on the control, once the entry has four parts.
+                If s1.Length < 4 Then Throw New FormatException()
                 ComPort.IPAddr1 = CShort(s1(0))
                 ComPort.IPAddr2 = CShort(s1(1))
                 ComPort.IPAddr3 = CShort(s1(2))
@@ -332,6 +333,7 @@ Partial Public Class Setup
                 Else
                     Dim s1 As String() = Keyboard1.Display1.Text.Split(CChar(".")) 'Splits the IP address leaving the proceding part
                     Try
+                        If s1.Length < 4 Then Throw New FormatException()
                         ComPort.IPAddr1 = CShort(s1(0))
                         ComPort.IPAddr2 = CShort(s1(1))
                         ComPort.IPAddr3 = CShort(s1(2))
