@@ -237,10 +237,10 @@ Public Class F4SetupExit
         ' Spins without sleeping while group 0 is busy. The counter counts loop passes, not time,
         ' so how long it waits before giving up depends on MainStartup.TimeoutCount and on machine
         ' speed. On the pass where the counter reaches the limit, the numbered message appears and
-        ' CommError is set, which also ends the loop. If CommError is already true on entry, the
-        ' wait is skipped. The same block follows every request below, each with its own message
+        ' CommError is set, and the loop ends. The wait runs even if CommError is already true on
+        ' entry. The same block follows every request below, each with its own message
         ' number, so a report identifies which request stalled.
-        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount And ControlMain.CommError = False)
+        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount)
             ResVal = ResVal + 1
             If ResVal = MainStartup.TimeoutCount Then
                 MessageBox.Show("193-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -249,8 +249,8 @@ Public Class F4SetupExit
             End If
         Loop
         ' Any wait that ended below the limit counts as success and clears CommError. That
-        ' includes a loop that never ran because the control was already idle or CommError was
-        ' already set. After a timeout the counter equals the limit, so the flag stays set.
+        ' includes a loop that never ran because the control was already idle. After a timeout
+        ' the counter equals the limit, so the flag stays set.
         If ResVal < MainStartup.TimeoutCount Then ControlMain.CommError = False
         'read back the f4 profile number
         ResVal = ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.F4ProfileNumberAddr, 1, MainStartup.UpdateRate0)
@@ -260,7 +260,7 @@ Public Class F4SetupExit
         ' and started it. The counter is reset here so this wait gets the full limit again.
         ResVal = 0
         'make the program wait until MBAX isn't busy any more or until 5 seconds elapses
-        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount And ControlMain.CommError = False)
+        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount)
             ResVal = ResVal + 1
             If ResVal = MainStartup.TimeoutCount Then
                 MessageBox.Show("194-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -381,7 +381,7 @@ Public Class F4SetupExit
         ResVal = ComPort.UpdateOnce(0)
         ResVal = 0
         'make the program wait until MBAX isn't busy any more or until 5 seconds elapses
-        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount And ControlMain.CommError = False)
+        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount)
             ResVal = ResVal + 1
             If ResVal = MainStartup.TimeoutCount Then
                 MessageBox.Show("196-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -410,7 +410,7 @@ Public Class F4SetupExit
         ResVal = ComPort.UpdateOnce(0)
         ResVal = 0
         'make the program wait until MBAX isn't busy any more or until 5 seconds elapses
-        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount And ControlMain.CommError = False)
+        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount)
             ResVal = ResVal + 1
             If ResVal = MainStartup.TimeoutCount Then
                 MessageBox.Show("197-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -442,7 +442,7 @@ Public Class F4SetupExit
         ResVal = ComPort.UpdateOnce(0)
         ResVal = 0
         'make the program wait until MBAX isn't busy any more or until 5 seconds elapses
-        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount And ControlMain.CommError = False)
+        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount)
             ResVal = ResVal + 1
             If ResVal = MainStartup.TimeoutCount Then
                 MessageBox.Show("198-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -472,7 +472,7 @@ Public Class F4SetupExit
         ResVal = ComPort.UpdateOnce(0)
         ResVal = 0
         'make the program wait until MBAX isn't busy any more or until 5 seconds elapses
-        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount And ControlMain.CommError = False)
+        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount)
             ResVal = ResVal + 1
             If ResVal = MainStartup.TimeoutCount Then
                 MessageBox.Show("199-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -501,7 +501,7 @@ Public Class F4SetupExit
         ' divisors alarm 1 follows.
         ResVal = 0
         'make the program wait until MBAX isn't busy any more or until 5 seconds elapses
-        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount And ControlMain.CommError = False)
+        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount)
             ResVal = ResVal + 1
             If ResVal = MainStartup.TimeoutCount Then
                 MessageBox.Show("200-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -529,7 +529,7 @@ Public Class F4SetupExit
         ResVal = ComPort.UpdateOnce(0)
         ResVal = 0
         'make the program wait until MBAX isn't busy any more or until 5 seconds elapses
-        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount And ControlMain.CommError = False)
+        Do While (ComPort.IsBusy(0) And ResVal < MainStartup.TimeoutCount)
             ResVal = ResVal + 1
             If ResVal = MainStartup.TimeoutCount Then
                 MessageBox.Show("201-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
