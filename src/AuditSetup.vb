@@ -18,6 +18,8 @@ Public Class AuditSetup
         MainStartup.Menus.AuditEnableCkBx = AuditEnableCkBx.Checked
         MainStartup.Menus.AuditCommentCkBx = AuditCommentCkBx.Checked
 
+        Dim PlainFTPPW = MainStartup.Menus.FTPPW
+        Dim PlainAuditPW = MainStartup.Menus.AuditPassword
         Try
             ' Both password fields are converted only for the write and converted back right after
             ' it, so other code keeps seeing Menus in its usual form.
@@ -31,6 +33,8 @@ Public Class AuditSetup
             MainStartup.Menus.FTPPW = Decrypt.EncryptText(MainStartup.Menus.FTPPW)
             MainStartup.Menus.AuditPassword = Decrypt.EncryptText(MainStartup.Menus.AuditPassword)
         Catch ex As Exception
+            MainStartup.Menus.FTPPW = PlainFTPPW
+            MainStartup.Menus.AuditPassword = PlainAuditPW
             MessageBox.Show("Directory Create Error")
         End Try
         Me.Close()                                                                   'return

@@ -74,6 +74,8 @@ Public Class FTPLogin
         MainStartup.FTPSite = FTPSiteTxBx.Text
         MainStartup.FTPPort = PortTxBx.Text
         Dim FileName = "SettingsF4TM.XML"
+        Dim PlainFTPPW = MainStartup.Menus.FTPPW
+        Dim PlainAuditPW = MainStartup.Menus.AuditPassword
 
         Try  'XML path
             ' CommonApplicationData is shared by all users, for example
@@ -82,6 +84,7 @@ Public Class FTPLogin
             fullpath = Path.Combine(folderPath, FileName)
             '*******************************  Save ongoing settings in the XML file *******************************
             MainStartup.Menus.FTPPW = FTPPasswordTxBx.Text
+            PlainFTPPW = MainStartup.Menus.FTPPW
             'Encrypt Coms XML data before save
             MainStartup.Menus.FTPPW = Encrypt.PlainText(MainStartup.Menus.FTPPW)
             ' AuditPassword is serialized with the same Menus object, so it is encrypted for the
@@ -100,6 +103,8 @@ Public Class FTPLogin
         Catch ex As Exception
             ' Any exception from the path, encryption or save steps ends up here, and the method
             ' still goes on to the completeness check.
+            MainStartup.Menus.FTPPW = PlainFTPPW
+            MainStartup.Menus.AuditPassword = PlainAuditPW
             MessageBox.Show("Directory Create Error")
         End Try
 
