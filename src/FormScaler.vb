@@ -88,9 +88,12 @@ Public Class FormScaler
 
     ''' <summary>
     ''' Keyed by control reference and cleared at the start of each scaling pass, so a pass only
-    ''' sees controls captured in that same pass; ScaleChildren skips any control missing from it.
+    ''' sees controls captured for it, or kept from the first pass of the same form or panel;
+    ''' ScaleChildren skips any control missing from it.
     ''' </summary>
     Private Shared ReadOnly _snapshots As New Dictionary(Of Control, ControlSnapshot)
+    Private Shared ReadOnly _childSnapshots As New Dictionary(Of Control, Dictionary(Of Control, ControlSnapshot))
+    Private Shared ReadOnly _formSnapshots As New Dictionary(Of Control, Dictionary(Of Control, ControlSnapshot))
     ''' <summary>
     ''' Filled only by RegisterDesignSize, where a repeated call overwrites the entry; read by
     ''' ScaleFormMaximized as the last fallback base size and by ScaleControl as its only reference.
@@ -126,6 +129,7 @@ Public Class FormScaler
         If ctrl Is Nothing Then Return
         If ctrl.Width <= 0 OrElse ctrl.Height <= 0 Then Return
         _designSizes(ctrl) = ctrl.Size
+        _childSnapshots.Remove(ctrl)
     End Sub
 
 #End Region
@@ -310,9 +314,18 @@ Public Class FormScaler
 
             ' Only the children are captured; the control itself keeps the size its Dock gave it
             ' and ScaleChildren works on its Controls.
-            For Each child As Control In ctrl.Controls
-                SnapshotControl(child)
-            Next
+            Dim savedChildren As Dictionary(Of Control, ControlSnapshot) = Nothing
+            If _childSnapshots.TryGetValue(ctrl, savedChildren) Then
+                For Each kv As KeyValuePair(Of Control, ControlSnapshot) In savedChildren
+                    _snapshots(kv.Key) = kv.Value
+                Next
+            Else
+                For Each child As Control In ctrl.Controls
+                    SnapshotControl(child)
+                Next
+                _childSnapshots(ctrl) = New Dictionary(Of Control, ControlSnapshot)(_snapshots)
+                AddHandler ctrl.Disposed, Sub() _childSnapshots.Remove(ctrl)
+            End If
 
             ctrl.SuspendLayout()
             Try
@@ -355,14 +368,23 @@ Public Class FormScaler
 
 
             _snapshots.Clear() 'clear ของเดิม ล้าง state ที่มี 
-            SnapshotControl(frm) '(frm)คุมทั้ง Form
+            Dim savedForm As Dictionary(Of Control, ControlSnapshot) = Nothing
+            If _formSnapshots.TryGetValue(frm, savedForm) Then
+                For Each kv As KeyValuePair(Of Control, ControlSnapshot) In savedForm
+                    _snapshots(kv.Key) = kv.Value
+                Next
+            Else
+                SnapshotControl(frm) '(frm)คุมทั้ง Form
+                _formSnapshots(frm) = New Dictionary(Of Control, ControlSnapshot)(_snapshots)
+                AddHandler frm.Disposed, Sub() _formSnapshots.Remove(frm)
+            End If
 
             frm.SuspendLayout()
             Try
                 ' แก้ไข scale
                 Dim snap As ControlSnapshot = Nothing
-                ' The form snapshot was just taken, so this multiplies the form's current size,
-                ' e.g. 1200x700 at 0.8x0.75 becomes 960x525.
+                ' The form snapshot is the one taken on its first scaled pass, so this multiplies
+                ' the form's size at that time, e.g. 1200x700 at 0.8x0.75 becomes 960x525.
                 If _snapshots.TryGetValue(frm, snap) Then
                     frm.Size = New Size(
                     CInt(Math.Round(snap.Bounds.Width * widthScale)),
@@ -585,7 +607,7 @@ Public Class FormScaler
                 )
 
                 ' recurse children
-                If ctrl.Controls.Count > 0 Then
+                If ctrl.Controls.Count > 0 AndAlso Not TypeOf ctrl Is TabControl Then
                     ' Location and size come from snapshots, not current values, so the parent
                     ' having been resized first does not compound into the children.
                     ScaleChildren(ctrl, wScale, hScale, fScale)
