@@ -176,8 +176,8 @@ Public Class GetF4Profile
 
                             ControlMain.F4StepsAll(RowIterator, iWaitForDout1) = ComPort.Register(0, 0)
                             ControlMain.F4StepsAll(RowIterator, iWaitForDout2) = ComPort.Register(0, 1)
-                            ControlMain.F4StepsAll(RowIterator, iWaitForDout3) = ComPort.Register(0, 3)
-                            ControlMain.F4StepsAll(RowIterator, iWaitForDout4) = ComPort.Register(0, 4)
+                            ControlMain.F4StepsAll(RowIterator, iWaitForDout3) = ComPort.Register(0, 2)
+                            ControlMain.F4StepsAll(RowIterator, iWaitForDout4) = ComPort.Register(0, 3)
                         Case "2"
 
                             ' A rate ramp has no duration; its rate comes from the single
@@ -207,8 +207,8 @@ Public Class GetF4Profile
 
                             ControlMain.F4StepsAll(RowIterator, iWaitForDout1) = ComPort.Register(0, 0)
                             ControlMain.F4StepsAll(RowIterator, iWaitForDout2) = ComPort.Register(0, 1)
-                            ControlMain.F4StepsAll(RowIterator, iWaitForDout3) = ComPort.Register(0, 3)
-                            ControlMain.F4StepsAll(RowIterator, iWaitForDout4) = ComPort.Register(0, 4)
+                            ControlMain.F4StepsAll(RowIterator, iWaitForDout3) = ComPort.Register(0, 2)
+                            ControlMain.F4StepsAll(RowIterator, iWaitForDout4) = ComPort.Register(0, 3)
 
                         ' A soak reads the same registers as a time ramp, because both are
                         ' shown with an hours:minutes:seconds duration.
@@ -233,8 +233,8 @@ Public Class GetF4Profile
 
                             ControlMain.F4StepsAll(RowIterator, iWaitForDout1) = ComPort.Register(0, 0)
                             ControlMain.F4StepsAll(RowIterator, iWaitForDout2) = ComPort.Register(0, 1)
-                            ControlMain.F4StepsAll(RowIterator, iWaitForDout3) = ComPort.Register(0, 3)
-                            ControlMain.F4StepsAll(RowIterator, iWaitForDout4) = ComPort.Register(0, 4)
+                            ControlMain.F4StepsAll(RowIterator, iWaitForDout3) = ComPort.Register(0, 2)
+                            ControlMain.F4StepsAll(RowIterator, iWaitForDout4) = ComPort.Register(0, 3)
 
                         Case "4" ' / Jump
 
@@ -2091,16 +2091,16 @@ exit_input2:
                     Dim StepNumberString As String = String.Format("{0:0}", lStepNumber + 1)
 
                     ' Each known code is swapped for its text: 87 soak time, 81 ramp rate,
-                    ' 1542 wait, 116 jump, 1927 instant change, 1928 ramp time, 27 end. "27"
-                    ' is replaced last because 1927 contains it. In this order "1927" becomes
-                    ' the instant-change text rather than "19" followed by "End".
-                    sHexId = sHexId.Replace("87", StepNumberString & ": Soak" & vbNewLine & "Time:" & vbNewLine & sHours & ":" & sMinutes & ":" & sSeconds)
-                    sHexId = sHexId.Replace("81", StepNumberString & ": Ramp" & vbNewLine & "Rate: " & vbNewLine & ControlMain.StepsRate(lStepNumber, StepRate))
-                    sHexId = sHexId.Replace("1542", StepNumberString & ": Wait For")
-                    sHexId = sHexId.Replace("116", StepNumberString & ": Jump" & vbNewLine & " to Step " & ControlMain.StepsTime(lStepNumber, Count) & vbNewLine & "Count = " & ControlMain.StepsTime(lStepNumber, Iteration))
-                    sHexId = sHexId.Replace("1927", StepNumberString & ": Inst" & vbNewLine & "Change")
-                    sHexId = sHexId.Replace("1928", StepNumberString & ": Ramp" & vbNewLine & "Time:" & vbNewLine & sHours & ":" & sMinutes & ":" & sSeconds)
-                    sHexId = sHexId.Replace("27", "End" & vbNewLine & vbNewLine)
+                    ' 1542 wait, 116 jump, 1927 instant change, 1928 ramp time, 27 end. Only
+                    ' an exact code is swapped, so "1927" becomes the instant-change text
+                    ' rather than "19" followed by "End".
+                    If sHexId = "87" Then sHexId = sHexId.Replace("87", StepNumberString & ": Soak" & vbNewLine & "Time:" & vbNewLine & sHours & ":" & sMinutes & ":" & sSeconds)
+                    If sHexId = "81" Then sHexId = sHexId.Replace("81", StepNumberString & ": Ramp" & vbNewLine & "Rate: " & vbNewLine & ControlMain.StepsRate(lStepNumber, StepRate))
+                    If sHexId = "1542" Then sHexId = sHexId.Replace("1542", StepNumberString & ": Wait For")
+                    If sHexId = "116" Then sHexId = sHexId.Replace("116", StepNumberString & ": Jump" & vbNewLine & " to Step " & ControlMain.StepsTime(lStepNumber, Count) & vbNewLine & "Count = " & ControlMain.StepsTime(lStepNumber, Iteration))
+                    If sHexId = "1927" Then sHexId = sHexId.Replace("1927", StepNumberString & ": Inst" & vbNewLine & "Change")
+                    If sHexId = "1928" Then sHexId = sHexId.Replace("1928", StepNumberString & ": Ramp" & vbNewLine & "Time:" & vbNewLine & sHours & ":" & sMinutes & ":" & sSeconds)
+                    If sHexId = "27" Then sHexId = sHexId.Replace("27", "End" & vbNewLine & vbNewLine)
 
                     ' Wait For, determine the code for the wait
 
@@ -2286,6 +2286,8 @@ exit_input2:
                     ComPort.ReadHoldingRegisters(0, lRegOffset, ControlMain.ProfileStepEventAddr, 16, 500)
 
                     ComPort.UpdateOnce(0)
+
+                    iTimeout = 0
 
                     Do While ComPort.IsBusy(0) And (iTimeout < MainStartup.TimeoutCount) And ControlMain.CommError = False
                         iTimeout = iTimeout + 1
@@ -2731,16 +2733,16 @@ exit_input2:
                         ' process, 210 wait both, 1543 wait time, 50 unused, 116 jump, 143
                         ' ramp time, and last 27 end. Example: code 143 on row 2 with 00, 10
                         ' and 30 gives "3: Ramp", "Time:" and "00:10:30".
-                        Sys73String = Sys73String.Replace("87", sStringStep & ": Soak" & vbNewLine & "Time:" & vbNewLine & Sys74String & ":" & Sys75String & ":" & Sys87String)
-                        Sys73String = Sys73String.Replace("81", sStringStep & ": Ramp" & vbNewLine & "Rate: " & vbNewLine & ControlMain.PMStepsAll(iStepNumber, SOT))
-                        Sys73String = Sys73String.Replace("144", sStringStep & ": Wait Event")
-                        Sys73String = Sys73String.Replace("209", sStringStep & ": Wait Process")
-                        Sys73String = Sys73String.Replace("210", sStringStep & ": Wait Both")
-                        Sys73String = Sys73String.Replace("1543", sStringStep & ": Wait Time" & vbNewLine & "Time:" & vbNewLine & Sys74String & ":" & Sys75String & ":" & Sys87String)
-                        Sys73String = Sys73String.Replace("50", sStringStep & ": Unused")
-                        Sys73String = Sys73String.Replace("116", sStringStep & ": Jump" & vbNewLine & " to Step " & ControlMain.PMStepsAll(iStepNumber, Jumpstep) & vbNewLine & "Count = " & ControlMain.PMStepsAll(iStepNumber, JumpCount))
-                        Sys73String = Sys73String.Replace("143", sStringStep & ": Ramp" & vbNewLine & "Time:" & vbNewLine & Sys74String & ":" & Sys75String & ":" & Sys87String)
-                        Sys73String = Sys73String.Replace("27", "End" & vbNewLine & vbNewLine)
+                        If Sys73String = "87" Then Sys73String = Sys73String.Replace("87", sStringStep & ": Soak" & vbNewLine & "Time:" & vbNewLine & Sys74String & ":" & Sys75String & ":" & Sys87String)
+                        If Sys73String = "81" Then Sys73String = Sys73String.Replace("81", sStringStep & ": Ramp" & vbNewLine & "Rate: " & vbNewLine & ControlMain.PMStepsAll(iStepNumber, SOT))
+                        If Sys73String = "144" Then Sys73String = Sys73String.Replace("144", sStringStep & ": Wait Event")
+                        If Sys73String = "209" Then Sys73String = Sys73String.Replace("209", sStringStep & ": Wait Process")
+                        If Sys73String = "210" Then Sys73String = Sys73String.Replace("210", sStringStep & ": Wait Both")
+                        If Sys73String = "1543" Then Sys73String = Sys73String.Replace("1543", sStringStep & ": Wait Time" & vbNewLine & "Time:" & vbNewLine & Sys74String & ":" & Sys75String & ":" & Sys87String)
+                        If Sys73String = "50" Then Sys73String = Sys73String.Replace("50", sStringStep & ": Unused")
+                        If Sys73String = "116" Then Sys73String = Sys73String.Replace("116", sStringStep & ": Jump" & vbNewLine & " to Step " & ControlMain.PMStepsAll(iStepNumber, Jumpstep) & vbNewLine & "Count = " & ControlMain.PMStepsAll(iStepNumber, JumpCount))
+                        If Sys73String = "143" Then Sys73String = Sys73String.Replace("143", sStringStep & ": Ramp" & vbNewLine & "Time:" & vbNewLine & Sys74String & ":" & Sys75String & ":" & Sys87String)
+                        If Sys73String = "27" Then Sys73String = Sys73String.Replace("27", "End" & vbNewLine & vbNewLine)
 
                         ControlMain.PMStepsAll(iStepNumber, Type) = Sys73String
 
