@@ -55,6 +55,7 @@ Public Class GroupControl
         ScanInputCkBx3.Checked = MainStartup.Menus.ScanInputCkBx3
         ScanInputCkBx4.Checked = MainStartup.Menus.ScanInputCkBx4
         ScanInputCkBx5.Checked = MainStartup.Menus.ScanInputCkBx5
+        ScanInputCkBx6.Checked = MainStartup.Menus.ScanInputCkBx6
         FillGroupList()
     End Sub
 
