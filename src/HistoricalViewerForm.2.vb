@@ -1,5 +1,7 @@
 Imports System.IO
 Imports System.Drawing
+Imports System.Globalization
+Imports System.Collections.Generic
 
 Partial Public Class HistoricalViewerForm
   Inherits System.Windows.Forms.Form
@@ -297,11 +299,11 @@ Partial Public Class HistoricalViewerForm
       ' ── Overall Summary ──
       writer.WriteLine("Overall Summary")
       Dim summary As OverallSummaryMetrics = report.OverallSummary
-      writer.WriteLine($"Avg Ramp Rate Heating ({unit}/min),{summary.AvgRampRateHeating.ToString("F2")}")
-      writer.WriteLine($"Avg Ramp Rate Cooling ({unit}/min),{summary.AvgRampRateCooling.ToString("F2")}")
-      writer.WriteLine($"Max Overshoot ({unit}),{summary.MaxOvershootAnyZone.ToString("F1")}")
-      writer.WriteLine($"Max Undershoot ({unit}),{summary.MaxUndershootAnyZone.ToString("F1")}")
-      writer.WriteLine($"Worst Uniformity ({unit}),{summary.WorstUniformity.ToString("F1")}")
+      writer.WriteLine($"Avg Ramp Rate Heating ({unit}/min),{summary.AvgRampRateHeating.ToString("F2", CultureInfo.InvariantCulture)}")
+      writer.WriteLine($"Avg Ramp Rate Cooling ({unit}/min),{summary.AvgRampRateCooling.ToString("F2", CultureInfo.InvariantCulture)}")
+      writer.WriteLine($"Max Overshoot ({unit}),{summary.MaxOvershootAnyZone.ToString("F1", CultureInfo.InvariantCulture)}")
+      writer.WriteLine($"Max Undershoot ({unit}),{summary.MaxUndershootAnyZone.ToString("F1", CultureInfo.InvariantCulture)}")
+      writer.WriteLine($"Worst Uniformity ({unit}),{summary.WorstUniformity.ToString("F1", CultureInfo.InvariantCulture)}")
       ' The step counts are joined by string concatenation. For example, 7 steps, 3 of them ramp
       ' and 4 soak, give "Program Steps,7 (3 ramp, 4 soak)".
       writer.WriteLine("Program Steps," & summary.TotalStepCount & " (" & summary.RampStepCount & " ramp, " & summary.SoakStepCount & " soak)")
@@ -320,19 +322,19 @@ Partial Public Class HistoricalViewerForm
       For Each zone As ZoneAnalyticsReport In report.ZoneReports
         writer.WriteLine(String.Concat(
           GetZoneDisplayName(zone.ZoneName), ",",
-          zone.MinPV.ToString("F2"), ",",
-          zone.MaxPV.ToString("F2"), ",",
-          zone.AvgPV.ToString("F2"), ",",
-          zone.StdDevPV.ToString("F4"), ",",
-          If(zone.HasSPData, zone.AvgSP.ToString("F2"), ""), ",",
-          If(zone.HasSPData, zone.AvgError.ToString("F4"), ""), ",",
-          If(zone.HasSPData, zone.StdDevError.ToString("F4"), ""), ",",
-          zone.MaxOvershoot.ToString("F2"), ",",
-          zone.MaxUndershoot.ToString("F2"), ",",
-          zone.RampRateHeating.ToString("F4"), ",",
-          zone.RampRateCooling.ToString("F4"), ",",
-          zone.AvgHeatPower.ToString("F2"), ",",
-          zone.AvgCoolPower.ToString("F2")
+          zone.MinPV.ToString("F2", CultureInfo.InvariantCulture), ",",
+          zone.MaxPV.ToString("F2", CultureInfo.InvariantCulture), ",",
+          zone.AvgPV.ToString("F2", CultureInfo.InvariantCulture), ",",
+          zone.StdDevPV.ToString("F4", CultureInfo.InvariantCulture), ",",
+          If(zone.HasSPData, zone.AvgSP.ToString("F2", CultureInfo.InvariantCulture), ""), ",",
+          If(zone.HasSPData, zone.AvgError.ToString("F4", CultureInfo.InvariantCulture), ""), ",",
+          If(zone.HasSPData, zone.StdDevError.ToString("F4", CultureInfo.InvariantCulture), ""), ",",
+          zone.MaxOvershoot.ToString("F2", CultureInfo.InvariantCulture), ",",
+          zone.MaxUndershoot.ToString("F2", CultureInfo.InvariantCulture), ",",
+          zone.RampRateHeating.ToString("F4", CultureInfo.InvariantCulture), ",",
+          zone.RampRateCooling.ToString("F4", CultureInfo.InvariantCulture), ",",
+          zone.AvgHeatPower.ToString("F2", CultureInfo.InvariantCulture), ",",
+          zone.AvgCoolPower.ToString("F2", CultureInfo.InvariantCulture)
         ))
       Next
 
@@ -356,17 +358,17 @@ Partial Public Class HistoricalViewerForm
             writer.WriteLine(String.Concat(
               CStr(stepRpt.StepNumber), ",""", stepRpt.StepTypeName, """,",
               stepRpt.Duration.TotalSeconds.ToString("F0"), ",""", GetZoneDisplayName(zr.ZoneName), """,",
-              zr.PVAvg.ToString("F4"), ",",
-              zr.PVStdDev.ToString("F4"), ",",
-              zr.PVRange.ToString("F4"), ",",
-              If(zr.HasSPData, zr.SPAvg.ToString("F4"), ""), ",",
-              If(zr.HasSPData, zr.ErrorAvg.ToString("F4"), ""), ",",
-              If(zr.HasSPData, zr.MaxDeviation.ToString("F4"), ""), ",",
-              zr.RampRate.ToString("F4"), ",",
-              zr.StartValue.ToString("F4"), ",",
-              zr.EndValue.ToString("F4"), ",",
-              zr.AvgHeatPower.ToString("F2"), ",",
-              zr.AvgCoolPower.ToString("F2")
+              zr.PVAvg.ToString("F4", CultureInfo.InvariantCulture), ",",
+              zr.PVStdDev.ToString("F4", CultureInfo.InvariantCulture), ",",
+              zr.PVRange.ToString("F4", CultureInfo.InvariantCulture), ",",
+              If(zr.HasSPData, zr.SPAvg.ToString("F4", CultureInfo.InvariantCulture), ""), ",",
+              If(zr.HasSPData, zr.ErrorAvg.ToString("F4", CultureInfo.InvariantCulture), ""), ",",
+              If(zr.HasSPData, zr.MaxDeviation.ToString("F4", CultureInfo.InvariantCulture), ""), ",",
+              zr.RampRate.ToString("F4", CultureInfo.InvariantCulture), ",",
+              zr.StartValue.ToString("F4", CultureInfo.InvariantCulture), ",",
+              zr.EndValue.ToString("F4", CultureInfo.InvariantCulture), ",",
+              zr.AvgHeatPower.ToString("F2", CultureInfo.InvariantCulture), ",",
+              zr.AvgCoolPower.ToString("F2", CultureInfo.InvariantCulture)
             ))
           Next
         Next
@@ -419,10 +421,17 @@ Partial Public Class HistoricalViewerForm
 
       ' Click handlers are detached before Controls.Clear, so the removed controls no longer
       ' call OnLegendItemClick.
+      Dim oldControls As New List(Of Control)
       For Each ctrl As Control In pnlChartLegend.Controls
         RemoveHandler ctrl.Click, AddressOf OnLegendItemClick
+        oldControls.Add(ctrl)
       Next
       pnlChartLegend.Controls.Clear()
+      For Each ctrl As Control In oldControls
+        Dim oldFont As Font = If(TypeOf ctrl Is Label, ctrl.Font, Nothing)
+        ctrl.Dispose()
+        If oldFont IsNot Nothing Then oldFont.Dispose()
+      Next
 
       ' An empty or missing series list leaves the legend empty. The Return runs the Finally
       ' block, so the flag is still reset.
