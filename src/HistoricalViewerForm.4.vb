@@ -501,7 +501,7 @@ Partial Public Class HistoricalViewerForm
 
     ' Method to load parameters filtered by frequency
     Private Sub LoadParametersByFrequency()
-        ' Any exception ends the load without a message, and the series list and maps keep
+        ' Any exception ends the load with an error message, and the series list and maps keep
         ' whatever was added before it.
         Try
             ' Get the selected frequency type
@@ -730,6 +730,7 @@ Partial Public Class HistoricalViewerForm
             End Using
 
         Catch ex As Exception
+            MessageBox.Show("Error loading parameters: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
