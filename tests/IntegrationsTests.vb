@@ -172,6 +172,20 @@ Public Class IntegrationsTests
             Assert.Equal(server & "@localhost", Person.C(Of TextBox)(settings, "ServerEmailAddrTxtBx").Text)
             Assert.Equal(server & "#pw", Person.C(Of TextBox)(settings, "ServerPWTxtBx").Text)
         Next
+        ' Deleted: it leaves the list at once.
+        Dim left As String() = Nothing
+        User.Answers.Enqueue(DialogResult.Yes)
+        settings.BeginInvoke(Sub()
+                                 Dim servers = Application.OpenForms.OfType(Of Emailaddr)().First()
+                                 Dim list = Person.C(Of ComboBox)(servers, "cbocontacts")
+                                 list.SelectedItem = "Plant"
+                                 Person.C(Of Button)(servers, "Btn_del").PerformClick()
+                                 left = list.Items.Cast(Of Object).Select(Function(x) CStr(x)).ToArray()
+                                 servers.Close()
+                             End Sub)
+        Person.C(Of Button)(settings, "ServersBtn").PerformClick()
+        Assert.DoesNotContain("Plant", left)
+        Assert.Contains("Office", left)
         Person.C(Of Button)(settings, "ReturnBtn").PerformClick()
     End Sub
 

@@ -178,6 +178,9 @@ Public Class PanelsTests
         Person.Typed.Enqueue("") ' an empty entry sends nothing
         Click(control, "SPBtn1")
         Assert.Equal(100.0F, Float(Plant.Oven, 4042))
+        Person.Typed.Enqueue("-") ' nor does one that is not a number
+        Click(control, "SPBtn1")
+        Assert.Equal(100.0F, Float(Plant.Oven, 4042))
         Person.Pick(Person.C(Of ComboBox)(control, "RampScaleCmboBx1"), 1)
         Person.Pick(Person.C(Of ComboBox)(control, "RampActionCmboBx1"), 2)
         Assert.Equal({57US, 85US}, {Plant.Oven.Register(1, 4056), Plant.Oven.Register(1, 4054)})
@@ -271,6 +274,9 @@ Public Class PanelsTests
         Person.Typed.Enqueue("300")
         Click(alarms, "HighAlarm1")
         Assert.Equal({25.5F, 300.0F}, {Float(Plant.Oven, 1336), Float(Plant.Oven, 1334)})
+        Person.Typed.Enqueue("-") ' not a number: nothing is written
+        Click(alarms, "LowAlarm1")
+        Assert.Equal(25.5F, Float(Plant.Oven, 1336))
         ' Alarm 1's state, as the controller reports it, on the panel and in the window.
         Plant.Oven.Register(1, 1356) = 7US ' high process
         Dim state = Person.C(Of Label)(alarms, "AlarmStatus1")
