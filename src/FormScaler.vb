@@ -94,6 +94,23 @@ Public Class FormScaler
     Private Shared ReadOnly _snapshots As New Dictionary(Of Control, ControlSnapshot)
     Private Shared ReadOnly _childSnapshots As New Dictionary(Of Control, Dictionary(Of Control, ControlSnapshot))
     Private Shared ReadOnly _formSnapshots As New Dictionary(Of Control, Dictionary(Of Control, ControlSnapshot))
+
+    ''' <summary>
+    ''' Puts the snapshots kept from owner's first pass back into _snapshots, or takes them with
+    ''' take and keeps them until owner is disposed.
+    ''' </summary>
+    Private Shared Sub KeptOrTaken(owner As Control, kept As Dictionary(Of Control, Dictionary(Of Control, ControlSnapshot)), take As Action)
+        Dim saved As Dictionary(Of Control, ControlSnapshot) = Nothing
+        If kept.TryGetValue(owner, saved) Then
+            For Each kv As KeyValuePair(Of Control, ControlSnapshot) In saved
+                _snapshots(kv.Key) = kv.Value
+            Next
+        Else
+            take()
+            kept(owner) = New Dictionary(Of Control, ControlSnapshot)(_snapshots)
+            AddHandler owner.Disposed, Sub() kept.Remove(owner)
+        End If
+    End Sub
     ''' <summary>
     ''' Filled only by RegisterDesignSize, where a repeated call overwrites the entry; read by
     ''' ScaleFormMaximized as the last fallback base size and by ScaleControl as its only reference.
@@ -314,18 +331,11 @@ Public Class FormScaler
 
             ' Only the children are captured; the control itself keeps the size its Dock gave it
             ' and ScaleChildren works on its Controls.
-            Dim savedChildren As Dictionary(Of Control, ControlSnapshot) = Nothing
-            If _childSnapshots.TryGetValue(ctrl, savedChildren) Then
-                For Each kv As KeyValuePair(Of Control, ControlSnapshot) In savedChildren
-                    _snapshots(kv.Key) = kv.Value
-                Next
-            Else
-                For Each child As Control In ctrl.Controls
-                    SnapshotControl(child)
-                Next
-                _childSnapshots(ctrl) = New Dictionary(Of Control, ControlSnapshot)(_snapshots)
-                AddHandler ctrl.Disposed, Sub() _childSnapshots.Remove(ctrl)
-            End If
+            KeptOrTaken(ctrl, _childSnapshots, Sub()
+                                                   For Each child As Control In ctrl.Controls
+                                                       SnapshotControl(child)
+                                                   Next
+                                               End Sub)
 
             ctrl.SuspendLayout()
             Try
@@ -368,16 +378,7 @@ Public Class FormScaler
 
 
             _snapshots.Clear() 'clear ของเดิม ล้าง state ที่มี 
-            Dim savedForm As Dictionary(Of Control, ControlSnapshot) = Nothing
-            If _formSnapshots.TryGetValue(frm, savedForm) Then
-                For Each kv As KeyValuePair(Of Control, ControlSnapshot) In savedForm
-                    _snapshots(kv.Key) = kv.Value
-                Next
-            Else
-                SnapshotControl(frm) '(frm)คุมทั้ง Form
-                _formSnapshots(frm) = New Dictionary(Of Control, ControlSnapshot)(_snapshots)
-                AddHandler frm.Disposed, Sub() _formSnapshots.Remove(frm)
-            End If
+            KeptOrTaken(frm, _formSnapshots, Sub() SnapshotControl(frm)) '(frm)คุมทั้ง Form
 
             frm.SuspendLayout()
             Try
