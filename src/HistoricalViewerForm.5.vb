@@ -152,7 +152,7 @@ Partial Public Class HistoricalViewerForm
                                             ' isDiscrete is declared per parameter, not per row.
                                             ' Once one text On/Off row is seen, later numeric rows
                                             ' of the same parameter are also mapped to 0/100,
-                                            ' while rows read earlier keep their raw numbers.
+                                            ' and rows read earlier are remapped after reading.
                                             isDiscrete = True
                                             originalText = "On"
                                         ElseIf String.Equals(trimmedText, "Off", StringComparison.OrdinalIgnoreCase) Then
@@ -184,8 +184,8 @@ Partial Public Class HistoricalViewerForm
                                     End If
 
                                     ' IsDigital records the flag as it stood when this row was
-                                    ' read. It can therefore differ between rows of one parameter,
-                                    ' as described above.
+                                    ' read. Rows added before the flag was set are remapped once
+                                    ' reading ends.
                                     dataPoints.Add(New HistoricalDataPoint With {
                                     .Timestamp = timestamp,
                                     .Value = value,
@@ -208,6 +208,18 @@ Partial Public Class HistoricalViewerForm
                         ' Keyed by display name because DrawChart and DrawViewport test this set
                         ' with the checked list's item text.
                         digitalParameters.Add(paramDisplayName)
+                        For j = 0 To dataPoints.Count - 1
+                            Dim p = dataPoints(j)
+                            If Not p.IsDigital Then
+                                Dim isOn As Boolean = p.Value >= 1
+                                dataPoints(j) = New HistoricalDataPoint With {
+                                    .Timestamp = p.Timestamp,
+                                    .Value = If(isOn, 100, 0),
+                                    .OriginalTextValue = If(isOn, "On", "Off"),
+                                    .IsDigital = True
+                                }
+                            End If
+                        Next
                     End If
                 Next
 
@@ -845,6 +857,7 @@ Partial Public Class HistoricalViewerForm
             dataViewport.yAxis().setColors(&HFF000000, &HFF000000) ' Transparent colors
 
             ' Add all series from chart
+            Dim colorIdx As Integer = 0
             For i = 0 To chkListSeries.Items.Count - 1
                 ' Only checked series are drawn, but each uses all its loaded points rather than
                 ' just the visible window.
@@ -860,10 +873,15 @@ Partial Public Class HistoricalViewerForm
                 Dim xData = data.Select(Function(p) ChartDirector.Chart.CTime(p.Timestamp)).ToArray()
                 Dim yData = data.Select(Function(p) p.Value).ToArray()
 
-                ' There is no palette fallback here, so every checked series needs an entry in
-                ' userSeriesColors. A missing key throws, and the Catch leaves the previous
-                ' overview in place.
-                Dim lineColor As Integer = userSeriesColors(seriesName)
+                ' Series without a user color fall back to the palette, in the same order as
+                ' the main chart.
+                Dim lineColor As Integer
+                If userSeriesColors.ContainsKey(seriesName) Then
+                    lineColor = userSeriesColors(seriesName)
+                Else
+                    lineColor = seriesColors(colorIdx Mod seriesColors.Length)
+                    colorIdx += 1
+                End If
                 ' Add step line layer for digital parameters, regular line layer for continuous
                 If digitalParameters.Contains(seriesName) Then
                     ' The empty name keeps legend text out of the strip, and lines are 1 px
