@@ -486,6 +486,11 @@ Partial Public Class HistoricalViewerForm
                 .FileName = defaultFileName & ".csv"
             }
                 If saveDialog.ShowDialog() = DialogResult.OK Then
+                    If chkListSeries.CheckedItems.Count = 0 Then
+                        MessageBox.Show("Please select at least one parameter.", "No Parameters",
+                                      MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        Return
+                    End If
                     Me.Cursor = Cursors.WaitCursor
                     ' The cursor is restored on success here and on failure in the Catch below.
                     ' Nothing is written if the dialog is cancelled.
@@ -618,7 +623,7 @@ Partial Public Class HistoricalViewerForm
                         Else
                             ' Analog values are rounded to three places, so 12.34567 is written as
                             ' 12.346.
-                            writer.Write($",{Math.Round(dataPoint.Value, 3).ToString()}")
+                            writer.Write($",{Math.Round(dataPoint.Value, 3).ToString(System.Globalization.CultureInfo.InvariantCulture)}")
                         End If
                     Else
                         ' A series with no point at this timestamp gets an empty cell, which keeps
