@@ -51,14 +51,15 @@ Partial Public Class HistoricalViewerForm
     ' FORMAT-SPECIFIC HELPERS — enforces standard compact formats
     ' ═══════════════════════════════════════════════════════════════
     Private Shared Function FmtHMS(ts As TimeSpan) As String
-        ' hh is the TimeSpan hours component (0–23), padded to two digits, and the days component
-        ' is not part of the text. A duration of 2 h 16 min 26 s formats as 02:16:26.
-        Return ts.ToString("hh\:mm\:ss") ' always 2-digit: 02:16:26
+        ' The hours are the total hours, padded to at least two digits, so any days are folded
+        ' into them. A duration of 2 h 16 min 26 s formats as 02:16:26.
+        Return $"{CLng(Math.Truncate(ts.TotalHours)):00}:{ts.Minutes:00}:{ts.Seconds:00}" ' always 2-digit: 02:16:26
     End Function
 
     Private Shared Function FmtMS(ts As TimeSpan) As String
-        ' mm is the minutes component (0–59), so any hours component does not appear in the text.
-        Return ts.ToString("mm\:ss") ' always 2-digit: 34:33
+        ' The minutes are the total minutes, padded to at least two digits, so any hours are folded
+        ' into them. A duration of 1 h 34 min 33 s formats as 94:33.
+        Return $"{CLng(Math.Truncate(ts.TotalMinutes)):00}:{ts.Seconds:00}" ' always 2-digit: 34:33
     End Function
 
     ' ═══════════════════════════════════════════════════════════════
@@ -124,8 +125,8 @@ Partial Public Class HistoricalViewerForm
     ''' Run analytics for the currently selected session and populate the Analytics tab
     ''' </summary>
     Private Sub RunAnalyticsForSelectedSession()
-        ' The Finally block restores the cursor and re-enables the button on every exit. That
-        ' includes the early Returns, some of which happen before either was changed.
+        ' The Finally block restores the cursor and re-enables both buttons on every exit. That
+        ' includes the early Returns, some of which happen before any of them was changed.
         Try
             ' TryCast gives Nothing when nothing is selected or the item is not a SessionListItem.
             ' Sessions with an id of zero or below are refused along with that case.
@@ -147,9 +148,10 @@ Partial Public Class HistoricalViewerForm
             Dim dbManager As New DatabaseManager(_databasePath)
 
             Me.Cursor = Cursors.WaitCursor
-            ' The button is disabled before DoEvents runs, so a click queued during this run
+            ' The buttons are disabled before DoEvents runs, so a click queued during this run
             ' cannot start a second calculation in the middle of this one.
             btnRunAnalytics.Enabled = False
+            btnAnalyticsReport.Enabled = False
             lblAnalyticsSessionInfo.Text = "Calculating analytics..."
             ' DoEvents lets the wait cursor and the "Calculating" text paint before the blocking
             ' queries start. Without it, the label would only change after the run ends.
@@ -211,6 +213,7 @@ Partial Public Class HistoricalViewerForm
         Finally
             Me.Cursor = Cursors.Default
             btnRunAnalytics.Enabled = True
+            btnAnalyticsReport.Enabled = True
         End Try
     End Sub
 
@@ -244,7 +247,19 @@ Partial Public Class HistoricalViewerForm
     Private Sub PopulateMetricCards(report As OvenAnalyticsReport)
         ' The panel is cleared first so that repeated runs replace the cards instead of adding to
         ' them.
+        Dim oldCards(pnlMetricCards.Controls.Count - 1) As Control
+        pnlMetricCards.Controls.CopyTo(oldCards, 0)
         pnlMetricCards.Controls.Clear()
+        For Each oldCard In oldCards
+            Dim oldFonts As New List(Of Font)
+            For Each child As Control In oldCard.Controls
+                oldFonts.Add(child.Font)
+            Next
+            oldCard.Dispose()
+            For Each oldFont In oldFonts
+                oldFont.Dispose()
+            Next
+        Next
         Dim s = report.OverallSummary
         Dim unit = report.TemperatureUnit
 
