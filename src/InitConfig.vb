@@ -69,8 +69,9 @@ Public Class InitConfig
             ' Read WELVIMEX Configuration
             If Not ReadWELVIMEXConfiguration(comPort, SetupInfoTemp, SetupEdit, configData) Then
                 ' ReadWELVIMEXConfiguration has already returned False on a failed wait or an
-                ' exception. No message is shown here, and the layout, slot and unit controls are
+                ' exception. A message is shown here, and the layout, slot and unit controls are
                 ' left as they were.
+                MessageBox.Show("Communications Error, unable to read WELVIMEX configuration")
                 Exit Sub
             End If
 
@@ -168,7 +169,7 @@ Public Class InitConfig
     ''' <summary>
     ''' Reads the 15-register part number, shows it on the form and extracts the layout character.
     ''' It also allocates the collections in configData. Returns False if the wait for the reply
-    ''' fails or anything throws, and TabPage then stops without a message.
+    ''' fails or anything throws, and TabPage then shows a message and stops.
     ''' </summary>
     Private Shared Function ReadWELVIMEXConfiguration(comPort As AxMBAXPLib.AxMbaxp, SetupInfoTemp As SetupInfo, SetupEdit As Setup, ByRef configData As WELVIMEXConfigurationData) As Boolean
         Try
@@ -1717,14 +1718,18 @@ Public Class InitConfig
     End Sub
 
     ''' <summary>
-    ''' Only row 1 is checked for a cascade label, so in layouts "A" to "C" the cascade loop in row
-    ''' 2 never gets a PV assignment from this step.
+    ''' Rows 1 and 2 are checked for a cascade label, so in layouts "A" to "C" the cascade loop in
+    ''' row 2 also gets a PV assignment from this step.
     ''' </summary>
     Private Shared Sub SetupCascadeLoopConnections(SetupEdit As Setup, ControlMain As Main1)
         Try
             ' Check for Loop 1 Cascade
             If SetupEdit.LoopLbl1.Text.Contains("Cascade") Then
                 SetupCascadeLoop(SetupEdit, ControlMain, 1)
+            End If
+            ' Check for Loop 2 Cascade
+            If SetupEdit.LoopLbl2.Text.Contains("Cascade") Then
+                SetupCascadeLoop(SetupEdit, ControlMain, 2)
             End If
         Catch ex As Exception
         End Try
@@ -1774,8 +1779,8 @@ Public Class InitConfig
         SetPVTitle(ControlMain, cascadeLoopNumber, pvNumber, cascadeText)
         ' The setpoint number in the text is the PV number chosen by SetupCascadeLoop.
         SetSPLabel(SetupEdit, cascadeLoopNumber, $"Cascade Loop is connected{vbNewLine}to SP{pvNumber} of Profile Block")
-        ' Button 1 is set directly, which matches the only caller, the check on row 1.
-        SetupEdit.LPBtn1.Text = "YES"
+        ' The button of the cascade row, row 1 or row 2, is set.
+        If cascadeLoopNumber = 2 Then SetupEdit.LPBtn2.Text = "YES" Else SetupEdit.LPBtn1.Text = "YES"
         SetControlUnitLabel(SetupEdit, cascadeLoopNumber, pvUnitsText)
         ' Unlike a connected control loop, the checkbox is left enabled.
         SetLoopCheckBox(SetupEdit, cascadeLoopNumber, True, True)
