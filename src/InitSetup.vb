@@ -76,7 +76,7 @@ Public Class InitSetup
         ' Every save in this method writes to this path, including the one after the merge below,
         ' whereas reads pass only the bare file name to GetSetupInfo.ReadFile.
         Dim file As String = Path.Combine(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings"), "SettingsWELVIMEX" & WELVIMEXNumber & ".XML")
-        ' Every failure below is swallowed and simply stops the method partway, for instance a
+        ' Every failure below is reported to the user and stops the method partway, for instance a
         ' non-numeric WELVIMEXNumber reaching CInt or a port array too short for Array.Copy. Globals
         ' set before the failure stay set, and SetupInfoTemp keeps whatever it was last assigned.
         Try
@@ -636,6 +636,7 @@ Public Class InitSetup
                 End If
             End If
         Catch e As Exception
+            MessageBox.Show("Settings Load Error: " & e.Message)
         End Try
     End Sub
 
