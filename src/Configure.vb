@@ -66,7 +66,7 @@ Public Class Configure
         Dim F4ControlCode(7) As Integer
         Dim F4Sensing(3) As Integer
         ' Receives the loop count that ConfigureUIForWELVIMEXType assigns for the layout code. It stays
-        ' 0 for codes "5" and "6" and for any code that matches no Case there.
+        ' 0 for codes "5", "6" and "A" and for any code that matches no Case there.
         Dim NumberOfLoops As Integer = 0
         Dim NetworkAddr As Integer = CInt(SetupInfoTemp.NetworkAddr)
         ' Collects one CRLF-terminated line per unrecognized slot module from
@@ -229,7 +229,7 @@ Public Class Configure
                 NumberOfLoops = 3
             Case "A"
                 ConfigureDualCascadeLoop(SetupEdit, ControlMain, SetupInfoTemp)
-                NumberOfLoops = 2
+                NumberOfLoops = 0
             Case "B"
                 ConfigureDualCascadePlusOneControl(SetupEdit, ControlMain, SetupInfoTemp)
                 NumberOfLoops = 1

@@ -50,8 +50,8 @@ Public Class MCT4InitConfig
 
             ' Establish communication with MCT4 controller
             If Not EstablishCommunication(comPort, SetupInfoTemp) Then
-                ' Reached only when EstablishCommunication caught an exception, such as a
-                ' malformed address. Returning here skips SetupControlLoopConnections entirely.
+                ' Reached when EstablishCommunication caught an exception, such as a malformed
+                ' address, or when the port is still not connected. Returning here skips SetupControlLoopConnections entirely.
                 MessageBox.Show("Communications Error, check IP subnet address, ethernet cable or re-power up MCT4")
                 Return
             End If
@@ -104,7 +104,7 @@ Public Class MCT4InitConfig
     ''' <summary>
     ''' Establishes communication with the MCT4 controller
     ''' </summary>
-    ''' <returns>True if the connection attempt completed, False if an error occurred</returns>
+    ''' <returns>True if the port is connected, False if it is not or an error occurred</returns>
     Private Shared Function EstablishCommunication(comPort As AxMBAXPLib.AxMbaxp, SetupInfoTemp As SetupInfo) As Boolean
         ' Any exception below, including a bad address string or a failing OpenConnection, becomes
         ' a False result instead of reaching TabPage.
@@ -137,8 +137,7 @@ Public Class MCT4InitConfig
                 comPort.OpenConnection()
             End If
 
-            comPort.IsConnected()
-            Return True
+            Return comPort.IsConnected()
         Catch ex As Exception
             Return False
         End Try
@@ -257,7 +256,7 @@ Public Class MCT4InitConfig
     Private Shared Sub SetupDualCascadeConfiguration(SetupEdit As MCT4Setup, ByRef configData As WELVIMEXConfigurationData)
         SetupEdit.CntrlTxBx1.Text = "PV 1 Outer"
         SetupEdit.CntrlTxBx2.Text = "PV 2 Outer"
-        configData.NumberOfLoops = 2
+        configData.NumberOfLoops = 0
         SetLoopLabels(SetupEdit, "Cascade Loop 1", "Cascade Loop 2", "", "")
         SetCascadeFlags(SetupEdit, True, True)
         SetCascadeMessage(SetupEdit, 1)
