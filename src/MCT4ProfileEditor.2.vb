@@ -5,7 +5,7 @@ Partial Public Class MCT4ProfileEditor
 
     ''' <summary>
     ''' Stages run in this order, and one that throws skips every later stage, including
-    ''' FinalizeInitialization, with nothing shown to the user.
+    ''' FinalizeInitialization, and its error message is shown to the user.
     ''' </summary>
     Private Sub MCT4ProfileEditor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
@@ -27,6 +27,7 @@ Partial Public Class MCT4ProfileEditor
             ' Final UI updates
             FinalizeInitialization()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
