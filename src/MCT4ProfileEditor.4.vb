@@ -100,8 +100,14 @@ Partial Public Class MCT4ProfileEditor
                             EventCmboBx4.Visible = True
                             EventOutLbl4.Visible = True
                             EventCmboBx5.Visible = True
+                            EventOutLbl5.Visible = True
+                            EventCmboBx6.Visible = True
+                            EventOutLbl6.Visible = True
+                            EventCmboBx7.Visible = True
                             EventOutLbl7.Visible = True
                             EventCmboBx8.Visible = True
+                            EventOutLbl8.Visible = True
+                            EventCmboBx9.Visible = True
                             EventOutLbl9.Visible = True
 
                             ' load the dropdown with the events selected in the step
@@ -163,15 +169,15 @@ Partial Public Class MCT4ProfileEditor
                             ' Set the process set points
                             If (TempProfile.Rows(RowInd)("TargetSP1").ToString() <> NoString) Then
                                 ' Stored setpoints are scaled integers. The displayed value is the
-                                ' stored value divided by InputScale*10 and shown with InputScale
+                                ' stored value divided by 10 ^ InputScale and shown with InputScale
                                 ' decimals. For example, with InputScale 1 a stored 255 shows as
                                 ' 25.5; SaveTextBxValues multiplies by the same factor, so it
                                 ' round-trips to 255.
                                 Dim tempsp As Double = TempProfile.Rows(RowInd)("TargetSP1")
-                                SP1TxBx.Text = FormatNumber(tempsp / (SetupInfoTemp.InputScale * 10), SetupInfoTemp.InputScale).ToString
+                                SP1TxBx.Text = FormatNumber(tempsp / (10 ^ SetupInfoTemp.InputScale), SetupInfoTemp.InputScale).ToString
                             End If
                             If (TempProfile.Rows(RowInd)("TargetSP2").ToString() <> NoString) Then
-                                SP2TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(RowInd)("TargetSP2")) / (SetupInfoTemp.InputScale * 10), SetupInfoTemp.InputScale).ToString
+                                SP2TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(RowInd)("TargetSP2")) / (10 ^ SetupInfoTemp.InputScale), SetupInfoTemp.InputScale).ToString
                             End If
 
                             ' Set the Ramp Units
@@ -319,7 +325,7 @@ Partial Public Class MCT4ProfileEditor
                             Exit Select
                         Catch
                         End Try
-                    ' An end step hides both control groups and reloads event outputs 1 to 6. All
+                    ' An end step hides both control groups and reloads event outputs 1 to 9. All
                     ' other group visibility is left as the previous step set it.
                     Case "End"
                         Try
@@ -346,6 +352,14 @@ Partial Public Class MCT4ProfileEditor
                             index = EventCmboBx6.FindString(str)
                             EventCmboBx6.SelectedIndex = index
                             str = TempProfile.Rows(RowInd)("EventOut7").ToString
+                            index = EventCmboBx7.FindString(str)
+                            EventCmboBx7.SelectedIndex = index
+                            str = TempProfile.Rows(RowInd)("EventOut8").ToString
+                            index = EventCmboBx8.FindString(str)
+                            EventCmboBx8.SelectedIndex = index
+                            str = TempProfile.Rows(RowInd)("EventOut9").ToString
+                            index = EventCmboBx9.FindString(str)
+                            EventCmboBx9.SelectedIndex = index
                         Catch
                         End Try
                         Exit Select
@@ -408,7 +422,7 @@ Partial Public Class MCT4ProfileEditor
 
     ''' <summary>
     ''' Converts the time, jump and setpoint text boxes to numbers and stores them in the selected
-    ''' row. Setpoints are multiplied by InputScale*10 before storing.
+    ''' row. Setpoints are multiplied by 10 ^ InputScale before storing.
     ''' </summary>
     Private Sub SaveTextBxValues(TempProfile As DataTable)
         ' Any conversion failure, such as non-numeric text in a box, jumps to the Catch and ends
@@ -453,14 +467,14 @@ Partial Public Class MCT4ProfileEditor
 
                 If SP1TxBx.Text <> NoString Then
                     ' This reverses the load scaling. For example, with InputScale 1, the text
-                    ' "25.5" becomes 25.5*10 = 255; with InputScale 2, "25.5" becomes 25.5*20 =
-                    ' 510.
-                    TempProfile.Rows(step_no)("TargetSP1") = Convert.ToDouble(SP1TxBx.Text) * (SetupInfoTemp.InputScale * 10)
+                    ' "25.5" becomes 25.5*10 = 255; with InputScale 2, "25.5" becomes 25.5*100 =
+                    ' 2550.
+                    TempProfile.Rows(step_no)("TargetSP1") = Convert.ToDouble(SP1TxBx.Text) * (10 ^ SetupInfoTemp.InputScale)
                 Else
                     SP1TxBx.Text = "0"
                 End If
                 If SP2TxBx.Text <> NoString Then
-                    TempProfile.Rows(step_no)("TargetSP2") = Convert.ToDouble(SP2TxBx.Text) * (SetupInfoTemp.InputScale * 10)
+                    TempProfile.Rows(step_no)("TargetSP2") = Convert.ToDouble(SP2TxBx.Text) * (10 ^ SetupInfoTemp.InputScale)
                 Else
                     SP2TxBx.Text = "0"
                 End If
@@ -468,23 +482,23 @@ Partial Public Class MCT4ProfileEditor
                 ' SP3 and the three final setpoints use the same scaling and empty-box rule as SP1
                 ' and SP2.
                 If SP3TxBx.Text <> NoString Then
-                    TempProfile.Rows(step_no)("TargetSP3") = Convert.ToDouble(SP3TxBx.Text) * (SetupInfoTemp.InputScale * 10)
+                    TempProfile.Rows(step_no)("TargetSP3") = Convert.ToDouble(SP3TxBx.Text) * (10 ^ SetupInfoTemp.InputScale)
                 Else
                     SP3TxBx.Text = "0"
                 End If
 
                 If FinalSPTxBx1.Text <> NoString Then
-                    TempProfile.Rows(step_no)("FinalSP1") = Convert.ToDouble(FinalSPTxBx1.Text) * (SetupInfoTemp.InputScale * 10)
+                    TempProfile.Rows(step_no)("FinalSP1") = Convert.ToDouble(FinalSPTxBx1.Text) * (10 ^ SetupInfoTemp.InputScale)
                 Else
                     FinalSPTxBx1.Text = "0"
                 End If
                 If FinalSPTxBx2.Text <> NoString Then
-                    TempProfile.Rows(step_no)("FinalSP2") = Convert.ToDouble(FinalSPTxBx2.Text) * (SetupInfoTemp.InputScale * 10)
+                    TempProfile.Rows(step_no)("FinalSP2") = Convert.ToDouble(FinalSPTxBx2.Text) * (10 ^ SetupInfoTemp.InputScale)
                 Else
                     FinalSPTxBx2.Text = "0"
                 End If
                 If FinalSPTxBx3.Text <> NoString Then
-                    TempProfile.Rows(step_no)("FinalSP3") = Convert.ToDouble(FinalSPTxBx3.Text) * (SetupInfoTemp.InputScale * 10)
+                    TempProfile.Rows(step_no)("FinalSP3") = Convert.ToDouble(FinalSPTxBx3.Text) * (10 ^ SetupInfoTemp.InputScale)
                 Else
                     FinalSPTxBx3.Text = "0"
                 End If

@@ -260,7 +260,7 @@ Partial Public Class MCT4ProfileEditor
     End Sub
 
     ''' <summary>
-    ''' Stores setpoint 2 in controller units by multiplying the entry by InputScale times 10; a
+    ''' Stores setpoint 2 in controller units by multiplying the entry by 10 ^ InputScale; a
     ''' non-numeric entry shows a message and the row is unchanged.
     ''' </summary>
     Private Sub SP2TxBx_TextChanged(sender As Object, e As EventArgs) Handles SP2TxBx.TextChanged
@@ -274,7 +274,7 @@ Partial Public Class MCT4ProfileEditor
                         If Double.TryParse(SP2TxBx.Text, value) = True Then
                             ' For example, with an InputScale of 1 an entry of 25.5 is stored as
                             ' 255.
-                            TempProfile.Rows(index)("TargetSP2") = value * (SetupInfoTemp.InputScale * 10)
+                            TempProfile.Rows(index)("TargetSP2") = value * (10 ^ SetupInfoTemp.InputScale)
                         Else
                             MessageBox.Show("Not a valid number")
                         End If

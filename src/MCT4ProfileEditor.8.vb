@@ -216,9 +216,9 @@ Partial Public Class MCT4ProfileEditor
                         Dim TempSP1 As Double
                         If Double.TryParse(FinalSPTxBx1.Text, TempSP1) And FinalSPTxBx1.Text <> NoString Then
 
-                            ' The entered value is stored scaled by InputScale × 10. For example,
+                            ' The entered value is stored scaled by 10 ^ InputScale. For example,
                             ' with InputScale 1, an entry of 25.5 is stored as 255.
-                            TempProfile.Rows(SelectedRow).Item("FinalSP1") = TempSP1 * (SetupInfoTemp.InputScale * 10)
+                            TempProfile.Rows(SelectedRow).Item("FinalSP1") = TempSP1 * (10 ^ SetupInfoTemp.InputScale)
                         Else
                             MessageBox.Show("Not a valid number")
                         End If
@@ -243,7 +243,7 @@ Partial Public Class MCT4ProfileEditor
                         Dim TempSP2 As Double
                         If Double.TryParse(FinalSPTxBx2.Text, TempSP2) And FinalSPTxBx2.Text <> NoString Then
 
-                            TempProfile.Rows(SelectedRow).Item("FinalSP2") = TempSP2 * (SetupInfoTemp.InputScale * 10)
+                            TempProfile.Rows(SelectedRow).Item("FinalSP2") = TempSP2 * (10 ^ SetupInfoTemp.InputScale)
                         Else
                             MessageBox.Show("Not a valid number")
                         End If
@@ -267,7 +267,7 @@ Partial Public Class MCT4ProfileEditor
                         Dim TempSP3 As Double
                         If Double.TryParse(FinalSPTxBx3.Text, TempSP3) And FinalSPTxBx3.Text <> NoString Then
 
-                            TempProfile.Rows(SelectedRow).Item("FinalSP3") = TempSP3 * (SetupInfoTemp.InputScale * 10)
+                            TempProfile.Rows(SelectedRow).Item("FinalSP3") = TempSP3 * (10 ^ SetupInfoTemp.InputScale)
                         Else
                             MessageBox.Show("Not a valid number")
                         End If
@@ -280,7 +280,7 @@ Partial Public Class MCT4ProfileEditor
     End Sub
 
     ''' <summary>
-    ''' Stores the loop 3 target setpoint in the selected step, using the same InputScale × 10
+    ''' Stores the loop 3 target setpoint in the selected step, using the same 10 ^ InputScale
     ''' scaling as the final setpoints. The branch below can write 0 for empty text.
     ''' </summary>
     Private Sub SP3TxBx_TextChanged(sender As Object, e As EventArgs) Handles SP3TxBx.TextChanged
@@ -297,7 +297,7 @@ Partial Public Class MCT4ProfileEditor
                         Dim TempSP3 As Double
                         If Double.TryParse(SP3TxBx.Text, TempSP3) Then
 
-                            TempProfile.Rows(SelectedRow).Item("TargetSP3") = TempSP3 * (SetupInfoTemp.InputScale * 10)
+                            TempProfile.Rows(SelectedRow).Item("TargetSP3") = TempSP3 * (10 ^ SetupInfoTemp.InputScale)
                         Else
                             MessageBox.Show("Not a valid number")
                         End If
@@ -356,7 +356,7 @@ Partial Public Class MCT4ProfileEditor
     End Sub
 
     ''' <summary>
-    ''' Stores the loop 1 target setpoint of the selected step, scaled by InputScale × 10 like the
+    ''' Stores the loop 1 target setpoint of the selected step, scaled by 10 ^ InputScale like the
     ''' other setpoints.
     ''' </summary>
     Private Sub SP1TxBx_Validated(sender As Object, e As EventArgs) Handles SP1TxBx.Validated
@@ -372,7 +372,7 @@ Partial Public Class MCT4ProfileEditor
                         Dim TempSP1 As Double
                         If Double.TryParse(SP1TxBx.Text, TempSP1) And SP1TxBx.Text <> NoString Then
 
-                            TempProfile.Rows(SelectedRow).Item("TargetSP1") = TempSP1 * (SetupInfoTemp.InputScale * 10)
+                            TempProfile.Rows(SelectedRow).Item("TargetSP1") = TempSP1 * (10 ^ SetupInfoTemp.InputScale)
                         Else
                             MessageBox.Show("Not a valid number")
                         End If
