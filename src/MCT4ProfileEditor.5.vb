@@ -4,11 +4,13 @@ Partial Public Class MCT4ProfileEditor
     ''' <summary>
     ''' Imports a profile XML into TempProfile and rebuilds StepLstBx from its StepType column, one
     ''' list item per row, so that list index and row index stay aligned for the other handlers. Any
-    ''' exception, such as an unreadable file, is swallowed by the empty Catch and leaves the form
-    ''' as far as the import got.
+    ''' exception, such as an unreadable file, is reported, and the previous profile and import flag
+    ''' are put back.
     ''' </summary>
     Private Sub ImportBtn_Click(sender As Object, e As EventArgs) Handles ImportBtn.Click
         If IsLoaded = False Then Return
+        Dim previousProfile As DataTable = Nothing
+        Dim previousImportFlag As Boolean = ImportFileFlag
         Try
             'read xml file to fill editor
             OpenFD.Title = "Open MCT4 Profile File"
@@ -20,13 +22,14 @@ Partial Public Class MCT4ProfileEditor
             Else
                 Dim fname As String = OpenFD.FileName
 
-                ' Set before anything is read, so it stays True even when the read below throws
-                ' and the Catch ends the import.
+                ' Set before anything is read; the Catch puts back the earlier value if the
+                ' import fails.
                 ImportFileFlag = True
 
                 ' Clear empties the table TempProfile held until now; the next line replaces the
                 ' reference with GetProfile.Copy, and the XML rows are read into that table, whose
                 ' columns give ReadXml a schema.
+                previousProfile = TempProfile.Copy
                 TempProfile.Clear()
                 TempProfile = GetProfile.Copy
                 ' The table name is set to ProfileDataTable so that the file's row elements match
@@ -39,7 +42,7 @@ Partial Public Class MCT4ProfileEditor
                     ' A trailing row with no StepType is dropped. With Or, both tests always run.
                     ' On a file with no rows, Count - 1 is -1, so reading that row throws into the
                     ' Catch.
-                    TempProfile.Rows(TempProfile.Rows.Count - 1).Delete()
+                    TempProfile.Rows.RemoveAt(TempProfile.Rows.Count - 1)
                 End If
 
                 ' The profile name is taken from the first row only.
@@ -71,7 +74,12 @@ Partial Public Class MCT4ProfileEditor
                 ' completed import ends with EditProfileFlag False.
                 EditProfileFlag = False
             End If
-        Catch
+        Catch ex As Exception
+            If previousProfile IsNot Nothing Then
+                TempProfile = previousProfile
+            End If
+            ImportFileFlag = previousImportFlag
+            MessageBox.Show("Profile import failed: " & ex.Message)
         End Try
     End Sub
 
@@ -249,9 +257,9 @@ Partial Public Class MCT4ProfileEditor
                             EventOutLbl9.Visible = False
                         End If
 
-                        ' The whole event group is hidden only when outputs 1 to 6 are all
-                        ' something other than "Used"; outputs 7 to 9 take no part in this test.
-                        If SetupInfoTemp.OutButton1 <> "Used" And SetupInfoTemp.OutButton2 <> "Used" And SetupInfoTemp.OutButton3 <> "Used" And SetupInfoTemp.OutButton4 <> "Used" And SetupInfoTemp.OutButton5 <> "Used" And SetupInfoTemp.OutButton6 <> "Used" Then
+                        ' The whole event group is hidden only when outputs 1 to 9 are all
+                        ' something other than "Used".
+                        If SetupInfoTemp.OutButton1 <> "Used" And SetupInfoTemp.OutButton2 <> "Used" And SetupInfoTemp.OutButton3 <> "Used" And SetupInfoTemp.OutButton4 <> "Used" And SetupInfoTemp.OutButton5 <> "Used" And SetupInfoTemp.OutButton6 <> "Used" And SetupInfoTemp.OutButton7 <> "Used" And SetupInfoTemp.OutButton8 <> "Used" And SetupInfoTemp.OutButton9 <> "Used" Then
                             EventOutGrpBx.Visible = False
                         Else
                             EventOutGrpBx.Visible = True
@@ -363,7 +371,7 @@ Partial Public Class MCT4ProfileEditor
                             EventOutLbl9.Visible = False
                         End If
 
-                        If SetupInfoTemp.OutButton1 <> "Used" And SetupInfoTemp.OutButton2 <> "Used" And SetupInfoTemp.OutButton3 <> "Used" And SetupInfoTemp.OutButton4 <> "Used" And SetupInfoTemp.OutButton5 <> "Used" And SetupInfoTemp.OutButton6 <> "Used" Then
+                        If SetupInfoTemp.OutButton1 <> "Used" And SetupInfoTemp.OutButton2 <> "Used" And SetupInfoTemp.OutButton3 <> "Used" And SetupInfoTemp.OutButton4 <> "Used" And SetupInfoTemp.OutButton5 <> "Used" And SetupInfoTemp.OutButton6 <> "Used" And SetupInfoTemp.OutButton7 <> "Used" And SetupInfoTemp.OutButton8 <> "Used" And SetupInfoTemp.OutButton9 <> "Used" Then
                             EventOutGrpBx.Visible = False
                         Else
                             EventOutGrpBx.Visible = True
@@ -472,9 +480,9 @@ Partial Public Class MCT4ProfileEditor
                 ' exception ends the handler in the Catch.
                 StepLstBx.Items.Add(StepTypeCmboBx.SelectedItem)
 
-                ' With an empty list no row is added, so the new list item has no matching row in
-                ' TempProfile.
-                If StepLstBx.SelectedIndex <> -1 Then
+                ' A row is added only when the table has fewer rows than the list, so each list
+                ' item keeps a matching row in TempProfile.
+                If TempProfile.Rows.Count < StepLstBx.Items.Count Then
                     TempProfile.Rows.Add(nr)
                 End If
             Else
@@ -521,9 +529,9 @@ Partial Public Class MCT4ProfileEditor
     Private Sub InsertBeforeBtn_Click(sender As Object, e As EventArgs) Handles InsertBeforeBtn.Click
         Try
             If IsLoaded = False Then Return
-            ' The insert is refused when the list has one step or none, or when the first step is
-            ' selected; the message below is shown instead.
-            If (StepLstBx.Items.Count > 1 And StepLstBx.SelectedIndex <> 0) Then
+            ' The insert is refused when the list has one step or none, or when no step or the
+            ' first step is selected; the message below is shown instead.
+            If (StepLstBx.Items.Count > 1 And StepLstBx.SelectedIndex > 0) Then
                 Dim nr As DataRow = TempProfile.NewRow
                 ' Row and item go to the same index, and the item insert pushes the selected step
                 ' down one place. With step 2 selected, the old step moves to 3, and subtracting
