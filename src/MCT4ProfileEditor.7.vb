@@ -12,6 +12,9 @@ Partial Public Class MCT4ProfileEditor
 
     Private Sub ExcelExportBtn_Click(sender As Object, e As EventArgs) Handles ExcelExportBtn.Click
 
+        Dim ExcelApp As Excel.Application = Nothing
+        Dim XlBook As Excel.Workbook = Nothing
+        Dim XlSheet As Excel.Worksheet = Nothing
         Try
 
 
@@ -23,9 +26,9 @@ Partial Public Class MCT4ProfileEditor
             Dim ProfileName As String = " "
             ' Excel is started before the save dialog opens, so a cancelled dialog has to close
             ' the empty workbook and quit Excel, as done just below.
-            Dim ExcelApp = New Excel.Application
-            Dim XlBook As Excel.Workbook = ExcelApp.Workbooks.Add
-            Dim XlSheet As Excel.Worksheet = XlBook.Sheets.Item(1) ' Use first sheet
+            ExcelApp = New Excel.Application
+            XlBook = ExcelApp.Workbooks.Add
+            XlSheet = XlBook.Sheets.Item(1) ' Use first sheet
             SaveFD.OverwritePrompt = True
             Dim FileNameExcel As String
             FileNameExcel = ""
@@ -54,7 +57,7 @@ Partial Public Class MCT4ProfileEditor
             ProfileName = TempProftable.Rows(0).Item("ProfileName").ToString
             ' Each of the listed characters becomes an underscore so the name can be used in the
             ' sheet name. For example, "Soak/Test:1" becomes "Soak_Test_1".
-            Dim SafeName As String = Regex.Replace(ProfileName, "[\/\:\*\?\[\]\<\>\|]", "_")
+            Dim SafeName As String = Regex.Replace(ProfileName, "[\\\/\:\*\?\[\]\<\>\|]", "_")
 
             'Get number of columns on the table and insert the Step Number as the first column
             TempProftable.Columns.Add("Step Number")
@@ -258,10 +261,11 @@ Partial Public Class MCT4ProfileEditor
                 Next
             Next
 
-            ' The title goes in cell D1. The sheet name uses the sanitized name, but the title
-            ' keeps the profile name unchanged.
+            ' The title goes in cell D1. The sheet name uses the sanitized name, cut to 23
+            ' characters so that with "Profile_" it stays within Excel's 31; the title keeps the
+            ' profile name unchanged.
             XlSheet.Cells(1, 4) = ProfileName & " Profile Table"
-            XlSheet.Name = "Profile_" & SafeName
+            XlSheet.Name = "Profile_" & If(SafeName.Length > 23, SafeName.Substring(0, 23), SafeName)
 
             ' Format title
             Dim TitleRange As Excel.Range = XlSheet.Cells(1, 4)
@@ -286,15 +290,25 @@ Partial Public Class MCT4ProfileEditor
             End If
 
             ' Closing the workbook and quitting Excel come before the COM references are released.
-            ' The sheet, then the book, then the application are released so the Excel process is
-            ' not held open.
+            ' The sheet, then the book, then the application are released in the Finally below, on
+            ' every path, so the Excel process is not held open.
             XlBook.Close()
             ExcelApp.Quit()
-            Runtime.InteropServices.Marshal.ReleaseComObject(XlSheet)
-            Runtime.InteropServices.Marshal.ReleaseComObject(XlBook)
-            Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
 
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Excel export failed: " & ex.Message, "Excel Export", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Try
+                If XlBook IsNot Nothing Then XlBook.Close(False)
+                If ExcelApp IsNot Nothing Then ExcelApp.Quit()
+            Catch
+            End Try
+        Finally
+            Try
+                If XlSheet IsNot Nothing Then Runtime.InteropServices.Marshal.ReleaseComObject(XlSheet)
+                If XlBook IsNot Nothing Then Runtime.InteropServices.Marshal.ReleaseComObject(XlBook)
+                If ExcelApp IsNot Nothing Then Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
+            Catch
+            End Try
         End Try
     End Sub
 

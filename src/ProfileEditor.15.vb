@@ -72,9 +72,9 @@ Partial Public Class ProfileEditor
             ' The title and sheet name come from the first row's ProfileName, so this line throws
             ' on a table with no rows, and the empty Catch then ends the export.
             profName = dt.Rows(0)("ProfileName").ToString()
-            ' Replaces each of / : * ? [ ] < > | with an underscore, so "Heat/Cool" becomes the
+            ' Replaces each of \ / : * ? [ ] < > | with an underscore, so "Heat/Cool" becomes the
             ' sheet name "Profile_Heat_Cool".
-            Dim sanitizedName As String = Regex.Replace(profName, "[\/\:\*\?\[\]\<\>\|]", "_")
+            Dim sanitizedName As String = Regex.Replace(profName, "[\\\/\:\*\?\[\]\<\>\|]", "_")
 
 
             ' Added without a type, so this is a String column, and the step numbers written below
@@ -295,7 +295,7 @@ Partial Public Class ProfileEditor
             Next
             ' Puts the title in cell D1, for example "Soak Test Profile Table".
             worksheet.Cells(1, 4) = profName + " Profile Table"
-            worksheet.Name = "Profile_" & sanitizedName
+            worksheet.Name = "Profile_" & If(sanitizedName.Length > 23, sanitizedName.Substring(0, 23), sanitizedName)
             With worksheet.Cells(1, 4)
                 .Font.Name = "Arial"
                 .Font.Size = 16
