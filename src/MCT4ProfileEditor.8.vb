@@ -19,11 +19,9 @@ Partial Public Class MCT4ProfileEditor
                 Dim SelectedRow As Integer = StepLstBx.SelectedIndex
 
                 ' The unit goes into row 0 and also into the selected step's row. With no step
-                ' selected the index is -1, so the second write throws after row 0 is already set.
-                ' The catch swallows it, and the unit indices and visibility below are then left
-                ' unchanged.
+                ' selected the index is -1, so only row 0 is written.
                 TempProfile.Rows(0).Item("RampUnits") = RampUnitCmBx.SelectedItem
-                TempProfile.Rows(SelectedRow).Item("RampUnits") = RampUnitCmBx.SelectedItem
+                If SelectedRow <> -1 Then TempProfile.Rows(SelectedRow).Item("RampUnits") = RampUnitCmBx.SelectedItem
 
                 ControlMain.MCT4RampUnit = RampUnitCmBx.SelectedIndex
                 SetupInfoTemp.MCT4RampUnit = RampUnitCmBx.SelectedIndex
@@ -327,9 +325,8 @@ Partial Public Class MCT4ProfileEditor
             Try
                 Dim SelectedRow As Integer = StepLstBx.SelectedIndex
                 TempProfile.Rows(0).Item("DwellUnits") = DwellUnitCmBx.SelectedItem
-                ' With no step selected the index is -1, so this write throws after row 0 is set.
-                ' The catch swallows it, and the visibility changes below are skipped.
-                TempProfile.Rows(SelectedRow).Item("DwellUnits") = DwellUnitCmBx.SelectedItem
+                ' With no step selected the index is -1, so only row 0 is written.
+                If SelectedRow <> -1 Then TempProfile.Rows(SelectedRow).Item("DwellUnits") = DwellUnitCmBx.SelectedItem
 
                 If DwellUnitCmBx.SelectedIndex = 0 And StepTypeCmboBx.SelectedItem = "Soak" Then
                     HourTxBx.Visible = True
@@ -420,8 +417,8 @@ Partial Public Class MCT4ProfileEditor
                     SaveCmboBxValues(TempProfile)
                     SaveTextBxValues(TempProfile)
 
-                    ' Paired with UpdateEnable(180S) further down. That call sits inside the same
-                    ' Try, so it runs only when the download code finishes without throwing.
+                    ' Paired with UpdateEnable(180S) in the Finally below, which runs whether or
+                    ' not the download code throws.
                     ComPort.UpdateDisable(180S)
                     TempProfile.TableName = "ProfileDataTable"
                     ' The profile name is kept on the first row only.
@@ -444,11 +441,12 @@ Partial Public Class MCT4ProfileEditor
                         MessageBox.Show("Failed to send program to controller", "Error")
 
                     End If
-                    ComPort.UpdateEnable(180S)
                 Catch ex As Exception
                     StatusLabel.ForeColor = Color.Red
                     StatusLabel.Text = "Download failed - " & ex.Message
                     MessageBox.Show($"Error: {ex.Message}", "Error")
+                Finally
+                    ComPort.UpdateEnable(180S)
                 End Try
             End If
         Finally
