@@ -69,9 +69,9 @@ Public Class MCT4Set
         ControlMain.SPBtn3.Visible = False
         ControlMain.SPValue4.Visible = False
         ControlMain.SPLbl4.Visible = False
-        ControlMain.SP1Value.Visible = False
-        ControlMain.SPLabel1.Visible = False
-        ControlMain.SPBtn1.Visible = False
+        ControlMain.SP4Value.Visible = False
+        ControlMain.SPLabel4.Visible = False
+        ControlMain.SPBtn4.Visible = False
         ' Heat power rows are hidden here, and each case shows them again for its own loops. The
         ' cool power rows that follow are not made visible again anywhere in this method.
         ControlMain.PIDHeatLbl1.Visible = False
@@ -317,6 +317,7 @@ Public Class MCT4Set
                     ' In this layout the zone's name goes on the inner checkbox while the outer
                     ' one stays hidden. The group caption is the fixed text "Control Loop 1"
                     ' rather than the zone name.
+                    DataLogSetup.ZoneInnerCkBx1.Visible = True
                     DataLogSetup.ZoneInnerCkBx1.Text = SetupInfoTemp.ZoneName1
                     DataLogSetup.ControlGrpBx1.Text = "Control Loop 1"
                     DataLogSetup.InputChkBx1.Visible = False
@@ -373,9 +374,9 @@ Public Class MCT4Set
                 ControlMain.SPLbl1.Text = SetupInfoTemp.ZoneName1 & " " & "Target SP"
                 ControlMain.CurSPLbl1.Text = SetupInfoTemp.ZoneName1 & " " & "Current SP"
                 ControlMain.PIDHeatLbl1.Text = SetupInfoTemp.ZoneName1 & " " & "Power"
-                ' The main screen's inner-loop caption takes ZoneName2. The control form's monitor
-                ' label and the data-log inner checkbox take CASInnerName1 instead.
-                ControlMain.CascadeInner1.Text = SetupInfoTemp.ZoneName2
+                ' The main screen's inner-loop caption, the control form's monitor label and the
+                ' data-log inner checkbox all take CASInnerName1.
+                ControlMain.CascadeInner1.Text = SetupInfoTemp.CASInnerName1
                 DataLogSetup.ControlGrpBx1.Text = SetupInfoTemp.ZoneName1
                 DataLogSetup.ControlGrpBx1.Visible = True
                 DataLogSetup.ZoneOuterCkBx1.Visible = True
@@ -525,6 +526,7 @@ Public Class MCT4Set
 
                     DataLogSetup.ZoneOuterCkBx1.Visible = False
 
+                    DataLogSetup.ZoneInnerCkBx1.Visible = True
                     DataLogSetup.ZoneInnerCkBx1.Text = SetupInfoTemp.ZoneName1
                     DataLogSetup.ControlGrpBx1.Text = "Control Loop 1"
                     DataLogSetup.InputChkBx1.Visible = False
@@ -564,9 +566,8 @@ Public Class MCT4Set
                 ControlMain.ZoneValue3.Visible = False
                 ControlMain.Zone3Lbl.Visible = False
 
-                ' Here the inner loop name CASInnerName2 goes into Monitor2's Text, and
-                ' MonitorLbl2 keeps its existing caption.
-                Control1.Monitor2.Text = SetupInfoTemp.CASInnerName2
+                ' Here the inner loop name CASInnerName2 becomes MonitorLbl2's caption.
+                Control1.MonitorLbl2.Text = SetupInfoTemp.CASInnerName2
                 Control1.MonitorLbl2.Visible = True
                 Control1.Monitor2.Visible = True
 
@@ -805,13 +806,14 @@ Public Class MCT4Set
             ControlMain.AlarmLbl8.Text = SetupInfoTemp.AlarmName8
         End If
 
-        ' This method only ever turns AlarmPanel on. With AlarmUsed3 alone set, row 3 and the
-        ' panel show; with no alarm used, the panel keeps the visibility it had before the call.
+        ' AlarmPanel follows the alarm flags. With AlarmUsed3 alone set, row 3 and the
+        ' panel show; with no alarm used, the panel is hidden.
         If SetupInfoTemp.AlarmUsed1 = True Or SetupInfoTemp.AlarmUsed2 = True Or SetupInfoTemp.AlarmUsed3 = True Or SetupInfoTemp.AlarmUsed4 = True Or SetupInfoTemp.AlarmUsed5 = True Or SetupInfoTemp.AlarmUsed6 = True Or SetupInfoTemp.AlarmUsed7 = True _
 Or SetupInfoTemp.AlarmUsed8 = True Then
 
             ControlMain.AlarmPanel.Visible = True
-
+        Else
+            ControlMain.AlarmPanel.Visible = False
         End If
 
         'End alarm visible section
