@@ -9,7 +9,7 @@ Partial Public Class MCT4Setup
 
     ''' <summary>
     ''' Each step has its own Try block, so a failure shows a message box and the later steps still
-    ''' run; an exception outside those blocks is caught at the end with nothing shown.
+    ''' run; an exception outside those blocks is caught at the end and shown in a message box.
     ''' </summary>
     Protected Overridable Sub Button1_Click_3(sender As Object, e As EventArgs) Handles ExitButton.Click
         Dim SetupName As String = ""
@@ -418,6 +418,7 @@ Partial Public Class MCT4Setup
             End If
             Me.Close()
         Catch ex As Exception
+            MessageBox.Show(ReadException(ex) & "Setup Save Error")
         End Try
     End Sub
 
