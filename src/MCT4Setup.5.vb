@@ -551,7 +551,7 @@ Partial Public Class MCT4Setup
         WriteToLog("=== Starting Ping Test ===")
         WriteToLog($"Attempting to ping IP: {ipAddress}")
         Try
-            Dim ping As New Ping()
+            Using ping As New Ping()
             Dim reply As PingReply = ping.Send(ipAddress)
 
             WriteToLog($"Ping Status: {reply.Status}")
@@ -564,6 +564,7 @@ Partial Public Class MCT4Setup
                 WriteToLog($"Ping failed with status: {reply.Status}")
                 Return False
             End If
+            End Using
         Catch ex As Exception
             WriteToLog($"Ping error: {ex.Message}")
             Return False
