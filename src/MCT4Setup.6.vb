@@ -183,9 +183,11 @@ Partial Public Class MCT4Setup
             ' Passing "Ethernet Port" means HandleSuccessfulConnection skips
             ' StoreSetupInfo.SaveValues, which runs only for "Serial Port".
             HandleSuccessfulConnection(ComPort, SetupInfoTemp, "Ethernet Port")
-            ' Runs after the modal success or error box from ShowSuccessMessage closes, and still
-            ' runs if that step reported a failed GetResult.
-            UpdateIPAddressDisplay(IPAddress1)
+            ' Runs after the modal success box from ShowSuccessMessage closes, and only when the
+            ' connection was confirmed: GetResult(0) is 0, as ShowSuccessMessage requires.
+            If ComPort.GetResult(0) = 0 Then
+                UpdateIPAddressDisplay(IPAddress1)
+            End If
 
         Catch ex As Exception
             WriteToLog($"=== Ethernet Connection Error ===")
@@ -382,11 +384,17 @@ Partial Public Class MCT4Setup
 
     ''' <summary>
     ''' Updates the status display, unlocks the tabs, saves the setup only for a serial link, and
-    ''' then shows the confirmation. The confirmation step can still route to HandleConnectionError
-    ''' if GetResult(0) is not zero.
+    ''' then shows the confirmation. A nonzero GetResult(0) routes to HandleConnectionError before
+    ''' any of these steps run.
     ''' </summary>
     Private Sub HandleSuccessfulConnection(ByVal ComPort As AxMBAXPLib.AxMbaxp, ByVal SetupInfoTemp As SetupInfo, ByVal connectionType As String)
         WriteToLog(String.Format("Connection successful via {0}", connectionType))
+
+        Dim ConResults As Integer = ComPort.GetResult(0)
+        If ConResults <> 0 Then
+            HandleConnectionError(Nothing, "Connection verification failed", ConResults)
+            Return
+        End If
 
         UpdateUIForSuccessfulConnection(connectionType)
         EnableSetupTabs()
