@@ -347,9 +347,9 @@ Partial Public Class MCT4Setup
             Case 3 'Ratio Loop
 
 
-                ' All three rows are shown unconditionally. If the limit box is still checked from
-                ' an earlier type, row 3 is overwritten with a loop name and the limit has no row
-                ' on screen.
+                ' All three rows are shown unconditionally. A limit box still checked from an
+                ' earlier type is cleared first, as row 3 is taken by a loop name.
+                LimitCkBx.Checked = False
                 CntrlTxBx1.Visible = True
                 CntrlTxBx2.Visible = True
                 CntrlTxBx3.Visible = True
@@ -382,6 +382,7 @@ Partial Public Class MCT4Setup
             ' "Loop 2" and "Loop 3", the same naming pattern as the parallel case extended to a
             ' third row.
             Case 4 'Cascaded with 1 feedback
+                LimitCkBx.Checked = False
 
                 CntrlTxBx1.Visible = True
                 CntrlTxBx2.Visible = True
@@ -420,8 +421,8 @@ Partial Public Class MCT4Setup
 
     ''' <summary>
     ''' Keeps SetupInfoTemp.MCTLimit in step with the box, then redraws the loop rows for the
-    ''' current control type. Only the text boxes are given new texts here; the loop labels keep the
-    ''' texts the control-type handler last set.
+    ''' current control type. The limit row also gets its label text "Limit" here; the other loop
+    ''' labels keep the texts the control-type handler last set.
     ''' </summary>
     Private Sub LimitCkBx_CheckedChanged(sender As Object, e As EventArgs) Handles LimitCkBx.CheckedChanged
 
@@ -446,6 +447,7 @@ Partial Public Class MCT4Setup
 
                     CntrlTxBx1.Text = "Loop 1"
                     CntrlTxBx2.Text = "Limit"
+                    LoopLbl2.Text = "Limit"
 
                 ' With two loops in rows 1 and 2, the limit goes to row 3, and all three rows are
                 ' made visible.
@@ -463,6 +465,7 @@ Partial Public Class MCT4Setup
                     CntrlTxBx1.Text = "Cascade Primary Loop"
                     CntrlTxBx2.Text = "Cascade Secondary Loop"
                     CntrlTxBx3.Text = "Limit"
+                    LoopLbl3.Text = "Limit"
                 Case 2 'Parallel Loop
                     CntrlTxBx1.Visible = True
                     CntrlTxBx2.Visible = True
@@ -477,6 +480,7 @@ Partial Public Class MCT4Setup
                     CntrlTxBx1.Text = "Loop 1"
                     CntrlTxBx2.Text = "Loop 2"
                     CntrlTxBx3.Text = "Limit"
+                    LoopLbl3.Text = "Limit"
                 ' Clearing Checked inside its own CheckedChanged handler raises the event again.
                 ' That second pass takes the Else branch and sets MCTLimit to False. Net result
                 ' for types 3 and 4: the box ends unchecked and the flag ends False, after one
@@ -491,10 +495,10 @@ Partial Public Class MCT4Setup
                     LimitCkBx.Checked = False
             End Select
         Else
-            ' Unchecking only clears the flag. Rows that were shown for the limit stay visible,
-            ' with "Limit" still in them, until the control type is chosen again and its layout is
-            ' re-applied.
+            ' Unchecking clears the flag and re-applies the current control type's layout, which
+            ' hides the rows that were shown for the limit.
             SetupInfoTemp.MCTLimit = False
+            CtrlTypeCmBx_SelectedIndexChanged(CtrlTypeCmBx, EventArgs.Empty)
         End If
 
     End Sub
