@@ -214,8 +214,8 @@ Partial Public Class Main1
         Public Property LogHighAlarmFlag As Boolean = False
         Public Property LogLowAlarmFlag As Boolean = False
         ''' <summary>
-        ''' Suppresses only the beep. Both check methods reset it on any call where their own limit
-        ''' is not crossed.
+        ''' Suppresses only the beep. A check method resets it on a call where its own limit is not
+        ''' crossed and the other side's log flag is not raised.
         ''' </summary>
         Public Property AlarmSilenced As Boolean = False
 
@@ -262,7 +262,7 @@ Partial Public Class Main1
 
             Else
                 ' Process value within normal range
-                state.AlarmSilenced = False ' Reset silence when alarm condition clears
+                If Not state.LogLowAlarmFlag Then state.AlarmSilenced = False ' Reset silence when alarm condition clears
                 ' Indicators are reset only after ClearZoneAlarm has set the flag and the value is
                 ' back in range. A clear requested while the value is still high is discarded by
                 ' the next in-alarm call.
@@ -321,7 +321,7 @@ Partial Public Class Main1
 
             Else
                 ' Process value within normal range
-                state.AlarmSilenced = False ' Reset silence when alarm condition clears
+                If Not state.LogHighAlarmFlag Then state.AlarmSilenced = False ' Reset silence when alarm condition clears
                 ' Same one-shot clear as the high path, driven by LowAlarmClearFlag. It shares the
                 ' red box and graphic with the high path, so clearing low also resets visuals the
                 ' high path set.
@@ -438,7 +438,7 @@ Partial Public Class Main1
     Public Sub SilenceZoneAlarm(zoneNumber As Integer)
         If zoneNumber >= 1 AndAlso zoneNumber <= 6 AndAlso _zoneAlarmStates(zoneNumber) IsNot Nothing Then
             ' Only the beep is muted. It stays muted until a check call finds that zone's value
-            ' inside the limit it tests.
+            ' inside the limit it tests while the other side's log flag is not raised.
             _zoneAlarmStates(zoneNumber).AlarmSilenced = True
             SyncLegacyFlagsFromAlarmStates()
         End If
