@@ -204,7 +204,8 @@ Private Sub ExecuteProfileStop()
                 DataLogOffPxBx.Visible = True
                 DataLogPxBx.Visible = False
             End If
-         Catch
+         Catch logEx As Exception
+            MessageBox.Show("Error ending data logging: " & logEx.Message)
         End Try
     Catch ex As Exception
         ' Only a failure outside the inner Try produces this message. The controller stop is still
