@@ -32,8 +32,8 @@ Partial Public Class Main1
     ''' <summary>
     ''' Builds the screen in a fixed order: settings load, data structures, logging, the
     ''' device-specific layout, the overview-grid status, scaling, layout and theme. Any exception
-    ''' skips every later step without a message, so a failure in the middle leaves the grid, theme
-    ''' and timers unset.
+    ''' skips every later step and is shown in a message, so a failure in the middle leaves the grid,
+    ''' theme and timers unset.
     ''' </summary>
     Private Sub Main1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
@@ -325,7 +325,7 @@ Partial Public Class Main1
             SetupInfoTemp.AlarmUsed1 = "True"
             Alarms58MenuItem.Visible = True
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show("Main1 failed to load: " & ex.Message, "Load Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
 
     End Sub
