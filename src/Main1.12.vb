@@ -289,7 +289,7 @@ Partial Public Class Main1
                 SetupGraph = ISetupGraph10
                 SetupGraph.Text = "Setup Graph 10"
             Case 11
-                SetupGraph = ISetupGraph1
+                SetupGraph = ISetupGraph11
                 SetupGraph.Text = "Setup Graph 11"
             Case 12
                 SetupGraph = ISetupGraph12
