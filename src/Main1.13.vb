@@ -59,11 +59,12 @@ Partial Public Class Main1
     End Sub
 
     Private Sub ReadWELVIMEXAlarmNames()
-        ' Any exception from the alarm-name read is swallowed. ReadControllerProfiles therefore
-        ' still sets ProfileStepNumber to 0 afterwards.
+        ' Any exception from the alarm-name read sets CommError and is not rethrown.
+        ' ReadControllerProfiles therefore still sets ProfileStepNumber to 0 afterwards.
         Try
             AlarmNames.ReadAll(ComPort, SetupInfoTemp, Me)
         Catch ex As Exception
+            CommError = True
         End Try
     End Sub
 
@@ -235,6 +236,8 @@ Partial Public Class Main1
     Private Sub ConfigureCurrentProfile()
         ' Dispatch by channel number: 1 to 3 go to F4, 10 to PM, and 0 to WELVIMEX. Every other value
         ' falls to the MCT4 handler.
+        SWVersionLbl.Visible = False
+        SWRevisionLbl.Visible = False
         If (SetupInfoTemp.F4ChannelNumber < 4) And (SetupInfoTemp.F4ChannelNumber <> 0) Then
             ConfigureF4CurrentProfile()
         ElseIf (SetupInfoTemp.F4ChannelNumber > 9) And (SetupInfoTemp.F4ChannelNumber < 11) Then
@@ -244,8 +247,6 @@ Partial Public Class Main1
         Else
             ConfigureMCT4CurrentProfile()
         End If
-        SWVersionLbl.Visible = False
-        SWRevisionLbl.Visible = False
     End Sub
 
     Private Sub ConfigureF4CurrentProfile()
@@ -323,7 +324,7 @@ Partial Public Class Main1
         ' Determine initial profile selection
         If addr1 = 0 Then
             addr1 = 1
-            ProfileCmBx.SelectedIndex = -1
+            ProfileCmBx.SelectedIndex = 0
         Else
             ProfileCmBx.SelectedIndex = addr1 - 1
         End If
@@ -336,6 +337,7 @@ Partial Public Class Main1
         Else
             ComPort.GetResult(0)
             CommError = True
+            addr2 = -1
         End If
 
         ' Set the profile if step is zero
@@ -398,13 +400,13 @@ Partial Public Class Main1
             ComPort.UpdateOnce(0)
             If WaitFor.F4CommOK(ComPort) Then
                 Dim addr1 As Integer = ComPort.Register(0, 0)
-                ' A value of 0 clears the selection. A non-zero value is used directly as the
-                ' combo index, so a value of 2 selects index 2. An empty combo gets no selection.
+                ' A value of 0 clears the selection. A non-zero value is the 1-based profile
+                ' number, so a value of 2 selects index 1. An empty combo gets no selection.
                 If addr1 = 0 Then
                     addr1 = 1
                     ProfileCmBx.SelectedIndex = -1
                 ElseIf ProfileCmBx.Items.Count > 0 Then
-                    ProfileCmBx.SelectedIndex = addr1
+                    ProfileCmBx.SelectedIndex = addr1 - 1
                 Else
                     ProfileCmBx.SelectedIndex = -1
                 End If
@@ -418,8 +420,9 @@ Partial Public Class Main1
 
     Private Sub ConfigureWELVIMEXCurrentProfile()
         Try
-            ' This works like the PM read, except that a value of 0 or an empty combo selects
-            ' index 0 instead of clearing the selection.
+            ' This works like the PM read, except that the value is used directly as the combo
+            ' index, and a value of 0 or an empty combo selects index 0 instead of clearing the
+            ' selection.
             ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, &H40CC, 1, MainStartup.UpdateRate0)
             ComPort.UpdateOnce(0)
             If WaitFor.F4CommOK(ComPort) Then
