@@ -8,9 +8,9 @@ Partial Class Main1
     ''' </summary>
     Private Sub Alarms14MenuItem_Click(sender As Object, e As EventArgs) Handles Alarms14MenuItem.Click
         ' Any exception raised while setting a caption or showing a window is caught and
-        ' discarded, and nothing is reported. For example, if the selected IAlarm1_N is Nothing,
-        ' reading its Text throws a NullReferenceException, which ends up here with no visible
-        ' effect.
+        ' written to the trace output. For example, if the selected IAlarm1_N is Nothing,
+        ' reading its Text throws a NullReferenceException, which ends up here and is traced
+        ' as an error.
         Try
             ' The whole Name string is compared against each case label, and at most one branch
             ' runs. A Name outside the fifty labels leaves every window untouched without raising
@@ -180,6 +180,7 @@ Partial Class Main1
             End Select
 
         Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("Alarm window for " & Me.Name & " could not be shown: " & ex.ToString())
         End Try
     End Sub
 
