@@ -7,8 +7,8 @@ Partial Public Class Main1
 
     ''' <summary>
     ''' Pause and resume share one button; the branch is chosen by the button text that
-    ''' UpdateUIButtonsForStatus sets ("PAUSE" or "RESUME"). Any exception inside the Try is dropped
-    ''' by the empty Catch with no message.
+    ''' UpdateUIButtonsForStatus sets ("PAUSE" or "RESUME"). Any exception inside the Try is shown
+    ''' to the user in a message.
     ''' </summary>
     Private Sub ButtonPauseProfile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPauseProfile.Click 'to pause or resume profile
         SelectForm.Used(Me.Name, Me, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, Filename, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
@@ -98,8 +98,8 @@ Partial Public Class Main1
                 If (Login1.DialogResult = Windows.Forms.DialogResult.OK And MainStartup.LoginFlag) Or (MainStartup.Menus.ReAuthenticationCkBx = False) Then
                     If ProfileStatusValue1.Text = "Paused" Then
                         ' With nothing selected, the first profile is selected so the audit entry
-                        ' has a name. An empty list makes this assignment throw, and the empty
-                        ' Catch ends the click silently.
+                        ' has a name. An empty list makes this assignment throw, and the Catch
+                        ' ends the click with a message.
                         If ProfileCmBx.SelectedIndex <> -1 Then
                             AddAudit.Controller(Me, "NA", "NA", "Profile " & ProfileCmBx.SelectedItem.ToString.Trim & " Resumed", SetupInfoTemp, DataLogSettingsTemp)
                         Else
@@ -143,7 +143,8 @@ Partial Public Class Main1
                     Login1.Dispose()
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Error processing profile pause or resume: " & ex.Message)
         End Try
     End Sub
 
@@ -227,8 +228,8 @@ Partial Public Class Main1
     End Sub
 
     ''' <summary>
-    ''' Starts from ProfileStatus 0, communication OK, and the current stepInfo step type. Nonzero
-    ''' channels below 9 read one holding register at F4ResStateAddr. A failed check or an exception
+    ''' Starts from ProfileStatus 0, communication OK, and the current stepInfo step type. Channels
+    ''' 1 to 9 read one holding register at F4ResStateAddr. A failed check or an exception
     ''' marks communication as failed and leaves the status at 0. Channel 20 maps the processor's
     ''' ProgramStatus text: "Running" becomes 0, "Paused" 1, "Completed" 2, and any other text
     ''' leaves 0. All other channels return the defaults.
@@ -240,7 +241,7 @@ Partial Public Class Main1
         statusInfo.CommunicationOK = True
         statusInfo.StepType = 0  ' Default to Manual if unavailable
 
-        If SetupInfoTemp.F4ChannelNumber <> 0 And SetupInfoTemp.F4ChannelNumber < 9 Then
+        If SetupInfoTemp.F4ChannelNumber <> 0 And SetupInfoTemp.F4ChannelNumber <= 9 Then
             Try
                 ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, Address.F4ResStateAddr, 1, MainStartup.UpdateRate0)
                 ComPort.UpdateOnce(0)
@@ -356,7 +357,7 @@ Partial Public Class Main1
     End Sub
 
     ''' <summary>
-    ''' The grid is cleared before the running check, so a repeated "Running" event empties the
+    ''' The grid is cleared after the running check, so a repeated "Running" event keeps the
     ''' viewer. It does not create a second file, because the check exits when the timer is already
     ''' enabled.
     ''' </summary>
@@ -364,12 +365,13 @@ Partial Public Class Main1
         ' Sets up the log file on UI and begins logging if file creation succeeds
 
         ViewData.FileLbl.Text = DataLogFile
-        ViewData.DataViewerDGV.DataSource = Nothing
-        ViewData.DataViewerDGV.Rows.Clear()
-        ViewData.DataViewerDGV.Columns.Clear()
 
         ' Don't restart logging if already running
         If DataTimer.Enabled Then Exit Sub
+
+        ViewData.DataViewerDGV.DataSource = Nothing
+        ViewData.DataViewerDGV.Rows.Clear()
+        ViewData.DataViewerDGV.Columns.Clear()
 
         ' The file is created before the header row is built. The header result only chooses
         ' between enabling and disabling logging.
@@ -387,10 +389,11 @@ Partial Public Class Main1
     End Sub
     ''' <summary>
     ''' The timer stops itself while it works and restarts at the end, so a slow controller read
-    ''' cannot stack ticks. An exception before the final Start leaves the timer stopped.
+    ''' cannot stack ticks. An exception is traced, not passed on, and the timer is restarted.
     ''' </summary>
     Private Sub MediumUpdateTimer_Tick(sender As Object, e As EventArgs) Handles MediumUpdateTimer.Tick
         MediumUpdateTimer.Stop()
+        Try
         Dim formatString As String = "{0:0.00}"
         Select Case SetupInfoTemp.InputScale
             Case 0
@@ -430,7 +433,11 @@ Partial Public Class Main1
             LimitValue1.Text = String.Format(formatString, WELVIMEXDataTable.Rows(0)("LimitTemp1")) & SetupInfoTemp.Unit1
 
         End If
-        MediumUpdateTimer.Start()
+        Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("Medium update failed: " & ex.Message)
+        Finally
+            MediumUpdateTimer.Start()
+        End Try
     End Sub
 
 End Class
