@@ -129,10 +129,10 @@ Partial Public Class Main1
 
             ' Handle profile completion
             ProcessProfileCompletion()
-            ' ProcessProfileCompletion runs before this reset so that it still sees ProfileRunFlag
-            ' set when it records the end time.
-            ResetProfileFlags()
+            ' ProcessProfileCompletion and HandleJoinedProfiles run before the reset below so that
+            ' they still see ProfileRunFlag set (for the end time and the next joined profile).
             HandleJoinedProfiles()
+            ResetProfileFlags()
             UpdateSetpointLabelsAfterCompletion()
             ResetProfileDisplayColors()
             ResetStepInformation()
@@ -407,7 +407,7 @@ Partial Public Class Main1
                 If i = JoinedProfiles.Count - 1 Then Exit For
 
                 ' For example, entries "A ", "B", "C" with "A" selected give NextProfile "B".
-                If ProfileCmBx.SelectedItem.ToString() = JoinedProfiles(i).TrimEnd Then
+                If Convert.ToString(ProfileCmBx.SelectedItem) = JoinedProfiles(i).TrimEnd Then
                     NextProfile = JoinedProfiles(i + 1).TrimEnd
                     JoinProfileStart = True
                     Exit For
@@ -571,7 +571,7 @@ Partial Public Class Main1
                 If formFound Then
                     ' Button.PerformClick raises Click only when the button can be selected, which
                     ' needs its form visible. The form is therefore shown around the click and
-                    ' hidden again. Any error is swallowed.
+                    ' hidden again. Any error is shown in a message.
                     Database.Show()
                     Database.UpLoadBtn.PerformClick()
                     Database.Hide()
@@ -581,6 +581,7 @@ Partial Public Class Main1
                     Database.Hide()
                 End If
             Catch ex As Exception
+                MessageBox.Show("Database Upload Error: " & ex.Message)
             End Try
         End If
     End Sub
