@@ -160,10 +160,11 @@ Partial Public Class Main1
                 End If
 
                 Try
-                    ' If the write throws, no message is shown; the chart and SetupInfoTemp
+                    ' If the write throws, a warning is shown; the chart and SetupInfoTemp
                     ' already hold the new settings while the file keeps its earlier contents.
                     File1.SaveXML(settingfilePath, SetupInfoTemp, GetType(SetupInfo))
                 Catch ex As Exception
+                    MessageBox.Show($"Error saving chart settings: {ex.Message}", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End Try
 
                 ' The audit is attempted whether or not the XML write succeeded.
@@ -171,6 +172,7 @@ Partial Public Class Main1
                     Try
                         AddAudit.Controller(Me, " ", " ", "Chart Customization Applied", SetupInfoTemp, DataLogSettingsTemp)
                     Catch ex As Exception
+                        MessageBox.Show($"Error recording audit entry: {ex.Message}", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     End Try
                 End If
             Else
