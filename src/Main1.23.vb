@@ -540,22 +540,18 @@ Partial Public Class Main1
                     Case "Running", "Paused"
                         ' For a running or paused profile, the active profile name is read from
                         ' the startup grid at this controller's row and trimmed, then added to
-                        ' both file names.
+                        ' both file names. Both keep the .csv ending whether or not the log is
+                        ' encrypted; ProcessActiveDataLogging shows the encrypted name from it.
                         Dim profileName As String = MainStartup.DataGridView1.Item("ActiveProfile", SetupInfoTemp.WELVIMEXRowNumber).Value.ToString.Trim
 
-                        If DataLogSettingsTemp.EncryptCkBx = False Then
-                            DataLogFile = DataLogFile.Replace("_csv.encrypt", "") + " " & profileName & "_csv.encrypt"
-                            BackupPath = BackupPath & " " & profileName & "_csv.encrypt"
-
-                        Else
-                            DataLogFile = DataLogFile.Replace(".csv", "") + " " & profileName & ".csv"
-                            BackupPath = BackupPath & " " & profileName & ".csv"
-                        End If
+                        DataLogFile = DataLogFile.Replace(".csv", "") + " " & profileName & ".csv"
+                        BackupPath = BackupPath.Replace(".csv", "") & " " & profileName & ".csv"
                 End Select
                 SafeShowMessage($"{DataLogFile} has been created from software startup!")
             End If
 
-        Catch
+        Catch ex As Exception
+            SafeShowMessage($"{ex.Message} Data Log File Name Error!!!")
         End Try
     End Sub
 
