@@ -201,8 +201,8 @@ Partial Public Class Main1
             If DataLogSettingsTemp.EncryptCkBx = True Then
                 SafeInvokeUI(Sub()
                                  Try
-                                     ' Any exception in the steps below is swallowed. If the
-                                     ' encryption call throws, the note button and text box stay
+                                     ' Any exception in the steps below is reported to the user. If
+                                     ' the encryption call throws, the note button and text box stay
                                      ' enabled.
                                      Dim Password As String = MainStartup.AuditPassword
                                      Dim TempFile As String = ""
@@ -225,6 +225,7 @@ Partial Public Class Main1
                                      ViewData.Note1Btn.Enabled = False
                                      ViewData.NoteTxtBx.Enabled = False
                                  Catch ex As Exception
+                                     SafeShowMessage($"Data log encryption failed: {ex.Message}")
                                  End Try
                              End Sub)
             End If
