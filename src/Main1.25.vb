@@ -33,7 +33,7 @@ Partial Public Class Main1
             If _dataCollector IsNot Nothing Then
                 _dataCollector.SetVariablesForm(Variables)
             End If
-            If DataFileExt IsNot Nothing Or DataFileExt <> "" Then
+            If DataFileExt IsNot Nothing AndAlso DataFileExt <> "" Then
                 ' If SQLDataTable has no column named exactly "Data_Log_Notes", the index stays 0,
                 ' and every note below is written into the first column of the last row instead.
                 Dim EventNotesIndx As Integer = 0
@@ -45,9 +45,9 @@ Partial Public Class Main1
                 ' The slashes are stripped from the configured date format, so "MM/dd/yyyy"
                 ' becomes "MMddyyyy", which keeps commas and slashes out of the first CSV field.
                 Dim TmpFmt As String = CStr(DataLogSettingsTemp.DateFormat.Replace("/", ""))
-                ' TimeOfDay is formatted with "HHmm:ss", so 14:35:07 is written as "1435:07" in
+                ' TimeOfDay is formatted with "HH:mm:ss", so 14:35:07 is written as "14:35:07" in
                 ' the second field, and this assignment starts a new row on every cycle.
-                DataRow = DateTime.Now.ToString(TmpFmt) & "," & TimeOfDay.ToString("HHmm:ss")
+                DataRow = DateTime.Now.ToString(TmpFmt) & "," & TimeOfDay.ToString("HH:mm:ss")
 
                 ' Build.DataRow appends the controller readings to DataRow; only a return of 0
                 ' lets the row be checked and written, and any other value is shown in the error
@@ -128,7 +128,7 @@ Partial Public Class Main1
                                 DataRow = DataRow + ",Event Note User " + MainStartup.UserName + " Logged In"
                             End If
 
-                            If SQLDataTable.Rows.Count > 1 Then
+                            If SQLDataTable.Rows.Count > 0 Then
                                 ' This assignment replaces whatever note the newest table row
                                 ' holds, including a profile-start note written earlier in the
                                 ' same cycle.
@@ -162,6 +162,8 @@ Partial Public Class Main1
                                 Case 4
                                     ToleranceNote2 = ControlLoopName2 & " PV2=" & PV2.ToString("F2") & " Is Below Tolerance Band Low Limit=" & LB2.ToString("F2")
                             End Select
+                        End If
+                        If ToleranceNote1 <> "" Or ToleranceNote2 <> "" Then
                             ' Both tolerance notes are joined into one new field separated by a
                             ' space; an empty note leaves just the space.
                             DataRow += "," + ToleranceNote1 + " " + ToleranceNote2
@@ -186,9 +188,9 @@ Partial Public Class Main1
                         ' table is empty, this indexing throws, and the catch returns False with
                         ' code 5.
                         Dim TmpRow = SQLDataTable.Rows(SQLDataTable.Rows.Count - 1)
-                        ' Event_Flg is fixed before the alarm loop, so on a row with no earlier
-                        ' note, each active alarm opens its own ",Event Note" field; two alarms
-                        ' add two fields.
+                        ' Event_Flg is set before the alarm loop and after each alarm, so on a row
+                        ' with no earlier note, the first active alarm opens a ",Event Note" field
+                        ' and later alarms join it.
                         Dim Event_Flg As Boolean = DataRow.Contains("Event")
 
                         ' The tuples copy the sixteen Boolean flags as they stand now, high zones
@@ -219,6 +221,7 @@ Partial Public Class Main1
                             Dim message = $"{alarm.ZoneName} {alarm.Type} Software Alarm"
 
                             DataRow += If(Event_Flg, " " & message, ",Event Note " & message)
+                            Event_Flg = True
 
                             ' Each active alarm overwrites the notes cell, so with several alarms
                             ' the table row keeps only the message of the last one in the list.
@@ -542,7 +545,7 @@ Partial Public Class Main1
                                     Dim SkipStepFlag As Boolean = False
                                     If StepCurrentType = "Soak" Then
                                         If TargetSetpoint1.Visible = True Then
-                                            Dim result As Double = Convert.ToDouble(New String(TargetSetpoint1.Text.Where(Function(c) Char.IsDigit(c) OrElse c = "."c).ToArray()))
+                                            Dim result As Double = Convert.ToDouble(New String(TargetSetpoint1.Text.Where(Function(c) Char.IsDigit(c) OrElse c = "."c OrElse c = "-"c).ToArray()))
                                             TargetSP = result
                                         Else
                                             TargetSP = 0
@@ -550,7 +553,7 @@ Partial Public Class Main1
                                     End If
                                     If StepCurrentType = "Soak" Then
                                         If TargetSetpoint2.Visible = True Then
-                                            Dim result As Double = Convert.ToDouble(New String(TargetSetpoint2.Text.Where(Function(c) Char.IsDigit(c) OrElse c = "."c).ToArray()))
+                                            Dim result As Double = Convert.ToDouble(New String(TargetSetpoint2.Text.Where(Function(c) Char.IsDigit(c) OrElse c = "."c OrElse c = "-"c).ToArray()))
                                             TargetSP2 = result
                                         Else
                                             TargetSP2 = 0
@@ -595,33 +598,30 @@ Partial Public Class Main1
                                             PVAvg2
                                         })
 
-                                        ' The accumulators are reset only when AutoSave is off, to
-                                        ' sentinels that the first sample replaces: a maximum of
-                                        ' -100000 gives way to an error of 1.5 at once; with
-                                        ' AutoSave on, they are not reset here.
-                                        If SetupInfoTemp.AutoSave = False Then
-                                            StepDataPts = 0
-                                            StepMaxOutPVError = -100000
-                                            StepMinOutPVError = 100000
-                                            StepAvgDataError = 0
-                                            StepStdDevError = 0
-                                            StepMaxPVOuter = -100000
-                                            StepMinPVOuter = 100000
-                                            StepMinPVInner = 100000
-                                            StepMaxPVInner = -100000
-                                            StepMaxOutPVError2 = -100000
-                                            StepMinOutPVError2 = 100000
-                                            StepAvgDataError2 = 0
-                                            StepStdDevError2 = 0
-                                            StepMaxPVOuter2 = -100000
-                                            StepMinPVOuter2 = 100000
-                                            StepMaxPVInner2 = -100000
-                                            StepMinPVInner2 = 100000
-                                            PVStdDevError2 = 0
-                                            PVStdDevError = 0
-                                            PVAvg = 0
-                                            PVAvg2 = 0
-                                        End If
+                                        ' The accumulators are reset to sentinels that the first
+                                        ' sample replaces: a maximum of -100000 gives way to an
+                                        ' error of 1.5 at once.
+                                        StepDataPts = 0
+                                        StepMaxOutPVError = -100000
+                                        StepMinOutPVError = 100000
+                                        StepAvgDataError = 0
+                                        StepStdDevError = 0
+                                        StepMaxPVOuter = -100000
+                                        StepMinPVOuter = 100000
+                                        StepMinPVInner = 100000
+                                        StepMaxPVInner = -100000
+                                        StepMaxOutPVError2 = -100000
+                                        StepMinOutPVError2 = 100000
+                                        StepAvgDataError2 = 0
+                                        StepStdDevError2 = 0
+                                        StepMaxPVOuter2 = -100000
+                                        StepMinPVOuter2 = 100000
+                                        StepMaxPVInner2 = -100000
+                                        StepMinPVInner2 = 100000
+                                        PVStdDevError2 = 0
+                                        PVStdDevError = 0
+                                        PVAvg = 0
+                                        PVAvg2 = 0
                                     End If
 
                                     ' A pending auto-save writes the report when a step closes,
@@ -826,6 +826,7 @@ Partial Public Class Main1
                     End If
                 Else
                     MessageBox.Show("Error Building Data Row for CSV File, Error Code " & DataRowBuildFlg.ToString())
+                    SuccessFlg = False
                 End If
             Else
                 ' With no log file name, the method returns False without building a row.
