@@ -121,7 +121,7 @@ Partial Public Class Main1
     ''' with its line feeds removed. For example, with "Zone1", "Low Process" logs "Zone1 Low
     ''' Process Alarm", "Alarm " logs just "Zone1", and "Safe" logs "Zone1 Safe".
     ''' </summary>
-    Private Sub AlarmStatus1_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus1.TextAlignChanged
+    Private Sub AlarmStatus1_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus1.TextChanged
         ' This runs first on every event, before either Try block, with this panel's name and all
         ' of its objects.
         SelectForm.Used(Me.Name, Me, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, Filename, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
@@ -169,7 +169,7 @@ Partial Public Class Main1
     ''' Follows the same flow as the first handler but uses the second label and AlarmText2. For
     ''' example, "Pump" with "High Process" logs "Pump High Process Alarm".
     ''' </summary>
-    Private Sub AlarmStatus2_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus2.TextAlignChanged
+    Private Sub AlarmStatus2_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus2.TextChanged
         SelectForm.Used(Me.Name, Me, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, Filename, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
 
         ' This block is caught separately, as in the first handler, so a failure here cannot stop
@@ -206,7 +206,7 @@ Partial Public Class Main1
     ''' Third label handler, using AlarmText3. The "Alarm " state is not among its matched states,
     ''' so that text never writes a note here.
     ''' </summary>
-    Private Sub AlarmStatus3_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus3.TextAlignChanged
+    Private Sub AlarmStatus3_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus3.TextChanged
         ' Called before anything else, with the same argument list as the other two handlers.
         SelectForm.Used(Me.Name, Me, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, Filename, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
 
@@ -218,7 +218,6 @@ Partial Public Class Main1
                 If DataTimer.Enabled = True Then
                     AddUser.Note(SetupInfoTemp.AlarmText3.Replace(vbLf, "") & " " & AlarmStatus3.Text & " Alarm", Me, ViewData, DataLogSetup, DataLogSettingsTemp)
                 End If
-            Else
                 Me.BatchGrpBx.Visible = False
             End If
         Catch
