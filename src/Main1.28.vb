@@ -19,7 +19,7 @@ Partial Public Class Main1
     ''' &amp; vbLf with "High Process" gives "Oven High Process Alarm", while "Safe" gives "Oven
     ''' Safe". Any other text is ignored.
     ''' </summary>
-    Private Sub AlarmStatus4_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus4.TextAlignChanged
+    Private Sub AlarmStatus4_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus4.TextChanged
         SelectForm.Used(Me.Name, Me, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, Filename, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
         Try
 
@@ -48,7 +48,7 @@ Partial Public Class Main1
     ''' <summary>
     ''' Same steps as alarm 4, using AlarmStatus5 and AlarmText5.
     ''' </summary>
-    Private Sub AlarmStatus5_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus5.TextAlignChanged
+    Private Sub AlarmStatus5_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus5.TextChanged
         SelectForm.Used(Me.Name, Me, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, Filename, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
         Try
             If (AlarmStatus5.Text = "High Process" Or AlarmStatus5.Text = "Low Process") Then
@@ -71,7 +71,7 @@ Partial Public Class Main1
     ''' <summary>
     ''' Same steps as alarm 4, using AlarmStatus6 and AlarmText6.
     ''' </summary>
-    Private Sub AlarmStatus6_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus6.TextAlignChanged
+    Private Sub AlarmStatus6_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus6.TextChanged
         SelectForm.Used(Me.Name, Me, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, Filename, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
         Try
             If (AlarmStatus6.Text = "High Process" Or AlarmStatus6.Text = "Low Process") Then
@@ -94,7 +94,7 @@ Partial Public Class Main1
     ''' <summary>
     ''' Same steps as alarm 4, using AlarmStatus7 and AlarmText7.
     ''' </summary>
-    Private Sub AlarmStatus7_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus7.TextAlignChanged
+    Private Sub AlarmStatus7_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus7.TextChanged
         SelectForm.Used(Me.Name, Me, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, Filename, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
         Try
 
@@ -118,7 +118,7 @@ Partial Public Class Main1
     ''' <summary>
     ''' Same steps as alarm 4, using AlarmStatus8 and AlarmText8.
     ''' </summary>
-    Private Sub AlarmStatus8_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus8.TextAlignChanged
+    Private Sub AlarmStatus8_TextChanged(sender As Object, e As EventArgs) Handles AlarmStatus8.TextChanged
         SelectForm.Used(Me.Name, Me, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, Filename, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
         Try
             If (AlarmStatus8.Text = "High Process" Or AlarmStatus8.Text = "Low Process") Then
@@ -206,6 +206,7 @@ Partial Public Class Main1
                         If ShowGraphFlag Or ShowGraphFlag2 Or ShowGraphFlag3 Then
                             'stop the serial write every second
                             MainStartup.PauseSerialComPort = True
+                            Try
                             ' The channel number picks the read. 0 uses WELVIMEXData. 1 to 3 use F4Data
                             ' with the profile editor, and so does any negative value, since it
                             ' passes both tests. Values above 9 and below 11 (10 for a whole
@@ -222,8 +223,10 @@ Partial Public Class Main1
                             ' its last argument, and before the serial writes are resumed.
                             ChangeMain.Address(ComPort, Me, SetupInfoTemp, 0)
 
+                            Finally
                             'start the serial write every second
                             MainStartup.PauseSerialComPort = False
+                            End Try
                         End If
 
                     End If
