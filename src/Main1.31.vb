@@ -200,7 +200,7 @@ Partial Public Class Main1
             imageBytes = ms.ToArray()
         End Using
 
-        ' --- 2. Build metadata header bitmap (100px tall for crisp text) ---
+        ' --- 2. Build metadata header bitmap (at least 100px tall for crisp text, taller when the legend wraps) ---
         Dim headerHeight As Integer = 100
         ' 842 by 595 points makes the MediaBox landscape; the header bitmap is also 842 pixels
         ' wide, so it maps one pixel to one point across the page.
@@ -212,7 +212,7 @@ Partial Public Class Main1
         Dim headerBytes As Byte()
 
         ' Use 24bpp RGB for the header bitmap
-        Using headerBmp As New Bitmap(pageWidth, headerHeight, Imaging.PixelFormat.Format24bppRgb)
+        Using headerBmp As New Bitmap(pageWidth, pageHeight, Imaging.PixelFormat.Format24bppRgb)
             Using g As Graphics = Graphics.FromImage(headerBmp)
                 g.Clear(Color.White)
                 g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
@@ -294,6 +294,7 @@ Partial Public Class Main1
 
                     Using metadataFont As New Font("Segoe UI", 9, FontStyle.Italic)
                         g.DrawString(String.Join("   |   ", metadataCombined), metadataFont, Brushes.Gray, 10, y)
+                        headerHeight = Math.Min(pageHeight, Math.Max(headerHeight, y + CInt(g.MeasureString("X", metadataFont).Height) + 8))
                     End Using
                 Catch ex As Exception
                 End Try
@@ -303,7 +304,9 @@ Partial Public Class Main1
             Using ms As New MemoryStream()
                 ' Encoding happens after the Graphics is disposed, so all drawing into the
                 ' header bitmap is finished.
-                headerBmp.Save(ms, ImageFormat.Jpeg)
+                Using croppedHeader As Bitmap = headerBmp.Clone(New Rectangle(0, 0, pageWidth, headerHeight), headerBmp.PixelFormat)
+                    croppedHeader.Save(ms, ImageFormat.Jpeg)
+                End Using
                 headerBytes = ms.ToArray()
             End Using
         End Using
@@ -346,13 +349,13 @@ Partial Public Class Main1
                 ' --- Content Stream: draw header at top, chart below ---
                 ' Use the full chart area below the header
                 Dim drawH = pageHeight - headerHeight - 20
-                ' The chart gets 822×475 points at (10, 10), so its top edge at 485 leaves a
+                ' With a 100-pixel header the chart gets 822×475 points at (10, 10), so its top edge at 485 leaves a
                 ' 10-point gap below the header; the bitmap is stretched to this box whatever
                 ' its own aspect ratio.
                 Dim drawW = pageWidth - 20
 
                 ' Each cm maps the image's unit square onto a rectangle; the header fills
-                ' 842×100 starting at y = 595 - 100 = 495, the top strip, because the PDF
+                ' 842×headerHeight starting at y = 595 - headerHeight, the top strip, because the PDF
                 ' origin is at the bottom-left.
                 Dim content = $"q {pageWidth} 0 0 {headerHeight} 0 {pageHeight - headerHeight} cm " &
                             $"/Hdr Do Q " &
