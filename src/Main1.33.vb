@@ -170,7 +170,9 @@ Partial Public Class Main1
 
 			Else
 				' Process value normal
-				SetAlarmSilence(zoneNumber, False)
+				If Not (zoneData.LowAlarmEnabled AndAlso zoneData.ProcessValue < zoneData.LowAlarmValue) Then
+					SetAlarmSilence(zoneNumber, False)
+				End If
 
 				' Clear high alarm if set
 				If GetHighAlarmClearFlag(zoneNumber) Then
@@ -206,7 +208,9 @@ Partial Public Class Main1
 
 			Else
 				' Process value normal
-				SetAlarmSilence(zoneNumber, False)
+				If Not (zoneData.HighAlarmEnabled AndAlso zoneData.ProcessValue > zoneData.HighAlarmValue) Then
+					SetAlarmSilence(zoneNumber, False)
+				End If
 
 				' Clear low alarm if set
 				If GetLowAlarmClearFlag(zoneNumber) Then
