@@ -27,8 +27,9 @@ Partial Public Class Main1
             ' before this change.
             TempValue = SP3Value.Text
             'find out whether return value is a valid numeric value
-            If Single.TryParse(Keyboard1.Display1.Text, value) Then
-                'Value is numeric.
+            If Not Single.TryParse(Keyboard1.Display1.Text, value) Then
+                'Value is not numeric, so treat it as no entry.
+                Keyboard1.Display1.Text = ""
             End If
             ' On an empty entry the keyboard is only disposed: nothing is sent and no audit entry
             ' is made.
@@ -129,9 +130,11 @@ Partial Public Class Main1
                     End If
                 End If
 
-                ' Logged for every non-empty entry, whichever branch ran and whatever GetResult
-                ' returned.
-                AddAudit.Controller(Me, TempValue, SP3Value.Text, "Changed Setpoint 3", SetupInfoTemp, DataLogSettingsTemp)
+                ' Logged only when the last request reported success, with the read-back text
+                ' shown in ClosedLoopSP3 as the after value.
+                If ComPort.GetResult(0) = 0 Then
+                    AddAudit.Controller(Me, TempValue, Control.ClosedLoopSP3.Text, "Changed Setpoint 3", SetupInfoTemp, DataLogSettingsTemp)
+                End If
                 Keyboard1.Dispose()
             End If
         Catch ex As Exception
@@ -154,8 +157,9 @@ Partial Public Class Main1
             Keyboard1.ShowDialog()
             TempValue = SP4Value.Text
             'find out whether return value is a valid numeric value
-            If Single.TryParse(Keyboard1.Display1.Text, value) Then
-                'Value is numeric.
+            If Not Single.TryParse(Keyboard1.Display1.Text, value) Then
+                'Value is not numeric, so treat it as no entry.
+                Keyboard1.Display1.Text = ""
             End If
             If Keyboard1.Display1.Text = "" Then
                 Keyboard1.Dispose()
@@ -242,8 +246,10 @@ Partial Public Class Main1
                     End If
                 End If
 
-                ' Logged for every non-empty entry, as on channel 3.
-                AddAudit.Controller(Me, TempValue, SP4Value.Text, "Changed Setpoint 4", SetupInfoTemp, DataLogSettingsTemp)
+                ' Logged only after success, as on channel 3.
+                If ComPort.GetResult(0) = 0 Then
+                    AddAudit.Controller(Me, TempValue, Control.ClosedLoopSP4.Text, "Changed Setpoint 4", SetupInfoTemp, DataLogSettingsTemp)
+                End If
                 Keyboard1.Dispose()
             End If
         Catch ex As Exception

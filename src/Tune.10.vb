@@ -29,7 +29,7 @@ Partial Public Class Tune
                 ' before this edit, unit included, and becomes the old value in the audit entry.
                 TempValue = Me.SetpointLbl3.Text
                 ' Parses with the current culture's number format.
-                Single.TryParse(Keyboard1.Display1.Text, InputValue)
+                If Not Single.TryParse(Keyboard1.Display1.Text, InputValue) Then Keyboard1.Display1.Text = ""
                 ' An empty display skips the whole exchange: nothing is written or read, and the
                 ' label and audit trail stay as they were.
                 If Keyboard1.Display1.Text <> "" Then
@@ -122,7 +122,7 @@ Partial Public Class Tune
                 ' Taken before any write, so the audit records what the label showed before this
                 ' edit.
                 TempValue = Me.SetpointLbl4.Text
-                Single.TryParse(Keyboard1.Display1.Text, InputValue)
+                If Not Single.TryParse(Keyboard1.Display1.Text, InputValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
                     ' No RuiOffset here: the setpoint addresses are used exactly as ControlMain
                     ' gives them.
@@ -203,7 +203,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = Me.RangeHighLbl1.Text
-                Single.TryParse(Keyboard1.Display1.Text, InputValue)
+                If Not Single.TryParse(Keyboard1.Display1.Text, InputValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
                     ' The offset is added the same way for the write here and the read below, so
                     ' both address the same registers. For example, a base of 1000 with an offset
@@ -270,7 +270,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = Me.RangeLowLbl1.Text
-                Single.TryParse(Keyboard1.Display1.Text, InputValue)
+                If Not Single.TryParse(Keyboard1.Display1.Text, InputValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
                     ' Base address plus offset, matching the read-back below.
                     ComPort.PresetMultipleRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeRangeLowAddr1 + SetupInfoTemp.RuiOffset, CShort(2), MainStartup.UpdateRate0)
@@ -332,7 +332,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = Me.RangeHighLbl2.Text
-                Single.TryParse(Keyboard1.Display1.Text, InputValue)
+                If Not Single.TryParse(Keyboard1.Display1.Text, InputValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
                     ' The second range pair uses the same RuiOffset as the first, so both pairs
                     ' shift together when the offset changes.
@@ -393,7 +393,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = Me.RangeLowLbl2.Text
-                Single.TryParse(Keyboard1.Display1.Text, InputValue)
+                If Not Single.TryParse(Keyboard1.Display1.Text, InputValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
                     ' Base address plus offset, identical to the read below.
                     ComPort.PresetMultipleRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeRangeLowAddr2 + SetupInfoTemp.RuiOffset, CShort(2), MainStartup.UpdateRate0)

@@ -20,9 +20,9 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = OuterDBLbl1.Text
-                ' If the text does not parse, getvalue stays 0, and 0 is what gets written as long
-                ' as the text is non-empty.
-                Single.TryParse(Keyboard1.Display1.Text, getvalue)
+                ' Text that does not parse is cleared, so it is treated like an empty entry and
+                ' nothing is written.
+                If Not Single.TryParse(Keyboard1.Display1.Text, getvalue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
                         ' The count of 2 registers holds one 32-bit float.
@@ -117,7 +117,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = OuterDBLbl2.Text
-                Single.TryParse(Keyboard1.Display1.Text, getvalue)
+                If Not Single.TryParse(Keyboard1.Display1.Text, getvalue) Then Keyboard1.Display1.Text = ""
                 ' An empty display after the keypad closes skips everything below, leaving the
                 ' label and the controller unchanged.
                 If Keyboard1.Display1.Text <> "" Then

@@ -198,7 +198,7 @@ Partial Public Class Tune
                 ' Taken after the dialog closes but before any transfer; the label itself changes
                 ' only once the read-back succeeds.
                 TempValue = HeatPBLbl1.Text
-                Single.TryParse(Keyboard1.Display1.Text, Data)
+                If Not Single.TryParse(Keyboard1.Display1.Text, Data) Then Keyboard1.Display1.Text = ""
                 ' Nothing is sent when the entry is empty.
                 If Keyboard1.Display1.Text <> "" Then
 

@@ -25,7 +25,7 @@ Partial Public Class Tune
                 ' last value read from the controller.
                 TempValue = HeatPBLbl2.Text
                 ' Turns the keypad text into the 32-bit Single that the two registers carry.
-                Single.TryParse(Keyboard1.Display1.Text, Value)
+                If Not Single.TryParse(Keyboard1.Display1.Text, Value) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
 
                     Dim I As Integer
@@ -114,7 +114,7 @@ Partial Public Class Tune
                 Keyboard1.ShowDialog()
                 ' Old text for the audit, taken before the label can change.
                 TempValue = HeatPBLbl3.Text
-                Single.TryParse(Keyboard1.Display1.Text, Value)
+                If Not Single.TryParse(Keyboard1.Display1.Text, Value) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
 
                     Dim I As Integer
@@ -185,7 +185,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = HeatPBLbl4.Text
-                Single.TryParse(Keyboard1.Display1.Text, Value)
+                If Not Single.TryParse(Keyboard1.Display1.Text, Value) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
 
                     Dim I As Integer
@@ -256,7 +256,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = CoolPBLbl1.Text
-                Single.TryParse(Keyboard1.Display1.Text, Value)
+                If Not Single.TryParse(Keyboard1.Display1.Text, Value) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
 
                     Dim I As Integer
@@ -354,7 +354,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = CoolPBLbl2.Text
-                Single.TryParse(Keyboard1.Display1.Text, Value)
+                If Not Single.TryParse(Keyboard1.Display1.Text, Value) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
 
                     Dim I As Integer
@@ -428,7 +428,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = CoolPBLbl3.Text
-                Single.TryParse(Keyboard1.Display1.Text, Value)
+                If Not Single.TryParse(Keyboard1.Display1.Text, Value) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
 
                     Dim I As Integer

@@ -23,9 +23,9 @@ Partial Public Class Tune
                 ' operator's final entry.
                 Keyboard1.ShowDialog()
                 TempValue = Me.CoolPBLbl4.Text
-                ' The parsed Single is what gets sent. The raw display text is only tested for
-                ' emptiness.
-                Single.TryParse(Keyboard1.Display1.Text, value)
+                ' The parsed Single is what gets sent. Text that does not parse is cleared, so
+                ' only a number passes the emptiness test.
+                If Not Single.TryParse(Keyboard1.Display1.Text, value) Then Keyboard1.Display1.Text = ""
 
                 If Not Keyboard1.Display1.Text = "" Then
                     ' A Single is 32 bits and Modbus holding registers are 16 bits, so the value
@@ -111,7 +111,7 @@ Partial Public Class Tune
                 ' Captured before the write, so the audit gets the label text as it was when the
                 ' button was pressed.
                 TempValue = Me.IntLbl1.Text
-                Single.TryParse(Keyboard1.Display1.Text, value)
+                If Not Single.TryParse(Keyboard1.Display1.Text, value) Then Keyboard1.Display1.Text = ""
 
                 If Not Keyboard1.Display1.Text = "" Then
                     ' With F4ChannelNumber 0, the address is IntAddr1 plus RuiOffset. For example,
@@ -194,7 +194,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = Me.IntLbl2.Text
-                Single.TryParse(Keyboard1.Display1.Text, value)
+                If Not Single.TryParse(Keyboard1.Display1.Text, value) Then Keyboard1.Display1.Text = ""
 
                 If Not Keyboard1.Display1.Text = "" Then
                     ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.IntAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
@@ -250,7 +250,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = Me.IntLbl3.Text
-                Single.TryParse(Keyboard1.Display1.Text, value)
+                If Not Single.TryParse(Keyboard1.Display1.Text, value) Then Keyboard1.Display1.Text = ""
 
                 If Not Keyboard1.Display1.Text = "" Then
 
@@ -306,7 +306,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = Me.IntLbl4.Text
-                Single.TryParse(Keyboard1.Display1.Text, value)
+                If Not Single.TryParse(Keyboard1.Display1.Text, value) Then Keyboard1.Display1.Text = ""
 
                 If Not Keyboard1.Display1.Text = "" Then
 

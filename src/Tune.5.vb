@@ -29,7 +29,7 @@ Partial Public Class Tune
                 ' this edit even if the write changes it.
                 TempValue = DerLbl1.Text
                 ' The conversion follows the current culture's number format.
-                Single.TryParse(Keyboard1.Display1.Text, NewValue)
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
                     ' F4ChannelNumber 0 always writes DerAddr1. Above 9, ZoneLoopComboBox1 picks
                     ' the pair: 0 gives DerAddr1, anything else gives DerAddr2. RuiOffset is added
@@ -148,7 +148,7 @@ Partial Public Class Tune
                 Keyboard1.ShowDialog()
                 ' Old text for the audit, taken from the second derivative label before any write.
                 TempValue = DerLbl2.Text
-                Single.TryParse(Keyboard1.Display1.Text, NewValue)
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
 
                     ' Fixed address: DerAddr2 + RuiOffset for every channel setting. The read-back
@@ -218,7 +218,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = DerLbl3.Text
-                Single.TryParse(Keyboard1.Display1.Text, NewValue)
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
 
                     ' No RuiOffset here, so the pair is exactly DerAddr3 and the following
@@ -289,7 +289,7 @@ Partial Public Class Tune
                 Keyboard1.ShowDialog()
                 ' Old text for the audit comes from the fourth derivative label.
                 TempValue = DerLbl4.Text
-                Single.TryParse(Keyboard1.Display1.Text, NewValue)
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
 
                     ' Write target is DerAddr4 with a count of 2, one float.
@@ -358,7 +358,7 @@ Partial Public Class Tune
                 Keyboard1.ShowDialog()
                 ' Old dead band text, kept for the audit before the write.
                 TempValue = DeadBandLbl1.Text
-                Single.TryParse(Keyboard1.Display1.Text, NewValue)
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
                     ' F4ChannelNumber 0 always writes DeadBandAddr1. Above 9, ZoneLoopComboBox1
                     ' equal to 0 picks DeadBandAddr1 and any other value picks DeadBandAddr2.

@@ -32,9 +32,9 @@ Partial Public Class Tune
                 ' Captured before the label is replaced by the read-back value, so it still holds
                 ' the previous confirmed value for the audit.
                 TempValue = DeadBandLbl2.Text
-                ' If the text does not parse, for example "1.2.3", TryParse sets Var1 to 0 and
-                ' that 0 is what gets written. Only an empty display stops the write.
-                Single.TryParse(Keyboard1.Display1.Text, Var1)
+                ' Text that does not parse, for example "1.2.3", is cleared, so like an empty
+                ' display it stops the write.
+                If Not Single.TryParse(Keyboard1.Display1.Text, Var1) Then Keyboard1.Display1.Text = ""
                 ' Ends the handler before any Modbus traffic, leaving the controller, label and
                 ' audit trail unchanged.
                 If Keyboard1.Display1.Text = "" Then Exit Sub
@@ -114,7 +114,7 @@ Partial Public Class Tune
                 ' Read after the keypad closes but before the label changes, so it still holds the
                 ' last confirmed dead band 3 value.
                 TempValue = DeadBandLbl3.Text
-                Single.TryParse(Keyboard1.Display1.Text, Var1)
+                If Not Single.TryParse(Keyboard1.Display1.Text, Var1) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text = "" Then Exit Sub
                 ' The write here and the read-back below use the same address expression, so the
                 ' value checked is the one just written.
@@ -175,7 +175,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = DeadBandLbl4.Text
-                Single.TryParse(Keyboard1.Display1.Text, Var1)
+                If Not Single.TryParse(Keyboard1.Display1.Text, Var1) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text = "" Then Exit Sub
                 ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr4, 2, MainStartup.UpdateRate0)
                 ComPort.Float(0, 0) = Var1
@@ -237,7 +237,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = AutoTuneLbl1.Text
-                Single.TryParse(Keyboard1.Display1.Text, Var1)
+                If Not Single.TryParse(Keyboard1.Display1.Text, Var1) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text = "" Then Exit Sub
                 ' The offset is added in both the write and the read-back, so both target the same
                 ' register pair. With a base of 100 and an offset of 10, both go to 110.
@@ -299,7 +299,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = AutoTuneLbl2.Text
-                Single.TryParse(Keyboard1.Display1.Text, Var1)
+                If Not Single.TryParse(Keyboard1.Display1.Text, Var1) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text = "" Then Exit Sub
                 ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.AutoSPAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                 ComPort.Float(0, 0) = Var1
@@ -362,7 +362,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = AutoTuneLbl3.Text
-                Single.TryParse(Keyboard1.Display1.Text, Var1)
+                If Not Single.TryParse(Keyboard1.Display1.Text, Var1) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text = "" Then Exit Sub
                 ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.AutoSPAddr3, 2, MainStartup.UpdateRate0)
                 ComPort.Float(0, 0) = Var1

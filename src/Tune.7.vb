@@ -21,13 +21,11 @@ Partial Public Class Tune
                 Keyboard1.ShowDialog()
                 ' The old text is captured before the read-back overwrites the label.
                 TempValue = Me.AutoTuneLbl4.Text
-                ' The return value is ignored. Text that does not parse leaves checktry at 0, so
-                ' an entry such as "abc" sends 0.0 to the controller.
-                Single.TryParse(Keyboard1.Display1.Text, checktry)
+                ' Text that does not parse, such as "abc", is cleared, so nothing is sent.
+                If Not Single.TryParse(Keyboard1.Display1.Text, checktry) Then Keyboard1.Display1.Text = ""
 
 
-                ' Only an empty entry skips the write. Any non-empty text, parseable or not, is
-                ' sent.
+                ' An empty entry, or one cleared above, skips the write.
                 If Keyboard1.Display1.Text <> "" Then
                     ' Two registers starting at AutoSPAddr4 are requested, because the
                     ' single-precision value set just below fills both 16-bit registers.

@@ -22,7 +22,7 @@ Partial Public Class Tune
                 Keyboard1.ShowDialog()
                 ' Captured before any write, so this is still the value shown before the change.
                 TempValue = OuterHeatPBLbl1.Text
-                Single.TryParse(Keyboard1.Display1.Text, TempInt)
+                If Not Single.TryParse(Keyboard1.Display1.Text, TempInt) Then Keyboard1.Display1.Text = ""
 
                 ' An empty keypad display skips all Modbus traffic, so the label stays as it was
                 ' and no audit entry is made.
@@ -143,7 +143,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = OuterCoolPBLbl1.Text
-                Single.TryParse(Keyboard1.Display1.Text, TempInt)
+                If Not Single.TryParse(Keyboard1.Display1.Text, TempInt) Then Keyboard1.Display1.Text = ""
 
                 ' Empty input sends nothing to the controller.
                 If Keyboard1.Display1.Text <> "" Then
@@ -239,7 +239,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = OuterIntLbl1.Text
-                Single.TryParse(Keyboard1.Display1.Text, TempInt)
+                If Not Single.TryParse(Keyboard1.Display1.Text, TempInt) Then Keyboard1.Display1.Text = ""
 
                 ' Nothing is written when the keypad display was left empty.
                 If Keyboard1.Display1.Text <> "" Then
@@ -335,7 +335,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = OuterDerLbl1.Text
-                Single.TryParse(Keyboard1.Display1.Text, TempInt)
+                If Not Single.TryParse(Keyboard1.Display1.Text, TempInt) Then Keyboard1.Display1.Text = ""
 
                 ' The empty-display check gates all communication, as in the other handlers.
                 If Keyboard1.Display1.Text <> "" Then

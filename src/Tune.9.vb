@@ -24,8 +24,8 @@ Partial Public Class Tune
                 ' Captured before any write, so the audit gets the text shown before the change,
                 ' such as "70.0" followed by the unit suffix.
                 TempValue = SetpointLbl1.Text
-                Single.TryParse(Keyboard1.Display1.Text, SetpointVal)
-                ' Any non-empty entry goes on to the write. An empty one skips all Modbus traffic
+                If Not Single.TryParse(Keyboard1.Display1.Text, SetpointVal) Then Keyboard1.Display1.Text = ""
+                ' Any numeric entry goes on to the write. An empty one skips all Modbus traffic
                 ' and leaves both the label and the audit untouched.
                 If Keyboard1.Display1.Text <> "" Then
                     ' Sets up slot 0 for a write of two registers starting at SetPoint1Addr on the
@@ -119,7 +119,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = OuterHeatPBLbl2.Text
-                Single.TryParse(Keyboard1.Display1.Text, NumVal)
+                If Not Single.TryParse(Keyboard1.Display1.Text, NumVal) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
                     ' Outer-loop addresses are shifted by RuiOffset, while the setpoint addresses
                     ' are used as they are. With an address of 100 and an offset of 20, the write
@@ -180,7 +180,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = OuterCoolLbl2.Text
-                Single.TryParse(Keyboard1.Display1.Text, NumVal)
+                If Not Single.TryParse(Keyboard1.Display1.Text, NumVal) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
                     ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterCoolPBAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                     ComPort.Float(0, 0) = NumVal
@@ -237,7 +237,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = OuterIntLbl2.Text
-                Single.TryParse(Keyboard1.Display1.Text, NumVal)
+                If Not Single.TryParse(Keyboard1.Display1.Text, NumVal) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
                     ' Offset rule as in the heat band handler; the readback below repeats the same
                     ' sum.
@@ -295,7 +295,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = OuterDerLbl2.Text
-                Single.TryParse(Keyboard1.Display1.Text, NumVal)
+                If Not Single.TryParse(Keyboard1.Display1.Text, NumVal) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
                     ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterDerAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                     ComPort.Float(0, 0) = NumVal
@@ -351,7 +351,7 @@ Partial Public Class Tune
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = SetpointLbl2.Text
-                Single.TryParse(Keyboard1.Display1.Text, SetpointVal)
+                If Not Single.TryParse(Keyboard1.Display1.Text, SetpointVal) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text <> "" Then
                     ' As for Setpoint 1, the address is used without RuiOffset, and the readback
                     ' below uses the same address.
