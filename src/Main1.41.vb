@@ -113,10 +113,10 @@ Partial Public Class Main1
             ' Setpoints 1 and 2 can hold text containing Off anywhere in the string, and such text
             ' is skipped. Any other text is handed over unconverted through AddDataPointToChart
             ' rather than through CDbl.
-            If SetupInfoTemp.PenCkBx20 = True And Setpoint1 <> vbNullString And Not Setpoint1.Contains("Off") Then
+            If SetupInfoTemp.PenCkBx20 = True AndAlso Setpoint1 <> vbNullString AndAlso Not Setpoint1.Contains("Off") Then
                 AddDataPointToChart("PID 1 Setpoint", DataPointsLocal, Setpoint1.ToString())
             End If
-            If SetupInfoTemp.PenCkBx21 = True And Setpoint2 <> vbNullString And Not Setpoint2.Contains("Off") Then
+            If SetupInfoTemp.PenCkBx21 = True AndAlso Setpoint2 <> vbNullString AndAlso Not Setpoint2.Contains("Off") Then
                 AddDataPointToChart("PID 2 Setpoint", DataPointsLocal, Setpoint2.ToString())
             End If
             ' Setpoint3 and Setpoint4 get only the empty check before CDbl, so they need text that
@@ -129,10 +129,10 @@ Partial Public Class Main1
             End If
             ' Current setpoints split the same way: loops 1 and 2 skip any text containing Off and
             ' pass strings, while loops 3 and 4 are converted with CDbl.
-            If SetupInfoTemp.PIDCurSPCkBx1 = True And CurrentSP1 <> vbNullString And Not CurrentSP1.Contains("Off") Then
+            If SetupInfoTemp.PIDCurSPCkBx1 = True AndAlso CurrentSP1 <> vbNullString AndAlso Not CurrentSP1.Contains("Off") Then
                 AddDataPointToChart("PID 1 Current SP", DataPointsLocal, CurrentSP1.ToString())
             End If
-            If SetupInfoTemp.PIDCurSPCkBx2 = True And CurrentSP2 <> vbNullString And Not CurrentSP2.Contains("Off") Then
+            If SetupInfoTemp.PIDCurSPCkBx2 = True AndAlso CurrentSP2 <> vbNullString AndAlso Not CurrentSP2.Contains("Off") Then
                 AddDataPointToChart("PID 2 Current SP", DataPointsLocal, CurrentSP2.ToString())
             End If
             If SetupInfoTemp.PIDCurSPCkBx3 = True And CurrentSP3 <> vbNullString Then
