@@ -189,9 +189,9 @@ Partial Public Class Main1
                 End If
             End If
 
-            ' This matches channel 0 or any channel above 11, making the same Auto or Off choice
-            ' between SPValue2 and PIDHeatValue2.
-            If SetupInfoTemp.F4ChannelNumber = 0 Or ((SetupInfoTemp.F4ChannelNumber > 9) And (SetupInfoTemp.F4ChannelNumber > 11)) Then
+            ' This matches channel 0, channel 10 or any channel above 11, making the same Auto or
+            ' Off choice between SPValue2 and PIDHeatValue2.
+            If SetupInfoTemp.F4ChannelNumber = 0 Or ((SetupInfoTemp.F4ChannelNumber > 9) And (SetupInfoTemp.F4ChannelNumber <> 11)) Then
                 If ControlMode2 = "Auto" Or ControlMode2 = "Off" Then
                     Setpoint2 = SPValue2.Text
                     Setpoint2 = Regex.Replace(Setpoint2, "[^\d.-]", "")
@@ -222,8 +222,8 @@ Partial Public Class Main1
                     Setpoint2 = ""
                 End If
             End If
-            ' Channels below 4 other than 0 read SPValue2, and channel numbers from 4 to 11 match
-            ' none of the three blocks and keep the previous Setpoint2.
+            ' Channels below 4 other than 0 read SPValue2, and channel numbers from 4 to 9, and 11,
+            ' match none of the three blocks and keep the previous Setpoint2.
             If SetupInfoTemp.F4ChannelNumber < 4 And SetupInfoTemp.F4ChannelNumber <> 0 Then
                 Setpoint2 = SPValue2.Text
                 Setpoint2 = Regex.Replace(Setpoint2, "[^\d.-]", "")
@@ -333,12 +333,14 @@ Partial Public Class Main1
                         BandHigh = Double.Parse(SetupInfoTemp.BandHigh)
                     Catch ex As Exception
                         MessageBox.Show("Error3")
+                        BandHigh = BandHigh - TempSPTemp
                     End Try
 
                     Try
                         BandLow = Double.Parse(SetupInfoTemp.BandLow)
                     Catch ex As Exception
                         MessageBox.Show("Error4")
+                        BandLow = BandLow - TempSPTemp
                     End Try
 
                     ' The setup bands are offsets from the setpoint: with setpoint 25.0, BandHigh
@@ -365,12 +367,15 @@ Partial Public Class Main1
                     Try
                         BandHigh2 = Double.Parse(SetupInfoTemp.BandHigh2)
                     Catch ex As Exception
+                        MessageBox.Show("Error7")
+                        BandHigh2 = BandHigh2 - TempSPTemp2
                     End Try
 
                     Try
                         BandLow2 = Double.Parse(SetupInfoTemp.BandLow2)
                     Catch ex As Exception
                         MessageBox.Show("Error6")
+                        BandLow2 = BandLow2 - TempSPTemp2
                     End Try
 
                     BandHigh2 = BandHigh2 + TempSPTemp2
