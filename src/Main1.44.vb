@@ -78,7 +78,9 @@ Partial Public Class Main1
                 Me.Control.ClosedLoopSP1.DataBindings.Add("Text", modbusProcessor.DataModel, "Loop1TargetSetpointFormatted")
                 Me.Control.ClosedLoopSP2.DataBindings.Add("Text", modbusProcessor.DataModel, "Loop2TargetSetpointFormatted")
             Case 4
-                ZoneValue3.DataBindings.Add("Text", modbusProcessor.DataModel, "Loop3ProcessVariableFormatted")
+                If ZoneValue3.DataBindings("Text") Is Nothing Then
+                    ZoneValue3.DataBindings.Add("Text", modbusProcessor.DataModel, "Loop3ProcessVariableFormatted")
+                End If
                 ' Case 4 is the only layout that binds a third closed-loop setpoint,
                 ' ClosedLoopSP3.
                 Me.Control.ClosedLoopSP1.DataBindings.Add("Text", modbusProcessor.DataModel, "Loop1TargetSetpointFormatted")
