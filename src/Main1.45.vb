@@ -103,7 +103,7 @@ Partial Public Class Main1
                 ' The limit display follows zone 2 only when the limit option is on and MCT4Config
                 ' is 0. Configurations 1 and 2 take it from zone 3 instead, and the Loop2/Loop3
                 ' status cases below use the same split.
-                If SetupInfoTemp.MCTLimit = True And SetupInfoTemp.MCT4Config = 0 Then
+                If SetupInfoTemp.MCTLimit = True And SetupInfoTemp.MCT4Config = 0 AndAlso IsNumeric(ZonePV2) Then
                     Dim ZonePV2Formatted As String
                     If SetupInfoTemp.InputScale = 0 Then
                         ' ZonePV2 holds the text formatted just above. Subtracting 1999 converts
@@ -138,8 +138,9 @@ Partial Public Class Main1
                         LimitValue1.Text = ZonePV2Formatted
                     End If
                 Else
-                    ' Outside this limit configuration, both limit labels show zone 2 exactly as
-                    ' formatted, without the offset. The store is not written in this path.
+                    ' Outside this limit configuration, or when zone 2 is not numeric, both limit
+                    ' labels show zone 2 exactly as formatted, without the offset. The store is not
+                    ' written in this path.
                     Limit.LimitTemp1.Text = ZonePV2
                     LimitValue1.Text = ZonePV2
                 End If
@@ -158,7 +159,7 @@ Partial Public Class Main1
                 End If
                 WriteMCT4ZonePVToStore(3, ZonePV3)
                 ' Limit mode with MCT4Config 1 or 2 takes the limit value from zone 3.
-                If SetupInfoTemp.MCTLimit = True And (SetupInfoTemp.MCT4Config = 1 Or SetupInfoTemp.MCT4Config = 2) Then
+                If SetupInfoTemp.MCTLimit = True And (SetupInfoTemp.MCT4Config = 1 Or SetupInfoTemp.MCT4Config = 2) AndAlso IsNumeric(ZonePV3) Then
                     Dim ZonePV3Formatted As String
                     If SetupInfoTemp.InputScale = 0 Then
                         ' The value is offset by 19999 and then divided by 10 to the power
@@ -191,8 +192,8 @@ Partial Public Class Main1
                         LimitValue1.Text = ZonePV3Formatted & " " & PVUnit
                     End If
                 Else
-                    ' Outside limit mode, the full zone 3 string, unit included, goes to both
-                    ' labels, and no limit value is written to the store.
+                    ' Outside limit mode, or when zone 3 is not numeric, the full zone 3 string,
+                    ' unit included, goes to both labels, and no limit value is written to the store.
                     Limit.LimitTemp1.Text = PVString3
                     LimitValue1.Text = PVString3
                 End If
