@@ -466,6 +466,16 @@ Partial Public Class Main1
         toggleRightItem.ShortcutKeyDisplayString = "Ctrl+Right"
         maximizeItem.ShortcutKeyDisplayString = "Ctrl+M"
         restoreItem.ShortcutKeyDisplayString = "Ctrl+Shift+M"
+
+        Dim chartMenu As New ContextMenuStrip()
+        chartMenu.Items.AddRange(New ToolStripItem() {toggleLeftItem, toggleRightItem, separator, maximizeItem, restoreItem})
+
+        Dim chartViewer As WinChartViewer = ChartManager?.ChartViewer
+        If chartViewer IsNot Nothing Then
+            chartViewer.ContextMenuStrip = chartMenu
+        Else
+            CenterPanel.ContextMenuStrip = chartMenu
+        End If
     End Sub
 
 #End Region
