@@ -11,14 +11,16 @@ Partial Public Class Main1
     Private Sub CopyParameterConfigToTrendSession(dbManager As DatabaseManager, trendSessionId As Integer)
         ' Example: with logging active on session 42 that has config rows, those rows are copied
         ' and the method returns. If session 42 has no rows, the database's most recent permanent
-        ' session is not consulted, because that lookup only runs when no source id above zero was
-        ' found. The method goes straight to fresh generation.
+        ' session is tried next, and fresh generation runs only if that gives no rows either.
         Try
             Dim sourceSessionId As Integer = 0
 
             ' Priority 1: Active logging session config
             If _loggingService IsNot Nothing AndAlso _loggingService.IsLogging Then
                 sourceSessionId = _loggingService.CurrentSessionId
+                If sourceSessionId > 0 AndAlso dbManager.GetSessionParameterConfig(sourceSessionId).Count = 0 Then
+                    sourceSessionId = 0
+                End If
             End If
 
             ' Priority 2: Most recent permanent session config from DB
@@ -143,6 +145,7 @@ Partial Public Class Main1
                     CommError = True
                 End If
             Loop
+            If CommError = True Then Exit Sub
             If c < MainStartup.TimeoutCount Then
                 CommError = False
             End If
@@ -228,6 +231,7 @@ Partial Public Class Main1
                     CommError = True
                 End If
             Loop
+            If CommError = True Then Exit Sub
             If c < MainStartup.TimeoutCount Then
                 CommError = False
             End If
@@ -310,6 +314,7 @@ Partial Public Class Main1
                     CommError = True
                 End If
             Loop
+            If CommError = True Then Exit Sub
             If c < MainStartup.TimeoutCount Then
                 CommError = False
             End If
@@ -388,6 +393,7 @@ Partial Public Class Main1
                     CommError = True
                 End If
             Loop
+            If CommError = True Then Exit Sub
             If c < MainStartup.TimeoutCount Then
                 CommError = False
             End If
