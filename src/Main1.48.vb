@@ -100,6 +100,7 @@ Partial Public Class Main1
                     CommError = True
                 End If
             End While
+            If CommError = True Then Exit Sub
             If Count < MainStartup.TimeoutCount Then CommError = False
             Dim Result0 As Short
             ' Zero ends the handler silently. Only 10 leads to a retry, and any other nonzero
@@ -186,6 +187,7 @@ Partial Public Class Main1
                     CommError = True
                 End If
             End While
+            If CommError = True Then Exit Sub
             If Count < MainStartup.TimeoutCount Then CommError = False
             Dim Result0 As Short
             Result0 = ComPort.GetResult(0)
@@ -266,6 +268,7 @@ Partial Public Class Main1
                     CommError = True
                 End If
             End While
+            If CommError = True Then Exit Sub
             If Count < MainStartup.TimeoutCount Then CommError = False
             Dim Result0 As Short
             Result0 = ComPort.GetResult(0)
@@ -346,6 +349,7 @@ Partial Public Class Main1
                     CommError = True
                 End If
             End While
+            If CommError = True Then Exit Sub
             If Count < MainStartup.TimeoutCount Then CommError = False
             Dim Result0 As Short
             Result0 = ComPort.GetResult(0)
