@@ -134,6 +134,7 @@ Partial Public Class Main1
             If ChartManager IsNot Nothing AndAlso ChartManager.ChartViewer IsNot Nothing Then
             End If
         Catch ex As Exception
+            MessageBox.Show($"Error initializing chart: {ex.Message}", "Chart Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -226,6 +227,7 @@ Partial Public Class Main1
             UpdateSeriesEnabledStates()
 
         Catch ex As Exception
+            MessageBox.Show($"Error registering chart series: {ex.Message}", "Chart Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -473,7 +475,7 @@ Partial Public Class Main1
     End Sub
 
     ''' <summary>
-    ''' Opens the session export dialog on the logging database. Unlike the chart methods, it
+    ''' Opens the session export dialog on the logging database. Unlike most chart methods, it
     ''' reports failures to the user instead of ignoring them.
     ''' </summary>
     Private Sub ExportDataToCSVFileToolStripMenuItem_Click(sender As Object, e As EventArgs)
