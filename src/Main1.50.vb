@@ -197,15 +197,15 @@ Partial Public Class Main1
             ' state held so far.
             _zoneAlarmStates(i) = New ZoneAlarmState(i)
         Next
-        ' Runs after all six states exist, so the Nothing check in the sync finds zone 1 filled
-        ' and copies its legacy flags into it.
+        ' Runs after all six states exist, so the Nothing checks in the sync find every zone filled
+        ' and copy the legacy flags into them.
         SyncAlarmStatesToLegacyFlags()
     End Sub
 
     ''' <summary>
     ''' Pushes the legacy flags into the zone state objects, the reverse direction of
-    ''' SyncLegacyFlagsFromAlarmStates. As written it copies only zone 1's five flags, and zones 2
-    ''' to 6 keep whatever their new ZoneAlarmState holds.
+    ''' SyncLegacyFlagsFromAlarmStates. It copies the five flags of each of zones 1 to 6, and a zone
+    ''' whose slot is Nothing is skipped.
     ''' </summary>
     Private Sub SyncAlarmStatesToLegacyFlags()
         If _zoneAlarmStates(1) IsNot Nothing Then
@@ -214,6 +214,41 @@ Partial Public Class Main1
             _zoneAlarmStates(1).LogHighAlarmFlag = LogHighAlarmFlg1
             _zoneAlarmStates(1).LogLowAlarmFlag = LogLowAlarmFlg1
             _zoneAlarmStates(1).AlarmSilenced = AlarmSilence1
+        End If
+        If _zoneAlarmStates(2) IsNot Nothing Then
+            _zoneAlarmStates(2).HighAlarmClearFlag = HighAlarmClearFlg2
+            _zoneAlarmStates(2).LowAlarmClearFlag = LowAlarmClearFlg2
+            _zoneAlarmStates(2).LogHighAlarmFlag = LogHighAlarmFlg2
+            _zoneAlarmStates(2).LogLowAlarmFlag = LogLowAlarmFlg2
+            _zoneAlarmStates(2).AlarmSilenced = AlarmSilence2
+        End If
+        If _zoneAlarmStates(3) IsNot Nothing Then
+            _zoneAlarmStates(3).HighAlarmClearFlag = HighAlarmClearFlg3
+            _zoneAlarmStates(3).LowAlarmClearFlag = LowAlarmClearFlg3
+            _zoneAlarmStates(3).LogHighAlarmFlag = LogHighAlarmFlg3
+            _zoneAlarmStates(3).LogLowAlarmFlag = LogLowAlarmFlg3
+            _zoneAlarmStates(3).AlarmSilenced = AlarmSilence3
+        End If
+        If _zoneAlarmStates(4) IsNot Nothing Then
+            _zoneAlarmStates(4).HighAlarmClearFlag = HighAlarmClearFlg4
+            _zoneAlarmStates(4).LowAlarmClearFlag = LowAlarmClearFlg4
+            _zoneAlarmStates(4).LogHighAlarmFlag = LogHighAlarmFlg4
+            _zoneAlarmStates(4).LogLowAlarmFlag = LogLowAlarmFlg4
+            _zoneAlarmStates(4).AlarmSilenced = AlarmSilence4
+        End If
+        If _zoneAlarmStates(5) IsNot Nothing Then
+            _zoneAlarmStates(5).HighAlarmClearFlag = HighAlarmClearFlg5
+            _zoneAlarmStates(5).LowAlarmClearFlag = LowAlarmClearFlg5
+            _zoneAlarmStates(5).LogHighAlarmFlag = LogHighAlarmFlg5
+            _zoneAlarmStates(5).LogLowAlarmFlag = LogLowAlarmFlg5
+            _zoneAlarmStates(5).AlarmSilenced = AlarmSilence5
+        End If
+        If _zoneAlarmStates(6) IsNot Nothing Then
+            _zoneAlarmStates(6).HighAlarmClearFlag = HighAlarmClearFlg6
+            _zoneAlarmStates(6).LowAlarmClearFlag = LowAlarmClearFlg6
+            _zoneAlarmStates(6).LogHighAlarmFlag = LogHighAlarmFlg6
+            _zoneAlarmStates(6).LogLowAlarmFlag = LogLowAlarmFlg6
+            _zoneAlarmStates(6).AlarmSilenced = AlarmSilence6
         End If
     End Sub
 
