@@ -342,11 +342,9 @@ Public Class ChartTimerController
                         _main1.ComPort.LicenseKey("YOUR-MBAXP-LICENSE-KEY")
                         _main1.ComPort.OpenConnection()
 
-                        ' A reconnect counts as restored only if the port is connected and fewer
-                        ' than 3 failures have built up. For example, with the count at 3, even a
-                        ' successful connect goes to the Else branch, raising the count to 4 and
-                        ' taking the controller offline below.
-                        If _main1.ComPort.IsConnected() And _main1.CommErrorCount < 3 Then
+                        ' A reconnect counts as restored whenever the port is connected, whatever
+                        ' the failure count.
+                        If _main1.ComPort.IsConnected() Then
                             ' On restore, error flags are cleared, the controller address is
                             ' reapplied, buffered messages are written to the primary file, the
                             ' count is zeroed and MQTT publishing resumes.

@@ -269,7 +269,7 @@ Partial Public Class Main1
                     ComPort.OpenConnection()
 
                     ' If successfully reconnected
-                    If ComPort.IsConnected = True And CommErrorCount < 3 Then
+                    If ComPort.IsConnected = True Then
                         ' On recovery the error flag is reset, the controller address is refreshed
                         ' and buffered messages are written to the port's own log file.
                         ResetError.Flag(SetupInfoTemp)
