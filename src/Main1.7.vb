@@ -436,11 +436,13 @@ Partial Public Class Main1
     ''' </summary>
     Private Sub OnLoggingSessionStarted(sessionId As Integer, sessionName As String)
         Try
-            ' The refresh runs only when the event is raised off the UI thread. Invoke then blocks
-            ' that thread until the UI thread finishes the refresh. A call made on the UI thread
-            ' does nothing.
+            ' An event raised off the UI thread is passed to it with Invoke, which blocks that
+            ' thread until the UI thread finishes the refresh. A call made on the UI thread
+            ' refreshes directly.
             If InvokeRequired Then
                 Invoke(Sub() RefreshDataCollectorSettings())
+            Else
+                RefreshDataCollectorSettings()
             End If
         Catch ex As Exception
         End Try
@@ -453,6 +455,8 @@ Partial Public Class Main1
         Try
             If InvokeRequired Then
                 Invoke(Sub() RefreshDataCollectorSettings())
+            Else
+                RefreshDataCollectorSettings()
             End If
         Catch ex As Exception
         End Try
