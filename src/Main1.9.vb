@@ -88,7 +88,7 @@ Partial Public Class Main1
                 ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, StepNumberAddr, 3, CInt(MainStartup.UpdateRate0))
             Case 1 To 3 'Ramp/Soak
                 ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, StepNumberAddr, 2, CInt(MainStartup.UpdateRate0))
-            Case -2
+            Case -2, 10
                 ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, StepNumberAddr + SetupInfoTemp.RuiOffset, 1, CInt(MainStartup.UpdateRate0))
         End Select
         ComPort.UpdateOnce(0)
@@ -105,11 +105,11 @@ Partial Public Class Main1
         If SetupInfoTemp.F4ChannelNumber < 4 AndAlso SetupInfoTemp.F4ChannelNumber <> 0 Then
             If ProfileStatusValue1.Text = "Completed" Or ProfileStatusValue1.Text = "Terminated" Then
                 StepNumber.Text = "0"
-            ElseIf SetupInfoTemp.F4ChannelNumber > 9 AndAlso SetupInfoTemp.F4ChannelNumber < 11 Then
+            Else
                 StepNumber.Text = ComPort.Register(0, 0).ToString
             End If
             TotalStepLbl.Text = ReadTotal.StepsF4(Me, ComPort, SetupInfoTemp)
-        ElseIf SetupInfoTemp.F4ChannelNumber > 9 And SetupInfoTemp.F4ChannelNumber < 11 Then
+        ElseIf SetupInfoTemp.F4ChannelNumber = 0 Or (SetupInfoTemp.F4ChannelNumber > 9 And SetupInfoTemp.F4ChannelNumber < 11) Then
             StepNumber.Text = ComPort.Register(0, 0).ToString
             If SetupInfoTemp.F4ChannelNumber = 0 Then
                 TotalStepLbl.Text = ReadTotal.StepsWELVIMEX(Me, ComPort, SetupInfoTemp)
@@ -206,8 +206,8 @@ Partial Public Class Main1
             Dim Time2,
             Time1,
             Time0 As String
-            If SetupInfoTemp.F4ChannelNumber = 0 Then
-                ' Channel 0 uses every other register of the six and shows them in reverse order:
+            If SetupInfoTemp.F4ChannelNumber = 0 Or (SetupInfoTemp.F4ChannelNumber > 9 And SetupInfoTemp.F4ChannelNumber < 11) Then
+                ' Channels 0 and 10 use every other register of the six and show them in reverse order:
                 ' with registers 0, 2 and 4 holding 5, 30 and 1 the label becomes 01:30:05. The 00
                 ' format pads single digits but does not truncate, so 123 stays 123.
                 Time2 = String.Format("{0:00}", ComPort.Register(0, 0))
