@@ -41,6 +41,7 @@ Public Class MainForm
     Friend allTimers As New List(Of TimerCompletedEventArgs)
     Private parentForm As Main1
     Private setupInfo As SetupInfo
+    Private lastExportSucceeded As Boolean = False
 
     ''' <summary>
     ''' Raised once per started timer with the values captured before the entry boxes are cleared,
@@ -66,9 +67,10 @@ Public Class MainForm
     ''' <summary>
     ''' Builds the form around the caller's parent window and setup data. The order matters:
     ''' setupInfo must be stored before anything reads it, the controller must exist before the
-    ''' setpoint is copied in, and units must be known before the first display update. Any
-    ''' exception is swallowed, so a failing step silently skips every step after it, including
-    ''' starting the update timer.
+    ''' setpoint is copied in, and units must be known before the first display update. Without
+    ''' soak timer setup nothing is built and the form closes once loaded. Any exception is
+    ''' reported and the form closes once loaded, since a failing step skips every step after it,
+    ''' including starting the update timer.
     ''' </summary>
     Public Sub New(parent As Main1, setupData As SetupInfo)
         Try
@@ -81,7 +83,8 @@ Public Class MainForm
             If setupInfo.MonitorLabel1 = "" Then
 
                 MessageBox.Show("Please open the Soak Timer Setup Menu Item before opening this window!")
-                Me.Close()
+                AddHandler Me.Load, Sub(s, ev) Me.Close()
+                Return
 
             End If
 
@@ -143,7 +146,8 @@ Public Class MainForm
             UpdateTemperatureDisplay()
 
         Catch ex As Exception
-
+            MessageBox.Show("Error opening soak timers: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AddHandler Me.Load, Sub(s, ev) Me.Close()
         End Try
 
     End Sub
@@ -997,8 +1001,8 @@ Public Class MainForm
 
     ''' <summary>
     ''' Asks for confirmation before emptying the history, offering an export first. ExportToPdf
-    ''' reports its own errors and returns normally, so a Yes answer clears the history whatever the
-    ''' export result.
+    ''' reports its own errors, and a Yes answer clears the history only when the export was
+    ''' saved.
     ''' </summary>
     Public Sub ClearTimerHistory()
         If allTimers.Count = 0 Then
@@ -1029,6 +1033,7 @@ Public Class MainForm
             Case DialogResult.Yes
                 ' Export first, then clear
                 ExportToPdf()
+                If Not lastExportSucceeded Then Return
                 allTimers.Clear()
                 MessageBox.Show("Timer history has been exported and cleared.", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
@@ -1050,6 +1055,7 @@ Public Class MainForm
     ''' </summary>
     Private Sub ExportToPdf()
 
+        lastExportSucceeded = False
         ' This guard also protects the summary, where Average, Max and Min need at least one
         ' record and the pass and fail percentages divide by the count.
         If allTimers.Count = 0 Then
@@ -1340,6 +1346,7 @@ Public Class MainForm
             ' Nothing is written to disk until every page is drawn, so a drawing error leaves no
             ' partial file.
             pdf.Save(filePath)
+            lastExportSucceeded = True
             MessageBox.Show($"PDF report saved to: {filePath}", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
