@@ -347,13 +347,13 @@ Partial Public Class MainStartup
         ' Add process list (optional, limited to top 10 by CPU time)
         Try
             sb.AppendLine("--- Running Processes (Top 10 by CPU) ---")
-            ' Sorting reads TotalProcessorTime for every process. If any process's times cannot be
-            ' read, the sort throws and this section ends with only its header and an error line.
+            ' Sorting reads TotalProcessorTime for every process. A process whose times cannot be
+            ' read counts as zero CPU time.
             Dim processes = From p In Process.GetProcesses()
-                            Order By p.TotalProcessorTime Descending
+                            Order By GetProcessorTimeOrZero(p) Descending
                             Take 10
             For Each proc As Process In processes
-                sb.AppendLine($"  {proc.ProcessName} - CPU: {proc.TotalProcessorTime.TotalMilliseconds}ms, Memory: {proc.WorkingSet64 / 1024 / 1024}MB")
+                sb.AppendLine($"  {proc.ProcessName} - CPU: {GetProcessorTimeOrZero(proc).TotalMilliseconds}ms, Memory: {proc.WorkingSet64 / 1024 / 1024}MB")
             Next
         Catch procEx As Exception
             sb.AppendLine("Error capturing process list: " & procEx.Message)
@@ -382,16 +382,6 @@ Partial Public Class MainStartup
         ' Generate memory dump
         Dim dumpPath As String = ""
         Try
-            ' Enable break on termination if Windows version supports it (Vista+)
-            If Environment.OSVersion.Version.Major >= 6 Then
-                Dim info As Integer = 1 ' TRUE
-                ' A failure here is only recorded with the last Win32 error code and does not stop
-                ' the dump attempt below.
-                If Not SetProcessInformation(currentProcess.Handle, PROCESS_INFORMATION_CLASS.ProcessBreakOnTermination, info, Marshal.SizeOf(info)) Then
-                    sb.AppendLine($"Failed to set break on termination: {Marshal.GetLastWin32Error()}")
-                End If
-            End If
-
             ' The dump name carries the time to the second, so it pairs with the screenshot taken
             ' just before it.
             dumpPath = Path.Combine(debugFolder, $"CrashDump_{DateTime.Now:yyyyMMdd_HHmmss}.dmp")
@@ -545,6 +535,14 @@ Partial Public Class MainStartup
             Environment.Exit(1)
         End If
     End Sub
+
+    Private Shared Function GetProcessorTimeOrZero(p As Process) As TimeSpan
+        Try
+            Return p.TotalProcessorTime
+        Catch
+            Return TimeSpan.Zero
+        End Try
+    End Function
 
 
 End Class
