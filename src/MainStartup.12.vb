@@ -100,7 +100,7 @@ Partial Public Class MainStartup
                 If PauseSerialComPort = False And e.handle <> 0 Then
                     ' The row to update comes from SetupInfoTemp.WELVIMEXRowNumber, so it is the
                     ' controller just selected, not the control that raised the event.
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished26)
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime26, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished26)
                     ' Runs after the status update and receives the same flag. The advance check
                     ' that follows reads SerialComsFinished26 only once both calls have run.
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished26)
@@ -146,9 +146,9 @@ Partial Public Class MainStartup
             If Not SetupInfoTemp Is Nothing Then
                 ' Skipped while paused or when the handle is 0.
                 If PauseSerialComPort = False And e.handle <> 0 Then
-                    ' ProfileTime2 and IOpenLoop20 are the same fields in every handler from 26 to
-                    ' 32. Only the finished flag is specific to each handler.
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished27)
+                    ' IOpenLoop20 is the same field in every handler from 26 to 32. The profile
+                    ' time and the finished flag are specific to each handler.
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime27, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished27)
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished27)
 
                     ' Fixed problem where Address Change was not popping
@@ -180,7 +180,7 @@ Partial Public Class MainStartup
             ' A missing setup ends the handler with no update and no advance.
             If Not SetupInfoTemp Is Nothing Then
                 If PauseSerialComPort = False And e.handle <> 0 Then
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished28)
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime28, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished28)
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished28)
 
                     ' Fixed problem where Address Change was not popping
@@ -213,7 +213,7 @@ Partial Public Class MainStartup
 
             If Not SetupInfoTemp Is Nothing Then
                 If PauseSerialComPort = False And e.handle <> 0 Then
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished29)
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime29, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished29)
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished29)
 
                     ' Fixed problem where Address Change was not popping
@@ -244,7 +244,7 @@ Partial Public Class MainStartup
             If Not SetupInfoTemp Is Nothing Then
                 ' Skipped while paused or on a zero handle.
                 If PauseSerialComPort = False And e.handle <> 0 Then
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished30)
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime30, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished30)
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished30)
 
                     ' Fixed problem where Address Change was not popping
@@ -275,7 +275,7 @@ Partial Public Class MainStartup
             SelectForm.Used(LastSerialComs31.ToString(), ControlMain, ComPort, SetupInfoTemp, Control, Alarm12, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             If Not SetupInfoTemp Is Nothing Then
                 If PauseSerialComPort = False And e.handle <> 0 Then
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished31)
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime31, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished31)
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished31)
 
                     ' Fixed problem where Address Change was not popping
@@ -304,7 +304,7 @@ Partial Public Class MainStartup
             SelectForm.Used(LastSerialComs32.ToString(), ControlMain, ComPort, SetupInfoTemp, Control, Alarm12, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             If Not SetupInfoTemp Is Nothing Then
                 If PauseSerialComPort = False And e.handle <> 0 Then
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished32)
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime32, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished32)
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished32)
 
                     ' Fixed problem where Address Change was not popping

@@ -62,7 +62,7 @@ Partial Public Class MainStartup
             ' CType narrows WELVIMEXRowNumber to Short and throws OverflowException outside -32768 to
             ' 32767; a row number of 40000, for example, throws. The empty Catch takes that
             ' exception, so neither update runs for that reply.
-            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished33)
+            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime33, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished33)
             UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished33)
 
             ' With 0 or a negative value at index 1, the link keeps polling the same controller
@@ -106,7 +106,7 @@ Partial Public Class MainStartup
             If PauseSerialComPort = True Then Exit Sub
             If e.handle = 0 Then Exit Sub
 
-            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished34)
+            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime34, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished34)
             UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished34)
 
             ' This check runs only after both updates, so a missing ComPortArray34 stops the
@@ -140,7 +140,7 @@ Partial Public Class MainStartup
             If PauseSerialComPort = True Then Exit Sub
             If e.handle = 0 Then Exit Sub
 
-            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished35)
+            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime35, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished35)
             UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished35)
 
             If ComPortArray35(1) > 0 Then
@@ -173,7 +173,7 @@ Partial Public Class MainStartup
             If PauseSerialComPort = True Then Exit Sub
             If e.handle = 0 Then Exit Sub
 
-            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished36)
+            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime36, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished36)
             UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished36)
 
             If ComPortArray36(1) > 0 Then
@@ -206,7 +206,7 @@ Partial Public Class MainStartup
             If PauseSerialComPort = True Then Exit Sub
             If e.handle = 0 Then Exit Sub
 
-            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished37)
+            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime37, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished37)
             UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished37)
 
             If ComPortArray37(1) > 0 Then
@@ -237,7 +237,7 @@ Partial Public Class MainStartup
             If PauseSerialComPort = True Then Exit Sub
             If e.handle = 0 Then Exit Sub
 
-            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished38)
+            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime38, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished38)
             UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished38)
 
             If ComPortArray38(1) > 0 Then
@@ -268,7 +268,7 @@ Partial Public Class MainStartup
             If PauseSerialComPort = True Then Exit Sub
             If e.handle = 0 Then Exit Sub
 
-            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished39)
+            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime39, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished39)
             UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished39)
 
             If ComPortArray39(1) > 0 Then
@@ -299,7 +299,7 @@ Partial Public Class MainStartup
             If PauseSerialComPort = True Then Exit Sub
             If e.handle = 0 Then Exit Sub
 
-            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished40)
+            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime40, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished40)
             UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished40)
 
             If ComPortArray40(1) > 0 Then
@@ -331,7 +331,7 @@ Partial Public Class MainStartup
             If PauseSerialComPort = True Then Exit Sub
             If e.handle = 0 Then Exit Sub
 
-            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished41)
+            UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime41, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished41)
             UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished41)
 
             If ComPortArray41(1) > 0 Then

@@ -29,7 +29,7 @@ Partial Public Class MainStartup
                     ' Profile status is refreshed before the displays; both take
                     ' SerialComsFinished42, and the decision below reads the flag only after both
                     ' calls.
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp,
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime42, Alarm1, ControlMain, Alarm12, SetupInfoTemp,
                                                            SerialComsFinished42)
                     ' Gets the reply handle and the row number of the selected setup, so the
                     ' readings go to the row chosen by SelectForm.Used above.
@@ -86,7 +86,7 @@ Partial Public Class MainStartup
                             Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             If Not SetupInfoTemp Is Nothing Then
                 If PauseSerialComPort = False And e.handle <> 0 Then
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp,
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime43, Alarm1, ControlMain, Alarm12, SetupInfoTemp,
                                                            SerialComsFinished43)
 
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor,
@@ -127,7 +127,7 @@ Partial Public Class MainStartup
                             Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             If Not SetupInfoTemp Is Nothing Then
                 If PauseSerialComPort = False And e.handle <> 0 Then
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp,
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime44, Alarm1, ControlMain, Alarm12, SetupInfoTemp,
                                                            SerialComsFinished44)
 
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor,
@@ -166,7 +166,7 @@ Partial Public Class MainStartup
                             Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             If Not SetupInfoTemp Is Nothing Then
                 If PauseSerialComPort = False And e.handle <> 0 Then
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished45)
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime45, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished45)
 
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor,
                                                Variables, Analog, IOpenLoop20, SerialComsFinished45)
@@ -203,7 +203,7 @@ Partial Public Class MainStartup
                             Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             If Not SetupInfoTemp Is Nothing Then
                 If PauseSerialComPort = False And e.handle <> 0 Then
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished46)
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime46, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished46)
 
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor,
                                                Variables, Analog, IOpenLoop20, SerialComsFinished46)
@@ -241,7 +241,7 @@ Partial Public Class MainStartup
                             Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             If Not SetupInfoTemp Is Nothing Then
                 If PauseSerialComPort = False And e.handle <> 0 Then
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished47)
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime47, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished47)
 
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor,
                                                Variables, Analog, IOpenLoop20, SerialComsFinished47)
@@ -279,7 +279,7 @@ Partial Public Class MainStartup
                             Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             If Not SetupInfoTemp Is Nothing Then
                 If PauseSerialComPort = False And e.handle <> 0 Then
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished48)
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime48, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished48)
 
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor,
                                                Variables, Analog, IOpenLoop20, SerialComsFinished48)
@@ -317,7 +317,7 @@ Partial Public Class MainStartup
                             Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             If Not SetupInfoTemp Is Nothing Then
                 If PauseSerialComPort = False And e.handle <> 0 Then
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished49)
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime49, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished49)
 
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor,
                                                Variables, Analog, IOpenLoop20, SerialComsFinished49)
@@ -355,7 +355,7 @@ Partial Public Class MainStartup
                             Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             If Not SetupInfoTemp Is Nothing Then
                 If PauseSerialComPort = False And e.handle <> 0 Then
-                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime2, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished50)
+                    ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime50, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished50)
 
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor,
                                                Variables, Analog, IOpenLoop20, SerialComsFinished50)
