@@ -130,7 +130,8 @@ Partial Public Class MainStartup
 
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 26 ResultOk: " & ex.ToString())
         End Try
     End Sub
     ''' <summary>
@@ -167,7 +168,8 @@ Partial Public Class MainStartup
 
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 27 ResultOk: " & ex.ToString())
         End Try
     End Sub
     ''' <summary>
@@ -200,7 +202,8 @@ Partial Public Class MainStartup
 
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 28 ResultOk: " & ex.ToString())
         End Try
     End Sub
     ''' <summary>
@@ -232,7 +235,8 @@ Partial Public Class MainStartup
 
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 29 ResultOk: " & ex.ToString())
         End Try
     End Sub
     ''' <summary>
@@ -262,7 +266,8 @@ Partial Public Class MainStartup
 
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 30 ResultOk: " & ex.ToString())
         End Try
     End Sub
     ''' <summary>
@@ -292,7 +297,8 @@ Partial Public Class MainStartup
 
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 31 ResultOk: " & ex.ToString())
         End Try
     End Sub
     ''' <summary>
@@ -324,7 +330,8 @@ Partial Public Class MainStartup
 
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 32 ResultOk: " & ex.ToString())
         End Try
     End Sub
 

@@ -60,7 +60,7 @@ Partial Public Class MainStartup
             If e.handle = 0 Then Exit Sub
 
             ' CType narrows WELVIMEXRowNumber to Short and throws OverflowException outside -32768 to
-            ' 32767; a row number of 40000, for example, throws. The empty Catch takes that
+            ' 32767; a row number of 40000, for example, throws. The Catch logs that
             ' exception, so neither update runs for that reply.
             UpdateProfileStatus(ComPort, e.handle, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), ProfileTime33, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished33)
             UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, CType(SetupInfoTemp.WELVIMEXRowNumber, Short), SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished33)
@@ -90,7 +90,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 33 ResultOk: " & ex.ToString())
         End Try
     End Sub
     ''' <summary>
@@ -124,7 +125,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 34 ResultOk: " & ex.ToString())
         End Try
     End Sub
     ''' <summary>
@@ -158,7 +160,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 35 ResultOk: " & ex.ToString())
         End Try
     End Sub
     ''' <summary>
@@ -191,7 +194,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 36 ResultOk: " & ex.ToString())
         End Try
     End Sub
     ''' <summary>
@@ -222,7 +226,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 37 ResultOk: " & ex.ToString())
         End Try
     End Sub
     ''' <summary>
@@ -253,7 +258,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 38 ResultOk: " & ex.ToString())
         End Try
     End Sub
     ''' <summary>
@@ -284,7 +290,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 39 ResultOk: " & ex.ToString())
         End Try
     End Sub
     ''' <summary>
@@ -315,7 +322,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 40 ResultOk: " & ex.ToString())
         End Try
     End Sub
     ''' <summary>
@@ -350,7 +358,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.WriteLine("Link 41 ResultOk: " & ex.ToString())
         End Try
     End Sub
 
