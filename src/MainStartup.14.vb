@@ -8,8 +8,8 @@ Partial Public Class MainStartup
     ''' Handles a successful Modbus reply on port 42: select forms for the current controller,
     ''' refresh profile status and displays from the reply, then, when the list and
     ''' SerialComsFinished42 allow it, move to the next controller and readdress the main screen.
-    ''' Any exception ends the handler silently through the empty Catch, and changes made before it
-    ''' stay in place.
+    ''' Any exception ends the handler through the Catch, which writes it to the trace output, and
+    ''' changes made before it stay in place.
     ''' </summary>
     Private Sub AxMbaxp42_ResultOk(sender As Object, e As AxMBAXPLib._DMbaxpEvents_ResultOkEvent) Handles AxMbaxp42.ResultOk
         Try
@@ -67,7 +67,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("AxMbaxp42_ResultOk: " & ex.ToString())
         End Try
     End Sub
 
@@ -110,7 +111,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("AxMbaxp43_ResultOk: " & ex.ToString())
         End Try
     End Sub
 
@@ -132,7 +134,7 @@ Partial Public Class MainStartup
 
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor,
                                                Variables, Analog, IOpenLoop20, SerialComsFinished44)
-                    ' An empty or short ComPortArray44 throws here, and the empty Catch ends the
+                    ' An empty or short ComPortArray44 throws here, and the Catch ends the
                     ' handler without resetting the flag.
                     If ComPortArray44(1) > 0 AndAlso SerialComsFinished44 = -1 Then
                         GotoNextControl(LastSerialComs44, ComPortArray44, Offset, SetupInfoTemp)
@@ -149,7 +151,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("AxMbaxp44_ResultOk: " & ex.ToString())
         End Try
     End Sub
 
@@ -186,7 +189,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("AxMbaxp45_ResultOk: " & ex.ToString())
         End Try
     End Sub
 
@@ -224,7 +228,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("AxMbaxp46_ResultOk: " & ex.ToString())
         End Try
     End Sub
 
@@ -262,7 +267,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("AxMbaxp47_ResultOk: " & ex.ToString())
         End Try
     End Sub
 
@@ -300,7 +306,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("AxMbaxp48_ResultOk: " & ex.ToString())
         End Try
     End Sub
 
@@ -338,7 +345,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("AxMbaxp49_ResultOk: " & ex.ToString())
         End Try
     End Sub
 
@@ -377,7 +385,8 @@ Partial Public Class MainStartup
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("AxMbaxp50_ResultOk: " & ex.ToString())
         End Try
     End Sub
 

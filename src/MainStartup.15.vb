@@ -466,7 +466,8 @@ Partial Public Class MainStartup
                 End If
 
             End If
-        Catch
+        Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("AxMbaxp51Serial_ResultOk: " & ex.ToString())
         End Try
     End Sub 'AxMbaxp51Serial_ResultOk
 
