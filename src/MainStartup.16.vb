@@ -203,15 +203,15 @@ Partial Public Class MainStartup
                 ' place.
                 If e.ColumnIndex = 1 Then
                     Dim alarmIndex As Integer = SearchDataGrid.Alarm("Alarm", 1)
-                    ' Both locals start on controller 1 so they are never Nothing. If the search
-                    ' returns a number outside 1 to 50, controller 1's objects are what the
-                    ' message reads.
+                    ' Both locals start on controller 1 so they are never Nothing. A search result
+                    ' of 0 maps the earlier AlarmNumber instead; any other number outside 1 to 50
+                    ' leaves controller 1's objects as what the message reads.
                     Dim alarmMain As Main1 = ControlMain1
                     Dim alarmSetup As SetupInfo = SetupInfo1
 
                     ' Maps controller numbers 1 to 50 to their Main1 view and SetupInfo pair. For
                     ' example, a result of 12 picks ControlMain12 and SetupInfo12.
-                    Select Case alarmIndex
+                    Select Case If(alarmIndex <> 0, alarmIndex, AlarmNumber)
                         Case 1
                             alarmMain = ControlMain1
                             alarmSetup = SetupInfo1
@@ -479,14 +479,14 @@ Partial Public Class MainStartup
                             End If
                             ' SMS text gets the fixed "ProcessView Notification Event: " prefix,
                             ' while the e-mail body below is sent without it.
-                            If Menus.SMSAlarm = True Then
+                            If Menus.SMSAlarm = True And alarmSetup.F4ChannelNumber = 0 Then
                                 SMS.Send("ProcessView Notification Event: " & address)
                             End If
 
                             ' E-mail goes out only while RefreshFlag is False. Email.Send's
                             ' Boolean result chooses which modal dialog appears, and the handler
                             ' waits until it is dismissed.
-                            If Menus.EmailAlarm = True And RefreshFlag = False Then
+                            If Menus.EmailAlarm = True And RefreshFlag = False And alarmSetup.F4ChannelNumber = 0 Then
                                 If Email.Send(address) = True Then
 
                                     MessageBox.Show("Email for Alarm Event Sent Successfully!")
@@ -540,6 +540,11 @@ Partial Public Class MainStartup
                     Dim index As Integer = e.RowIndex
                     Dim tempMessage As String
                     AlertNumber = SearchDataGrid.EOP("Completed", 3, index)
+                    ' A second search, for "Off", runs only when "Completed" matched nothing. Its
+                    ' result decides both the controller selected below and the row name used.
+                    If AlertNumber = 0 Then
+                        AlertNumber = SearchDataGrid.EOP("Off", 3, index)
+                    End If
 
                     ' ControlMain and SetupInfoTemp are form-level, not locals. Values outside 1
                     ' to 50 leave them holding whatever controller they last pointed at, and the
@@ -746,12 +751,6 @@ Partial Public Class MainStartup
                             SetupInfoTemp = SetupInfo50
 
                     End Select
-                    ' A second search, for "Off", runs only when "Completed" matched nothing. Its
-                    ' result decides the row name used below, and the Select above has already run
-                    ' with the earlier value.
-                    If AlertNumber = 0 Then
-                        AlertNumber = SearchDataGrid.EOP("Off", 3, index)
-                    End If
                     ' With both searches returning 0, no profile notice is sent.
                     If AlertNumber <> 0 Then
 
