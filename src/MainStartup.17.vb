@@ -959,7 +959,7 @@ Partial Public Class MainStartup
                     ControllerExists37 = False And ControllerExists38 = False And ControllerExists39 = False And ControllerExists40 = False And _
                     ControllerExists41 = False And ControllerExists42 = False And ControllerExists43 = False And ControllerExists44 = False And _
                     ControllerExists45 = False And ControllerExists46 = False And ControllerExists47 = False And ControllerExists48 = False And _
-                    ControllerExists49 = False And ControllerExists50 = True Then
+                    ControllerExists49 = False And ControllerExists50 = False Then
 
                     ComStatusLbl13.Visible = False
                 End If
@@ -976,7 +976,7 @@ Partial Public Class MainStartup
                         ' The upper bound is fixed when the loop starts, so after a tab is removed
                         ' the later indexes shift down and the count is stale; the Exit For below
                         ' stops the loop at that point. If no caption matches, the loop ends
-                        ' without deleting the files.
+                        ' and the files are still deleted after it.
                         For i = 1 To MainTab.TabCount - 1
                             ' Matching is exact string equality with the caption. If two tabs
                             ' share a caption, only the one with the lowest index is removed.
@@ -984,14 +984,14 @@ Partial Public Class MainStartup
                                 ' Removing the tab page takes the page out of MainTab, so this
                                 ' controller's display disappears before its files are deleted.
                                 MainTab.TabPages.Remove(MainTab.TabPages(i))
-                                ' The raw zero-based index is passed, converted to Short. Indexes
-                                ' up to 49, the highest that reaches a slot, fit easily in that
-                                ' type.
-                                Delete.WELVIMEXFile(CShort(a))
-                                Delete.WELVIMEXDataFile(CShort(a))
                                 Exit For
                             End If
                         Next i
+                        ' The raw zero-based index is passed, converted to Short. Indexes
+                        ' up to 49, the highest that reaches a slot, fit easily in that
+                        ' type.
+                        Delete.WELVIMEXFile(CShort(a))
+                        Delete.WELVIMEXDataFile(CShort(a))
                     Else
                         ' With tab 0 as the only tab there is no caption to match, so the two
                         ' files for index a are deleted unconditionally.
@@ -1088,8 +1088,8 @@ Partial Public Class MainStartup
                     RefreshBtn.PerformClick()
                 End If
             End If
-        Catch
-
+        Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class
