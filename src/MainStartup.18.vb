@@ -302,7 +302,7 @@ Partial Public Class MainStartup
             If File.Exists(settingsPath & "\SettingsWELVIMEX26.XML") Then
                 SetupInfo26 = GetSetupInfo.ReadFile(SetupInfo26, "SettingsWELVIMEX26.XML")
                 If SetupInfo26.IPAddress.ToString().Contains("Slave") Or SetupInfo26.IPAddress.ToString().Contains("Server") Then
-                    ControllerExists2 = True
+                    ControllerExists26 = True
                     LastSerialComs = 26
                 End If
                 Display.SecurityMenus(SetupInfo26)
