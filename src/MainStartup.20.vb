@@ -38,6 +38,10 @@ Partial Public Class MainStartup
 
         ' The index comes from the grid's current row, so every check applies to the row the user
         ' last focused.
+        If DataGridView1.CurrentRow Is Nothing Then
+            MessageBox.Show("Blank Network View Row Selected! Please select a populated Network View Row")
+            Exit Sub
+        End If
         Row = DataGridView1.CurrentRow.Index
 
         ' Rows whose first cell holds this exact text are turned away before the address cell is

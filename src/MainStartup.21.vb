@@ -14,6 +14,10 @@ Partial Public Class MainStartup
 
     'Edit Setup Menu Items 
     Private Sub LabelsMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelsMenuItem.Click
+        If DataGridView1.CurrentRow Is Nothing Then
+            MessageBox.Show("Blank Network View Row Selected! Please select a populated Network View Row")
+            Exit Sub
+        End If
         ' IRow is the zero-based position of the grid's current row. It is used twice: to read
         ' that row's first cell, and as the key of both Select Case blocks. The branches
         ' therefore assume the grid lists the controller slots in the same order as the
