@@ -504,7 +504,7 @@ Partial Public Class MainStartup
                                 IPMSetupEdit31.Show()
                             End If
 
-                        Case 32
+                        Case 31
                             If SetupInfo32.F4ChannelNumber = 0 Then
                                 ISetupEdit32.Text = "Edit Setup 32"
                                 ISetupEdit32.Show()
@@ -516,7 +516,7 @@ Partial Public Class MainStartup
                                 IPMSetupEdit32.Show()
                             End If
 
-                        Case 33
+                        Case 32
                             If SetupInfo33.F4ChannelNumber = 0 Then
                                 ISetupEdit33.Text = "Edit Setup 33"
                                 ISetupEdit33.Show()
@@ -528,7 +528,7 @@ Partial Public Class MainStartup
                                 IPMSetupEdit33.Show()
                             End If
 
-                        Case 34
+                        Case 33
                             If SetupInfo34.F4ChannelNumber = 0 Then
                                 ISetupEdit34.Text = "Edit Setup 34"
                                 ISetupEdit34.Show()
@@ -540,7 +540,7 @@ Partial Public Class MainStartup
                                 IPMSetupEdit34.Show()
                             End If
 
-                        Case 35
+                        Case 34
                             If SetupInfo35.F4ChannelNumber = 0 Then
                                 ISetupEdit35.Text = "Edit Setup 35"
                                 ISetupEdit35.Show()
@@ -550,6 +550,18 @@ Partial Public Class MainStartup
                             Else
                                 IPMSetupEdit35.Text = "Edit Setup 35"
                                 IPMSetupEdit35.Show()
+                            End If
+
+                        Case 35
+                            If SetupInfo36.F4ChannelNumber = 0 Then
+                                ISetupEdit36.Text = "Edit Setup 36"
+                                ISetupEdit36.Show()
+                            ElseIf SetupInfo36.F4ChannelNumber < 4 Then
+                                IF4SetupEdit36.Text = "Edit Setup 36"
+                                IF4SetupEdit36.Show()
+                            Else
+                                IPMSetupEdit36.Text = "Edit Setup 36"
+                                IPMSetupEdit36.Show()
                             End If
 
                         Case 36
@@ -768,6 +780,9 @@ Partial Public Class MainStartup
                         Case "4"
                             IMCT4SetupEdit5.Text = "MCT4 Setup Edit 5"
                             IMCT4SetupEdit5.Show()
+                        Case "5"
+                            IMCT4SetupEdit6.Text = "MCT4 Setup Edit 6"
+                            IMCT4SetupEdit6.Show()
                         ' Index "6" is the seventh grid row, so the form number is 7.
                         Case "6"
                             IMCT4SetupEdit7.Text = "MCT4 Setup Edit 7"

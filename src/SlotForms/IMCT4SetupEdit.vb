@@ -6,6 +6,7 @@ Friend Class IMCT4SetupEdit2 : Inherits MCT4SetupEdit : End Class
 Friend Class IMCT4SetupEdit3 : Inherits MCT4SetupEdit : End Class
 Friend Class IMCT4SetupEdit4 : Inherits MCT4SetupEdit : End Class
 Friend Class IMCT4SetupEdit5 : Inherits MCT4SetupEdit : End Class
+Friend Class IMCT4SetupEdit6 : Inherits MCT4SetupEdit : End Class
 Friend Class IMCT4SetupEdit7 : Inherits MCT4SetupEdit : End Class
 Friend Class IMCT4SetupEdit8 : Inherits MCT4SetupEdit : End Class
 Friend Class IMCT4SetupEdit9 : Inherits MCT4SetupEdit : End Class
