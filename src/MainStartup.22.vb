@@ -183,13 +183,13 @@ Partial Public Class MainStartup
                     ' to the end, tab finishes one past the limit, which equals Rows.Count.
                     For tab = 0 To tab
 
-                        Dim F4Cell As String = DataGridView1.Rows(tab).Cells("WelvimexName").Value.ToString
+                        Dim F4Cell As String = Convert.ToString(DataGridView1.Rows(tab).Cells("WelvimexName").Value)
                         Dim GridTabName As String = MainTab.SelectedTab.Text
 
                         ' Rows are matched by comparing the WelvimexName cell text with the tab
                         ' caption. A grid row and a tab therefore line up by name, not by
                         ' position.
-                        If DataGridView1.Rows(tab).Cells("WelvimexName").Value.ToString = MainTab.SelectedTab.Text Then
+                        If Convert.ToString(DataGridView1.Rows(tab).Cells("WelvimexName").Value) = MainTab.SelectedTab.Text Then
                             Exit For
                         End If
                     Next
@@ -340,9 +340,9 @@ Partial Public Class MainStartup
 
     ''' <summary>
     ''' Advances LastSerialComs to the next port number in ComPortArray whose ControllerExistsN flag
-    ''' is True, wrapping to the start of the array when the next slot is 0. Offset is then set from
-    ''' the SetupInfo passed in. All three ByRef values are written back to the caller. Port numbers
-    ''' outside 1 to 50, including 0, match no Case and are skipped.
+    ''' is True, wrapping to the start of the array when the next slot is 0 or no later port exists.
+    ''' Offset is then set from the SetupInfo passed in. All three ByRef values are written back to
+    ''' the caller. Port numbers outside 1 to 50, including 0, match no Case and are skipped.
     ''' </summary>
     Sub GotoNextControl(ByRef LastSerialComs As Integer, ByRef ComPortArray() As Integer, ByRef Offset As Integer, ByVal SetupInfoTemp As SetupInfo)
         Dim i As Integer
@@ -359,15 +359,15 @@ Partial Public Class MainStartup
                 End If
             Next
             ' A nonzero next slot means there are ports after the current one, so the scan moves
-            ' forward. A 0 there marks the end of the used entries, and the else branch wraps to
-            ' the start.
+            ' forward. A 0 there marks the end of the used entries, and the wrap scan below runs
+            ' from the start.
             If ComPortArray(i + 1) <> 0 Then
                 ' j runs to Length - 2 because the loop reads ComPortArray(j + 1), so the last
                 ' element read is the last element of the array.
                 For j = i To (ComPortArray.Length) - 2
                     ' Exit For inside a Case leaves this For loop, because Select is not a loop.
                     ' The first later port whose ControllerExists flag is True wins. If none of
-                    ' the later ports exists, LastSerialComs stays unchanged and no wrap happens.
+                    ' the later ports exists, the wrap scan below starts again from index 0.
                     Select Case ComPortArray(j + 1)
                         Case 1
                             If ControllerExists1 = True Then
@@ -673,7 +673,8 @@ Partial Public Class MainStartup
                 Next
 
 
-            Else
+            End If
+            If ComPortArray(i + 1) = 0 OrElse j > (ComPortArray.Length) - 2 Then
                 'do else thing go to begining
                 For i = 0 To (ComPortArray.Length) - 1
                     ' The wrap scan starts at index 0 and can pick the current port itself. For
@@ -1021,16 +1022,16 @@ Partial Public Class MainStartup
     End Sub
 
     ''' <summary>
-    ''' Runs when the user is about to change tabs. If the controller tied to the current tab index
+    ''' Runs when the user is about to change tabs. If the controller tied to the target tab index
     ''' is disabled and its address reads "Off Line", the selection is refused. Exceptions, such as
     ''' a missing grid column, are swallowed by the empty Catch.
     ''' </summary>
     Private Sub MainTab_Selecting(sender As Object, e As TabControlCancelEventArgs) Handles MainTab.Selecting
         Try
 
-            ' The check reads MainTab.SelectedIndex, not e.TabPageIndex, so it looks at whatever
-            ' the control reports as the selected tab when Selecting fires.
-            Dim CurrentTab As Integer = MainTab.SelectedIndex
+            ' The check reads e.TabPageIndex, not MainTab.SelectedIndex, so it looks at the tab
+            ' that is about to be selected when Selecting fires.
+            Dim CurrentTab As Integer = e.TabPageIndex
             ' Tab index N maps to grid row N - 1 here. Requiring N > 0 keeps the row index at 0 or
             ' above, and N < Rows.Count keeps N - 1 within the grid.
             If CurrentTab > 0 And CurrentTab < DataGridView1.Rows.Count Then
