@@ -202,6 +202,12 @@ Partial Public Class MainStartup
     ''' disconnected and connected handlers are attached before connecting.
     ''' </summary>
     Public Async Function Connect(Client As String, Server As String, User As String, Password As String) As Task
+        If mqClient IsNot Nothing Then
+            mqClient.ApplicationMessageReceivedHandler = Nothing
+            mqClient.DisconnectedHandler = Nothing
+            mqClient.ConnectedHandler = Nothing
+            mqClient.Dispose()
+        End If
         mqClient = mqFactory.CreateMqttClient()
         mqClient.UseApplicationMessageReceivedHandler(AddressOf MessageRecieved)
         mqClient.UseDisconnectedHandler(AddressOf ConnectionClosed)

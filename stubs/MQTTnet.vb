@@ -138,7 +138,11 @@ End Namespace
 
 Namespace MQTTnet.Client
     Public Interface IMqttClient
+        Inherits IDisposable
         ReadOnly Property IsConnected As Boolean
+        Property ApplicationMessageReceivedHandler As Action(Of MqttApplicationMessageReceivedEventArgs)
+        Property ConnectedHandler As Action(Of MqttClientConnectedEventArgs)
+        Property DisconnectedHandler As Action(Of MqttClientDisconnectedEventArgs)
         Function ConnectAsync(options As IMqttClientOptions) As Task
         Function ReconnectAsync() As Task
         Function DisconnectAsync() As Task
@@ -187,6 +191,38 @@ Namespace MQTTnet.Client
                 Return _connected
             End Get
         End Property
+
+        Public Property ApplicationMessageReceivedHandler As Action(Of MqttApplicationMessageReceivedEventArgs) Implements IMqttClient.ApplicationMessageReceivedHandler
+            Get
+                Return _received
+            End Get
+            Set(value As Action(Of MqttApplicationMessageReceivedEventArgs))
+                _received = value
+            End Set
+        End Property
+
+        Public Property ConnectedHandler As Action(Of MqttClientConnectedEventArgs) Implements IMqttClient.ConnectedHandler
+            Get
+                Return _onConnected
+            End Get
+            Set(value As Action(Of MqttClientConnectedEventArgs))
+                _onConnected = value
+            End Set
+        End Property
+
+        Public Property DisconnectedHandler As Action(Of MqttClientDisconnectedEventArgs) Implements IMqttClient.DisconnectedHandler
+            Get
+                Return _onDisconnected
+            End Get
+            Set(value As Action(Of MqttClientDisconnectedEventArgs))
+                _onDisconnected = value
+            End Set
+        End Property
+
+        ''' <summary>Drops the connection without a DISCONNECT packet; handlers still set are told.</summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Lost()
+        End Sub
 
         Public Function UseApplicationMessageReceivedHandler(handler As Action(Of MqttApplicationMessageReceivedEventArgs)) As IMqttClient Implements IMqttClient.UseApplicationMessageReceivedHandler
             _received = handler
