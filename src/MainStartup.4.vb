@@ -490,11 +490,11 @@ Partial Public Class MainStartup
             If ex.Types IsNot Nothing Then
                 sb.AppendLine("--- Failed Types ---")
                 For i As Integer = 0 To ex.Types.Length - 1
-                    ' Each Nothing slot in Types is paired with the loader exception at the same
-                    ' index, as long as that index exists. With Types = A, Nothing, B, Nothing and
-                    ' two loader exceptions, index 1 is printed and index 3 is skipped.
-                    If ex.Types(i) Is Nothing AndAlso ex.LoaderExceptions IsNot Nothing AndAlso i < ex.LoaderExceptions.Length Then
-                        sb.AppendLine($"  Index {i}: {ex.LoaderExceptions(i)?.Message}")
+                    ' Each Nothing slot in Types is listed by index. LoaderExceptions is not
+                    ' aligned with Types, so no cause is attached here; the causes are listed in
+                    ' the loader exceptions section above.
+                    If ex.Types(i) Is Nothing Then
+                        sb.AppendLine($"  Index {i}: type failed to load (see loader exceptions above)")
                     End If
                 Next
             End If
