@@ -199,7 +199,7 @@ Partial Public Class MainStartup
 
     ' Track recently seen exceptions to throttle duplicate messages
 
-    Private Const MiniDumpWithUnloadedModules As Int32 = &H10
+    Private Const MiniDumpWithUnloadedModules As Int32 = &H20
 
     ' Determine if exception should be ignored (not logged)
     Private Shared Function ShouldIgnoreCommonException(ByVal ex As Exception) As Boolean
@@ -276,7 +276,9 @@ Partial Public Class MainStartup
                                 summary.AppendLine($"  {kvp.Key}: {kvp.Value} occurrence(s)")
                             Next
                             summary.AppendLine()
-                            File.AppendAllText(logFile, summary.ToString())
+                            SyncLock ExceptionLock
+                                File.AppendAllText(logFile, summary.ToString())
+                            End SyncLock
                             ' Counts are cleared and the timer reset only after the append
                             ' succeeds. If the write fails, counts keep growing and the flush is
                             ' tried again on the next ignored exception.
