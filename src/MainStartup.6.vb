@@ -91,7 +91,10 @@ Partial Public Class MainStartup
                     ' Reduces the reported path to a lowercase simple name, e.g.
                     ' "C:\libs\Foo.Bar.dll" becomes "foo.bar", so it can be compared with loaded
                     ' assembly names.
-                    Dim expectedName As String = System.IO.Path.GetFileNameWithoutExtension(fileEx.FileName).ToLowerInvariant()
+                    Dim rawName As String = fileEx.FileName
+                    Dim expectedName As String = If(rawName.IndexOf("Version=", StringComparison.OrdinalIgnoreCase) >= 0,
+                        rawName.Split(","c)(0).Trim(),
+                        System.IO.Path.GetFileNameWithoutExtension(rawName)).ToLowerInvariant()
                     ' Both sides are lowercased with the invariant culture, making the match
                     ' case-insensitive against each loaded assembly's simple name.
                     Dim matchingAssemblies = AppDomain.CurrentDomain.GetAssemblies().
@@ -214,9 +217,9 @@ Partial Public Class MainStartup
 #Region "Network Exceptions"
 
     ''' <summary>
-    ''' Reports the transfer status by name and number, adds HTTP details and the first 500
-    ''' characters of the body when the response is an HttpWebResponse, then appends guidance for
-    ''' five common statuses.
+    ''' Reports the transfer status by name and number, adds HTTP details when the response is an
+    ''' HttpWebResponse, and the first 500 characters of the body when its stream can seek (the
+    ''' stream is then rewound for the application), then appends guidance for five common statuses.
     ''' </summary>
     Private Shared Function HandleWebException(ex As Net.WebException) As String
 
@@ -238,9 +241,10 @@ Partial Public Class MainStartup
                         sb.AppendLine($"  Response URL:     {httpResponse.ResponseUri}")
 
                         ' Read response body for API error messages
-                        Using stream = httpResponse.GetResponseStream()
-                            If stream IsNot Nothing Then
-                                Using reader As New IO.StreamReader(stream)
+                        Dim stream = httpResponse.GetResponseStream()
+                            If stream IsNot Nothing AndAlso stream.CanSeek Then
+                                Dim startPos As Long = stream.Position
+                                Using reader As New IO.StreamReader(stream, Encoding.UTF8, True, 1024, True)
                                     ' The whole body is read before it is cut; a 1200-character
                                     ' body is logged as its first 500 characters followed by
                                     ' "...[truncated]", and a blank body is left out.
@@ -251,8 +255,8 @@ Partial Public Class MainStartup
                                         sb.AppendLine($"  Response Body: {body}")
                                     End If
                                 End Using
+                                stream.Position = startPos
                             End If
-                        End Using
                     End If
                 Catch
                     ' Response extraction failed — log what we have
