@@ -569,7 +569,7 @@ Partial Public Class MainStartup
 
             ' Returns "None" when no entry matched; otherwise the collected names and ids joined
             ' with ", ".
-            Return If(processDetails.Length > 0, processDetails.TrimEnd(","c), "None")
+            Return If(processDetails.Length > 0, processDetails.TrimEnd(","c, " "c), "None")
         Catch ex As Exception
             ' Any unexpected failure is returned as text containing the full exception, so this
             ' method does not throw to its caller.
