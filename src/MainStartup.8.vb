@@ -54,21 +54,21 @@ Partial Public Class MainStartup
             Dim success = False
             Dim activeFilePath = filePath
 
-            ' These checks run outside the retry loop, so an exception here goes straight to the
-            ' outer handler with no retry.
-            Dim logDir = Path.GetDirectoryName(activeFilePath)
-            If Not Directory.Exists(logDir) Then
-                Directory.CreateDirectory(logDir)
-            End If
-            If Not File.Exists(activeFilePath) Then
-                ' File.Create returns an open stream. Disposing it at once releases the handle so
-                ' the append below can open the file.
-                File.Create(activeFilePath).Dispose()
-                LogEvent($"FlushLogBuffer: Created file: {activeFilePath}")
-            End If
-
             While currentAttempt < retryCount AndAlso Not success
                 Try
+                    ' These checks run inside the retry loop, so an exception here is retried and
+                    ' recorded like a failed write.
+                    Dim logDir = Path.GetDirectoryName(activeFilePath)
+                    If Not Directory.Exists(logDir) Then
+                        Directory.CreateDirectory(logDir)
+                    End If
+                    If Not File.Exists(activeFilePath) Then
+                        ' File.Create returns an open stream. Disposing it at once releases the handle so
+                        ' the append below can open the file.
+                        File.Create(activeFilePath).Dispose()
+                        LogEvent($"FlushLogBuffer: Created file: {activeFilePath}")
+                    End If
+
                     If IsFileLocked(activeFilePath) Then
                         Dim lockingProcess = GetLockingProcess(activeFilePath)
                     End If
@@ -354,7 +354,7 @@ Partial Public Class MainStartup
             EditWELVIMEXMenuItem.Text = "Edit Select WELVIMEX/F4/PM Configuration"
 
             'Apply theme colors to datagridview 
-            ThemeManager.ApplyTheme(Me, ThemeManager.ThemeMode.Light)
+            ThemeManager.ApplyTheme(Me, If(ThemeManager.IsDarkMode, ThemeManager.ThemeMode.Dark, ThemeManager.ThemeMode.Light))
             ' The handler picks the text colour each time a cell is formatted, so cell text
             ' follows the current ThemeManager.Colors whenever cells are redrawn.
             AddHandler DataGridView1.CellFormatting, AddressOf DataGridView1_CellFormatting
