@@ -37,35 +37,35 @@ Public Class MonitorValues
         ' Keeps this window above other non-topmost windows, even when it loses focus.
         Me.TopMost = True
         MonitorAddress.SaveMemory(MenuMgrTemp)
-        ' A single Try wraps all 24 colour assignments with an empty Catch, so the first
-        ' conversion that throws silently stops the rest. For example, if ColorM5 fails, channels
-        ' 1–4 get their colours and channels 5–24 keep the designer's default fore colour.
-        ' Reordering these lines changes which channels are affected.
+        ' Each colour assignment goes through SetChannelColor, which catches and reports its own
+        ' failed conversion, so the other channels still get their colours. For example, if
+        ' ColorM5 fails, channel 5 keeps the designer's default fore colour and channels 1–4 and
+        ' 6–24 get theirs.
         Try
-            ValueLbl11.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM1)
-            ValueLbl12.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM2)
-            ValueLbl13.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM3)
-            ValueLbl14.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM4)
-            ValueLbl21.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM5)
-            ValueLbl22.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM6)
-            ValueLbl23.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM7)
-            ValueLbl24.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM8)
-            ValueLbl31.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM9)
-            ValueLbl32.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM10)
-            ValueLbl33.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM11)
-            ValueLbl34.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM12)
-            ValueLbl41.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM13)
-            ValueLbl42.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM14)
-            ValueLbl43.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM15)
-            ValueLbl44.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM16)
-            ValueLbl51.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM17)
-            ValueLbl52.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM18)
-            ValueLbl53.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM19)
-            ValueLbl54.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM20)
-            ValueLbl61.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM21)
-            ValueLbl62.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM22)
-            ValueLbl63.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM23)
-            ValueLbl64.ForeColor = ConvertStringToColor.Convert(MenuMgrTemp.ColorM24)
+            SetChannelColor(ValueLbl11, MenuMgrTemp.ColorM1)
+            SetChannelColor(ValueLbl12, MenuMgrTemp.ColorM2)
+            SetChannelColor(ValueLbl13, MenuMgrTemp.ColorM3)
+            SetChannelColor(ValueLbl14, MenuMgrTemp.ColorM4)
+            SetChannelColor(ValueLbl21, MenuMgrTemp.ColorM5)
+            SetChannelColor(ValueLbl22, MenuMgrTemp.ColorM6)
+            SetChannelColor(ValueLbl23, MenuMgrTemp.ColorM7)
+            SetChannelColor(ValueLbl24, MenuMgrTemp.ColorM8)
+            SetChannelColor(ValueLbl31, MenuMgrTemp.ColorM9)
+            SetChannelColor(ValueLbl32, MenuMgrTemp.ColorM10)
+            SetChannelColor(ValueLbl33, MenuMgrTemp.ColorM11)
+            SetChannelColor(ValueLbl34, MenuMgrTemp.ColorM12)
+            SetChannelColor(ValueLbl41, MenuMgrTemp.ColorM13)
+            SetChannelColor(ValueLbl42, MenuMgrTemp.ColorM14)
+            SetChannelColor(ValueLbl43, MenuMgrTemp.ColorM15)
+            SetChannelColor(ValueLbl44, MenuMgrTemp.ColorM16)
+            SetChannelColor(ValueLbl51, MenuMgrTemp.ColorM17)
+            SetChannelColor(ValueLbl52, MenuMgrTemp.ColorM18)
+            SetChannelColor(ValueLbl53, MenuMgrTemp.ColorM19)
+            SetChannelColor(ValueLbl54, MenuMgrTemp.ColorM20)
+            SetChannelColor(ValueLbl61, MenuMgrTemp.ColorM21)
+            SetChannelColor(ValueLbl62, MenuMgrTemp.ColorM22)
+            SetChannelColor(ValueLbl63, MenuMgrTemp.ColorM23)
+            SetChannelColor(ValueLbl64, MenuMgrTemp.ColorM24)
         Catch
         End Try
         ' Names and units are assigned whatever the enable state, so a hidden channel still
@@ -392,6 +392,13 @@ Public Class MonitorValues
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs)
         Me.Close()
+    End Sub
+    Private Sub SetChannelColor(ByVal lbl As Control, ByVal colorText As String)
+        Try
+            lbl.ForeColor = ConvertStringToColor.Convert(colorText)
+        Catch ex As Exception
+            MessageBox.Show("Channel colour for " & lbl.Name & " could not be read: " & ex.Message)
+        End Try
     End Sub
     ''' <summary>
     ''' ValueLbl44 holds channel 16, the last row of group 2. While MainStartup.MonitorTypeFlag is
