@@ -260,16 +260,15 @@ Public Class OpenLoop
                 'Loop1
                 ComPort.ReadHoldingRegisters(0, 1, CntrlLoopAddr1, 1, 500)
                 ' UpdateOnce starts the request and WaitFor.F4CommOK waits for it. A failed wait
-                ' only sets ComFlag, so the next line still reads whatever Register(0, 0) holds.
+                ' sets ComFlag and leaves the checkbox, status label and polling handle as they are.
                 ComPort.UpdateOnce(0)
                 If WaitFor.F4CommOK(ComPort) <> True Then
                     ComFlag = True
-                End If
                 ' A register value of 59 means detection is off, and any other value is shown as
                 ' enabled. The polling handle for this loop is switched on or off to match.
                 ' Because the checkbox starts unchecked, setting it True here also raises
                 ' OpenLoopEnableCkBx1_CheckedChanged, which writes 106 to the same register.
-                If ComPort.Register(0, 0) = 59 Then 'Specific for F4 Series
+                ElseIf ComPort.Register(0, 0) = 59 Then 'Specific for F4 Series
                     OpenLoopEnableCkBx1.Checked = False
                     OpenLoopStatusLbl1.Text = "Open Loop Detect Disabled"
                     OpenLoopStatusLbl1.ForeColor = System.Drawing.Color.Black
@@ -284,23 +283,25 @@ Public Class OpenLoop
                 ComPort.UpdateOnce(0)
                 If WaitFor.F4CommOK(ComPort) <> True Then
                     ComFlag = True
+                Else
+                    ' Format "0" gives whole-number text, so a register value of 30 becomes "30". The
+                    ' same text is stored in LoopTime1, so only a user edit makes the two differ.
+                    LoopTimeTxBx1.Text = "" & String.Format("{0:0}", ComPort.Register(0, 0))
+                    LoopTime1 = LoopTimeTxBx1.Text
                 End If
-                ' Format "0" gives whole-number text, so a register value of 30 becomes "30". The
-                ' same text is stored in LoopTime1, so only a user edit makes the two differ.
-                LoopTimeTxBx1.Text = "" & String.Format("{0:0}", ComPort.Register(0, 0))
-                LoopTime1 = LoopTimeTxBx1.Text
                 ' Two registers are read because the deviation is a float spread across them;
                 ' Float(0, 0) takes it back out.
                 ComPort.ReadHoldingRegisters(0, 1, CntrlLoopAddr1 + 4, 2, 500)  'Deviation
                 ComPort.UpdateOnce(0)
                 If WaitFor.F4CommOK(ComPort) <> True Then
                     ComFlag = True
+                Else
+                    ' One decimal is shown, so a value of 12.34 appears as "12.3". That rounded text
+                    ' becomes LoopDev1, and Return writes it back only if the box text no longer
+                    ' matches exactly, so retyping "12.30" also counts as a change.
+                    LoopDevTxBx1.Text = "" & String.Format("{0:0.0}", ComPort.Float(0, 0))
+                    LoopDev1 = LoopDevTxBx1.Text
                 End If
-                ' One decimal is shown, so a value of 12.34 appears as "12.3". That rounded text
-                ' becomes LoopDev1, and Return writes it back only if the box text no longer
-                ' matches exactly, so retyping "12.30" also counts as a change.
-                LoopDevTxBx1.Text = "" & String.Format("{0:0.0}", ComPort.Float(0, 0))
-                LoopDev1 = LoopDevTxBx1.Text
                 ' The unit label shows the unit stored in the setup for this loop, replacing the
                 ' designer's "F".
                 UnitLbl1.Text = SetupInfoTemp.Unit1
@@ -313,8 +314,7 @@ Public Class OpenLoop
                 ComPort.UpdateOnce(0)
                 If WaitFor.F4CommOK(ComPort) <> True Then
                     ComFlag = True
-                End If
-                If ComPort.Register(0, 0) = 59 Then 'Specific for F4 Series
+                ElseIf ComPort.Register(0, 0) = 59 Then 'Specific for F4 Series
                     OpenLoopEnableCkBx2.Checked = False
                     OpenLoopStatusLbl2.Text = "Open Loop Detect Disabled"
                     OpenLoopStatusLbl2.ForeColor = System.Drawing.Color.Black
@@ -329,16 +329,18 @@ Public Class OpenLoop
                 ComPort.UpdateOnce(0)
                 If WaitFor.F4CommOK(ComPort) <> True Then
                     ComFlag = True
+                Else
+                    LoopTimeTxBx2.Text = "" & String.Format("{0:0}", ComPort.Register(0, 0))
+                    LoopTime2 = LoopTimeTxBx2.Text
                 End If
-                LoopTimeTxBx2.Text = "" & String.Format("{0:0}", ComPort.Register(0, 0))
-                LoopTime2 = LoopTimeTxBx2.Text
                 ComPort.ReadHoldingRegisters(0, 1, CntrlLoopAddr2 + 4, 2, 500)  'Deviation
                 ComPort.UpdateOnce(0)
                 If WaitFor.F4CommOK(ComPort) <> True Then
                     ComFlag = True
+                Else
+                    LoopDevTxBx2.Text = "" & String.Format("{0:0.0}", ComPort.Float(0, 0))
+                    LoopDev2 = LoopDevTxBx2.Text
                 End If
-                LoopDevTxBx2.Text = "" & String.Format("{0:0.0}", ComPort.Float(0, 0))
-                LoopDev2 = LoopDevTxBx2.Text
                 UnitLbl2.Text = SetupInfoTemp.Unit2
             End If
             If SetupInfoTemp.Loop3 = "YES" Then
@@ -347,8 +349,7 @@ Public Class OpenLoop
                 ComPort.UpdateOnce(0)
                 If WaitFor.F4CommOK(ComPort) <> True Then
                     ComFlag = True
-                End If
-                If ComPort.Register(0, 0) = 59 Then 'Specific for F4 Series
+                ElseIf ComPort.Register(0, 0) = 59 Then 'Specific for F4 Series
                     OpenLoopEnableCkBx3.Checked = False
                     OpenLoopStatusLbl3.Text = "Open Loop Detect Disabled"
                     OpenLoopStatusLbl3.ForeColor = System.Drawing.Color.Black
@@ -363,16 +364,18 @@ Public Class OpenLoop
                 ComPort.UpdateOnce(0)
                 If WaitFor.F4CommOK(ComPort) <> True Then
                     ComFlag = True
+                Else
+                    LoopTimeTxBx3.Text = "" & String.Format("{0:0}", ComPort.Register(0, 0))
+                    LoopTime3 = LoopTimeTxBx3.Text
                 End If
-                LoopTimeTxBx3.Text = "" & String.Format("{0:0}", ComPort.Register(0, 0))
-                LoopTime3 = LoopTimeTxBx3.Text
                 ComPort.ReadHoldingRegisters(0, 1, CntrlLoopAddr3 + 4, 2, 500)  'Deviation
                 ComPort.UpdateOnce(0)
                 If WaitFor.F4CommOK(ComPort) <> True Then
                     ComFlag = True
+                Else
+                    LoopDevTxBx3.Text = "" & String.Format("{0:0.0}", ComPort.Float(0, 0))
+                    LoopDev3 = LoopDevTxBx3.Text
                 End If
-                LoopDevTxBx3.Text = "" & String.Format("{0:0.0}", ComPort.Float(0, 0))
-                LoopDev3 = LoopDevTxBx3.Text
                 UnitLbl3.Text = SetupInfoTemp.Unit3
             End If
             If SetupInfoTemp.Loop4 = "YES" Then
@@ -381,8 +384,7 @@ Public Class OpenLoop
                 ComPort.UpdateOnce(0)
                 If WaitFor.F4CommOK(ComPort) <> True Then
                     ComFlag = True
-                End If
-                If ComPort.Register(0, 0) = 59 Then 'Specific for F4 Series
+                ElseIf ComPort.Register(0, 0) = 59 Then 'Specific for F4 Series
                     OpenLoopEnableCkBx4.Checked = False
                     OpenLoopStatusLbl4.Text = "Open Loop Detect Disabled"
                     OpenLoopStatusLbl4.ForeColor = System.Drawing.Color.Black
@@ -397,19 +399,23 @@ Public Class OpenLoop
                 ComPort.UpdateOnce(0)
                 If WaitFor.F4CommOK(ComPort) <> True Then
                     ComFlag = True
+                Else
+                    LoopTimeTxBx4.Text = "" & String.Format("{0:0}", ComPort.Register(0, 0))
+                    LoopTime4 = LoopTimeTxBx4.Text
                 End If
-                LoopTimeTxBx4.Text = "" & String.Format("{0:0}", ComPort.Register(0, 0))
-                LoopTime4 = LoopTimeTxBx4.Text
                 ComPort.ReadHoldingRegisters(0, 1, CntrlLoopAddr4 + 4, 2, 500)  'Deviation
                 ComPort.UpdateOnce(0)
                 If WaitFor.F4CommOK(ComPort) <> True Then
                     ComFlag = True
+                Else
+                    LoopDevTxBx4.Text = "" & String.Format("{0:0.0}", ComPort.Float(0, 0))
+                    LoopDev4 = LoopDevTxBx4.Text
                 End If
-                LoopDevTxBx4.Text = "" & String.Format("{0:0.0}", ComPort.Float(0, 0))
-                LoopDev4 = LoopDevTxBx4.Text
                 UnitLbl4.Text = SetupInfoTemp.Unit4
             End If
         Catch ex As Exception
+            MessageBox.Show("Open Loop settings could not be loaded: " & ex.Message)
+            Me.Close()
         End Try
     End Sub
     ''' <summary>
