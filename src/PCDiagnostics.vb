@@ -125,10 +125,10 @@ Public Class PCDiagnostics
 
         ThemeManager.ApplyTheme(Me)
 
-        ' Byte-to-display factor, repeated in the tick: bytes * 0.9765625 * 0.000001. For example,
-        ' 8,589,934,592 bytes gives 8388.608, which FormatMB shows as "8.19 GB". Keep both copies
+        ' Byte-to-display factor, repeated in the tick: bytes * 0.95367431640625 * 0.000001. For example,
+        ' 8,589,934,592 bytes gives 8192, which FormatMB shows as "8.00 GB". Keep both copies
         ' equal so that totals and available values use the same scale.
-        Dim Converter As Double = 0.9765625
+        Dim Converter As Double = 0.95367431640625
         FormScaler.ScaleForm(Me)
 
         OpSysLbl.Text = My.Computer.Info.OSFullName
@@ -171,7 +171,7 @@ Public Class PCDiagnostics
         Try
             _tickCount += 1
 
-            Dim Converter As Double = 0.9765625
+            Dim Converter As Double = 0.95367431640625
             ' Refresh discards cached process data so that StartTime, WorkingSet64, Threads and
             ' HandleCount describe the current moment.
             Dim proc As Process = Process.GetCurrentProcess()
