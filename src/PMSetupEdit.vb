@@ -50,14 +50,14 @@ Public Class PMSetupEdit
     Private Database As Database
     Private ReportSettingsTemp As ReportMgr
     ''' <summary>
-    ''' True only while Load runs its steps; if a step throws, the empty Catch leaves it True.
+    ''' True only while Load runs its steps; if a step throws, the Catch sets it back to False.
     ''' </summary>
     Private IsLoading As Boolean = False
     Public LastTypeFlag As Boolean = False
 
     Private Sub PMSetupEdit_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' Any exception in these steps is swallowed by the empty Catch. The remaining steps are
-        ' then skipped with no message, and the form still opens.
+        ' Any exception in these steps is caught by the Catch. The remaining steps are then
+        ' skipped, a message is shown, and the form still opens.
         Try
             Call ThemeManager.ApplyTheme(Me, Nothing)
             ' Must be first line of code
@@ -256,8 +256,9 @@ Public Class PMSetupEdit
 
             IsLoading = False
 
-        Catch
-
+        Catch ex As Exception
+            IsLoading = False
+            MessageBox.Show("PM Setup could not be loaded: " & ex.Message)
         End Try
     End Sub
 
