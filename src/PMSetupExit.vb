@@ -12,8 +12,8 @@ Public Class PMSetupExit
         ' The twelve steps run in a fixed order that later steps rely on. Step 4 hides many
         ' setpoint, event and logging controls, and steps 5 and 7 show some of them again for the
         ' zones and outputs in use. Step 12 copies the visibility that step 5 has just set. Steps
-        ' 7 to 11 have no Try of their own. If one of them throws, this Catch takes the exception
-        ' silently and every later step is skipped, including the profile-unit copy.
+        ' 7 to 11 have no Try of their own, so each runs through RunStep. If one of them throws,
+        ' the error is shown and the later steps still run, including the profile-unit copy.
         Try
             ' 1. Update Main Startup Tab
             UpdateMainStartupTabs(setupInfoTemp)
@@ -34,19 +34,19 @@ Public Class PMSetupExit
             ConfigureChartLegends(controlMain, setupInfoTemp)
 
             ' 7. Event output settings
-            SaveEventData(controlMain, setupInfoTemp, dataLogSetup, profileEditor)
+            RunStep(Sub() SaveEventData(controlMain, setupInfoTemp, dataLogSetup, profileEditor))
 
             ' 8. Alarm settings
-            SaveAlarmData(controlMain, alarm1, setupInfoTemp, dataLogSetup)
+            RunStep(Sub() SaveAlarmData(controlMain, alarm1, setupInfoTemp, dataLogSetup))
 
             ' 9. Tolerance bands
-            ConfigureToleranceBands(controlMain, setupInfoTemp)
+            RunStep(Sub() ConfigureToleranceBands(controlMain, setupInfoTemp))
 
             ' 10. Limit settings
-            ConfigureLimitSettings(controlMain, setupInfoTemp)
+            RunStep(Sub() ConfigureLimitSettings(controlMain, setupInfoTemp))
 
             ' 11. Pen check box
-            CheckChartEnabled(controlMain, setupInfoTemp)
+            RunStep(Sub() CheckChartEnabled(controlMain, setupInfoTemp))
 
             ' 12. Setpoint group visibility & naming
             UpdateSetpointGroupBox(controlMain, setupInfoTemp)
@@ -55,9 +55,17 @@ Public Class PMSetupExit
             setupInfoTemp.ProfileUnits1 = setupInfoTemp.Unit1
             ' Runs last, so when it is reached the setup object's ProfileUnits1 and ProfileUnits2
             ' come from the saved Unit1 and Unit2. They never come from the unit register read in
-            ' step 3. If an earlier step threw, these two assignments do not happen.
+            ' step 3.
             setupInfoTemp.ProfileUnits2 = setupInfoTemp.Unit2
         Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Shared Sub RunStep(stepAction As Action)
+        Try
+            stepAction()
+        Catch ex As Exception
+            MessageBox.Show("PM Setup Error: " & ex.Message)
         End Try
     End Sub
 
@@ -206,21 +214,18 @@ Public Class PMSetupExit
             comPort.ReadHoldingRegisters(0, setupInfoTemp.NetworkAddr, 2970 + offset, 1, MainStartup.UpdateRate0)
             comPort.UpdateOnce(0)
             Dim i As Integer = 0
-            ' The wait ends when the port is no longer busy, when i reaches TimeoutCount, or when
-            ' CommError is already true. An error left over from an earlier call therefore skips
-            ' the wait entirely.
-            Do While comPort.IsBusy(0) AndAlso i < MainStartup.TimeoutCount AndAlso controlMain.CommError = False
+            ' The wait ends when the port is no longer busy or when i reaches TimeoutCount. An
+            ' error left over from an earlier call does not shorten the wait.
+            Do While comPort.IsBusy(0) AndAlso i < MainStartup.TimeoutCount
                 i += 1
-                ' The message box appears once, on the poll that reaches the limit. Setting
-                ' CommError at the same time also makes the loop condition fail, so the loop
-                ' exits.
+                ' The message box appears once, on the poll that reaches the limit. The count
+                ' then fails the loop condition, so the loop exits.
                 If i = MainStartup.TimeoutCount Then
                     MessageBox.Show("PM Communications Error, Please check serial port settings, Ethernet IP Address, or restart PC")
                     controlMain.CommError = True
                 End If
             Loop
-            ' Any exit below the limit clears CommError. This includes an exit caused by CommError
-            ' already being true on entry, because i is still 0 then.
+            ' Any exit below the limit clears CommError, since the reply arrived in time.
             If (i < MainStartup.TimeoutCount) Then
                 controlMain.CommError = False
             End If
@@ -739,7 +744,7 @@ Public Class PMSetupExit
     ''' <summary>
     ''' Handles event outputs 1 and 2. Only the exact text "Not Used" hides an output; any other
     ''' value, including an empty one, shows it. There is no Try here. A null EventText1 throws at
-    ''' Replace, and the exception ends SaveAdresses before the alarm step.
+    ''' Replace, and SaveAdresses shows the error and goes on to the alarm step.
     ''' </summary>
     Private Shared Sub SaveEventData(controlMain As Main1, setupInfoTemp As SetupInfo, dataLogSetup As DataLogSetup, profileEditor As ProfileEditor)
         controlMain.EventText1.Text = setupInfoTemp.EventText1

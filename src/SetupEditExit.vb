@@ -1181,9 +1181,8 @@ Public Class SetupEditExit
 
         ' Wait for the update to complete
         Dim counter As Integer
-        ' The loop does not run at all if CommError is already set. In that case counter stays 0,
-        ' and the check below clears CommError again.
-        While comPort.IsBusy(0) AndAlso counter < MainStartup.TimeoutCount AndAlso Not controlMain.CommError
+        ' An error left over from an earlier call does not shorten the wait.
+        While comPort.IsBusy(0) AndAlso counter < MainStartup.TimeoutCount
             counter += 1
             ' On the last allowed poll the user is told once and CommError is set. The While test
             ' then ends the loop because counter has reached TimeoutCount.

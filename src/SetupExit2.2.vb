@@ -945,14 +945,14 @@ Partial Public Class SetupExit2
                         MainStartup.UpdateRate0)
             ComPort.UpdateOnce(0)
             Status = 0
-            ' The loop counts polls while slot 0 stays busy. It stops at TimeoutCount or as soon
-            ' as CommError is True, so with CommError already set it does not run at all.
-            While ComPort.IsBusy(0) And Status < MainStartup.TimeoutCount And ControlMain.CommError = False
+            ' The loop counts polls while slot 0 stays busy and stops at TimeoutCount. An error
+            ' left over from an earlier call does not shorten the wait.
+            While ComPort.IsBusy(0) And Status < MainStartup.TimeoutCount
 
                 Status = Status + 1
 
                 ' With a TimeoutCount of 3 and the port busy throughout, Status goes 1, 2, 3. On
-                ' the third pass the message appears and CommError is set, which also ends the
+                ' the third pass the message appears and CommError is set, and the count ends the
                 ' loop.
                 If Status = MainStartup.TimeoutCount Then
                     MessageBox.Show("WELVIMEX Communications Error Reading Temperature Units, Please check serial port settings, Ethernet " & _
@@ -961,9 +961,7 @@ Partial Public Class SetupExit2
                 End If
 
             End While
-            ' Any finish below the limit clears CommError, including the case where the loop never
-            ' ran because CommError was already True. In that case Status stays 0, so the flag is
-            ' reset without a completed read.
+            ' Any finish below the limit clears CommError, since the reply arrived in time.
             If Status < MainStartup.TimeoutCount Then
                 ControlMain.CommError = False
 
