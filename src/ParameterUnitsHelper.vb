@@ -222,15 +222,14 @@ Public Class ParameterUnitsHelper
                 Case Else : Return 0
             End Select
         ElseIf Not loop1IsCascade AndAlso loop2IsCascade Then
-            ' Zone 1 = Loop 1, Zone 2 = Loop 2, Zone 3-4 = Loop 2, Zone 5 = Loop 3, Zone 6 = Loop 4
+            ' Zone 1 = Loop 1, Zone 2-3 = Loop 2, Zone 4 = Loop 3, Zone 5 = Loop 4
             Select Case zoneIndex
-                ' Under this layout zones 2, 3 and 4 all share LoopUnits2, and zones 5 and 6
-                ' move to loops 3 and 4.
+                ' Under this layout zones 2 and 3 share LoopUnits2, zones 4 and 5 move to
+                ' loops 3 and 4, and Zone 6 has no loop and falls to Case Else, giving 0.
                 Case 1 : Return 1
-                Case 2 : Return 2
-                Case 3, 4 : Return 2
-                Case 5 : Return 3
-                Case 6 : Return 4
+                Case 2, 3 : Return 2
+                Case 4 : Return 3
+                Case 5 : Return 4
                 Case Else : Return 0
             End Select
         Else
