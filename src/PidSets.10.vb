@@ -19,12 +19,11 @@ Partial Public Class PidSets
         If Decimal.TryParse(PB3ATxBx.Text, TempPB3A) Then
             ' Convert.ToInt16 rounds a fractional entry to the nearest whole number, with halves
             ' going to the even neighbour, so 12.5 becomes 12 and 13.5 becomes 14. A parsed value
-            ' outside the Int16 range makes this call throw OverflowException before the range
-            ' check runs.
-            NewItem = Convert.ToInt16(TempPB3A)
+            ' outside the Int16 range is first held to that range, so the range check rejects it.
+            NewItem = Convert.ToInt16(Math.Max(Math.Min(TempPB3A, 32767D), -32768D))
             ' The range check applies to the typed value before scaling, so 0 through 30000 are
-            ' accepted.
-            If NewItem >= 0 And NewItem < 30001 Then
+            ' accepted when the scaled value still fits in 16 bits.
+            If NewItem >= 0 And NewItem < 30001 And CDec(NewItem) * ControlMain.F4Divisor1 <= Short.MaxValue Then
                 ' The stored and transmitted number is the typed value times F4Divisor1; for a
                 ' divisor of 10, an entry of 250 is kept and sent as 2500.
                 NewItem = (NewItem * ControlMain.F4Divisor1)
@@ -64,7 +63,7 @@ Partial Public Class PidSets
 
                 ' Old and new values in the audit are both in scaled form, as held in the array,
                 ' not as the operator typed them.
-                If MainStartup.Menus.AuditEnableCkBx = True Then AddAudit.Controller(ControlMain, OldItem.ToString, NewItem.ToString, "Changed Cascade PB A PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                If MainStartup.Menus.AuditEnableCkBx = True Then AddAudit.Controller(ControlMain, OldItem.ToString, NewItem.ToString, "Changed Cascade PB A PID Set " & (PidSetCmBx3.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
             Else
                 MessageBox.Show("Enter a PB Value between 0-30000!")
                 ' Cancelling Validating keeps focus in the box, so the operator cannot leave it
@@ -111,9 +110,9 @@ Partial Public Class PidSets
         If Decimal.TryParse(Int3ATxBx.Text, NewItem) Then
             ' The unscaled entry is kept for the audit, so the log shows exactly what was typed.
             NewItemDis = NewItem
-            ' Example: 12.34 becomes 1234. An entry of 12.345 becomes 1234.5, which passes the
-            ' check and is rounded half to even to 1234 when stored and sent.
-            NewItem = NewItem * 100
+            ' Example: 12.34 becomes 1234. An entry of 12.345 becomes 1234.5, which is rounded
+            ' half to even to 1234 before the check, so the checked value is the one stored and sent.
+            NewItem = Math.Round(NewItem * 100)
             ' Negative entries fail here because the scaled value is below 0.
             If NewItem >= 0 And NewItem < Limit Then
 
@@ -150,7 +149,7 @@ Partial Public Class PidSets
                     ' The stored old value is in hundredths, so dividing by 100 and formatting
                     ' with F2 turns 1234 back into 12.34 for the log.
                     OldItem = OldItem / 100
-                    AddAudit.Controller(ControlMain, OldItem.ToString("F2"), NewItemDis.ToString, "Changed Cascade Integral/Reset A PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, OldItem.ToString("F2"), NewItemDis.ToString, "Changed Cascade Integral/Reset A PID Set " & (PidSetCmBx3.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
             Else
                 ' The message quotes the limit for the active unit mode, either 99.99 or 300.00.
@@ -193,7 +192,8 @@ Partial Public Class PidSets
         If Decimal.TryParse(Der3ATxBx.Text, NewItem) Then
             NewItemDis = NewItem
             ' Example: 0.75 becomes 75 and is accepted, while 10 becomes 1000 and is rejected.
-            NewItem = NewItem * 100
+            ' The value is rounded before the check, so 9.995 becomes 1000 and is rejected too.
+            NewItem = Math.Round(NewItem * 100)
             If NewItem >= 0 And NewItem < Limit Then
 
                 Select Case PidSetCmBx3.SelectedIndex
@@ -224,7 +224,7 @@ Partial Public Class PidSets
                     ' Converts the stored hundredths back to minutes with two decimals, so 75 is
                     ' logged as 0.75.
                     OldItem = OldItem / 100
-                    AddAudit.Controller(ControlMain, OldItem.ToString("F2"), NewItemDis.ToString, "Changed Cascade Derivative/Rate A PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, OldItem.ToString("F2"), NewItemDis.ToString, "Changed Cascade Derivative/Rate A PID Set " & (PidSetCmBx3.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
             Else
                 ' This message gives the unit as minutes, and the 9.99 limit is the same in both
@@ -251,8 +251,8 @@ Partial Public Class PidSets
         Dim Index As Integer = 5
         If Decimal.TryParse(DB3ATxBx.Text, TempDB3A) Then
             ' Rounds as in the proportional band handler, so 7.5 becomes 8 and 6.5 becomes 6.
-            NewItem = Convert.ToInt16(TempDB3A)
-            If NewItem >= 0 And NewItem < 30001 Then
+            NewItem = Convert.ToInt16(Math.Max(Math.Min(TempDB3A, 32767D), -32768D))
+            If NewItem >= 0 And NewItem < 30001 And CDec(NewItem) * ControlMain.F4Divisor1 <= Short.MaxValue Then
                 NewItem = (NewItem * ControlMain.F4Divisor1)
                 Select Case PidSetCmBx3.SelectedIndex
                     Case 0
@@ -280,7 +280,7 @@ Partial Public Class PidSets
                 ComPort.UpdateOnce(0)
 
                 ' Logs scaled old and new values, as the proportional band handler does.
-                If MainStartup.Menus.AuditEnableCkBx = True Then AddAudit.Controller(ControlMain, OldItem.ToString, NewItem.ToString, "Changed Cascade DB A PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                If MainStartup.Menus.AuditEnableCkBx = True Then AddAudit.Controller(ControlMain, OldItem.ToString, NewItem.ToString, "Changed Cascade DB A PID Set " & (PidSetCmBx3.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
             Else
                 MessageBox.Show("Enter a DB Value between 0-30000!")
                 e.Cancel = True
@@ -303,8 +303,8 @@ Partial Public Class PidSets
         Dim TempHis3A As Decimal
         Dim Index As Integer = 6
         If Decimal.TryParse(His3ATxBx.Text, TempHis3A) Then
-            NewItem = Convert.ToInt16(TempHis3A)
-            If NewItem >= 0 And NewItem < 30001 Then
+            NewItem = Convert.ToInt16(Math.Max(Math.Min(TempHis3A, 32767D), -32768D))
+            If NewItem >= 0 And NewItem < 30001 And CDec(NewItem) * ControlMain.F4Divisor1 <= Short.MaxValue Then
                 NewItem = (NewItem * ControlMain.F4Divisor1)
                 Select Case PidSetCmBx3.SelectedIndex
                     Case 0
@@ -333,7 +333,7 @@ Partial Public Class PidSets
 
                 ' The change is logged only when auditing is enabled in the main menus; otherwise
                 ' the write leaves no record here.
-                If MainStartup.Menus.AuditEnableCkBx = True Then AddAudit.Controller(ControlMain, OldItem.ToString, NewItem.ToString, "Changed Cascade Hysteresis A PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                If MainStartup.Menus.AuditEnableCkBx = True Then AddAudit.Controller(ControlMain, OldItem.ToString, NewItem.ToString, "Changed Cascade Hysteresis A PID Set " & (PidSetCmBx3.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
             Else
                 MessageBox.Show("Enter a Hysteresis Value between 0-30000!")
                 e.Cancel = True
@@ -355,8 +355,8 @@ Partial Public Class PidSets
         Dim NewItem As Short
         Dim TempPB3B As Decimal
         If Decimal.TryParse(PB3BTxBx.Text, TempPB3B) Then
-            NewItem = Convert.ToInt16(TempPB3B)
-            If NewItem >= 0 And NewItem < 30001 Then
+            NewItem = Convert.ToInt16(Math.Max(Math.Min(TempPB3B, 32767D), -32768D))
+            If NewItem >= 0 And NewItem < 30001 And CDec(NewItem) * ControlMain.F4Divisor1 <= Short.MaxValue Then
                 NewItem = (NewItem * ControlMain.F4Divisor1)
                 Select Case PidSetCmBx3.SelectedIndex
                     Case 0
@@ -383,7 +383,7 @@ Partial Public Class PidSets
                 ComPort.set_Register(0, 0, NewItem)
                 ComPort.UpdateOnce(0)
 
-                If MainStartup.Menus.AuditEnableCkBx = True Then AddAudit.Controller(ControlMain, OldItem.ToString, NewItem.ToString, "Changed Cascade PB B PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                If MainStartup.Menus.AuditEnableCkBx = True Then AddAudit.Controller(ControlMain, OldItem.ToString, NewItem.ToString, "Changed Cascade PB B PID Set " & (PidSetCmBx3.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
             Else
                 MessageBox.Show("Enter a PB Value between 0-30000!")
                 e.Cancel = True
@@ -419,8 +419,8 @@ Partial Public Class PidSets
         If Decimal.TryParse(Int3BTxBx.Text, NewItem) Then
             NewItemDis = NewItem
             ' Example in mode 1: 250.5 becomes 25050, which is below 30001 and accepted; 300.01
-            ' becomes 30001 and is rejected.
-            NewItem = NewItem * 100
+            ' becomes 30001 and is rejected. The value is rounded before the check.
+            NewItem = Math.Round(NewItem * 100)
             If NewItem >= 0 And NewItem < Limit Then
 
                 Select Case PidSetCmBx3.SelectedIndex
@@ -451,7 +451,7 @@ Partial Public Class PidSets
                 If MainStartup.Menus.AuditEnableCkBx = True Then
                     ' Converts back to display units for the log, so 25050 is logged as 250.50.
                     OldItem = OldItem / 100
-                    AddAudit.Controller(ControlMain, OldItem.ToString("F2"), NewItemDis.ToString, "Changed Cascade Integral/Reset B PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, OldItem.ToString("F2"), NewItemDis.ToString, "Changed Cascade Integral/Reset B PID Set " & (PidSetCmBx3.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
             Else
                 MessageBox.Show("Enter a Value between 0-" & LimitMsg & "!")
@@ -488,9 +488,9 @@ Partial Public Class PidSets
 
         If Decimal.TryParse(Der3BTxBx.Text, NewItem) Then
             NewItemDis = NewItem
-            ' Example: 9.995 becomes 999.5, passes the check, and is rounded half to even to 1000
-            ' for storage and the register.
-            NewItem = NewItem * 100
+            ' Example: 9.995 becomes 999.5 and is rounded half to even to 1000, which the check
+            ' rejects.
+            NewItem = Math.Round(NewItem * 100)
             If NewItem >= 0 And NewItem < Limit Then
 
                 Select Case PidSetCmBx3.SelectedIndex
@@ -519,7 +519,7 @@ Partial Public Class PidSets
 
                 If MainStartup.Menus.AuditEnableCkBx = True Then
                     OldItem = OldItem / 100
-                    AddAudit.Controller(ControlMain, OldItem.ToString("F2"), NewItemDis.ToString, "Changed Cascade Derivative/Rate B PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, OldItem.ToString("F2"), NewItemDis.ToString, "Changed Cascade Derivative/Rate B PID Set " & (PidSetCmBx3.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
             Else
                 MessageBox.Show("Enter a Value between 0-" & LimitMsg & " minutes!")
@@ -543,8 +543,8 @@ Partial Public Class PidSets
         Dim TempDB3B As Decimal
         Dim Index As Integer = 5
         If Decimal.TryParse(DB3BTxBx.Text, TempDB3B) Then
-            NewItem = Convert.ToInt16(TempDB3B)
-            If NewItem >= 0 And NewItem < 30001 Then
+            NewItem = Convert.ToInt16(Math.Max(Math.Min(TempDB3B, 32767D), -32768D))
+            If NewItem >= 0 And NewItem < 30001 And CDec(NewItem) * ControlMain.F4Divisor1 <= Short.MaxValue Then
                 NewItem = (NewItem * ControlMain.F4Divisor1)
                 Select Case PidSetCmBx3.SelectedIndex
                     Case 0
@@ -570,7 +570,7 @@ Partial Public Class PidSets
                 ComPort.set_Register(0, 0, NewItem)
                 ComPort.UpdateOnce(0)
 
-                If MainStartup.Menus.AuditEnableCkBx = True Then AddAudit.Controller(ControlMain, OldItem.ToString, NewItem.ToString, "Changed Cascade DB B PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                If MainStartup.Menus.AuditEnableCkBx = True Then AddAudit.Controller(ControlMain, OldItem.ToString, NewItem.ToString, "Changed Cascade DB B PID Set " & (PidSetCmBx3.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
             Else
                 MessageBox.Show("Enter a DB Value between 0-30000!")
                 e.Cancel = True
@@ -595,8 +595,8 @@ Partial Public Class PidSets
         If Decimal.TryParse(His3BTxBx.Text, TempHis3B) Then
             ' Example: 0.4 rounds to 0 and is accepted, and -0.4 also rounds to 0 and passes the
             ' range check.
-            NewItem = Convert.ToInt16(TempHis3B)
-            If NewItem >= 0 And NewItem < 30001 Then
+            NewItem = Convert.ToInt16(Math.Max(Math.Min(TempHis3B, 32767D), -32768D))
+            If NewItem >= 0 And NewItem < 30001 And CDec(NewItem) * ControlMain.F4Divisor1 <= Short.MaxValue Then
                 NewItem = (NewItem * ControlMain.F4Divisor1)
                 Select Case PidSetCmBx3.SelectedIndex
                     Case 0
@@ -623,7 +623,7 @@ Partial Public Class PidSets
                 ComPort.UpdateOnce(0)
 
                 ' Hysteresis audits record scaled values taken from the B arrays.
-                If MainStartup.Menus.AuditEnableCkBx = True Then AddAudit.Controller(ControlMain, OldItem.ToString, NewItem.ToString, "Changed Cascade Hysteresis B PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                If MainStartup.Menus.AuditEnableCkBx = True Then AddAudit.Controller(ControlMain, OldItem.ToString, NewItem.ToString, "Changed Cascade Hysteresis B PID Set " & (PidSetCmBx3.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
             Else
                 MessageBox.Show("Enter a Hysteresis Value between 0-30000!")
                 e.Cancel = True

@@ -24,13 +24,12 @@ Partial Public Class PidSets
 
         If Decimal.TryParse(PB1ATxBx.Text, ChangedValueD) Then
             ' Convert.ToInt16 rounds half to even, so "12.5" becomes 12 and "13.5" becomes 14.
-            ' Text outside the Short range, such as "40000", raises an OverflowException here,
-            ' before the range check can show its message.
-            ChangedValue = Convert.ToInt16(ChangedValueD)
+            ' Text outside the Short range, such as "40000", is first held to that range, so the
+            ' range check rejects it with its message.
+            ChangedValue = Convert.ToInt16(Math.Max(Math.Min(ChangedValueD, 32767D), -32768D))
             ' The 0-30000 check applies to the unscaled entry. The product with F4Divisor1 is
-            ' assigned back to a Short, so a product above 32767 raises an OverflowException
-            ' instead of being rejected.
-            If (ChangedValue >= 0) And (ChangedValue < 30001) Then
+            ' assigned back to a Short, so a product above 32767 is rejected as well.
+            If (ChangedValue >= 0) And (ChangedValue < 30001) And CDec(ChangedValue) * ControlMain.F4Divisor1 <= Short.MaxValue Then
                 ChangedValue = ChangedValue * ControlMain.F4Divisor1
                 ' Each case reads the previous value before overwriting it, so the audit can
                 ' report before and after. If no set is selected (index -1), no case matches, no
@@ -79,7 +78,7 @@ Partial Public Class PidSets
 
     ''' <summary>
     ''' Handles the output A integral. The entry is taken in hundredths: it is multiplied by 100 and
-    ''' kept as a Decimal, without rounding to an integer. PIDUnits chooses both the limit and the
+    ''' rounded to a whole number before the limit check. PIDUnits chooses both the limit and the
     ''' array index. The index doubles as the register offset within the set's block.
     ''' </summary>
     Private Sub Int1ATxBx_Validating(sender As Object, e As CancelEventArgs) Handles Int1ATxBx.Validating
@@ -116,9 +115,9 @@ Partial Public Class PidSets
             ' Despite its name, OldDisplayValue holds the new entry as typed. The audit uses it as
             ' the new value.
             OldDisplayValue = ChangedValue
-            ' For example, "12.34" becomes 1234. "12.345" becomes 1234.5 and reaches the limit
-            ' check with its fraction intact.
-            ChangedValue = ChangedValue * 100
+            ' For example, "12.34" becomes 1234. "12.345" becomes 1234.5 and is rounded half to
+            ' even to 1234 before the limit check, so the checked value is the one stored and sent.
+            ChangedValue = Math.Round(ChangedValue * 100)
             ' The upper bound is exclusive. With PIDUnits 0, 99.99 gives 9999 and passes, while
             ' 100.00 gives 10000 and is rejected.
             If (ChangedValue >= 0) And (ChangedValue < MaxValue) Then
@@ -197,8 +196,9 @@ Partial Public Class PidSets
 
         If Decimal.TryParse(Der1ATxBx.Text, ChangedValue) Then
             OldDisplayValue = ChangedValue
-            ' For example, "2.5" becomes 250.
-            ChangedValue = ChangedValue * 100
+            ' For example, "2.5" becomes 250. The value is rounded before the check, so 9.995
+            ' becomes 1000 and is rejected.
+            ChangedValue = Math.Round(ChangedValue * 100)
             ' For example, 9.99 gives 999 and passes, while 10 gives 1000 and is rejected. A
             ' negative entry fails the first test and gets the same message.
             If (ChangedValue >= 0) And (ChangedValue < MaxValue) Then
@@ -260,10 +260,10 @@ Partial Public Class PidSets
         SelectedPIDSet = PidSetCmBx1.SelectedIndex
 
         If Decimal.TryParse(DB1ATxBx.Text, ChangedValueD) Then
-            ChangedValue = Convert.ToInt16(ChangedValueD)
-            ' A scaled value above 32767 raises an OverflowException on this assignment, before
-            ' the range check runs.
-            ChangedValue = ChangedValue * ControlMain.F4Divisor1
+            ChangedValue = Convert.ToInt16(Math.Max(Math.Min(ChangedValueD, 32767D), -32768D))
+            ' A scaled value outside 0-30000 is held to 30001 or -1 on this assignment, so the
+            ' range check rejects it.
+            ChangedValue = Math.Max(Math.Min(ChangedValue * ControlMain.F4Divisor1, 30001), -1)
             ' Because the check follows scaling, whether an entry passes depends on F4Divisor1.
             ' With a divisor of 10, an entry of 2500 gives 25000 and passes, while 3001 gives
             ' 30010 and is rejected.
@@ -324,10 +324,9 @@ Partial Public Class PidSets
         SelectedPIDSet = PidSetCmBx1.SelectedIndex
 
         If Decimal.TryParse(His1ATxBx.Text, ChangedValueD) Then
-            ChangedValue = Convert.ToInt16(ChangedValueD)
-            ' As in the PB handler, the scaled product must fit a Short, or the assignment raises
-            ' an OverflowException.
-            If (ChangedValue >= 0) And (ChangedValue < 30001) Then
+            ChangedValue = Convert.ToInt16(Math.Max(Math.Min(ChangedValueD, 32767D), -32768D))
+            ' As in the PB handler, the scaled product must fit a Short, or the entry is rejected.
+            If (ChangedValue >= 0) And (ChangedValue < 30001) And CDec(ChangedValue) * ControlMain.F4Divisor1 <= Short.MaxValue Then
                 ChangedValue = ChangedValue * ControlMain.F4Divisor1
                 Select Case PidSetCmBx1.SelectedIndex
                     Case 0
@@ -384,12 +383,12 @@ Partial Public Class PidSets
         OldValue = 0
 
         If Decimal.TryParse(PB1BTxBx.Text, ChangedValueD) Then
-            ' Rounding is half to even, and text outside the Short range raises an
-            ' OverflowException before the range check.
-            ChangedValue = Convert.ToInt16(ChangedValueD)
-            ' The check covers only the unscaled entry. The product with F4Divisor1 must still fit
+            ' Rounding is half to even, and text outside the Short range is held to that range,
+            ' so the range check rejects it.
+            ChangedValue = Convert.ToInt16(Math.Max(Math.Min(ChangedValueD, 32767D), -32768D))
+            ' The check covers the unscaled entry, and the product with F4Divisor1 must still fit
             ' a Short.
-            If (ChangedValue >= 0) And (ChangedValue < 30001) Then
+            If (ChangedValue >= 0) And (ChangedValue < 30001) And CDec(ChangedValue) * ControlMain.F4Divisor1 <= Short.MaxValue Then
                 ChangedValue = ChangedValue * ControlMain.F4Divisor1
                 Select Case PidSetCmBx1.SelectedIndex
                     Case 0
@@ -462,7 +461,8 @@ Partial Public Class PidSets
         If Decimal.TryParse(Int1BTxBx.Text, ChangedValue) Then
             OldDisplayValue = ChangedValue
             ' For example, "45.6" becomes 4560. With PIDUnits 0 that is under 10000 and passes.
-            ChangedValue = ChangedValue * 100
+            ' The value is rounded before the check.
+            ChangedValue = Math.Round(ChangedValue * 100)
             If (ChangedValue >= 0) And (ChangedValue < MaxValue) Then
                 Select Case PidSetCmBx1.SelectedIndex
                     Case 0
@@ -535,9 +535,9 @@ Partial Public Class PidSets
 
         If Decimal.TryParse(Der1BTxBx.Text, ChangedValue) Then
             OldDisplayValue = ChangedValue
-            ChangedValue = ChangedValue * 100
+            ChangedValue = Math.Round(ChangedValue * 100)
             ' For example, 0.75 gives 75 and passes, while 12 gives 1200 and is rejected with the
-            ' 9.99 message.
+            ' 9.99 message. The value is rounded first, so 9.995 gives 1000 and is rejected too.
             If (ChangedValue >= 0) And (ChangedValue < MaxValue) Then
                 Select Case PidSetCmBx1.SelectedIndex
                     Case 0
@@ -595,11 +595,11 @@ Partial Public Class PidSets
         SelectedPIDSet = PidSetCmBx1.SelectedIndex
 
         If Decimal.TryParse(DB1BTxBx.Text, ChangedValueD) Then
-            ChangedValue = Convert.ToInt16(ChangedValueD)
+            ChangedValue = Convert.ToInt16(Math.Max(Math.Min(ChangedValueD, 32767D), -32768D))
             ' The same typed entry can therefore pass here and fail in the output A dead band
             ' handler, or the reverse, depending on F4Divisor1.
-            If (ChangedValue >= 0) And (ChangedValue < 30001) Then
-                ' The product must fit a Short, or the assignment raises an OverflowException.
+            If (ChangedValue >= 0) And (ChangedValue < 30001) And CDec(ChangedValue) * ControlMain.F4Divisor1 <= Short.MaxValue Then
+                ' The product fits a Short, since the check above requires it.
                 ChangedValue = ChangedValue * ControlMain.F4Divisor1
                 Select Case PidSetCmBx1.SelectedIndex
                     Case 0
@@ -656,9 +656,9 @@ Partial Public Class PidSets
         SelectedPIDSet = PidSetCmBx1.SelectedIndex
 
         If Decimal.TryParse(His1BTxBx.Text, ChangedValueD) Then
-            ChangedValue = Convert.ToInt16(ChangedValueD)
+            ChangedValue = Convert.ToInt16(Math.Max(Math.Min(ChangedValueD, 32767D), -32768D))
             ' The check covers the unscaled entry, before scaling by F4Divisor1.
-            If (ChangedValue >= 0) And (ChangedValue < 30001) Then
+            If (ChangedValue >= 0) And (ChangedValue < 30001) And CDec(ChangedValue) * ControlMain.F4Divisor1 <= Short.MaxValue Then
                 ChangedValue = ChangedValue * ControlMain.F4Divisor1
                 Select Case PidSetCmBx1.SelectedIndex
                     Case 0

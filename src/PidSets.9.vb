@@ -21,10 +21,11 @@ Partial Public Class PidSets
         If Decimal.TryParse(PB2ATxBx.Text, TempText) Then
             ' Convert.ToInt16 rounds a Decimal to the nearest whole number, with ties going to
             ' even: 12.5 becomes 12, 12.6 becomes 13 and -0.4 becomes 0, which then passes. Values
-            ' outside -32768..32767 raise OverflowException here, before the range check.
-            TempInt = Convert.ToInt16(TempText)
-            ' The bound is written as < 30001 so that 30000 itself passes.
-            If TempInt >= 0 And TempInt < 30001 Then
+            ' outside -32768..32767 are first held to that range, so the range check rejects them.
+            TempInt = Convert.ToInt16(Math.Max(Math.Min(TempText, 32767D), -32768D))
+            ' The bound is written as < 30001 so that 30000 itself passes. The scaled value must
+            ' also fit in 16 bits.
+            If TempInt >= 0 And TempInt < 30001 And CDec(TempInt) * ControlMain.F4Divisor2 <= Short.MaxValue Then
                 ' Scaling comes after the check, so the 0-30000 limit applies to the entered
                 ' number. For example, with F4Divisor2 of 10, an entry of 25 is stored and sent as
                 ' 250.
@@ -60,7 +61,7 @@ Partial Public Class PidSets
                 ' integers, so with F4Divisor2 above 1 the log shows stored units, not the typed
                 ' number.
                 If MainStartup.Menus.AuditEnableCkBx = True Then
-                    AddAudit.Controller(ControlMain, TempAudit.ToString, TempInt.ToString, "Changed Ch.2 PB A PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, TempAudit.ToString, TempInt.ToString, "Changed Ch.2 PB A PID Set " & (PidSetCmBx2.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
             Else
                 ' This message states the limit on the unscaled entry.
@@ -102,9 +103,9 @@ Partial Public Class PidSets
         Dim TempText As Decimal
         If Decimal.TryParse(Int2ATxBx.Text, TempText) Then
             TempAudit2 = TempText
-            ' Converts to hundredths: 12.34 becomes 1234. No rounding is done here, so 12.345
-            ' gives 1234.5 and still passes the check.
-            TempText *= 100
+            ' Converts to hundredths: 12.34 becomes 1234. The value is rounded here, so 12.345
+            ' gives 1234 and the checked value is the one stored and sent.
+            TempText = Math.Round(TempText * 100)
             ' A negative entry fails the >= 0 test. In metric, 99.99 gives 9999 and passes, while
             ' 100 gives 10000 and is refused.
             If TempText >= 0 And TempText < Maxint Then
@@ -135,7 +136,7 @@ Partial Public Class PidSets
                     ' Turns the old stored value back into entry units: 1234 becomes 12.34, and F2
                     ' prints two decimals. The new value is TempAudit2 as typed.
                     TempAudit /= 100
-                    AddAudit.Controller(ControlMain, TempAudit.ToString("F2"), TempAudit2.ToString, "Changed Ch. 2 Integral/Reset A PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, TempAudit.ToString("F2"), TempAudit2.ToString, "Changed Ch. 2 Integral/Reset A PID Set " & (PidSetCmBx2.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
             Else
                 ' MaxDisplay shows the limit in the same units as the branch chosen above.
@@ -172,7 +173,7 @@ Partial Public Class PidSets
         If Decimal.TryParse(Der2ATxBx.Text, TempText) Then
             TempAudit2 = TempText
             ' 0.25 minutes becomes 25 here, and that is the value stored and sent.
-            TempText *= 100
+            TempText = Math.Round(TempText * 100)
             If TempText >= 0 And TempText < Maxint Then
                 Select Case PidSetCmBx2.SelectedIndex
                     Case 0
@@ -199,7 +200,7 @@ Partial Public Class PidSets
                 If MainStartup.Menus.AuditEnableCkBx = True Then
                     ' Reverses the scaling for the log: a stored 25 is shown as 0.25.
                     TempAudit /= 100
-                    AddAudit.Controller(ControlMain, TempAudit.ToString("F2"), TempAudit2.ToString, "Changed Ch.2 Derivative/Rate A PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, TempAudit.ToString("F2"), TempAudit2.ToString, "Changed Ch.2 Derivative/Rate A PID Set " & (PidSetCmBx2.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
             Else
                 MessageBox.Show("Enter a Value between 0-" & MaxDisplay & " minutes!")
@@ -223,9 +224,9 @@ Partial Public Class PidSets
         ' Fixed slot; DB does not depend on PIDUnits.
         Dim Indx As Integer = 5
         If Decimal.TryParse(DB2ATxBx.Text, TempText) Then
-            ' Same rounding as PB: 7.5 becomes 8, and entries beyond the Short range throw here.
-            TempInt = Convert.ToInt16(TempText)
-            If TempInt >= 0 And TempInt < 30001 Then
+            ' Same rounding as PB: 7.5 becomes 8, and entries beyond the Short range are rejected.
+            TempInt = Convert.ToInt16(Math.Max(Math.Min(TempText, 32767D), -32768D))
+            If TempInt >= 0 And TempInt < 30001 And CDec(TempInt) * ControlMain.F4Divisor2 <= Short.MaxValue Then
                 TempInt = TempInt * ControlMain.F4Divisor2
                 Select Case PidSetCmBx2.SelectedIndex
                     Case 0
@@ -250,7 +251,7 @@ Partial Public Class PidSets
                 comPort.UpdateOnce(0)
                 If MainStartup.Menus.AuditEnableCkBx = True Then
                     ' Logs scaled integers, as the PB entry does.
-                    AddAudit.Controller(ControlMain, TempAudit.ToString, TempInt.ToString, "Changed Ch.2 DB A PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, TempAudit.ToString, TempInt.ToString, "Changed Ch.2 DB A PID Set " & (PidSetCmBx2.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
             Else
                 MessageBox.Show("Enter a DB Value between 0-30000!")
@@ -275,8 +276,8 @@ Partial Public Class PidSets
         ' Array slot only; the register offset is derived from it below.
         Dim Indx As Integer = 6
         If Decimal.TryParse(His2ATxBx.Text, TempText) Then
-            TempInt = Convert.ToInt16(TempText)
-            If TempInt >= 0 And TempInt < 30001 Then
+            TempInt = Convert.ToInt16(Math.Max(Math.Min(TempText, 32767D), -32768D))
+            If TempInt >= 0 And TempInt < 30001 And CDec(TempInt) * ControlMain.F4Divisor2 <= Short.MaxValue Then
                 ' Same scaling as PB and DB, applied after the 0-30000 check.
                 TempInt = TempInt * ControlMain.F4Divisor2
                 Select Case PidSetCmBx2.SelectedIndex
@@ -303,7 +304,7 @@ Partial Public Class PidSets
                 comPort.UpdateOnce(0)
                 If MainStartup.Menus.AuditEnableCkBx = True Then
                     ' Old and new here are scaled values from slot 6.
-                    AddAudit.Controller(ControlMain, TempAudit.ToString, TempInt.ToString, "Changed Ch.2 Hysteresis A PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, TempAudit.ToString, TempInt.ToString, "Changed Ch.2 Hysteresis A PID Set " & (PidSetCmBx2.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
             Else
                 MessageBox.Show("Enter a Hysteresis Value between 0-30000!")
@@ -326,10 +327,10 @@ Partial Public Class PidSets
         Dim Combo As Integer = PidSetCmBx2.SelectedIndex
         Dim TempAudit As Short = 0
         If Decimal.TryParse(PB2BTxBx.Text, TempText) Then
-            ' Rounds to a whole number as in group A; out-of-range Short values throw before the
-            ' check.
-            TempInt = Convert.ToInt16(TempText)
-            If TempInt >= 0 And TempInt < 30001 Then
+            ' Rounds to a whole number as in group A; out-of-range Short values are rejected by
+            ' the check.
+            TempInt = Convert.ToInt16(Math.Max(Math.Min(TempText, 32767D), -32768D))
+            If TempInt >= 0 And TempInt < 30001 And CDec(TempInt) * ControlMain.F4Divisor2 <= Short.MaxValue Then
                 TempInt = TempInt * ControlMain.F4Divisor2
                 'We need to read the old value
                 Select Case PidSetCmBx2.SelectedIndex
@@ -354,9 +355,8 @@ Partial Public Class PidSets
                 ComPort.Register(0, 0) = TempInt
                 comPort.UpdateOnce(0)
                 If MainStartup.Menus.AuditEnableCkBx = True Then
-                    ' Set number in the text comes from PidSetCmBx1, while the array and address
-                    ' came from PidSetCmBx2.
-                    AddAudit.Controller(ControlMain, TempAudit.ToString, TempInt.ToString, "Changed Ch.2 PB B PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    ' Set number in the text comes from PidSetCmBx2, like the array and address.
+                    AddAudit.Controller(ControlMain, TempAudit.ToString, TempInt.ToString, "Changed Ch.2 PB B PID Set " & (PidSetCmBx2.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
             Else
                 MessageBox.Show("Enter a PB Value between 0-30000!")
@@ -393,7 +393,7 @@ Partial Public Class PidSets
         If Decimal.TryParse(Int2BTxBx.Text, TempText) Then
             TempAudit2 = TempText
             ' 300.00 in US mode becomes 30000, which is under 30001 and accepted.
-            TempText *= 100
+            TempText = Math.Round(TempText * 100)
             If TempText >= 0 And TempText < Maxint Then
                 Select Case PidSetCmBx2.SelectedIndex
                     Case 0
@@ -419,7 +419,7 @@ Partial Public Class PidSets
                 If MainStartup.Menus.AuditEnableCkBx = True Then
                     ' Hundredths back to units for the old value in the audit text.
                     TempAudit /= 100
-                    AddAudit.Controller(ControlMain, TempAudit.ToString("F2"), TempAudit2.ToString, "Changed Ch.2 Integral/Reset B PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, TempAudit.ToString("F2"), TempAudit2.ToString, "Changed Ch.2 Integral/Reset B PID Set " & (PidSetCmBx2.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
             Else
                 MessageBox.Show("Enter a Value between 0-" & MaxDisplay & "!")
@@ -455,7 +455,7 @@ Partial Public Class PidSets
         If Decimal.TryParse(Der2BTxBx.Text, TempText) Then
             TempAudit2 = TempText
             ' 1.5 minutes becomes 150 before the check.
-            TempText *= 100
+            TempText = Math.Round(TempText * 100)
             If TempText >= 0 And TempText < Maxint Then
                 Select Case PidSetCmBx2.SelectedIndex
                     Case 0
@@ -481,7 +481,7 @@ Partial Public Class PidSets
                 If MainStartup.Menus.AuditEnableCkBx = True Then
                     ' A stored 150 is logged as 1.50.
                     TempAudit /= 100
-                    AddAudit.Controller(ControlMain, TempAudit.ToString("F2"), TempAudit2.ToString, "Changed Ch.2 Derivative/Rate B PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, TempAudit.ToString("F2"), TempAudit2.ToString, "Changed Ch.2 Derivative/Rate B PID Set " & (PidSetCmBx2.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
             Else
                 MessageBox.Show("Enter a Value between 0-" & MaxDisplay & " minutes!")
@@ -503,8 +503,8 @@ Partial Public Class PidSets
         Dim Indx As Integer = 5
         If Decimal.TryParse(DB2BTxBx.Text, TempText) Then
             ' Rounding ties go to even, so 2.5 becomes 2.
-            TempInt = Convert.ToInt16(TempText)
-            If TempInt >= 0 And TempInt < 30001 Then
+            TempInt = Convert.ToInt16(Math.Max(Math.Min(TempText, 32767D), -32768D))
+            If TempInt >= 0 And TempInt < 30001 And CDec(TempInt) * ControlMain.F4Divisor2 <= Short.MaxValue Then
                 TempInt = TempInt * ControlMain.F4Divisor2
                 Select Case PidSetCmBx2.SelectedIndex
                     Case 0
@@ -529,7 +529,7 @@ Partial Public Class PidSets
                 comPort.UpdateOnce(0)
                 If MainStartup.Menus.AuditEnableCkBx = True Then
                     ' Logs scaled integers.
-                    AddAudit.Controller(ControlMain, TempAudit.ToString, TempInt.ToString, "Changed Ch.2 DB B PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, TempAudit.ToString, TempInt.ToString, "Changed Ch.2 DB B PID Set " & (PidSetCmBx2.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
 
             Else
@@ -554,8 +554,8 @@ Partial Public Class PidSets
         Dim TempAudit As Short = 0
         Dim Indx As Integer = 6
         If Decimal.TryParse(His2BTxBx.Text, TempText) Then
-            TempInt = Convert.ToInt16(TempText)
-            If TempInt >= 0 And TempInt < 30001 Then
+            TempInt = Convert.ToInt16(Math.Max(Math.Min(TempText, 32767D), -32768D))
+            If TempInt >= 0 And TempInt < 30001 And CDec(TempInt) * ControlMain.F4Divisor2 <= Short.MaxValue Then
                 ' Scaling follows the range check, as in the other whole-number fields.
                 TempInt = TempInt * ControlMain.F4Divisor2
                 Select Case PidSetCmBx2.SelectedIndex
@@ -581,7 +581,7 @@ Partial Public Class PidSets
                 comPort.UpdateOnce(0)
                 If MainStartup.Menus.AuditEnableCkBx = True Then
                     ' Old and new are scaled values from slot 6 of the selected B set.
-                    AddAudit.Controller(ControlMain, TempAudit.ToString, TempInt.ToString, "Changed Ch.2 Hysteresis B PID Set " & (PidSetCmBx1.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, TempAudit.ToString, TempInt.ToString, "Changed Ch.2 Hysteresis B PID Set " & (PidSetCmBx2.SelectedIndex + 1).ToString & " " & SetupInfoTemp.ZoneName1, SetupInfoTemp, DataLogSettingsTemp)
                 End If
 
             Else
