@@ -271,10 +271,10 @@ Partial Public Class PidSets
                 ControlMain.CasWELVIMEXPidSetsIn1(i) = ComPort.Float(0, i)
             Next
         End If
-        ' The outer block uses Cascade1OuterAddr with no loop offset, so every loop number reads
-        ' the same 48 registers. They are copied as 24 floats into CasWELVIMEXPidSetsOut1, whose first
+        ' The outer block uses Cascade1OuterAddr with the same loop offset as the inner block, and
+        ' reads 48 registers. They are copied as 24 floats into CasWELVIMEXPidSetsOut1, whose first
         ' four entries InitCrossoverDisplays shows for the Cascade zone.
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.Cascade1OuterAddr), 48, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.Cascade1OuterAddr + ControlLoopNumber * GobalOffset), 48, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             For i As Integer = 0 To 23
