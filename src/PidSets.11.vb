@@ -342,7 +342,7 @@ Partial Public Class PidSets
         PidSets.Der1TxBx.Text = ControlMain.WELVIMEXPidSets1(3).ToString("F2")
         'Force selected item to be updated
         PidSets.ZoneCmBx.SelectedIndex = -1
-        PidSets.ZoneCmBx.SelectedIndex = 0
+        If PidSets.ZoneCmBx.Items.Count > 0 Then PidSets.ZoneCmBx.SelectedIndex = 0
     End Sub
     ''' <summary>
     ''' Fills the four crossover boxes with three decimals from the arrays of the zone named in

@@ -432,10 +432,11 @@ Partial Public Class PidSets
             End If
         End If
 
-        ' This needs at least one entry. If no zone qualified, the list is empty and setting index
-        ' 0 throws ArgumentOutOfRangeException. When entries exist, the first one is always the
-        ' lowest-numbered qualifying zone.
-        PidSets.ZoneCmBx.SelectedIndex = 0
+        ' If no zone qualified, the list is empty and nothing is selected. When entries exist,
+        ' the first one is always the lowest-numbered qualifying zone.
+        If PidSets.ZoneCmBx.Items.Count > 0 Then
+            PidSets.ZoneCmBx.SelectedIndex = 0
+        End If
 
     End Sub
 
