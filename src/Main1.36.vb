@@ -13,8 +13,8 @@ Partial Public Class Main1
     ''' </summary>
 
     Private Sub SPBtn1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SPBtn1.Click 'Set Point 1
-        ' Any exception below, such as an OverflowException from CShort, lands in the empty Catch.
-        ' The handler then ends silently, with no audit entry and Keyboard1 not disposed.
+        ' Any exception below, such as an OverflowException from CShort, lands in the Catch.
+        ' The handler then shows the message and disposes Keyboard1, with no audit entry.
         Try
             Dim Temp As Single
 
@@ -71,8 +71,8 @@ Partial Public Class Main1
                         CommError = False
                     End If
 
-                    ' A zero result is taken as success. Otherwise the read back and the label
-                    ' update are skipped, though the audit entry below is still written.
+                    ' A zero result is taken as success. Otherwise the read back, the label
+                    ' update and the audit entry below are skipped.
                     If ComPort.GetResult(0) = 0 Then
                         ' Reads the same two registers back, so the label shows what the
                         ' controller holds rather than what was typed.
@@ -144,7 +144,7 @@ Partial Public Class Main1
                 ComPort.PresetSingleRegister(0, CShort(SetupInfoTemp.NetworkAddr), 300, MainStartup.UpdateRate0)
                 ' Example: Temp 25.5 with F4Divisor1 10 gives 255. CShort rounds halves to even,
                 ' so 25.25 becomes 252.5 and then 252. A product above 32767, such as 4000 times
-                ' 10, throws and ends in the empty Catch.
+                ' 10, throws and ends in the Catch.
                 ComPort.Register(0, 0) = CShort(Temp * F4Divisor1)
                 ComPort.UpdateOnce()
 
@@ -255,13 +255,17 @@ Partial Public Class Main1
                     End If
                 End If
             End If
-            ' Written after every path that got past the cancel check, whether or not GetResult
-            ' reported success. The before value is TempValue; the after value is SP1Value's text
-            ' at this point.
-            AddAudit.Controller(Me, TempValue, SP1Value.Text(), "Changed Setpoint 1", SetupInfoTemp, DataLogSettingsTemp)
+            ' Written only when the last request reported success. The before value is TempValue;
+            ' the after value is the label filled above: the power label after a manual power
+            ' write, otherwise the setpoint label.
+            If ComPort.GetResult(0) = 0 Then
+                AddAudit.Controller(Me, TempValue, If((SetupInfoTemp.F4ChannelNumber < 4 And SetupInfoTemp.F4ChannelNumber <> 0) Or Control.Cmode1Label.Text = "Auto" Or Control.Auto1Btn.Text = "Off", Control.ClosedLoopSP1.Text, Control.PowerSP1.Text), "Changed Setpoint 1", SetupInfoTemp, DataLogSettingsTemp)
+            End If
             ' Reached only when nothing above threw.
             Keyboard1.Dispose()
-        Catch
+        Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show("Setpoint 1 was not written: " & ex.Message)
+            Keyboard1.Dispose()
         End Try
 
     End Sub
@@ -505,12 +509,16 @@ Partial Public Class Main1
                     End If
                 End If
             End If
-            ' Loop 2's audit entry: TempValue as the before value and SP2Value's current text as
-            ' the after value. It is written even when a request failed or timed out.
-            AddAudit.Controller(Me, TempValue, SP2Value.Text(), "Changed Setpoint 2", SetupInfoTemp, DataLogSettingsTemp)
+            ' Loop 2's audit entry: TempValue as the before value and the label filled above as
+            ' the after value. It is written only when the last request reported success.
+            If ComPort.GetResult(0) = 0 Then
+                AddAudit.Controller(Me, TempValue, If((SetupInfoTemp.F4ChannelNumber < 4 And SetupInfoTemp.F4ChannelNumber <> 0) Or Control.Cmode2Label.Text = "Auto" Or Control.Auto2Btn.Text = "Off", Control.ClosedLoopSP2.Text, Control.PowerSP2.Text), "Changed Setpoint 2", SetupInfoTemp, DataLogSettingsTemp)
+            End If
             ' Reached only when nothing above threw.
             Keyboard1.Dispose()
-        Catch
+        Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show("Setpoint 2 was not written: " & ex.Message)
+            Keyboard1.Dispose()
         End Try
     End Sub
 
