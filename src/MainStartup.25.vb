@@ -303,7 +303,7 @@ Partial Public Class MainStartup
                     Dim rule As New FileSystemAccessRule(SID,
                                                      FileSystemRights.Modify,
                                                      InheritanceFlags.ContainerInherit Or InheritanceFlags.ObjectInherit,
-                                                     PropagationFlags.InheritOnly,
+                                                     PropagationFlags.None,
                                                      AccessControlType.Allow)
                     Dim modified As Boolean
                     acl.ModifyAccessRule(AccessControlModification.Add, rule, modified)
@@ -350,6 +350,7 @@ Partial Public Class MainStartup
                     End Try
                 End If
             Next
+            Return True
         Else
             ' When the source folder is missing, nothing is copied or created and the function
             ' returns True.
@@ -449,11 +450,11 @@ Partial Public Class MainStartup
                 ' A selected, enabled tab only gets its bold navy font here; the text is drawn by
                 ' the shared block further down.
                 If tabControl.TabPages(e.Index).Enabled = True Then
-                    tabFont = New Font(tabFont, FontStyle.Bold)
-                    brush = New SolidBrush(Color.Navy)
+                    tabFont = ReplaceFont(tabFont, New Font(tabFont, FontStyle.Bold), tabControl.Font)
+                    brush.Color = Color.Navy
                 Else
-                    tabFont = New Font(tabFont, FontStyle.Bold)
-                    brush = New SolidBrush(Color.Red)
+                    tabFont = ReplaceFont(tabFont, New Font(tabFont, FontStyle.Bold), tabControl.Font)
+                    brush.Color = Color.Red
                     Dim adjustedSize As SizeF
                     Dim currentSize As Double = tabFont.Size
                     ' Steps the size up from 1 pt in 0.01 pt increments and stops at the first
@@ -464,7 +465,7 @@ Partial Public Class MainStartup
                     For i As Double = 1 To currentSize Step 0.01
                         ' Building the font from family and size alone drops the bold style just
                         ' set.
-                        tabFont = New Font(tabFont.FontFamily, i)
+                        tabFont = ReplaceFont(tabFont, New Font(tabFont.FontFamily, i), tabControl.Font)
                         adjustedSize = g.MeasureString(tabControl.TabPages(e.Index).Text, tabFont)
 
                         ' Adjust this condition based on your specific requirement
@@ -472,7 +473,7 @@ Partial Public Class MainStartup
                             Exit For
                         End If
                     Next
-                    tabFont = New Font(tabFont, FontStyle.Regular)
+                    tabFont = ReplaceFont(tabFont, New Font(tabFont, FontStyle.Regular), tabControl.Font)
                     ' Draw the tab text
                     g.DrawString(tabControl.TabPages(e.Index).Text, tabFont, brush, tabBounds, sf)
                 End If
@@ -484,14 +485,14 @@ Partial Public Class MainStartup
             If tabControl.TabPages(e.Index).Enabled = True Then
                 g.DrawString(tabControl.TabPages(e.Index).Text, tabFont, brush, tabBounds, sf)
             Else
-                tabFont = New Font(tabFont, FontStyle.Regular)
-                brush = New SolidBrush(Color.Red)
+                tabFont = ReplaceFont(tabFont, New Font(tabFont, FontStyle.Regular), tabControl.Font)
+                brush.Color = Color.Red
                 Dim adjustedSize1 As SizeF
                 Dim currentSize1 As Double = tabFont.Size
                 ' Same shrink search as the selected-tab case, starting from the font inherited
                 ' from above; see the example there.
                 For i As Double = 1 To currentSize1 Step 0.01
-                    tabFont = New Font(tabFont.FontFamily, i)
+                    tabFont = ReplaceFont(tabFont, New Font(tabFont.FontFamily, i), tabControl.Font)
                     adjustedSize1 = g.MeasureString(tabControl.TabPages(e.Index).Text, tabFont)
 
                     ' Adjust this condition based on your specific requirement
@@ -499,15 +500,23 @@ Partial Public Class MainStartup
                         Exit For
                     End If
                 Next
-                tabFont = New Font(tabFont, FontStyle.Regular)
+                tabFont = ReplaceFont(tabFont, New Font(tabFont, FontStyle.Regular), tabControl.Font)
                 ' Draw the tab text
                 Dim label = tabControl.TabPages(e.Index).Text
                 g.DrawString(" ", tabFont, brush, tabBounds, sf)
                 g.DrawString(label, tabFont, brush, tabBounds, sf)
             End If
+            If tabFont IsNot tabControl.Font Then tabFont.Dispose()
+            brush.Dispose()
+            sf.Dispose()
         Catch ex As Exception
         End Try
     End Sub
+
+    Private Shared Function ReplaceFont(oldFont As Font, newFont As Font, baseFont As Font) As Font
+        If oldFont IsNot baseFont Then oldFont.Dispose()
+        Return newFont
+    End Function
 
     ''' <summary>
     ''' Returns the addresses of every IP-enabled network adapter, which can include both IPv4 and
