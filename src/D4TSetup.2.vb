@@ -5,8 +5,8 @@ Partial Public Class D4TSetup
 
 
     ''' <summary>
-    ''' Runs all setup when the form loads; the outer Catch swallows every error, so a failure in an
-    ''' unguarded step ends loading silently with IsLoaded still False.
+    ''' Runs all setup when the form loads; the outer Catch reports every error, and a failure in an
+    ''' unguarded step ends loading with IsLoaded still False.
     ''' </summary>
     Private Sub D4TSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
@@ -100,7 +100,7 @@ Partial Public Class D4TSetup
             End Try
 
             ' Selects the first scaling option; an empty combo box would throw here and fall to
-            ' the silent outer Catch.
+            ' the outer Catch.
             InputScaleCmBx.SelectedIndex = 0
 
             Try
@@ -128,7 +128,9 @@ Partial Public Class D4TSetup
             ' Reached only if no step above escaped to the outer Catch.
             IsLoaded = True
 
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Exception: " & ex.Message)
+            MessageBox.Show("Stack Trace: " + vbNewLine + ex.StackTrace)
         End Try
 
     End Sub

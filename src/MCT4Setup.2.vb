@@ -27,8 +27,8 @@ Partial Public Class MCT4Setup
             IPLabel.Visible = False
             IPLbl1F.BringToFront()
             IPAddrLbl.Visible = False
-            ' This needs at least one item in the list. Otherwise it throws, and the silent outer
-            ' Catch ends the load with the form hidden and IsLoaded False.
+            ' This needs at least one item in the list. Otherwise it throws, and the outer Catch
+            ' reports it and ends the load with the form hidden and IsLoaded False.
             CtrlTypeCmBx.SelectedIndex = 0
             ' Chr(176) is the degree sign, so all three unit labels read °F no matter what else is
             ' selected.
@@ -180,16 +180,17 @@ Partial Public Class MCT4Setup
             End Try
 
             ' Index 1 assumes the input scale list holds at least two items. Otherwise the
-            ' exception goes to the silent outer Catch and IsLoaded stays False.
+            ' exception goes to the outer Catch and IsLoaded stays False.
             InputScaleCmBx.SelectedIndex = 1
             ExitButton.Visible = True
             EditLbl.Visible = True
 
             ' Callers can check this flag to learn whether setup ran to completion, because the
-            ' outer Catch below hides every error from this point.
+            ' outer Catch below ends the load on any error from this point.
             IsLoaded = True
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show("Exception: " & ex.Message)
+            MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
         End Try
 
     End Sub

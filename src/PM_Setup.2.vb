@@ -5,8 +5,8 @@ Partial Public Class PM_Setup
     ''' Prepares the whole window while it is hidden, then shows it. The steps are: theme and
     ''' scaling, then the scan controls, then the IP list and serial ports, then the default
     ''' selections, then the RUI list, then the Modbus RTU checkbox. Most steps have their own Try
-    ''' that reports an error and lets loading continue. The outer Catch catches everything else
-    ''' without a message, so if an exception reaches it, the rest of the setup and the final Show
+    ''' that reports an error and lets loading continue. The outer Catch reports everything else
+    ''' with a message, but if an exception reaches it, the rest of the setup and the final Show
     ''' are skipped.
     ''' </summary>
     Private Sub PM_Setup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -258,8 +258,9 @@ Partial Public Class PM_Setup
                 MessageBox.Show("Last Exception!")
             End Try
 
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show("Exception: " & ex.Message)
+            MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
         End Try
 
     End Sub
@@ -419,7 +420,7 @@ Partial Public Class PM_Setup
 
     ''' <summary>
     ''' Asks WMI for the configuration of every adapter with IP enabled and collects their addresses
-    ''' into one comma-joined string. Addresses whose text is already in that string are skipped.
+    ''' into one comma-joined string. Addresses already among its entries are skipped.
     ''' The string is then split back into an array, one element per kept address.
     ''' </summary>
     Function LocalIPs() As String()
