@@ -818,8 +818,11 @@ Partial Public Class D4TSetup
                         ' The list is hidden after the connection attempt, whatever the result.
                         IPAddressLstBx.Visible = False
 
-                    Catch
+                    Catch ex As FormatException
                         MessageBox.Show("IPAddress was entered in the wrong format XXX.XXX.XXX.XXX")
+                        D4TScanTimer.Enabled = True
+                    Catch ex As Exception
+                        MessageBox.Show(ex.Message)
                         D4TScanTimer.Enabled = True
                     End Try
                 End If

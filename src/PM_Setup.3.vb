@@ -187,8 +187,10 @@ Partial Public Class PM_Setup
                     ' typed text.
                     CheckWELVIMEXConnection(ComPort, Keyboard1.Display1.Text)
                     IPAddressLstBx.Visible = False
-                Catch
+                Catch ex As FormatException
                     MessageBox.Show("IPAddress was entered in the wrong format XXX.XXX.XXX.XXX")
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             Else
                 MsgBox("Invalid Address, Enter IP format as XXX.XXX.XXX.XXX")

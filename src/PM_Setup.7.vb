@@ -296,11 +296,12 @@ Partial Public Class PM_Setup
                         Else
                             Dim ipArr() As String
                             ' TryParse also accepts shorter forms such as "10.1", which split into
-                            ' only two parts. ipArr(2) then throws, and the Catch below shows the
-                            ' format message, which also skips the PC address list and the
-                            ' connection check.
+                            ' only two parts. These are refused before any part is stored, and the
+                            ' Catch below shows the format message, which also skips the PC address
+                            ' list and the connection check.
                             ipArr = IPLabel.Text.Split(".")
                             Try
+                                If ipArr.Length < 4 Then Throw New FormatException()
                                 ComPort.IPAddr1 = ipArr(0)
                                 ComPort.IPAddr2 = ipArr(1)
                                 ComPort.IPAddr3 = ipArr(2)
@@ -318,8 +319,10 @@ Partial Public Class PM_Setup
                                 ' The address list is hidden again once the connection check
                                 ' returns.
                                 IPAddressLstBx.Visible = CheckState.Unchecked
-                            Catch
+                            Catch ex As FormatException
                                 MessageBox.Show("IPAddress was entered in the wrong format XXX.XXX.XXX.XXX")
+                            Catch ex As Exception
+                                MessageBox.Show(ex.Message)
                             End Try
                         End If
 

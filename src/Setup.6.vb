@@ -364,8 +364,11 @@ Partial Public Class Setup
                         ' entry.
                         IPAddressLstBx.Visible = False
 
-                    Catch
+                    Catch ex As FormatException
                         MessageBox.Show("IPAddress was entered in the wrong format XXX.XXX.XXX.XXX")
+                        WELVIMEXScanTimer.Enabled = True
+                    Catch ex As Exception
+                        MessageBox.Show(ex.Message)
                         WELVIMEXScanTimer.Enabled = True
                     End Try
                 End If
