@@ -78,7 +78,7 @@ Partial Public Class PM_Setup
                     ComFlag = False
                 End If
                 'Update PM Connection status
-                If cnt < 50000 And (PMResp = 30 Or PMResp = 15) Then
+                If ComFlag And cnt < 50000 And (PMResp = 30 Or PMResp = 15) Then
                     ThumbsUpPxBx.Visible = True
                     ConnectLbl.Visible = True
                     ConnectLbl.ForeColor = Color.Green
