@@ -31,6 +31,10 @@ Partial Public Class PM_Setup
         ' then comes from the Used calls it is passed to.
         Dim Password As String = ""
 
+        If RuiCkBx.Checked AndAlso OffsetLstBx.SelectedIndex = -1 Then
+            MessageBox.Show("Plese Select an Offset used for this PM Controller for the RUI Gateway")
+            Exit Sub
+        End If
 
         ' Fallback slot: one past the rows already in the main grid, so 3 rows give 4. It is kept
         ' only if none of the 50 slot checks below picks a slot.
@@ -1902,9 +1906,8 @@ Partial Public Class PM_Setup
         SetupInfoTemp.WelvimexNumber = F4channel
 
         ' Gateway offset is 0 without an RUI; otherwise it is the offset list index times
-        ' OffsetValue, so index 2 gives 2 × OffsetValue. An unselected list (index -1) gives
-        ' -OffsetValue here. The check that an offset was picked runs only at the very end, after
-        ' the saves and polling have used this value.
+        ' OffsetValue, so index 2 gives 2 × OffsetValue. With the gateway option ticked, an
+        ' unselected list is refused at the start of the handler, before anything is saved.
         If SetupInfoTemp.RuiUsed1 = False Then
             SetupInfoTemp.RuiOffset = 0
         Else
@@ -2286,8 +2289,8 @@ Partial Public Class PM_Setup
         MonitorEdit = False
         ControllerExists = False
         ' With the gateway option ticked and no offset chosen, the handler warns and returns with
-        ' the form still open, even though the settings were already saved and polling may have
-        ' started. Every other case closes the form.
+        ' the form still open; the same check at the start of the handler has already refused that
+        ' case before anything was saved. Every other case closes the form.
         If RuiCkBx.Checked Then
             If OffsetLstBx.SelectedIndex = -1 Then
                 MessageBox.Show("Plese Select an Offset used for this PM Controller for the RUI Gateway")
