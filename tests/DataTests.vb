@@ -108,6 +108,7 @@ Public Class DataTests
         Assert.StartsWith("Date,Time,Zone 1,", lines(0))
         Assert.Contains("Data_Log_Notes", lines(0))
         Assert.True(lines.Count(Function(l) l.Contains(",151.0")) >= 2)
+        Assert.All(lines.Where(Function(l) l.Contains(",151.0")), Sub(l) Assert.Matches("^\d\d:\d\d:\d\d$", l.Split(","c)(1)))
         Assert.EndsWith("End of Datalog File", lines.Last())
         Assert.EndsWith("_csv.encrypt", encrypted)
         Assert.False(File.Exists(encrypted.Replace("_csv.encrypt", ".csv")))

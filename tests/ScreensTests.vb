@@ -244,6 +244,9 @@ Public Class PanelsTests
         Person.Typed.Enqueue("12.5")
         Click(tune, "HeatPBBtn1")
         Assert.Equal(12.5F, Float(Plant.Oven, 4066))
+        Person.Typed.Enqueue("-") ' not a number: nothing is written
+        Click(tune, "HeatPBBtn1")
+        Assert.Equal(12.5F, Float(Plant.Oven, 4066))
         Click(tune, "StartBtn1")
         Assert.Equal({106US, "Cancel Autotune"}, {Plant.Oven.Register(1, 4020), Person.C(Of Button)(tune, "StartBtn1").Text})
         Click(tune, "StartBtn1")
