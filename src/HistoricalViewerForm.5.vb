@@ -525,16 +525,7 @@ Partial Public Class HistoricalViewerForm
                 Dim yData = visiblePoints.Select(Function(p) p.Value).ToArray()
 
                 ' Get color
-                Dim lineColor As Integer
-                ' User-chosen colors do not consume palette slots, because colorIdx advances only
-                ' for series without one. With an 8-color palette, the tenth uncolored series gets
-                ' slot 9 Mod 8 = 1.
-                If userSeriesColors.ContainsKey(seriesName) Then
-                    lineColor = userSeriesColors(seriesName)
-                Else
-                    lineColor = seriesColors(colorIdx Mod seriesColors.Length)
-                    colorIdx += 1
-                End If
+                Dim lineColor As Integer = SeriesColor(seriesName, colorIdx)
 
                 ' Build legend label
                 Dim legendLabel = seriesName
@@ -729,6 +720,18 @@ Partial Public Class HistoricalViewerForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' The series' user-chosen color, or else the next palette color. User-chosen colors do not
+    ''' consume palette slots, because colorIdx advances only for series without one. With an
+    ''' 8-color palette, the tenth uncolored series gets slot 9 Mod 8 = 1.
+    ''' </summary>
+    Private Function SeriesColor(seriesName As String, ByRef colorIdx As Integer) As Integer
+        If userSeriesColors.ContainsKey(seriesName) Then Return userSeriesColors(seriesName)
+        Dim paletteColor = seriesColors(colorIdx Mod seriesColors.Length)
+        colorIdx += 1
+        Return paletteColor
+    End Function
+
     ' Helper functions to assign colors from apearance to chart
     Private Shared Function ColorToChartInt(c As Color) As Integer
         ' Packs the color as 0xRRGGBB and drops alpha, so R=255, G=128, B=0 gives &HFF8000
@@ -875,13 +878,7 @@ Partial Public Class HistoricalViewerForm
 
                 ' Series without a user color fall back to the palette, in the same order as
                 ' the main chart.
-                Dim lineColor As Integer
-                If userSeriesColors.ContainsKey(seriesName) Then
-                    lineColor = userSeriesColors(seriesName)
-                Else
-                    lineColor = seriesColors(colorIdx Mod seriesColors.Length)
-                    colorIdx += 1
-                End If
+                Dim lineColor As Integer = SeriesColor(seriesName, colorIdx)
                 ' Add step line layer for digital parameters, regular line layer for continuous
                 If digitalParameters.Contains(seriesName) Then
                     ' The empty name keeps legend text out of the strip, and lines are 1 px
