@@ -390,6 +390,9 @@ Public Class Populate
             Next
         Catch ex As Exception
 
+        Finally
+            MainStartup.DataViewProgressBar1.Visible = False
+            MainStartup.ProgressBarLabel1.Visible = False
         End Try
     End Sub
 End Class
