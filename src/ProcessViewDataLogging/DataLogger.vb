@@ -67,6 +67,7 @@ Public Class DataLogger
             Return _currentSessionId
         End Get
         Set(value As String)
+            If value = _currentSessionId Then Return
             ' If changing sessions, finalize previous session statistics
             If Not String.IsNullOrEmpty(_currentSessionId) AndAlso _currentSessionId <> value Then
                 FinalizeSessionStatistics()
@@ -411,9 +412,16 @@ Public Class DataLogger
             Using conn As New SQLiteConnection(connectionString)
                 conn.Open()
 
+                ' Series IDs are resolved before the transaction opens, since a new series is
+                ' inserted on its own connection.
+                For Each dataPoint In dataPoints
+                    GetOrCreateSeriesId(dataPoint.SeriesName)
+                Next
+
                 ' Use transaction for better performance with multiple inserts
                 Using transaction As SQLiteTransaction = conn.BeginTransaction()
                     Try
+                        Dim pending As New List(Of Tuple(Of Integer, DataLogPoint, String))()
                         Using cmd As SQLiteCommand = conn.CreateCommand()
                             cmd.CommandText = "INSERT INTO DataPoints (Timestamp, SeriesId, Value, Setpoint, SessionId) VALUES (@timestamp, @seriesId, @value, @setpoint, @session)"
 
@@ -424,8 +432,8 @@ Public Class DataLogger
                             Dim setpointParam As SQLiteParameter = cmd.Parameters.Add("@setpoint", DbType.Double)
                             Dim sessionParam As SQLiteParameter = cmd.Parameters.Add("@session", DbType.String)
 
-                            ' Each point is inserted and then added to the in-memory statistics
-                            ' before the next point is read.
+                            ' Each point is inserted and queued for the in-memory statistics,
+                            ' which are updated only after the commit.
                             For Each dataPoint In dataPoints
                                 ' Get or create the series ID
                                 Dim seriesId As Integer = GetOrCreateSeriesId(dataPoint.SeriesName)
@@ -444,14 +452,19 @@ Public Class DataLogger
                                 sessionParam.Value = sessionId
                                 cmd.ExecuteNonQuery()
 
-                                ' Update statistics
-                                UpdateSessionStatistics(seriesId, dataPoint.Value, dataPoint.Setpoint, dataPoint.Timestamp, sessionId)
+                                ' Queue statistics until the batch is stored
+                                pending.Add(Tuple.Create(seriesId, dataPoint, sessionId))
                             Next
                         End Using
 
                         ' Commit runs only after every row has been inserted, so the stored batch
                         ' is all or nothing.
                         transaction.Commit()
+
+                        ' Update statistics
+                        For Each p In pending
+                            UpdateSessionStatistics(p.Item1, p.Item2.Value, p.Item2.Setpoint, p.Item2.Timestamp, p.Item3)
+                        Next
                     Catch
                         transaction.Rollback()
                         ' Don't crash
@@ -1036,6 +1049,7 @@ Public Class DataLogger
 
             ' Clear caches
             seriesIdCache.Clear()
+            sessionStats.Clear()
             ' Initialize the new database
             InitializeDatabase(newPath)
         Catch
