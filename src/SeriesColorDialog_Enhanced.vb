@@ -480,6 +480,7 @@ Public Class SeriesColorDialog_Enhanced
                 previewCallback()
             End If
         End If
+        dialog.Dispose()
     End Sub
 
     Private Sub ApplyTheme(ByVal themeName As String)

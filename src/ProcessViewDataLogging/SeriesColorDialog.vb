@@ -125,7 +125,9 @@ Public Partial Class SeriesColorDialog
         ' The highlight border is drawn only if the cursor is over the swatch when it repaints,
         ' for example on the Refresh after a colour change.
         If panel.ClientRectangle.Contains(panel.PointToClient(Cursor.Position)) Then
-            e.Graphics.DrawRectangle(New Pen(Color.DarkBlue, 2), 0, 0, panel.Width - 1, panel.Height - 1)
+            Using highlightPen As New Pen(Color.DarkBlue, 2)
+                e.Graphics.DrawRectangle(highlightPen, 0, 0, panel.Width - 1, panel.Height - 1)
+            End Using
         End If
     End Sub
 
@@ -135,7 +137,7 @@ Public Partial Class SeriesColorDialog
     ''' </summary>
     Private Sub ChangeSeriesColor(seriesName As String, colorPanel As Panel)
         ' Open color picker
-        Dim colorDialog As New ColorDialog()
+        Using colorDialog As New ColorDialog()
         colorDialog.Color = colorPanel.BackColor
         colorDialog.FullOpen = True
         colorDialog.CustomColors = GetCustomColors()
@@ -145,6 +147,7 @@ Public Partial Class SeriesColorDialog
             colorPanel.BackColor = colorDialog.Color
             colorPanel.Refresh()
         End If
+        End Using
     End Sub
 
     Private Sub btnResetAll_Click(sender As Object, e As EventArgs)
