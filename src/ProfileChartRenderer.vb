@@ -1059,13 +1059,19 @@ Public Class ProfileChartRenderer
             End Using
 
             ' Draw the chart below the header
-            Dim chartBitmap As Image = Image.FromStream(New MemoryStream(_lastChart.makeChart(0)))
-            g.DrawImage(chartBitmap, 0, headerHeight)
+            Using chartStream As New MemoryStream(_lastChart.makeChart(0))
+                Using chartBitmap As Image = Image.FromStream(chartStream)
+                    g.DrawImage(chartBitmap, 0, headerHeight)
+                End Using
+            End Using
         End Using
 
         ' Always saved in PNG format, whatever the file extension.
-        chartImage.Save(filePath, ImageFormat.Png)
-        chartImage.Dispose()
+        Try
+            chartImage.Save(filePath, ImageFormat.Png)
+        Finally
+            chartImage.Dispose()
+        End Try
     End Sub
 
 #End Region
