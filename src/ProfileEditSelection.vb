@@ -23,6 +23,10 @@ Public Class ProfileEditSelection
         If Not (osv.Major = 6 And osv.Minor = 1 Or MainStartup.Menus.DisplayScale = True) Then FormScaler.ScaleForm(Me)
 
         SetupInfoTemp = MainStartup.SetupInfoOffLine
+        WELVIMEXChkBx.Checked = (SetupInfoTemp.F4ChannelNumber = 0)
+        F4ChkBx.Checked = (SetupInfoTemp.F4ChannelNumber = 1)
+        PMChkBx.Checked = (SetupInfoTemp.F4ChannelNumber = 10)
+        MCT4CkBx.Checked = (SetupInfoTemp.F4ChannelNumber = 20)
         IsLoaded = True
 
     End Sub
