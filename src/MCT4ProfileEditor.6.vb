@@ -464,9 +464,10 @@ Partial Public Class MCT4ProfileEditor
                     index = StepLstBx.SelectedIndex
                     If JumpStepTxBx.Text <> NoString Then
                         ' Accepts 1 up to the number of listed steps. With 4 steps, 4 passes but 5
-                        ' fails because 5 is not below 4 + 1.
-                        If Convert.ToInt32(JumpStepTxBx.Text) < StepLstBx.Items.Count + 1 And JumpStepTxBx.Text <> "0" Then
-                            Dim n As Integer
+                        ' fails because 5 is not below 4 + 1. Text that is not a whole number
+                        ' reaches the TryParse branch, which shows the message.
+                        Dim n As Integer
+                        If Not Integer.TryParse(JumpStepTxBx.Text, n) OrElse (n < StepLstBx.Items.Count + 1 And n > 0) Then
                             If Integer.TryParse(JumpStepTxBx.Text, n) = True Then
                                 ' The step number is stored as typed, as SaveTextBxValues saves it and the step list shows it.
                                 TempProfile.Rows(index)("JumpStep") = n

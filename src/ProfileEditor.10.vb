@@ -201,7 +201,8 @@ Partial Public Class ProfileEditor
 
 
             Catch ex As Exception
-
+                EditProfileFlag = False
+                MessageBox.Show(ex.Message)
             End Try
 
         End If
@@ -250,12 +251,11 @@ Partial Public Class ProfileEditor
                 selIdx = StepLstBx.SelectedIndex
 
                 If JumpStepTxBx.Text <> NoString Then
-                    ' A value is accepted only when it is at most the step count and is not the
-                    ' text "0". With 5 steps, "1" to "5" pass and "6" is rejected. Convert.ToInt32
-                    ' runs before TryParse, so the TryParse branch only sees text that has already
-                    ' converted.
-                    If Convert.ToInt32(JumpStepTxBx.Text) < StepLstBx.Items.Count + 1 And JumpStepTxBx.Text <> "0" Then
-                        Dim x As Integer
+                    ' A value is accepted only when it is at least 1 and at most the step count.
+                    ' With 5 steps, "1" to "5" pass and "6" is rejected. Text that is not a whole
+                    ' number reaches the TryParse branch, which shows the message.
+                    Dim x As Integer
+                    If Not Int32.TryParse(JumpStepTxBx.Text, x) OrElse (x < StepLstBx.Items.Count + 1 And x > 0) Then
                         If Int32.TryParse(JumpStepTxBx.Text, x) Then
                             TempProfile.Rows(selIdx).Item("JumpStep") = x
                         Else
@@ -660,6 +660,7 @@ Partial Public Class ProfileEditor
                         ' ProfileBusy is set just before the read. It goes back to False only at
                         ' the end of this block, after the label and checkbox are updated.
                         ProfileBusy = True '*******   TURN THIS OFF WHEN BUSY IS DONE *********
+                        Try
                         ' The reader is chosen with the same channel ranges as in the send
                         ' handler: 0 reads with ReadProfile.FromWELVIMEX, values from 1 to 3 with
                         ' GetF4Profile.FromF4, and anything else with GetPMProfile.FromPM.
@@ -705,6 +706,12 @@ Partial Public Class ProfileEditor
                             ProfileNumberLbl.Text = "Profile Number: " + (ProfileLstBx.SelectedIndex + 1).ToString
 
                         End If
+                        Catch
+                            MainStartup.PauseSerialComPort = False
+                            ProfileBusy = False
+                            EnableComs.Address(ComPort, SetupInfoTemp)
+                            Throw
+                        End Try
 
                         If SetupInfoTemp.F4ChannelNumber = 0 Then
                             If TempProfile.Rows.Count > 0 Then
