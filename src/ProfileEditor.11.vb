@@ -238,6 +238,7 @@ Partial Public Class ProfileEditor
                             If F4CommOK(ComPort) <> True Then
                                 ResultOK = False
                             End If
+                            If ResultOK = True Then
                             ' The name slot at this index is blanked rather than removed, so later
                             ' slots in ProfileNameArray keep their indexes.
                             ControlMain.ProfileNameArray(ProfileLstBx.SelectedIndex) = ""
@@ -271,6 +272,9 @@ Partial Public Class ProfileEditor
 
                             End If
                             MessageBox.Show("Profile has been deleted!")
+                            Else
+                                MessageBox.Show("Unable to Delete Profile!")
+                            End If
 
                         Else
 
@@ -510,6 +514,7 @@ Partial Public Class ProfileEditor
                                 Next
 
 
+                                If ResultOK = True Then
                                 ' Only the first four tables are cleared here, matching the four
                                 ' address offsets above.
                                 Select Case ProfileLstBx.SelectedIndex
@@ -532,6 +537,9 @@ Partial Public Class ProfileEditor
                                 StepTypeCmboBx.SelectedIndex = 0
 
                                 MessageBox.Show("Profile has been deleted")
+                                Else
+                                    MessageBox.Show("Unable to Delete Profile!")
+                                End If
                             End If
                         End If
                     Else
@@ -572,10 +580,11 @@ Partial Public Class ProfileEditor
 
                     ' Text equal to NoString is skipped and nothing is stored.
                     If JumpProfileTxBx.Text <> NoString Then
-                        ' The double negation reduces to value < 41: 25 is stored, while 41 shows
-                        ' the range message. Non-numeric text makes Convert.ToInt32 throw, the
-                        ' empty Catch swallows it, and nothing is stored or shown.
-                        If Not (Convert.ToInt32(JumpProfileTxBx.Text) < 41) = False Then
+                        ' Values 0 to 40 are stored (0 jumps within the same profile), while -1
+                        ' or 41 shows the range message. Non-numeric text reaches the parse below
+                        ' and shows the invalid-number message.
+                        Dim JumpValue As Integer
+                        If Not Int32.TryParse(JumpProfileTxBx.Text, JumpValue) OrElse (JumpValue < 41 And JumpValue >= 0) Then
 
                             Dim ChannelPIDSet As Integer
                             ' The value is parsed again and stored as typed, with no offset,
@@ -619,11 +628,11 @@ Partial Public Class ProfileEditor
 
                     If PID1TxBx.Text <> NoString Then
                         Dim PID1 As Integer
-                        ' Non-numeric text throws here, and the empty Catch ends the handler
-                        ' without a message.
-                        PID1 = Convert.ToInt32(PID1TxBx.Text)
+                        ' Non-numeric text passes on to the parse below, which shows the
+                        ' invalid-number message.
+                        Dim PID1Valid As Boolean = Int32.TryParse(PID1TxBx.Text, PID1)
                         ' Both bounds are strict, so 0 and 6 are rejected with the range message.
-                        If PID1 < 6 And PID1 > 0 Then
+                        If Not PID1Valid OrElse (PID1 < 6 And PID1 > 0) Then
                             Dim PIDSet As Integer
                             If Int32.TryParse(PID1TxBx.Text, PIDSet) Then
                                 PIDSet = PIDSet - 1
@@ -666,10 +675,10 @@ Partial Public Class ProfileEditor
 
                     If PID2TxBx.Text <> NoString Then
                         Dim PID2 As Integer
-                        ' As with channel 1, non-numeric text throws here and is swallowed without
-                        ' a message.
-                        PID2 = Convert.ToInt32(PID2TxBx.Text)
-                        If PID2 < 11 And PID2 > 5 Then
+                        ' As with channel 1, non-numeric text passes on to the parse below, which
+                        ' shows the invalid-number message.
+                        Dim PID2Valid As Boolean = Int32.TryParse(PID2TxBx.Text, PID2)
+                        If Not PID2Valid OrElse (PID2 < 11 And PID2 > 5) Then
                             Dim PIDSet As Integer
                             If Int32.TryParse(PID2TxBx.Text, PIDSet) Then
                                 PIDSet = PIDSet - 6
