@@ -42,8 +42,8 @@ Partial Public Class ProfileEditor
     ''' <summary>
     ''' Downloads the selected profile to the controller by the send routine that matches
     ''' F4ChannelNumber, writes an audit entry and stamps the profile's send date. Any exception,
-    ''' including an empty TempProfile where index becomes -1, ends in the empty Catch with no
-    ''' message.
+    ''' including an empty TempProfile where index becomes -1, ends in the Catch, which shows the
+    ''' exception's message.
     ''' </summary>
     Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateProfileBtn.Click
         If IsLoaded = True Then
@@ -211,7 +211,8 @@ Partial Public Class ProfileEditor
                 Else
                     MessageBox.Show("All profiles must have an END step as the last step in the profile.  Please add an END step as the last step in the profile.  This profile will not be downloaded!")
                 End If
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
@@ -264,10 +265,9 @@ Partial Public Class ProfileEditor
                     index = StepLstBx.SelectedIndex
                     If AutoYearTxBx.Text <> NoString Then
                         If AutoYearTxBx.Text.Length = 4 Then
-                            ' Non-numeric text makes Convert.ToInt32 throw. The empty Catch then
-                            ' swallows it, so nothing is stored and no message appears, and the
-                            ' TryParse branch below only runs for text that already converted.
-                            yearInt = Convert.ToInt32(AutoYearTxBx.Text)
+                            ' Non-numeric text leaves yearInt at 0, so the range message shows
+                            ' and nothing is stored.
+                            Integer.TryParse(AutoYearTxBx.Text, yearInt)
                             If yearInt < 2036 And yearInt > 1997 Then
                                 If Integer.TryParse(AutoYearTxBx.Text, int) Then
                                     TempProfile.Rows(index).Item("AutoStartYEAR") = int
@@ -300,10 +300,10 @@ Partial Public Class ProfileEditor
                 If StepLstBx.SelectedIndex <> -1 Then
                     index = StepLstBx.SelectedIndex
                     If AutoHourTxBx.Text <> NoString Then
-                        ' Non-numeric text throws here and ends silently in the Catch, with
-                        ' nothing stored.
-                        hourInt = Convert.ToInt32(AutoHourTxBx.Text)
-                        If hourInt < 24 Then
+                        ' Non-numeric text leaves hourInt at 0 and fails the TryParse below,
+                        ' which shows the message, with nothing stored.
+                        Integer.TryParse(AutoHourTxBx.Text, hourInt)
+                        If hourInt < 24 And hourInt >= 0 Then
                             If Integer.TryParse(AutoHourTxBx.Text, int) Then
                                 ' Only channels 1 to 3 keep an auto-start time per step; for the
                                 ' others the profile-wide value lives on the first row.
@@ -344,10 +344,10 @@ Partial Public Class ProfileEditor
                 If StepLstBx.SelectedIndex <> -1 Then
                     index = StepLstBx.SelectedIndex
                     If AutoMinuteTxBx.Text <> NoString Then
-                        ' Non-numeric text throws here, so the empty Catch leaves the stored
-                        ' minute unchanged with no message.
-                        minuteInt = Convert.ToInt32(AutoMinuteTxBx.Text)
-                        If minuteInt < 60 Then
+                        ' Non-numeric text leaves minuteInt at 0 and fails the TryParse below,
+                        ' which shows the message, with the stored minute unchanged.
+                        Integer.TryParse(AutoMinuteTxBx.Text, minuteInt)
+                        If minuteInt < 60 And minuteInt >= 0 Then
                             If Integer.TryParse(AutoMinuteTxBx.Text, int) Then
                                 If SetupInfoTemp.F4ChannelNumber < 4 And SetupInfoTemp.F4ChannelNumber <> 0 Then
                                     TempProfile.Rows(index).Item("AutoStartMIN") = int
@@ -385,10 +385,10 @@ Partial Public Class ProfileEditor
                 If StepLstBx.SelectedIndex <> -1 Then
                     index = StepLstBx.SelectedIndex
                     If AutoSecondTxBx.Text <> NoString Then
-                        ' Non-numeric text throws here and ends silently in the Catch, with
-                        ' nothing stored.
-                        secondInt = Convert.ToInt32(AutoSecondTxBx.Text)
-                        If secondInt < 60 Then
+                        ' Non-numeric text leaves secondInt at 0 and fails the TryParse below,
+                        ' which shows the message, with nothing stored.
+                        Integer.TryParse(AutoSecondTxBx.Text, secondInt)
+                        If secondInt < 60 And secondInt >= 0 Then
                             If Integer.TryParse(AutoSecondTxBx.Text, int) Then
                                 If SetupInfoTemp.F4ChannelNumber < 4 And SetupInfoTemp.F4ChannelNumber <> 0 Then
                                     TempProfile.Rows(index).Item("AutoStartSEC") = int
