@@ -87,14 +87,13 @@ Partial Public Class ProfileEditor
                             AutoDayTxBx.Text = "1"
                         End If
 
-                        ' Convert.ToInt32 throws on non-numeric text. The empty Catch swallows
-                        ' that exception, so no message appears and the row keeps its previous
-                        ' value.
-                        If Convert.ToInt32(AutoDayTxBx.Text) < 32 Then
+                        ' Non-numeric text fails TryParse and shows a message, and the row keeps
+                        ' its previous value.
+                        Dim AutoStartDay As Integer
+                        Dim result As Integer
+                        Dim success As Boolean = Integer.TryParse(AutoDayTxBx.Text, result)
+                        If success = False OrElse (result > 0 And result < 32) Then
 
-                            Dim AutoStartDay As Integer
-                            Dim result As Integer
-                            Dim success As Boolean = Integer.TryParse(AutoDayTxBx.Text, result)
                             If success = True Then
 
                                 AutoStartDay = result
@@ -182,20 +181,22 @@ Partial Public Class ProfileEditor
                         SaveCmboBxValues(TempProfile)
                         SaveTextBxValues(TempProfile)
 
+                        Dim CommOK As Boolean = True
                         Dim CalenderHr As Integer
                         ' Convert.ToInt16 throws for DBNull or for values outside the Int16 range.
-                        ' The outer empty Catch then stops the sequence before any register is
-                        ' written.
+                        ' The outer Catch then reports the error and stops the sequence before any
+                        ' register is written.
                         CalenderHr = Convert.ToInt16(TempProfile.Rows(0).Item("AutoStartHR"))
 
                         ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 16582, MainStartup.UpdateRate1)
                         ComPort.set_Register(0, 0, CalenderHr)
                         ComPort.UpdateOnce(0)
-                        ' The result of WaitFor.F4CommOK is not acted on for the writes. The
-                        ' sequence moves on to the next register whether or not the exchange
-                        ' succeeded.
+                        ' A failed exchange is recorded in CommOK, but the sequence moves on to
+                        ' the next register.
                         If WaitFor.F4CommOK(ComPort) = True Then
 
+                        Else
+                            CommOK = False
                         End If
 
                         Dim CalenderMin As Integer
@@ -206,6 +207,8 @@ Partial Public Class ProfileEditor
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
 
+                        Else
+                            CommOK = False
                         End If
 
                         Dim CalenderDOW As String
@@ -236,6 +239,8 @@ Partial Public Class ProfileEditor
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
 
+                        Else
+                            CommOK = False
                         End If
 
                         ' Profile entries sit two registers apart. Selecting list index 3 reads
@@ -246,30 +251,41 @@ Partial Public Class ProfileEditor
                         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, Index, 1, MainStartup.UpdateRate1)
                         ComPort.UpdateOnce(0)
                         ' ProfileNumber is assigned only when the read is confirmed OK. Otherwise
-                        ' it stays 0, and the address below becomes 18486 + (0 − 1) × 2 = 18484.
+                        ' it stays 0, and the write below is skipped.
                         If WaitFor.F4CommOK(ComPort) = True Then
                             ProfileNumber = ComPort.get_Register(0, 0)
+                        Else
+                            CommOK = False
                         End If
 
                         ' The address steps by two per profile number. Profile 5 gives 18486 + (5
                         ' − 1) × 2 = 18494.
-                        ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 18486 + ((ProfileNumber - 1) * 2), MainStartup.UpdateRate1)
-                        ComPort.set_Register(0, 0, 1783)
-                        ComPort.UpdateOnce(0)
-                        If WaitFor.F4CommOK(ComPort) = True Then
+                        If CommOK = True Then
+                            ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 18486 + ((ProfileNumber - 1) * 2), MainStartup.UpdateRate1)
+                            ComPort.set_Register(0, 0, 1783)
+                            ComPort.UpdateOnce(0)
+                            If WaitFor.F4CommOK(ComPort) = True Then
 
+                            Else
+                                CommOK = False
+                            End If
                         End If
 
-                        MessageBox.Show("Calendar Start Added to  selected Profile!")
-                        ' The label on the main form is built from the current controls, not from
-                        ' TempProfile. A Monday selection with "7" and "30" in the boxes shows
-                        ' "Monday" on one line and "7:30" on the next.
-                        ControlMain.CalenderLbl.Text = DayOfWeekCmboBx.SelectedItem & vbCrLf & AutoHourTxBx.Text & ":" & AutoMinuteTxBx.Text
+                        If CommOK = True Then
+                            MessageBox.Show("Calendar Start Added to  selected Profile!")
+                            ' The label on the main form is built from the current controls, not from
+                            ' TempProfile. A Monday selection with "7" and "30" in the boxes shows
+                            ' "Monday" on one line and "7:30" on the next.
+                            ControlMain.CalenderLbl.Text = DayOfWeekCmboBx.SelectedItem & vbCrLf & AutoHourTxBx.Text & ":" & AutoMinuteTxBx.Text
+                        Else
+                            MessageBox.Show("Calendar Start could not be written to the controller, please check communication!")
+                        End If
                     Else
                         MessageBox.Show("Please Select a Profile, before trying to add Calendar Start to the Profile!")
                     End If
                 End If
-            Catch
+            Catch ex As Exception
+                MessageBox.Show("Calendar Start could not be completed: " & ex.Message)
             End Try
         End If
 
