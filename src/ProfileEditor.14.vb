@@ -156,6 +156,7 @@ Partial Public Class ProfileEditor
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show("Settings could not be saved: " & ex.Message)
         End Try
     End Sub
 
@@ -181,6 +182,7 @@ Partial Public Class ProfileEditor
                 SetupInfoTemp.JoinedProfiles = ControlMain.JoinedProfiles.ToArray()
             End If
         Catch ex As Exception
+            MessageBox.Show("Settings could not be saved: " & ex.Message)
         End Try
     End Sub
 
