@@ -353,9 +353,9 @@ Partial Public Class ProfileEditor
     End Sub
     ''' <summary>
     ''' Queues a one-register holding-register read at the device's network address, forces one
-    ''' update, then takes Register(0, 0) only if WaitFor.F4CommOK passes. A failed check or any
-    ''' exception returns 0. Since 0 matches no special status, the slot then shows with "Above" and
-    ''' "Below".
+    ''' update, then takes Register(0, 0) only if WaitFor.F4CommOK passes. A failed check returns
+    ''' 0, which matches no special status, so the slot then shows with "Above" and "Below". Any
+    ''' exception returns 246, so the slot is hidden.
     ''' </summary>
     Private Function ReadInputEventStatus(registerAddress As Integer) As Integer
         Dim eventStatus As Integer = 0
@@ -366,6 +366,7 @@ Partial Public Class ProfileEditor
                 eventStatus = ComPort.Register(0, 0)
             End If
         Catch ex As Exception
+            eventStatus = 246 ' Not configured
         End Try
         Return eventStatus
     End Function
