@@ -45,8 +45,8 @@ Partial Public Class ProfileEditor
                         ' For", giving 8 items. For channel 5, the Else appends the four wait
                         ' types, giving 11. For channel 0 with a step selected, "Wait For" is
                         ' appended here, and the Else below then finds 8 items and adds nothing.
-                        ' For channel 0 with no step selected, the count is still 7, so the Else
-                        ' adds the four wait types instead.
+                        ' For channel 0 with no step selected, the Else adds nothing, so the count
+                        ' stays 7 until a later pass with a step selected.
                         If SetupInfoTemp.F4ChannelNumber = 0 Then
 
                             If StepLstBx.SelectedIndex > -1 Then
@@ -69,7 +69,7 @@ Partial Public Class ProfileEditor
                                 StepTypeCmboBx.Items.Insert(7, "Wait For")
                             End If
                         Else
-                            If StepTypeCmboBx.Items.Count = 7 Then
+                            If StepTypeCmboBx.Items.Count = 7 And SetupInfoTemp.F4ChannelNumber <> 0 Then
                                 StepTypeCmboBx.Items.Insert(7, "Wait Event")
                                 StepTypeCmboBx.Items.Insert(8, "Wait Process")
                                 StepTypeCmboBx.Items.Insert(9, "Wait Both")
