@@ -143,9 +143,10 @@ Partial Public Class MCT4ProfileEditor
                     Dim index As Integer
                     index = StepLstBx.SelectedIndex
                     If HourTxBx.Text <> NoString Then
-                        ' Text that Convert.ToInt32 cannot parse throws here, and the empty Catch
-                        ' leaves the row unchanged with no message.
-                        Dim HourValue As Integer = Convert.ToInt32(HourTxBx.Text)
+                        ' Text that is not a number leaves HourValue at 0, so the TryParse below
+                        ' shows the message and the row keeps its old value.
+                        Dim HourValue As Integer = 0
+                        Integer.TryParse(HourTxBx.Text, HourValue)
                         Dim n As Integer
                         Dim MaxHours As Integer = 0
                         ' Channel 0 allows up to 999 hours, channel 10 or above up to 9999, and
@@ -175,7 +176,11 @@ Partial Public Class MCT4ProfileEditor
                         End If
                     Else
                         ' Clearing the box resets the step's hours to 0.
-                        TempProfile.Rows(index)("Hours") = 0
+                        If StepLstBx.SelectedItem = "Instant Change" Then
+                            TempProfile.Rows(index)("InstHR") = 0
+                        Else
+                            TempProfile.Rows(index)("Hours") = 0
+                        End If
                     End If
                 End If
             Catch
@@ -195,7 +200,9 @@ Partial Public Class MCT4ProfileEditor
                     Dim index As Integer
                     index = StepLstBx.SelectedIndex
                     If MinTxBx.Text <> NoString Then
-                        If Convert.ToInt32(MinTxBx.Text) < 60 Then
+                        Dim MinChk As Integer = 0
+                        Integer.TryParse(MinTxBx.Text, MinChk)
+                        If MinChk < 60 Then
                             Dim n As Integer
                             If Integer.TryParse(MinTxBx.Text, n) = True And MinTxBx.Text <> NoString Then
                                 If StepLstBx.SelectedItem = "Instant Change" Then
@@ -211,7 +218,11 @@ Partial Public Class MCT4ProfileEditor
                             MessageBox.Show("Not a valid minute value, Enter a number between 1-59")
                         End If
                     Else
-                        TempProfile.Rows(index)("Minutes") = 0
+                        If StepLstBx.SelectedItem = "Instant Change" Then
+                            TempProfile.Rows(index)("InstMIN") = 0
+                        Else
+                            TempProfile.Rows(index)("Minutes") = 0
+                        End If
                     End If
                 End If
             Catch
@@ -230,7 +241,9 @@ Partial Public Class MCT4ProfileEditor
                     Dim index As Integer
                     index = StepLstBx.SelectedIndex
                     If SecTxBx.Text <> NoString Then
-                        If Convert.ToInt32(SecTxBx.Text) < 60 Then
+                        Dim SecChk As Integer = 0
+                        Integer.TryParse(SecTxBx.Text, SecChk)
+                        If SecChk < 60 Then
                             Dim n As Integer
                             If Integer.TryParse(SecTxBx.Text, n) = True And SecTxBx.Text <> NoString Then
                                 If StepLstBx.SelectedItem = "Instant Change" Then
@@ -245,7 +258,11 @@ Partial Public Class MCT4ProfileEditor
                             MessageBox.Show("Not a valid second value, Enter a number between 1-59")
                         End If
                     Else
-                        TempProfile.Rows(index)("Seconds") = 0
+                        If StepLstBx.SelectedItem = "Instant Change" Then
+                            TempProfile.Rows(index)("InstSEC") = 0
+                        Else
+                            TempProfile.Rows(index)("Seconds") = 0
+                        End If
                     End If
                 End If
             Catch

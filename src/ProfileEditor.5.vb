@@ -29,9 +29,8 @@ Partial Public Class ProfileEditor
                     ' and the table row is added at position 3.
                     StepLstBx.Items.Add(StepTypeCmboBx.SelectedItem)
 
-                    ' The row is added only when a step is selected; the list item above is
-                    ' added either way.
-                    If StepLstBx.SelectedIndex <> -1 Then TempProfile.Rows.Add(TempStepRow)
+                    ' The row is added together with the list item above.
+                    TempProfile.Rows.Add(TempStepRow)
 
                 Else 'If a profile step is currently selected other than the last add the step to the next listbox index and then insert it into the data table at the same index.
 
@@ -132,8 +131,8 @@ Partial Public Class ProfileEditor
 
                     ' Make sure no controls are visible yet.
                     JumpGrpBx.Visible = False
-                    ' The same panels are hidden as in the insert-after handler, except
-                    ' WaitForGrpBx, which keeps its current visibility here.
+                    ' The same panels are hidden as in the insert-after handler.
+                    WaitForGrpBx.Visible = False
                     EndGrpBx.Visible = False
                     TimeGrpBx.Visible = False
                     ControlGrpBx1.Visible = False
@@ -258,7 +257,13 @@ Partial Public Class ProfileEditor
                     TempProfile.Rows(0).Item("ProfileName") = ProfileNameTxBx.Text
 
                     ' Save the XML file.
-                    TempProfile.WriteXml(SaveFileDlg.FileName, XmlWriteMode.WriteSchema, True)
+                    Try
+                        TempProfile.WriteXml(SaveFileDlg.FileName, XmlWriteMode.WriteSchema, True)
+                    Catch ex As UnauthorizedAccessException
+                        MessageBox.Show("The profile could not be saved: " & ex.Message)
+                    Catch ex As System.IO.IOException
+                        MessageBox.Show("The profile could not be saved: " & ex.Message)
+                    End Try
 
                 End If
 
@@ -350,7 +355,7 @@ Partial Public Class ProfileEditor
 
                     ProfileLstBx.SelectedIndex = -1
 
-                    SendF4Btn.Visible = True
+                    If Not OffLineEditorFlag Then SendF4Btn.Visible = True
                     ' After an import EditProfileFlag is False, and the profile list has no
                     ' selection.
                     EditProfileFlag = False
@@ -382,11 +387,12 @@ Partial Public Class ProfileEditor
                     Dim index As Integer
                     index = StepLstBx.SelectedIndex
 
-                    ' Convert.ToInt32 throws on text that is not a number; the empty Catch
-                    ' swallows it, so the row keeps its old value and no message appears.
+                    ' Text that is not a number leaves ti at 0, so the TryParse below shows
+                    ' the message and the row keeps its old value.
                     If HourTxBx.Text <> NoString Then
                         ' Rel 3.09 - ignored rej coll on C4T
-                        Dim ti As Integer = Convert.ToInt32(HourTxBx.Text)
+                        Dim ti As Integer = 0
+                        Int32.TryParse(HourTxBx.Text, ti)
                         Dim hrsInt As Integer
 
                         ' The hour limit depends on F4ChannelNumber. Channel 0 gives 1000,
@@ -420,9 +426,12 @@ Partial Public Class ProfileEditor
                             MessageBox.Show("Not a valid hour value, Enter a number between 1-999")
                         End If
                     Else
-                        ' When the box equals NoString, Hours is set to 0 even for an Instant
-                        ' Change step, whose hours are kept in InstHR.
-                        TempProfile.Rows.Item(index).Item("Hours") = 0
+                        ' When the box equals NoString, the step's hours are set to 0.
+                        If StepLstBx.SelectedItem = "Instant Change" Then
+                            TempProfile.Rows.Item(index).Item("InstHR") = 0
+                        Else
+                            TempProfile.Rows.Item(index).Item("Hours") = 0
+                        End If
                     End If
                 End If
 
@@ -446,10 +455,12 @@ Partial Public Class ProfileEditor
                     Dim index As Integer
                     index = StepLstBx.SelectedIndex
 
-                    ' Values from 0 to 59 are stored; text that is not a number throws in
-                    ' Convert.ToInt32 and is swallowed by the Catch.
+                    ' Values from 0 to 59 are stored; text that is not a number shows the
+                    ' message.
                     If MinTxBx.Text <> NoString Then
-                        If Convert.ToInt32(MinTxBx.Text) < 60 Then
+                        Dim MinChk As Integer = 0
+                        Int32.TryParse(MinTxBx.Text, MinChk)
+                        If MinChk < 60 Then
                             Dim MinInt As Integer
                             ' This repeats the NoString test, so the If depends only on the
                             ' result of TryParse.
@@ -468,7 +479,11 @@ Partial Public Class ProfileEditor
                         End If
                     Else
                         ' Add mintxbx text to profile DataTable for selected step to it is visible when the text is added.
-                        TempProfile.Rows.Item(index).Item("Minutes") = 0
+                        If StepLstBx.SelectedItem = "Instant Change" Then
+                            TempProfile.Rows.Item(index).Item("InstMIN") = 0
+                        Else
+                            TempProfile.Rows.Item(index).Item("Minutes") = 0
+                        End If
 
                     End If
 
@@ -498,7 +513,9 @@ Partial Public Class ProfileEditor
                     If SecTxBx.Text <> NoString Then
                         ' Values from 0 to 59 are stored. For example, 75 fails the test and
                         ' shows the message, and the row keeps its previous seconds.
-                        If Convert.ToInt32(SecTxBx.Text) < 60 Then
+                        Dim SecChk As Integer = 0
+                        Int32.TryParse(SecTxBx.Text, SecChk)
+                        If SecChk < 60 Then
                             Dim SecInt As Integer
                             If (Int32.TryParse(SecTxBx.Text, SecInt) And SecTxBx.Text <> NoString) Then
                                 If StepLstBx.SelectedItem = "Instant Change" Then
@@ -515,9 +532,12 @@ Partial Public Class ProfileEditor
                         End If
                     Else
 
-                        ' When the box equals NoString, Seconds is set to 0 whatever the step
-                        ' type.
-                        TempProfile.Rows.Item(index).Item("Seconds") = 0
+                        ' When the box equals NoString, the step's seconds are set to 0.
+                        If StepLstBx.SelectedItem = "Instant Change" Then
+                            TempProfile.Rows.Item(index).Item("InstSEC") = 0
+                        Else
+                            TempProfile.Rows.Item(index).Item("Seconds") = 0
+                        End If
 
                     End If
 
