@@ -312,8 +312,8 @@ Partial Public Class MCT4ProfileEditor
         End If
     End Sub
     ''' <summary>
-    ''' Stores how many times the selected step's jump repeats; values of 10000 or more are
-    ''' rejected.
+    ''' Stores how many times the selected step's jump repeats; values below 1 or of 10000 or more
+    ''' are rejected.
     ''' </summary>
     Private Sub JumpCntTxBx_TextChanged(sender As Object, e As EventArgs) Handles JumpCntTxBx.TextChanged
         If IsLoaded Then
@@ -323,7 +323,7 @@ Partial Public Class MCT4ProfileEditor
                     index = StepLstBx.SelectedIndex
 
                     If JumpCntTxBx.Text <> NoString Then
-                        If Convert.ToInt32(JumpCntTxBx.Text) < 10000 Then
+                        If Convert.ToInt32(JumpCntTxBx.Text) >= 1 And Convert.ToInt32(JumpCntTxBx.Text) < 10000 Then
                             Dim n As Integer
                             If Integer.TryParse(JumpCntTxBx.Text, n) = True Then
                                 TempProfile.Rows(index)("JumpCount") = n

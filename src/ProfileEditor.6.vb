@@ -91,8 +91,8 @@ Partial Public Class ProfileEditor
                         ' Val reads only the leading numeric part of the text. For example, "12x"
                         ' gives 12 and passes this check, then fails TryParse below and shows "Not
                         ' a valid number". "10000" gives 10000, fails the check, and the box is
-                        ' reset. Only the upper bound is tested here.
-                        If Val(JumpCntTxBx.Text) < 10000 Then
+                        ' reset. A value below 1, such as "0", is reset the same way.
+                        If Val(JumpCntTxBx.Text) >= 1 And Val(JumpCntTxBx.Text) < 10000 Then
                             Dim ConvInt As Integer
                             ' Large entries such as "99999999999" never reach this parse, because
                             ' Val already rejected them in the check above.
