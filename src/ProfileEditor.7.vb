@@ -6,7 +6,7 @@ Partial Public Class ProfileEditor
     ''' Copies each box's text into the selected step's row in a fixed order, converting it to
     ''' Int32, Double or Decimal to match the column. A blank box leaves the row's existing value
     ''' unchanged and only refills the box. If a conversion fails, for example "abc" or "2.5" in an
-    ''' integer field, the empty catch ends the method quietly. Every column before the failing box
+    ''' integer field, the catch shows the error message and ends the method. Every column before the failing box
     ''' has already been written, and every column after it is left untouched.
     ''' </summary>
     Private Sub SaveTextBxValues(ByVal TempProfile As DataTable)
@@ -296,7 +296,7 @@ Partial Public Class ProfileEditor
 
             End If
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
     End Sub
