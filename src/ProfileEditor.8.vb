@@ -284,14 +284,21 @@ Partial Public Class ProfileEditor
                             End Select
 
                             ' Target set points are converted with CDbl and shown with two
-                            ' decimals, so a stored 12.5 shows as 12.50. Unlike the other step
-                            ' types there is no NoString check here. A DBNull cell makes CDbl
-                            ' throw, the case's Catch swallows it, and the visibility steps below
-                            ' are skipped for that selection.
-                            SP1TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP1")), 2).ToString
-                            SP2TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP2")), 2).ToString
-                            SP3TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP3")), 2).ToString
-                            SP4TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP4")), 2).ToString
+                            ' decimals, so a stored 12.5 shows as 12.50. As in the other step
+                            ' types, a set point whose text equals NoString is skipped and its
+                            ' box keeps its previous text.
+                            If TempProfile.Rows(P).Item("TargetSP1").ToString <> NoString Then
+                                SP1TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP1")), 2).ToString
+                            End If
+                            If TempProfile.Rows(P).Item("TargetSP2").ToString <> NoString Then
+                                SP2TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP2")), 2).ToString
+                            End If
+                            If TempProfile.Rows(P).Item("TargetSP3").ToString <> NoString Then
+                                SP3TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP3")), 2).ToString
+                            End If
+                            If TempProfile.Rows(P).Item("TargetSP4").ToString <> NoString Then
+                                SP4TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP4")), 2).ToString
+                            End If
 
                             ' The deviation and guaranteed-soak controls are shown only after
                             ' every read above has succeeded, because they sit later in the same
@@ -592,6 +599,21 @@ Partial Public Class ProfileEditor
                             index = GuarSoak4CmboBx.FindString(Val)
                             GuarSoak4CmboBx.SelectedIndex = index
 
+                            ' Deviations are shown with two decimals; a DBNull cell is skipped.
+                            Dim row = TempProfile.Rows(P)
+                            If Not row.IsNull("GuarSoakDev1") Then
+                                GSDevTxBx1.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev1")), 2).ToString
+                            End If
+                            If Not row.IsNull("GuarSoakDev2") Then
+                                GSDevTxBx2.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev2")), 2).ToString
+                            End If
+                            If Not row.IsNull("GuarSoakDev3") Then
+                                GSDevTxBx3.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev3")), 2).ToString
+                            End If
+                            If Not row.IsNull("GuarSoakDev4") Then
+                                GSDevTxBx4.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev4")), 2).ToString
+                            End If
+
                             ' Ramp Time reads its duration from Hours, Minutes and Seconds as raw
                             ' text.
                             HourTxBx.Text = TempProfile.Rows(P).Item("Hours").ToString
@@ -620,9 +642,8 @@ Partial Public Class ProfileEditor
                             index = WaitCondCmboBx1.FindString(TempProfile.Rows(P).Item("WaitCond1").ToString)
                             WaitCondCmboBx1.SelectedIndex = index
                             ' When row 1's condition is "Wait Analog", its value label and box are
-                            ' shown and filled from WaitAnlgValue1. Row 1 has no Else, unlike rows
-                            ' 2 and 3, so for any other condition its value controls keep the
-                            ' visibility the previous step gave them.
+                            ' shown and filled from WaitAnlgValue1. As for rows 2 and 3, any other
+                            ' condition hides them.
                             If WaitCondCmboBx1.SelectedItem = "Wait Analog" Then
                                 WaitValueLbl1.Visible = True
                                 WaitValueTxBx1.Visible = True
@@ -646,11 +667,15 @@ Partial Public Class ProfileEditor
                                     WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
                                 End If
 
+                            Else
+                                WaitValueLbl1.Visible = False
+                                WaitValueTxBx1.Visible = False
                             End If
 
-                            ' Outside the F4 layout, row 2 is not reselected from WaitCond2 in
-                            ' this case. This test therefore reads whatever row 2's combo already
-                            ' holds, which may be the previous step's selection.
+                            ' Row 2 is reselected from WaitCond2 before its analog test, so the
+                            ' test reflects this step's stored value in every layout.
+                            index = WaitCondCmboBx2.FindString(TempProfile.Rows(P).Item("WaitCond2").ToString)
+                            WaitCondCmboBx2.SelectedIndex = index
                             If WaitCondCmboBx2.SelectedItem = "Wait Analog" Then
                                 WaitValueLbl2.Visible = True
                                 WaitValueTxBx2.Visible = True
@@ -677,10 +702,11 @@ Partial Public Class ProfileEditor
                                 WaitValueLbl2.Visible = False
                                 WaitValueTxBx2.Visible = False
                             End If
-                            ' Row 3 follows the same rule with F4Divisor3 and WaitAnlgValue3. Like
-                            ' row 2, it tests the current selection rather than reselecting from
-                            ' WaitCond3 here, and row 4 gets no analog value handling in this
-                            ' case.
+                            ' Row 3 follows the same rule with F4Divisor3 and WaitAnlgValue3, and is
+                            ' reselected from WaitCond3 like row 2. Row 4 gets no analog value
+                            ' handling in this case.
+                            index = WaitCondCmboBx3.FindString(TempProfile.Rows(P).Item("WaitCond3").ToString)
+                            WaitCondCmboBx3.SelectedIndex = index
                             If WaitCondCmboBx3.SelectedItem = "Wait Analog" Then
                                 WaitValueLbl3.Visible = True
                                 WaitValueTxBx3.Visible = True
@@ -955,8 +981,7 @@ Partial Public Class ProfileEditor
                                 SP4TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP4")), 2).ToString
                             End If
 
-                            ' Row 1's wait condition and analog value follow the Ramp Time rules,
-                            ' including the missing Else for row 1.
+                            ' Row 1's wait condition and analog value follow the Ramp Time rules.
                             index = WaitCondCmboBx1.FindString(TempProfile.Rows(P).Item("WaitCond1").ToString)
                             WaitCondCmboBx1.SelectedIndex = index
                             If WaitCondCmboBx1.SelectedItem = "Wait Analog" Then
@@ -979,10 +1004,13 @@ Partial Public Class ProfileEditor
                                     WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
                                 End If
 
+                            Else
+                                WaitValueLbl1.Visible = False
+                                WaitValueTxBx1.Visible = False
                             End If
 
 
-                            ' Unlike Ramp Time, row 2 is reselected from WaitCond2 before its
+                            ' As in Ramp Time, row 2 is reselected from WaitCond2 before its
                             ' analog test, so the test always reflects this step's stored value.
                             index = WaitCondCmboBx2.FindString(TempProfile.Rows(P).Item("WaitCond2").ToString)
                             WaitCondCmboBx2.SelectedIndex = index
@@ -1296,8 +1324,7 @@ Partial Public Class ProfileEditor
 
 
                             ' Row 1's wait condition is reselected, and its analog value is shown
-                            ' only for "Wait Analog". There is no Else for row 1, as in the ramp
-                            ' cases.
+                            ' only for "Wait Analog", as in Ramp Rate.
                             index = WaitCondCmboBx1.FindString(TempProfile.Rows(P).Item("WaitCond1").ToString)
                             WaitCondCmboBx1.SelectedIndex = index
                             If WaitCondCmboBx1.SelectedItem = "Wait Analog" Then
@@ -1320,6 +1347,9 @@ Partial Public Class ProfileEditor
                                     WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
                                 End If
 
+                            Else
+                                WaitValueLbl1.Visible = False
+                                WaitValueTxBx1.Visible = False
                             End If
 
                             ' Row 2 is reselected from WaitCond2 before its analog test.
@@ -1703,14 +1733,13 @@ Partial Public Class ProfileEditor
                             EventCmboBx8.SelectedIndex = index
 
                             ' Row 1's value controls are hidden when the stored condition text is
-                            ' exactly "None" or ControlMain.InputEvent1Status equals 61, and shown
-                            ' otherwise. This decision runs after the 246 check above and uses the
-                            ' stored text rather than the combo selection, so it can show the
-                            ' value label and box of a row whose combo and row label that check
-                            ' hid.
+                            ' exactly "None", ControlMain.InputEvent1Status equals 61, or
+                            ' InputEvent1Status equals 246, and shown otherwise. This decision runs
+                            ' after the 246 check above and uses the stored text rather than the
+                            ' combo selection.
                             Val = TempProfile.Rows(P).Item("WaitCond1").ToString
                             index = WaitCondCmboBx1.FindString(Val)
-                            If Val = "None" Or ControlMain.InputEvent1Status = 61 Then
+                            If Val = "None" Or ControlMain.InputEvent1Status = 61 Or InputEvent1Status = 246 Then
                                 WaitValueLbl1.Visible = False
                                 WaitValueTxBx1.Visible = False
                             Else
@@ -1723,12 +1752,12 @@ Partial Public Class ProfileEditor
                             ' and the status, not on the selection.
                             WaitCondCmboBx1.SelectedIndex = index
 
-                            ' Row 2 follows the same "None" or status 61 rule, using
-                            ' ControlMain.InputEvent2Status.
+                            ' Row 2 follows the same "None", status 61 or 246 rule, using
+                            ' ControlMain.InputEvent2Status and InputEvent2Status.
                             Val = TempProfile.Rows(P).Item("WaitCond2").ToString
                             index = WaitCondCmboBx2.FindString(Val)
                             WaitCondCmboBx2.SelectedIndex = index
-                            If Val = "None" Or ControlMain.InputEvent2Status = 61 Then
+                            If Val = "None" Or ControlMain.InputEvent2Status = 61 Or InputEvent2Status = 246 Then
                                 WaitValueLbl2.Visible = False
                                 WaitValueTxBx2.Visible = False
                             Else
@@ -1736,11 +1765,11 @@ Partial Public Class ProfileEditor
                                 WaitValueTxBx2.Visible = True
                             End If
 
-                            ' Row 3 follows the same rule, using ControlMain.InputEvent3Status.
+                            ' Row 3 follows the same rule, using ControlMain.InputEvent3Status and InputEvent3Status.
                             Val = TempProfile.Rows(P).Item("WaitCond3").ToString
                             index = WaitCondCmboBx3.FindString(Val)
                             WaitCondCmboBx3.SelectedIndex = index
-                            If Val = "None" Or ControlMain.InputEvent3Status = 61 Then
+                            If Val = "None" Or ControlMain.InputEvent3Status = 61 Or InputEvent3Status = 246 Then
                                 WaitValueLbl3.Visible = False
                                 WaitValueTxBx3.Visible = False
                             Else
@@ -1748,11 +1777,11 @@ Partial Public Class ProfileEditor
                                 WaitValueTxBx3.Visible = True
                             End If
 
-                            ' Row 4 follows the same rule, using ControlMain.InputEvent4Status.
+                            ' Row 4 follows the same rule, using ControlMain.InputEvent4Status and InputEvent4Status.
                             Val = TempProfile.Rows(P).Item("WaitCond4").ToString
                             index = WaitCondCmboBx4.FindString(Val)
                             WaitCondCmboBx4.SelectedIndex = index
-                            If Val = "None" Or ControlMain.InputEvent4Status = 61 Then
+                            If Val = "None" Or ControlMain.InputEvent4Status = 61 Or InputEvent4Status = 246 Then
                                 WaitValueLbl4.Visible = False
                                 WaitValueTxBx4.Visible = False
                             Else
@@ -1784,11 +1813,10 @@ Partial Public Class ProfileEditor
                             index = DayDateCmboBx.FindString(Val)
                             DayDateCmboBx.SelectedIndex = index
 
-                            ' The day of week is filled only when the mode text is not exactly
-                            ' "Date"; for "Date" the day-of-week combo is hidden instead. Nothing
-                            ' in this handler sets it visible again, so after a Date step it stays
-                            ' hidden even when a later Autostart step uses another mode.
+                            ' The day of week is filled and shown only when the mode text is not
+                            ' exactly "Date"; for "Date" the day-of-week combo is hidden instead.
                             If Val <> "Date" Then
+                                DayOfWeekCmboBx.Visible = True
                                 Val = TempProfile.Rows(P).Item("AutoStartDOW").ToString
                                 index = DayOfWeekCmboBx.FindString(Val)
                                 DayOfWeekCmboBx.SelectedIndex = index
