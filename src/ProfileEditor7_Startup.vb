@@ -550,8 +550,8 @@ Partial Public Class ProfileEditor
     End Sub
 
     ''' <summary>
-    ''' The thresholds here are separate from the ones that picked the family: 0 gives the WELVIMEX
-    ''' texts, any other value below 10 the F4 texts, and 10 or more the PM texts. For example,
+    ''' The thresholds here match the ones that picked the family: 0 gives the WELVIMEX
+    ''' texts, any other value below 4 the F4 texts, and 4 or more the PM texts. For example,
     ''' channel 12 gives "Profile to PM" and a 4-digit hour box.
     ''' </summary>
     Private Sub SetControllerSpecificLabels()
@@ -562,7 +562,7 @@ Partial Public Class ProfileEditor
             HourTxBx.MaxLength = 3
             PMProfCmBx.Visible = False
             PMLlb.Visible = False
-        ElseIf SetupInfoTemp.F4ChannelNumber <> 0 And SetupInfoTemp.F4ChannelNumber < 10 Then
+        ElseIf SetupInfoTemp.F4ChannelNumber <> 0 And SetupInfoTemp.F4ChannelNumber < 4 Then
 
             SendF4Btn.Text = "Send/Copy" & vbCrLf & "Profile to F4"
             HourTxBx.MaxLength = 2
