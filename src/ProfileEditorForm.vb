@@ -730,9 +730,10 @@ Partial Public Class ProfileEditorForm
                 End If
             Next
         Catch ex As Exception
+            Throw
         Finally
-            ' A read error is swallowed, leaving only the entries added before it, and the flag is
-            ' reset on every path.
+            ' A read error is passed on to the caller, leaving only the entries added before it, and
+            ' the flag is reset on every path.
             _isLoading = False
         End Try
     End Sub
@@ -775,7 +776,8 @@ Partial Public Class ProfileEditorForm
             StepLstBx.Items.Clear()
 
             ' Communication is paused and disabled before the read and restored right after it; on
-            ' an exception the Catch restores only the pause flag and ProfileBusy.
+            ' an exception the Catch restores the pause flag and ProfileBusy, and communications if
+            ' the read itself failed.
             MainStartup.PauseSerialComPort = True
             DisableComs.Address(ComPort, ControlMain, SetupInfoTemp)
 
@@ -869,9 +871,10 @@ Partial Public Class ProfileEditorForm
             RefreshChart()
 
         Catch ex As Exception
-            ' The Catch restores the busy flag and pause flag but leaves whatever partial table
-            ' the read produced in TempProfile.
+            ' The Catch restores the busy flag, pause flag and, after a failed read, communications,
+            ' but leaves whatever partial table the read produced in TempProfile.
             HideLoadingOverlay()
+            If ProfileBusy Then EnableComs.Address(ComPort, SetupInfoTemp)
             ProfileBusy = False
             MainStartup.PauseSerialComPort = False
             MessageBox.Show("Error reading profile: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -1332,6 +1335,12 @@ Partial Public Class ProfileEditorForm
         Else
             ' Normal list profile: overwrite current selection
             sendSlotIndex = ProfileListBox.SelectedIndex
+            If sendSlotIndex = -1 Then
+                _editProfileFlag = False
+                MessageBox.Show("Please select a profile from the list to overwrite.",
+                                "No Profile Selected", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Return
+            End If
         End If
 
         ' --- Update button state for visual feedback ---
@@ -1593,21 +1602,23 @@ Partial Public Class ProfileEditorForm
 
             ' Update profile info
             ProfileNumberLbl.Text = "Imported from file"
+            _isPasswordLocked = False
+            UpdatePasswordLockState()
 
             ' Validate and populate UI
             _currentValidationResults = _validator.Validate(TempProfile)
             _undoManager.Clear()
-
-            PopulateStepsList()
-
-            ' Render the imported chart immediately
-            RefreshChart()
 
             ' Update step detail panel with imported data
             If _realStepDetailPanel IsNot Nothing Then
                 _realStepDetailPanel.BindProfile(TempProfile)
                 _realStepDetailPanel.SetLocked(False)
             End If
+
+            PopulateStepsList()
+
+            ' Render the imported chart immediately
+            RefreshChart()
 
             ' Show import banner and indicate this is NOT in the controller
             Try
@@ -1874,7 +1885,7 @@ Partial Public Class ProfileEditorForm
             End If
 
             ' Communication is restored whether or not the writes succeeded; an exception skips
-            ' this and the Catch restores only the pause and delete flags.
+            ' this and the Catch restores communications, the pause flag and the delete flag.
             EnableComs.Address(ComPort, SetupInfoTemp)
             MainStartup.PauseSerialComPort = False
             _deleteProfileFlag = False
@@ -1940,6 +1951,7 @@ Partial Public Class ProfileEditorForm
 
         Catch ex As Exception
             HideLoadingOverlay()
+            If _deleteProfileFlag Then EnableComs.Address(ComPort, SetupInfoTemp)
             _deleteProfileFlag = False
             MainStartup.PauseSerialComPort = False
             MessageBox.Show("Error deleting profile: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
