@@ -636,11 +636,15 @@ Public Class ProfileGUI
 
                                         End Try
                                         ' A new Font is built from the current name and style with
-                                        ' only the size changed, so the size is reset on every
-                                        ' call in this state.
-                                        ControlMain.StepTimeRemainLbl.Font = New Font(ControlMain.StepTimeRemainLbl.Font.Name, 28, ControlMain.StepTimeRemainLbl.Font.Style)
+                                        ' only the size changed, and only when the current size
+                                        ' differs.
+                                        If ControlMain.StepTimeRemainLbl.Font.SizeInPoints <> 28 Then
+                                            ControlMain.StepTimeRemainLbl.Font = New Font(ControlMain.StepTimeRemainLbl.Font.Name, 28, ControlMain.StepTimeRemainLbl.Font.Style)
+                                        End If
                                     Else
-                                        ControlMain.StepTimeRemainLbl.Font = New Font(ControlMain.StepTimeRemainLbl.Font.Name, 24, ControlMain.StepTimeRemainLbl.Font.Style)
+                                        If ControlMain.StepTimeRemainLbl.Font.SizeInPoints <> 24 Then
+                                            ControlMain.StepTimeRemainLbl.Font = New Font(ControlMain.StepTimeRemainLbl.Font.Name, 24, ControlMain.StepTimeRemainLbl.Font.Style)
+                                        End If
                                         ControlMain.StepTimeRemainLbl.Text = "Autostart"
                                         Try
                                             MainStartup.DataGridView1.Rows.Item(RowNum).Cells("StepTime").Value = "Autostart"
