@@ -275,7 +275,7 @@ Public Class ProfileSerialGUI
                                                     ControlMain.AlarmStatus1.Text = "Unknown"
                                                     AlarmForm1.AlarmStatus1.BackColor = System.Drawing.Color.White
                                                     AlarmForm1.AlarmStatus1.ForeColor = System.Drawing.Color.Black
-                                                    AlarmForm1.AlarmStatus1.Text = "Unkown"
+                                                    AlarmForm1.AlarmStatus1.Text = "Unknown"
                                                     ControlMain.AlarmStat1 = "Unknown"
                                             End Select
                                         ElseIf SetupInfoTemp.F4ChannelNumber < 4 And SetupInfoTemp.F4ChannelNumber <> 0 Then
@@ -586,7 +586,7 @@ Public Class ProfileSerialGUI
                                                     ControlMain.AlarmStatus1.Text = "Unknown"
                                                     AlarmForm1.AlarmStatus1.BackColor = System.Drawing.Color.White
                                                     AlarmForm1.AlarmStatus1.ForeColor = System.Drawing.Color.Black
-                                                    AlarmForm1.AlarmStatus1.Text = "Unkown"
+                                                    AlarmForm1.AlarmStatus1.Text = "Unknown"
                                                     ControlMain.AlarmStat1 = "Unknown"
                                             End Select
                                         End If
@@ -970,11 +970,11 @@ Public Class ProfileSerialGUI
 
                                                         Case 209 '
                                                             ControlMain.StepTypeValue1.Text = "Wait Proc"
-                                                            MainStartup.DataGridView1.Rows(RowNum).Cells("CurrentStep").Value = "Ramp Proc"
+                                                            MainStartup.DataGridView1.Rows(RowNum).Cells("CurrentStep").Value = "Wait Proc"
 
                                                         Case 210 '
                                                             ControlMain.StepTypeValue1.Text = "Wait Proc/Evt"
-                                                            MainStartup.DataGridView1.Rows(RowNum).Cells("CurrentStep").Value = "Ramp Proc/Evt"
+                                                            MainStartup.DataGridView1.Rows(RowNum).Cells("CurrentStep").Value = "Wait Proc/Evt"
 
                                                         Case 116 '
                                                             ControlMain.StepTypeValue1.Text = "Jump"
@@ -2146,8 +2146,8 @@ Public Class ProfileSerialGUI
                                                     ControlMain.AlarmStatus2.Text = "Unknown"
                                                     AlarmForm1.AlarmStatus2.BackColor = System.Drawing.Color.White
                                                     AlarmForm1.AlarmStatus2.ForeColor = System.Drawing.Color.Black
-                                                    AlarmForm1.AlarmStatus2.Text = "Unkown"
-                                                    ControlMain.AlarmStat2 = "Unkown"
+                                                    AlarmForm1.AlarmStatus2.Text = "Unknown"
+                                                    ControlMain.AlarmStat2 = "Unknown"
                                             End Select
                                         End If
 
