@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Globalization
 
 
 ''' <summary>
@@ -371,17 +372,17 @@ Public Class StatisticsReportDialog
             End If
 
             ' Highlight zone rows with a subtle background
-            If s.ParameterName.StartsWith("Zone 1") OrElse s.ParameterName.StartsWith("PID 1") Then
+            If HasNumberPrefix(s.ParameterName, "Zone 1") OrElse HasNumberPrefix(s.ParameterName, "PID 1") Then
                 ' Only the Parameter cell is tinted: Zone/PID 1 light blue, 2 light green, 3
                 ' light orange, 4 light purple. Other names keep the grid's default or
                 ' alternating colour. ParameterName must not be Nothing here or StartsWith
                 ' throws.
                 row.Cells("Parameter").Style.BackColor = Color.FromArgb(230, 245, 255)
-            ElseIf s.ParameterName.StartsWith("Zone 2") OrElse s.ParameterName.StartsWith("PID 2") Then
+            ElseIf HasNumberPrefix(s.ParameterName, "Zone 2") OrElse HasNumberPrefix(s.ParameterName, "PID 2") Then
                 row.Cells("Parameter").Style.BackColor = Color.FromArgb(230, 255, 230)
-            ElseIf s.ParameterName.StartsWith("Zone 3") OrElse s.ParameterName.StartsWith("PID 3") Then
+            ElseIf HasNumberPrefix(s.ParameterName, "Zone 3") OrElse HasNumberPrefix(s.ParameterName, "PID 3") Then
                 row.Cells("Parameter").Style.BackColor = Color.FromArgb(255, 245, 230)
-            ElseIf s.ParameterName.StartsWith("Zone 4") OrElse s.ParameterName.StartsWith("PID 4") Then
+            ElseIf HasNumberPrefix(s.ParameterName, "Zone 4") OrElse HasNumberPrefix(s.ParameterName, "PID 4") Then
                 row.Cells("Parameter").Style.BackColor = Color.FromArgb(245, 230, 255)
             End If
         Next
@@ -423,12 +424,12 @@ Public Class StatisticsReportDialog
                             sw.WriteLine(
                                 $"""{s.ParameterName}"",""{If(String.IsNullOrEmpty(s.DisplayName), s.ParameterName, s.DisplayName)}"",""{s.SetpointParameter}"",""{s.SetpointDisplayName}""," &
                                 $"{s.RecordCount}," &
-                                $"{s.PVMin.ToString("F4")},{s.PVMax.ToString("F4")},{s.PVAvg.ToString("F4")},{s.PVStdDev.ToString("F4")}," &
-                                $"{If(s.SPAvg.HasValue, s.SPAvg.Value.ToString("F4"), "")}," &
-                                $"{If(s.ErrorMin.HasValue, s.ErrorMin.Value.ToString("F4"), "")}," &
-                                $"{If(s.ErrorMax.HasValue, s.ErrorMax.Value.ToString("F4"), "")}," &
-                                $"{If(s.ErrorAvg.HasValue, s.ErrorAvg.Value.ToString("F4"), "")}," &
-                                $"{If(s.ErrorStdDev.HasValue, s.ErrorStdDev.Value.ToString("F4"), "")}")
+                                $"{s.PVMin.ToString("F4", CultureInfo.InvariantCulture)},{s.PVMax.ToString("F4", CultureInfo.InvariantCulture)},{s.PVAvg.ToString("F4", CultureInfo.InvariantCulture)},{s.PVStdDev.ToString("F4", CultureInfo.InvariantCulture)}," &
+                                $"{If(s.SPAvg.HasValue, s.SPAvg.Value.ToString("F4", CultureInfo.InvariantCulture), "")}," &
+                                $"{If(s.ErrorMin.HasValue, s.ErrorMin.Value.ToString("F4", CultureInfo.InvariantCulture), "")}," &
+                                $"{If(s.ErrorMax.HasValue, s.ErrorMax.Value.ToString("F4", CultureInfo.InvariantCulture), "")}," &
+                                $"{If(s.ErrorAvg.HasValue, s.ErrorAvg.Value.ToString("F4", CultureInfo.InvariantCulture), "")}," &
+                                $"{If(s.ErrorStdDev.HasValue, s.ErrorStdDev.Value.ToString("F4", CultureInfo.InvariantCulture), "")}")
                         Next
                     End Using
                     ' Shown after the writer's Using block ends, so the file is already
@@ -462,4 +463,9 @@ Public Class StatisticsReportDialog
             Me.Cursor = Cursors.Default
         End Try
     End Sub
+
+    Private Shared Function HasNumberPrefix(name As String, prefix As String) As Boolean
+        Return name.StartsWith(prefix) AndAlso
+               (name.Length = prefix.Length OrElse Not Char.IsDigit(name(prefix.Length)))
+    End Function
 End Class
