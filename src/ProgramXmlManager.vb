@@ -68,9 +68,9 @@ Public Class ProgramXmlManager
             If [step].Event4 Then events.Add("4")
             If [step].Event5 Then events.Add("5")
             If [step].Event6 Then events.Add("6")
-            If [step].Event4 Then events.Add("7")
-            If [step].Event5 Then events.Add("8")
-            If [step].Event6 Then events.Add("9")
+            If [step].Event7 Then events.Add("7")
+            If [step].Event8 Then events.Add("8")
+            If [step].Event9 Then events.Add("9")
             If events.Count > 0 Then Console.WriteLine($"    Events: {String.Join(", ", events)}")
         Next
     End Sub
