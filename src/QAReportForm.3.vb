@@ -164,7 +164,9 @@ Partial Public Class QAReportForm
                 PDFBtn.PerformClick()
             End If
 
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("The report data could not be fully loaded: " & ex.Message, "QA Report",
+                            MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
