@@ -432,7 +432,7 @@ Partial Public Class QAReportForm
 
                     For Each pvId In pvParamIds
                         ' Determine loop number: params up to loop1ZoneCount belong to Loop 1, else Loop 2
-                        Dim loopNum As Integer = If(pvId <= loop1ZoneCount, 1, 2)
+                        Dim loopNum As Integer = If(pvParamIds.IndexOf(pvId) < loop1ZoneCount, 1, 2)
                         ' The three names are matched against ParameterDefinitions.InternalName,
                         ' so the loop-2 rows must be logged under the names that end in " 2".
                         Dim spName As String = If(loopNum = 1, "Current Setpoint", "Current Setpoint 2")
