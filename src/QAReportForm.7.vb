@@ -490,10 +490,12 @@ Partial Public Class QAReportForm
                 DigitalSigTxBx.AppendText(New String("─"c, 50) & vbCrLf)
 
                 Try
-                    ' A failure in the audit call is swallowed, so the signature text stays in the
-                    ' box and the success message still appears.
+                    ' A failure in the audit call is reported to the user; the signature text stays
+                    ' in the box.
                     AddAudit.Controller(ControlMain, "", "", "Digital Signature added to QA Report", SetupInfoTemp, DataLogSettingsTemp)
-                Catch : End Try
+                Catch ex As Exception
+                    MessageBox.Show("Audit record could not be written: " & ex.Message, "Audit Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                End Try
 
                 MessageBox.Show("Digital Signature added.", "Signature Added", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
@@ -525,12 +527,13 @@ Partial Public Class QAReportForm
                                      "ProcessView\Settings\")
 
         Try
-            ' Save errors are swallowed without notice, so the form closes even if the notes were
-            ' not written.
-            File1.SaveXML(System.IO.Path.Combine(XMLPath, name), ReportSettingsTemp, GetType(ReportMgr))
+            ' Save errors are shown to the user, who chooses whether to close without the notes
+            ' being written.
+            If Not File1.SaveXML(System.IO.Path.Combine(XMLPath, name), ReportSettingsTemp, GetType(ReportMgr)) AndAlso
+               MessageBox.Show("Report settings could not be saved." & vbCrLf & "Close anyway?", "Save Error", MessageBoxButtons.YesNo, MessageBoxIcon.Error) <> DialogResult.Yes Then Return
         Catch : End Try
 
-        ' Closing always follows the save attempt, whether or not it succeeded.
+        ' Closing follows a successful save, or a failed one when the user chose to close anyway.
         Me.Close()
     End Sub
 
