@@ -85,6 +85,7 @@ Public Class Read
                 ComPort.PresetSingleRegister(ControlMain.COMMSPort, SetupInfoTemp.NetworkAddr, ControlMain.ModbusUnitsAddr, MainStartup.UpdateRate0)
                 ComPort.Register(ControlMain.COMMSPort, 0) = 15
                 ComPort.UpdateOnce(ControlMain.COMMSPort)
+                i = 0
                 While ComPort.IsBusy(ControlMain.COMMSPort) And i < MainStartup.TimeoutCount And ControlMain.CommError = False
                     i = i + 1
                     If i = MainStartup.TimeoutCount Then

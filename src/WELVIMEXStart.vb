@@ -66,8 +66,7 @@ Public Class WELVIMEXStart
         WelvimexClient.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 16562, MainStartup.UpdateRate0)
         WelvimexClient.Register(0, 0) = 1782
         WelvimexClient.UpdateOnce(0)
-        ' TotalCnt is not reset, so this wait gets only the polls left over from the first wait's
-        ' TimeoutCount budget.
+        TotalCnt = 0
         While (WelvimexClient.IsBusy(0) = True And TotalCnt < MainStartup.TimeoutCount)
             TotalCnt = TotalCnt + 1
             If TotalCnt = MainStartup.TimeoutCount Then
