@@ -12,8 +12,8 @@ Imports Microsoft.Office.Interop
 ''' form, and in some cases writes a units value back, but only when the channel number is zero.
 ''' Every exchange follows the same pattern: queue a request, trigger one update, then poll IsBusy
 ''' up to TimeoutCount times, setting the shared CommError flag and showing a numbered message when
-''' the count runs out. A polling loop entered with CommError already set does not wait, and the
-''' check after it then clears the flag.
+''' the count runs out. A loop that ends before the count runs out clears the flag, even when it
+''' was already set on entry.
 ''' </summary>
 Public Class Read
 
@@ -32,9 +32,9 @@ Public Class Read
             ComPort.ReadHoldingRegisters(ControlMain.COMMSPort, 1, ControlMain.UnitsAddr, 1, MainStartup.UpdateRate0)
             ComPort.UpdateOnce(ControlMain.COMMSPort)
             Dim i As Integer = 0
-            ' Counts loop passes rather than time, so the wait ends when the port goes idle, the
-            ' count is reached or CommError is set.
-            While ComPort.IsBusy(ControlMain.COMMSPort) And i < MainStartup.TimeoutCount And ControlMain.CommError = False
+            ' Counts loop passes rather than time, so the wait ends when the port goes idle or the
+            ' count is reached.
+            While ComPort.IsBusy(ControlMain.COMMSPort) And i < MainStartup.TimeoutCount
                 i = i + 1
                 If i = MainStartup.TimeoutCount Then
                     MessageBox.Show("53-Communications Error " + MyIp.ToString + " Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -67,7 +67,7 @@ Public Class Read
                     ComPort.UpdateOnce(ControlMain.COMMSPort)
 
                     i = 0
-                    While ComPort.IsBusy(ControlMain.COMMSPort) And i < MainStartup.TimeoutCount And ControlMain.CommError = False
+                    While ComPort.IsBusy(ControlMain.COMMSPort) And i < MainStartup.TimeoutCount
                         i = i + 1
                         If i = MainStartup.TimeoutCount Then
                             MessageBox.Show("54-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -86,7 +86,7 @@ Public Class Read
                 ComPort.Register(ControlMain.COMMSPort, 0) = 15
                 ComPort.UpdateOnce(ControlMain.COMMSPort)
                 i = 0
-                While ComPort.IsBusy(ControlMain.COMMSPort) And i < MainStartup.TimeoutCount And ControlMain.CommError = False
+                While ComPort.IsBusy(ControlMain.COMMSPort) And i < MainStartup.TimeoutCount
                     i = i + 1
                     If i = MainStartup.TimeoutCount Then
                         MessageBox.Show("55-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")

@@ -18,8 +18,8 @@ Public Class ReadAllParameters
     ''' </summary>
     Public Shared Sub StartPolling(ComPort As AxMBAXPLib.AxMbaxp, SetupInfoTemp As SetupInfo, ControlMain As Main1)
         ' An exception from any branch is caught by the Catch below and not rethrown. Blocks
-        ' defined before the failing call stay defined, and the caller gets no return value that
-        ' tells it what happened.
+        ' defined before the failing call stay defined, and the caller learns of the failure
+        ' through ControlMain.CommError.
         Try
             Dim SlaveAddress As Integer = SetupInfoTemp.NetworkAddr
             Dim Offset As Integer = SetupInfoTemp.RuiOffset
@@ -41,6 +41,8 @@ Public Class ReadAllParameters
 
             End Select
         Catch ex As Exception
+            ControlMain.CommError = True
+            MessageBox.Show(ex.Message, "Communications Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -187,9 +189,8 @@ Public Class ReadAllParameters
             Dim Count As Integer = 0
 
             ' The timeout counts loop passes, not elapsed time. The loop ends when block 0 is no
-            ' longer busy, when Count reaches TimeoutCount, or when CommError is already True on
-            ' entry, in which case no pass runs at all.
-            While ComPort.IsBusy(0) = True And Count < MainStartup.TimeoutCount And ControlMain.CommError = False
+            ' longer busy or when Count reaches TimeoutCount.
+            While ComPort.IsBusy(0) = True And Count < MainStartup.TimeoutCount
                 Count += 1
                 If Count = MainStartup.TimeoutCount Then
                     MessageBox.Show("3-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -818,16 +819,16 @@ Public Class ReadAllParameters
         Dim Count As Integer = 0
 
         ' Count advances once per pass with no delay, so the real timeout depends on how fast the
-        ' loop runs. CommError True on entry skips the loop entirely.
-        While ComPort.IsBusy(0) = True And Count < MainStartup.TimeoutCount And ControlMain.CommError = False
+        ' loop runs.
+        While ComPort.IsBusy(0) = True And Count < MainStartup.TimeoutCount
             Count += 1
             If Count = MainStartup.TimeoutCount Then
                 MessageBox.Show(ControlMain, "1-Communications Error, Please check serial port settings, Ethernet IP Address and/or restart PC", "Communications Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ControlMain.CommError = True
             End If
         End While
-        ' CommError is cleared whenever Count stayed below TimeoutCount, even when the loop never
-        ' ran because CommError was already True.
+        ' CommError is cleared whenever Count stayed below TimeoutCount, even when it was already
+        ' True from an earlier run.
         If Count < MainStartup.TimeoutCount Then ControlMain.CommError = False
 
         ' After a timeout the operator sees two boxes: the detailed one from the loop, then this
