@@ -179,9 +179,8 @@ Public Class Report
     ''' <summary>
     ''' Fills the report from the main control form: run times, operators, recipe, notes, initial
     ''' values, pass or fail state, titles and captions from the settings file, and the batch grid
-    ''' with the labels it drives. Every step sits in one Try whose Catch exits silently, so any
-    ''' exception (a missing reference, too few grid rows) leaves the remaining steps undone with no
-    ''' message.
+    ''' with the labels it drives. Every step sits in one Try whose Catch shows the error and exits,
+    ''' so any exception (a missing reference, too few grid rows) leaves the remaining steps undone.
     ''' </summary>
     Private Sub Report_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
@@ -234,10 +233,8 @@ Public Class Report
                 End If
                 Dim DateTimeFormat As String = ""
 
-                ' Formats the current time with the data log DateFormat and converts that text
-                ' back to a Date. A format the current culture cannot parse throws here, and the
-                ' Catch ends the load.
-                Dim tempTime As Date = Now.ToString(DataLogSettingsTemp.DateFormat)
+                ' The current date and time, used for the report page date below.
+                Dim tempTime As Date = Now
 
                 ' Fixed-format timestamp, used as the run end time only in the autosave case
                 ' below.
@@ -841,8 +838,9 @@ Public Class Report
 
         Catch ex As Exception
 
-            ' Any exception ends the load silently. Labels not yet reached keep their designer or
+            ' Any exception ends the load with a message. Labels not yet reached keep their designer or
             ' partly set text.
+            MessageBox.Show("Report Load Failure! " & ex.Message)
             Exit Sub
 
         End Try
@@ -973,6 +971,7 @@ Public Class Report
 
         Dim rectF1 As System.Drawing.Rectangle
 
+        Try
         Select Case CurPage
 
             Case 1
@@ -1549,7 +1548,7 @@ Public Class Report
                                       ControlMain.ZoneValue2.Visible Then
 
                         CurPage += 1
-                        e.HasMorePages = True
+                        e.HasMorePages = False
                         Return
                     Else
                         e.HasMorePages = False
@@ -1564,6 +1563,13 @@ Public Class Report
                 End If
 
         End Select
+        Finally
+            printFont.Dispose()
+            printFont2.Dispose()
+            boldFont.Dispose()
+            tinyFont.Dispose()
+            p1.Dispose()
+        End Try
 
     End Sub
 
@@ -1604,7 +1610,9 @@ Public Class Report
             r = Me.ClientSize
             ' The bitmap is 10 narrower and 80 shorter than the client area; at the designer size
             ' of 915 × 846 it is 905 × 766.
+            If bitmap IsNot Nothing Then bitmap.Dispose()
             bitmap = New System.Drawing.Bitmap((r.Width - 10), (r.Height - 80), g)
+            g.Dispose()
 
             ' Create a graphic object for the bitmap 
             g = System.Drawing.Graphics.FromImage(bitmap)
@@ -1636,9 +1644,8 @@ Public Class Report
                     MainStartup.YaxisScaleHigh = ControlMain.ChartManager?.GetLeftAxisMax()
                     MainStartup.YaxisScaleLow = ControlMain.ChartManager?.GetLeftAxisMin()
 
-                    ' SelectedItem.ToString throws when no profile is selected. The empty Catch
-                    ' below then skips the remaining assignments silently.
-                    MainStartup.ProfileName = ControlMain.ProfileCmBx.SelectedItem.ToString
+                    ' With no profile selected, an empty profile name is stored.
+                    MainStartup.ProfileName = Convert.ToString(ControlMain.ProfileCmBx.SelectedItem)
                     MainStartup.DataFileNameTemp = ControlMain.DataLogFile
 
                     MainStartup.Y1ScaleMax = ControlMain.ChartManager?.GetLeftAxisMax()
@@ -1695,9 +1702,14 @@ Public Class Report
                 PDFBtn.Visible = True
 
             End If
+            g.Dispose()
+            ctlLeft.Dispose()
         Catch ex As Exception
             ' Errors from the capture or the preview are reported with their message; errors in
             ' the summary branch were already swallowed by its own Catch.
+            ExitBtn.Visible = True
+            PrintBtn.Visible = True
+            PDFBtn.Visible = True
             MessageBox.Show("Report Print Failure! " & ex.Message)
         End Try
     End Sub
