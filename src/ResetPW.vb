@@ -1,15 +1,16 @@
 Public Class ResetPW
 
     ''' <summary>
-    ''' Fills the fields from the values Security1 holds for the selected user. The confirm box is
-    ''' left empty, so the stored password must be retyped before a save can pass the match check.
+    ''' Fills the fields from the values Security1 holds for the selected user, except the password.
+    ''' Both password boxes are left empty, so a password must be typed and confirmed before a save
+    ''' can pass the match check.
     ''' </summary>
     Private Sub ResetPW_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.TopMost = True
         FullNameTxBx.Text = Security1.OldFullName
         UserNameTxBx.Text = Security1.OldUserName
         PinTxBx.Text = Security1.OldPin
-        PWTxBx.Text = Security1.OldPassword
+        PWTxBx.Text = String.Empty
         RoleCmboBx.SelectedItem = Security1.OldRole
 
     End Sub
