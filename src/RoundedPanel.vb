@@ -290,8 +290,8 @@ Public Class RoundedPanel
         ' on the same timer.
         collapseTimer = New Timer With {.Interval = _collapseAnimationSpeed}
         AddHandler collapseTimer.Tick, AddressOf CollapseTimer_Tick
-        ' Captures the construction-time Height as the expanded height. Until ExpandedHeight
-        ' is assigned, expanding returns to this size.
+        ' Captures the construction-time Height as the expanded height. Later resizes while
+        ' expanded and not animating, or ExpandedHeight, replace it.
         _expandedHeight = Height
     End Sub
 
@@ -637,7 +637,7 @@ Public Class RoundedPanel
             Case TitleIconType.Clock
                 emojiText = "⏰"
             Case TitleIconType.LightningBolt
-                Return
+                emojiText = "⚡"
             Case Else
                 Return
         End Select
@@ -855,7 +855,7 @@ Public Class RoundedPanel
             End Using
         End Using
         ' The stripe is drawn after the content fill and before the title bar, so the bar
-        ' paints over any overlap with it.
+        ' paints over any overlap with it. A Top stripe is painted again over the bar.
         If _showAccentBorder Then
             Using accentPath As GraphicsPath = GetAccentBorderPath(contentRect, contentRadius)
                 Using accentBrush As New SolidBrush(_accentBorderColor)
@@ -891,6 +891,13 @@ Public Class RoundedPanel
                     g.FillPath(titleBrush, titlePath)
                 End Using
             End Using
+            If _showAccentBorder AndAlso _accentBorderPosition = AccentPosition.Top Then
+                Using accentPath As GraphicsPath = GetAccentBorderPath(contentRect, contentRadius)
+                    Using accentBrush As New SolidBrush(_accentBorderColor)
+                        g.FillPath(accentBrush, accentPath)
+                    End Using
+                End Using
+            End If
             Dim iconWidth As Integer = 0
             Dim iconPadding As Integer = _titleBarPadding
             ' The icon box sits one padding in from the bar's left end and is centred
@@ -990,6 +997,9 @@ Public Class RoundedPanel
     ''' </summary>
     Protected Overrides Sub OnResize(e As EventArgs)
         MyBase.OnResize(e)
+        If Not _collapsed AndAlso collapseTimer IsNot Nothing AndAlso Not collapseTimer.Enabled Then
+            _expandedHeight = Height
+        End If
         Invalidate()
     End Sub
 
@@ -1698,6 +1708,8 @@ Public Class RoundedPanel
                 _titleIcon = TitleIconType.CheckMark
             ElseIf String.Equals(value, "Power", StringComparison.OrdinalIgnoreCase) OrElse value.Contains("⚡") Then
                 _titleIcon = TitleIconType.Power
+            ElseIf String.Equals(value, "LightningBolt", StringComparison.OrdinalIgnoreCase) Then
+                _titleIcon = TitleIconType.LightningBolt
             ElseIf String.Equals(value, "Gear", StringComparison.OrdinalIgnoreCase) OrElse value.Contains("⚙") Then
                 _titleIcon = TitleIconType.Gear
             ElseIf String.Equals(value, "ChartBar", StringComparison.OrdinalIgnoreCase) OrElse value.Contains("📊") Then
