@@ -45,6 +45,7 @@ Public Class SMS
 
                     If Not response.IsSuccessStatusCode Then
                         Dim errorContent As String = Await response.Content.ReadAsStringAsync()
+                        MessageBox.Show("Error Sending SMS to " & PhoneNumber & " - " & CInt(response.StatusCode).ToString() & " " & errorContent)
                     End If
                 Next
             End Using
