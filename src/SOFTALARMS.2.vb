@@ -16,8 +16,8 @@ Partial Public Class SoftAlarms
     Private Sub SoftAlarms_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
 
-        ' Everything runs inside one Try. If any step throws, the empty Catch ends the load
-        ' without a message, so every step after the failing one is skipped and those controls
+        ' Everything runs inside one Try. If any step throws, the Catch ends the load
+        ' with an error message, so every step after the failing one is skipped and those controls
         ' keep their designer values. For example, an exception while titling panels would leave
         ' all limit text boxes and checkboxes unfilled.
         Try
@@ -413,6 +413,7 @@ Partial Public Class SoftAlarms
             AudibleCkBx8.Checked = SetupInfoTemp.AudibleCkBx8
 
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message, Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
     End Sub
 
