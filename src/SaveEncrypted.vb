@@ -20,7 +20,7 @@ Public Class SaveEncrypted
             config.Save()
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
