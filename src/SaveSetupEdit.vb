@@ -21,8 +21,8 @@ Public Class SaveSetupEdit
         ' touched at that point.
         Dim CDll As Integer = CInt(((SetupInfoTemp.NetworkAddr)))
         ' Assignments run in order, so if any control access throws partway, fields set before
-        ' that line keep their new values and the rest keep their old ones; the Catch then returns
-        ' without reporting anything.
+        ' that line keep their new values and the rest keep their old ones; the Catch then passes
+        ' the exception on to the caller.
         Try
 
             ' Every call stamps the record with the current GlobalVariables.Version, overwriting
@@ -227,9 +227,8 @@ Public Class SaveSetupEdit
             SetupInfoTemp.AnalogScale = Setup1.AnalogScaleCmBx.SelectedIndex
 
         Catch
-            ' Returning here discards the exception, so the caller cannot tell a complete copy
-            ' from a partial one.
-            Return
+            ' Rethrowing here lets the caller tell a complete copy from a partial one.
+            Throw
         End Try
     End Sub
 
@@ -284,9 +283,9 @@ Public Class SaveSetupEdit
 
 
         Catch
-            ' As in SaveValues, any exception ends the copy silently and keeps whatever fields
-            ' were already assigned.
-            Return
+            ' As in SaveValues, any exception ends the copy and is passed on to the caller;
+            ' fields already assigned keep their new values.
+            Throw
         End Try
     End Sub
 
