@@ -92,8 +92,8 @@ Public Class ScanInput
     ''' <summary>
     ''' Runs once when the form opens. It fills the grid from one of two XML sources, hides unused
     ''' groups and rows, grays disabled cells, sets captions, optionally clears the inputs and sizes
-    ''' the grid. Any exception is swallowed by the outer Catch, which skips the remaining setup
-    ''' steps, but Isloaded is still set afterwards.
+    ''' the grid. Any exception ends in the outer Catch, which shows its message and skips the
+    ''' remaining setup steps, but Isloaded is still set afterwards.
     ''' </summary>
     Private Sub ScanInput_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ThemeManager.ApplyTheme(Me)
@@ -120,6 +120,7 @@ Public Class ScanInput
                 If ControlMain.UserNotes <> "" Then
                     UserNotesTxtBx.Text = ControlMain.UserNotes
                 End If
+                TempNotes = UserNotesTxtBx.Text
                 If ControlMain.ProfileID <> "" Then
                     ProfileTxBx.Text = ControlMain.ProfileID
                 End If
@@ -273,11 +274,13 @@ Public Class ScanInput
                             Dim CellText As String = CStr(BatchEntryGV.Rows(RowIndex1).Cells(CounterColumn).Value)
                         Next
                     Next
-                    ' Puts the cursor into the first input cell and opens it for typing at once;
-                    ' EditOnEnter keeps every later cell opening for editing as soon as it is
-                    ' entered.
-                    BatchEntryGV.CurrentCell = BatchEntryGV.Rows(0).Cells(1)
-                    BatchEntryGV.BeginEdit(True)
+                    ' Puts the cursor into the first input cell, when it is visible, and opens it
+                    ' for typing at once; EditOnEnter keeps every later cell opening for editing as
+                    ' soon as it is entered.
+                    If BatchEntryGV.Rows(0).Cells(1).Visible Then
+                        BatchEntryGV.CurrentCell = BatchEntryGV.Rows(0).Cells(1)
+                        BatchEntryGV.BeginEdit(True)
+                    End If
                     BatchEntryGV.EditMode = DataGridViewEditMode.EditOnEnter
                     BatchEntryGV.SelectionMode = DataGridViewSelectionMode.CellSelect
                 Else
@@ -446,14 +449,13 @@ Public Class ScanInput
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
         Isloaded = True
     End Sub
     ''' <summary>
-    ''' Saves the grid and notes, then closes. It needs at least eight rows, because rows 0 to 7 are
-    ''' read directly; with fewer rows the indexing throws, the empty Catch swallows it and neither
-    ''' the file save nor Close runs. With no rows at all, the form only closes.
+    ''' Saves the grid and notes, then closes. Rows 0 to 7 are read directly when they exist; rows
+    ''' missing from the layout are skipped. With no rows at all, the form only closes.
     ''' </summary>
     Private Sub ReturnBtn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ReturnBtn.Click
         Try
@@ -533,37 +535,37 @@ Public Class ScanInput
                 If BatchEntryGV.Rows(0).Cells(1).Value IsNot Nothing Then
                     ControlMain.OperaterID = BatchEntryGV.Rows(0).Cells(1).Value.ToString
                 End If
-                If BatchEntryGV.Rows(1).Cells(1).Value IsNot Nothing Then
+                If BatchEntryGV.Rows.Count > 1 AndAlso BatchEntryGV.Rows(1).Cells(1).Value IsNot Nothing Then
                     ControlMain.UnloadID = BatchEntryGV.Rows(1).Cells(1).Value.ToString
                 End If
-                If BatchEntryGV.Rows(2).Cells(1).Value IsNot Nothing Then
+                If BatchEntryGV.Rows.Count > 2 AndAlso BatchEntryGV.Rows(2).Cells(1).Value IsNot Nothing Then
                     ControlMain.Parameter0 = BatchEntryGV.Rows(2).Cells(1).Value.ToString
                     ControlMain.ProductID = BatchEntryGV.Rows(2).Cells(1).Value.ToString
                 End If
-                If BatchEntryGV.Rows(3).Cells(1).Value IsNot Nothing Then
+                If BatchEntryGV.Rows.Count > 3 AndAlso BatchEntryGV.Rows(3).Cells(1).Value IsNot Nothing Then
                     ControlMain.Parameter1 = BatchEntryGV.Rows(3).Cells(1).Value.ToString
                     ControlMain.BatchID = BatchEntryGV.Rows(3).Cells(1).Value.ToString
                 End If
-                If BatchEntryGV.Rows(4).Cells(1).Value IsNot Nothing Then
+                If BatchEntryGV.Rows.Count > 4 AndAlso BatchEntryGV.Rows(4).Cells(1).Value IsNot Nothing Then
                     ControlMain.Parameter2 = BatchEntryGV.Rows(4).Cells(1).Value.ToString
                 End If
-                If BatchEntryGV.Rows(5).Cells(1).Value IsNot Nothing Then
+                If BatchEntryGV.Rows.Count > 5 AndAlso BatchEntryGV.Rows(5).Cells(1).Value IsNot Nothing Then
                     ControlMain.Parameter3 = BatchEntryGV.Rows(5).Cells(1).Value.ToString
                 End If
-                If BatchEntryGV.Rows(6).Cells(1).Value IsNot Nothing Then
+                If BatchEntryGV.Rows.Count > 6 AndAlso BatchEntryGV.Rows(6).Cells(1).Value IsNot Nothing Then
                     ControlMain.Parameter4 = BatchEntryGV.Rows(6).Cells(1).Value.ToString
                 End If
-                If BatchEntryGV.Rows(7).Cells(1).Value IsNot Nothing Then
+                If BatchEntryGV.Rows.Count > 7 AndAlso BatchEntryGV.Rows(7).Cells(1).Value IsNot Nothing Then
                     ControlMain.Parameter5 = BatchEntryGV.Rows(7).Cells(1).Value.ToString
                 End If
                 ControlMain.UserNotes = UserNotesTxtBx.Text
                 ' These read the label column (column 0), not the input, so the menus receive the
                 ' row captions.
                 MainStartup.Menus.ScanInput1 = BatchEntryGV.Rows(0).Cells(0).Value.ToString
-                MainStartup.Menus.ScanInput2 = BatchEntryGV.Rows(1).Cells(0).Value.ToString
-                MainStartup.Menus.ScanInput3 = BatchEntryGV.Rows(2).Cells(0).Value.ToString
-                MainStartup.Menus.ScanInput4 = BatchEntryGV.Rows(2).Cells(0).Value.ToString
-                MainStartup.Menus.ScanInput5 = BatchEntryGV.Rows(2).Cells(0).Value.ToString
+                If BatchEntryGV.Rows.Count > 1 Then MainStartup.Menus.ScanInput2 = BatchEntryGV.Rows(1).Cells(0).Value.ToString
+                If BatchEntryGV.Rows.Count > 2 Then MainStartup.Menus.ScanInput3 = BatchEntryGV.Rows(2).Cells(0).Value.ToString
+                If BatchEntryGV.Rows.Count > 3 Then MainStartup.Menus.ScanInput4 = BatchEntryGV.Rows(3).Cells(0).Value.ToString
+                If BatchEntryGV.Rows.Count > 4 Then MainStartup.Menus.ScanInput5 = BatchEntryGV.Rows(4).Cells(0).Value.ToString
                 SetupInfoTemp.PrintCopies = CopyTxBx.Text
 
                 ' Settings live under the common application data folder in ProcessView\Settings.
@@ -717,11 +719,14 @@ Public Class ScanInput
             If ControlMain.ProductMapFlag = False Then
                 ProfileTxBx.Text = ""
             End If
+            Dim WasLoaded As Boolean = Isloaded
+            Isloaded = False
             For ColumnA As Integer = 1 To BatchEntryGV.Columns.Count - 1 Step 4
                 For RowA As Integer = 0 To BatchEntryGV.Rows.Count - 1
                     BatchEntryGV.Rows(RowA).Cells(ColumnA).Value = ""
                 Next
             Next
+            Isloaded = WasLoaded
             BatchEntryGV.Refresh()
             If MainStartup.Menus.AuditEnableCkBx = True Then
                 AddAudit.Controller(ControlMain, TempOperator, TempOperator, "All Fields Cleared", SetupInfoTemp, DataLogSettingsTemp)
@@ -770,8 +775,8 @@ Public Class ScanInput
 
     ''' <summary>
     ''' Moves non-"z" values in a column up into the first "z" slot found from the top, and copies
-    ''' the values from columns +2 and +3 of the source row to the target row. Trace for rows A, z,
-    ''' B: row 0 swaps with row 1 (z, A, B), row 1 swaps back (A, z, B), then B moves up, giving A,
+    ''' the values from columns +2 and +3 of the source row to the target row. Only slots above the
+    ''' current row are used. Trace for rows A, z, B: A stays, then B moves up into row 1, giving A,
     ''' B, z.
     ''' </summary>
     Private Sub MoveDataInColumn(columnIndex As Integer, ByRef DVG As DataGridView)
@@ -793,12 +798,12 @@ Public Class ScanInput
                     Dim targetRow As Integer = 0
 
                     ' Find the first row with "z" in the column
-                    While targetRow < rowCount AndAlso DVG.Rows(targetRow).Cells(columnIndex).Value <> "z"
+                    While targetRow < currentRow AndAlso DVG.Rows(targetRow).Cells(columnIndex).Value <> "z"
                         targetRow += 1
                     End While
 
                     ' Ensure targetRow is within the row count range
-                    If targetRow < rowCount Then
+                    If targetRow < currentRow Then
                         ' Move the current row's value to the z row
                         DVG.Rows(targetRow).Cells(columnIndex).Value = cellValue
                         DVG.Rows(nextZRow).Cells(columnIndex).Value = "z"
@@ -848,9 +853,8 @@ Public Class ScanInput
             TargetDGV.Columns.Clear()
 
             ' Create columns in TargetDGV to match the structure of the DataTable
-            Dim targetTextBoxColumn As New DataGridViewTextBoxColumn()
-
             For Each dataColumn As DataColumn In sourceDataTable.Columns
+                Dim targetTextBoxColumn As New DataGridViewTextBoxColumn()
                 targetTextBoxColumn.Name = dataColumn.ColumnName
                 TargetDGV.Columns.Add(targetTextBoxColumn)
             Next
@@ -1112,8 +1116,8 @@ Public Class ScanInput
                     Dim CurrentRow As Integer = BatchEntryGV.CurrentCell.RowIndex
                     Dim CurrentColumn As Integer = BatchEntryGV.CurrentCell.ColumnIndex
                     ' The old value is SavedCell from CellEnter, and the entry name comes from the
-                    ' cell one row above in the same column.
-                    AddAudit.Controller(ControlMain, SavedCell, BatchEntryGV.CurrentCell.Value.ToString, (BatchEntryGV.Rows(CurrentRow - 1).Cells(CurrentColumn).Value & " Entry Value Changed"), SetupInfoTemp, DataLogSettingsTemp)
+                    ' label cell to the left in the same row.
+                    AddAudit.Controller(ControlMain, SavedCell, BatchEntryGV.CurrentCell.Value.ToString, (BatchEntryGV.Rows(CurrentRow).Cells(CurrentColumn - 1).Value & " Entry Value Changed"), SetupInfoTemp, DataLogSettingsTemp)
                 End If
             End If
         Catch ex As Exception
