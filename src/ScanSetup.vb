@@ -304,6 +304,7 @@ Public Class ScanSetup
             ' The form closes only if every earlier step ran without throwing.
             Me.Close()
         Catch ex As Exception
+            MessageBox.Show("Error Saving Batch Input Settings: " & ex.Message)
         End Try
     End Sub
 
