@@ -26,13 +26,13 @@ Public Class ResetPW
                 Else
                     Dim directoryPath As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
 
-                    ' The row index comes from the current cell of Security1's grid, so that
+                    ' The row is the user named in the current row of Security1's grid, so that
                     ' grid's selection must still point at the edited user. Only Password, Role
                     ' and Pin are overwritten, each stored as the string form of its encrypted
                     ' value.
-                    MainStartup.UserTable.Rows(Security1.UsersDataGridView.CurrentCell.RowIndex).Item("Password") = User.Encrypt(PWTxBx.Text).ToString()
-                    MainStartup.UserTable.Rows(Security1.UsersDataGridView.CurrentCell.RowIndex).Item("Role") = User.Encrypt(CStr(RoleCmboBx.SelectedItem)).ToString()
-                    MainStartup.UserTable.Rows(Security1.UsersDataGridView.CurrentCell.RowIndex).Item("Pin") = User.Encrypt(PinTxBx.Text).ToString()
+                    Security1.GetUserRow(Security1.UsersDataGridView.CurrentCell.RowIndex).Item("Password") = User.Encrypt(PWTxBx.Text).ToString()
+                    Security1.GetUserRow(Security1.UsersDataGridView.CurrentCell.RowIndex).Item("Role") = User.Encrypt(CStr(RoleCmboBx.SelectedItem)).ToString()
+                    Security1.GetUserRow(Security1.UsersDataGridView.CurrentCell.RowIndex).Item("Pin") = User.Encrypt(PinTxBx.Text).ToString()
 
                     ' The schema and the data go to separate files, which are presumably read back
                     ' as a pair. If either write throws, the table rows have already changed in

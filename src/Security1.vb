@@ -360,7 +360,7 @@ Public Class Security1
                 Dim CommonPath As String = Path.Combine(GetFolderPath(SpecialFolder.CommonApplicationData), "ProcessView\Settings")
                 If (UsersDataGridView.Columns(e.ColumnIndex).[GetType]() Is GetType(DataGridViewComboBoxColumn)) Then
                     sValue = UsersDataGridView.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString()
-                    MainStartup.UserTable.Rows(e.RowIndex)("Role") = User.Encrypt(sValue).ToString()
+                    GetUserRow(e.RowIndex)("Role") = User.Encrypt(sValue).ToString()
 
                     MainStartup.UserTable.WriteXmlSchema(CommonPath & "\Users_sh.xml")
                     MainStartup.UserTable.WriteXml(CommonPath & "\Users_dt.xml")
@@ -368,7 +368,8 @@ Public Class Security1
 
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("User role not saved: " & ex.Message)
         End Try
     End Sub
 
@@ -416,11 +417,12 @@ Public Class Security1
         Try
             If IsLoaded Then
                 Dim i As Integer = UsersDataGridView.CurrentCell.RowIndex
-                OldFullName = User.Decrypt(MainStartup.UserTable.Rows(UsersDataGridView.CurrentCell.RowIndex)("FullName"))
-                OldUserName = User.Decrypt(MainStartup.UserTable.Rows(UsersDataGridView.CurrentCell.RowIndex)("UserName"))
-                OldPin = User.Decrypt(MainStartup.UserTable.Rows(UsersDataGridView.CurrentCell.RowIndex)("Pin"))
-                OldPassword = User.Decrypt(MainStartup.UserTable.Rows(UsersDataGridView.CurrentCell.RowIndex)("Password"))
-                OldRole = User.Decrypt(MainStartup.UserTable.Rows(UsersDataGridView.CurrentCell.RowIndex)("Role"))
+                Dim userRow As DataRow = GetUserRow(UsersDataGridView.CurrentCell.RowIndex)
+                OldFullName = User.Decrypt(userRow("FullName"))
+                OldUserName = User.Decrypt(userRow("UserName"))
+                OldPin = User.Decrypt(userRow("Pin"))
+                OldPassword = User.Decrypt(userRow("Password"))
+                OldRole = User.Decrypt(userRow("Role"))
 
                 Dim ResetForm As New ResetPW
                 ResetForm.Show()
@@ -429,5 +431,13 @@ Public Class Security1
         End Try
 
     End Sub
+
+    Friend Function GetUserRow(gridRowIndex As Integer) As DataRow
+        Dim gridUserName As String = UsersDataGridView.Rows(gridRowIndex).Cells(1).Value.ToString()
+        For Each row As DataRow In MainStartup.UserTable.Rows
+            If User.Decrypt(row("UserName").ToString) = gridUserName Then Return row
+        Next
+        Return Nothing
+    End Function
 
 End Class
