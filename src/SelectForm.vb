@@ -609,6 +609,7 @@ Public Class SelectForm
                             DataLogSetup = IDataLogSetup15
                             Limit = ILimit15
                             Limit.Text = "Limit 15"
+                            ViewData = IViewData15
                             SetupEdit = ISetupEdit15
                             F4SetupEdit = IF4SetupEdit15
                             SoftAlarms = ISoftAlarms15
