@@ -15,9 +15,9 @@ Partial Public Class Send
     ''' relabels the list entries. All traffic goes through request slot 0 of ComPort. Every
     ''' exchange follows one pattern: define the request, put the value in Register(0, 0), call
     ''' UpdateOnce(0), then ask WaitFor.F4CommOK, whose True result the code treats as success. Any
-    ''' exception goes to the single Catch at the end, which only lowers
-    ''' MainStartup.PauseSerialComPort. On that path EnableComs.Address is not called and no message
-    ''' is shown.
+    ''' exception goes to the single Catch at the end, which lowers
+    ''' MainStartup.PauseSerialComPort. On that path EnableComs.Address is called if the comms were
+    ''' disabled, the progress bar is hidden and the exception message is shown.
     ''' </summary>
     Public Shared Sub ProfileF4Values(ByVal ControlMain As Main1, ByVal ComPort As AxMbaxp, ByVal SetupInfoTemp As SetupInfo, ByVal ProfileEditor As IProfileEditor)
 
@@ -65,6 +65,7 @@ Partial Public Class Send
         Dim StepNumber As Integer = 0
         Dim ProfileStartStep As Integer = 0
         Dim CurrentTimeOut As Integer = 0
+        Dim ComsDisabled As Boolean = False
 
         Try
 
@@ -261,6 +262,7 @@ Partial Public Class Send
                 ' exchanges. The second call runs on both the send path and the not-enough-memory
                 ' path. Any new exit added between them should keep this pairing.
                 DisableComs.Address(ComPort, ControlMain, SetupInfoTemp)
+                ComsDisabled = True
 
                 TimeoutCount = MainStartup.TimeoutCount
                 ' This is a busy-wait of about TimeoutCount × 7 empty passes, sitting between
@@ -611,9 +613,9 @@ Partial Public Class Send
                     '************************
                     ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 4000, 1, MainStartup.UpdateRate0)
                     ComPort.UpdateOnce(0)
-                    ' The controller's reply is taken as the 1-based profile number. A reply of 0
-                    ' is treated as a failure with code 11. In that case CommError2 is whatever
-                    ' GetLastError returns after a successful exchange.
+                    ' The controller's reply is taken as the 1-based profile number. A reply of 0,
+                    ' or a failed read, is treated as a failure with code 11. For a reply of 0,
+                    ' CommError2 is whatever GetLastError returns after a successful exchange.
                     If WaitFor.F4CommOK(ComPort) = True Then
                         ProfileNumber = ComPort.Register(0, 0)
                         If ProfileNumber = 0 Then
@@ -621,6 +623,10 @@ Partial Public Class Send
                             CommError1 = 11
                             CommError2 = ComPort.GetLastError()
                         End If
+                    Else 'Comm error
+                        SendGoodFlag = False
+                        CommError1 = 11
+                        CommError2 = ComPort.GetLastError()
                     End If
                     ' The label shows the 1-based number exactly as read, before it is decremented
                     ' below. For example, a reply of 5 shows "Profile Number: 5" while
@@ -716,6 +722,8 @@ Partial Public Class Send
                         'Everything is good
                     Else 'Comm error
                         SendGoodFlag = False
+                        CommError1 = 176
+                        CommError2 = ComPort.GetLastError()
                     End If
 
                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, ProfileStartStep + 4, MainStartup.UpdateRate0)
@@ -828,8 +836,7 @@ Partial Public Class Send
                             'This puts the step number at the 4001 Register value in the F4
                             ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 4001, MainStartup.UpdateRate0)
                             ' Row s is written as controller step s + 1, so the first row becomes
-                            ' step 1. A failure here records code 21, but unlike most later writes
-                            ' it does not leave the loop.
+                            ' step 1. A failure here records code 21 and leaves the loop.
                             ComPort.Register(0, 0) = s + 1
                             ComPort.UpdateOnce(0)
                             If WaitFor.F4CommOK(ComPort) = True Then
@@ -838,6 +845,7 @@ Partial Public Class Send
                                 SendGoodFlag = False
                                 CommError1 = 21
                                 CommError2 = ComPort.GetLastError()
+                                Exit For
                             End If
 
                             'Give the F4 time to process the step that the PC put in 4001 Register
@@ -852,8 +860,9 @@ Partial Public Class Send
                             ' Every step except "End" first gets 2 in 4002. If that write fails,
                             ' GetResult(0) is called and the write is tried once more. Only a
                             ' second failure records code 22, and even then the loop goes on to
-                            ' the type-specific writes. And evaluates both tests on every pass.
-                            If ProfileEditor.TempProfile.Rows(s).Item("StepType") <> "End" And ProfileEditor.TempProfile.Rows(s).Item("StepType") IsNot Nothing Then
+                            ' the type-specific writes. A row with a blank (DBNull) step type gets
+                            ' neither the preamble nor any type-specific write.
+                            If Not IsDBNull(ProfileEditor.TempProfile.Rows(s).Item("StepType")) AndAlso ProfileEditor.TempProfile.Rows(s).Item("StepType") <> "End" Then
 
                                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 4002, MainStartup.UpdateRate0)
                                 ComPort.Register(0, 0) = 2
@@ -877,7 +886,7 @@ Partial Public Class Send
                             End If
                             'All of the different profile step types are done here.
                             'Select the step type to program.
-                            Select Case ProfileEditor.TempProfile.Rows(s).Item("StepType")
+                            Select Case ProfileEditor.TempProfile.Rows(s).Item("StepType").ToString
 
 
                                 ' A "Ramp Time" step puts type 1 in 4003, then writes the wait
@@ -3238,9 +3247,9 @@ Partial Public Class Send
                                     Dim EndValue As Integer = 0
                                     ' An "End" step gets no 4003 write and, because of the check
                                     ' before the Select, no 4002 preamble. EndStep1 maps to 4060:
-                                    ' Hold 0, Off 1, All Off 2, Idle 3. A cell that is Nothing
-                                    ' gets 2. Any other text leaves EndValue at 0, the Hold code.
-                                    If ProfileEditor.TempProfile.Rows(s).Item("EndStep1") IsNot Nothing Then
+                                    ' Hold 0, Off 1, All Off 2, Idle 3. A cell that is Nothing or
+                                    ' DBNull gets 2. Any other text leaves EndValue at 0, the Hold code.
+                                    If ProfileEditor.TempProfile.Rows(s).Item("EndStep1") IsNot Nothing AndAlso Not IsDBNull(ProfileEditor.TempProfile.Rows(s).Item("EndStep1")) Then
                                         CommandString = ProfileEditor.TempProfile.Rows(s).Item("EndStep1")
                                         Select Case CommandString
                                             Case "Hold"
@@ -3709,18 +3718,23 @@ Partial Public Class Send
                 Else
 
                     ' NumToSend still holds the row count here, because it is reused only inside
-                    ' the step loop, which this path never reaches. This message also appears when
-                    ' a free-step read failed, with F4FreeSteps from the last read.
+                    ' the step loop, which this path never reaches. When a free-step read failed,
+                    ' a communication error message is shown instead.
+                    If SendGoodFlag = False Then
+                        MessageBox.Show("Unable to read the free steps from the F4 controller. Com Error Code 1:" + CommError1.ToString + " Error Code 2:" + CommError2.ToString)
+                    Else
                     MessageBox.Show("There are not enough steps available for this profile in the F4 controller's memory. " + _
                                     "The controller is reporting that there are only " + F4FreeSteps.ToString + _
                                     " left in the F4 controller's memory. Your profile contains " + NumToSend.ToString + _
                                     " steps. Please delete some profiles to free up memory and steps!")
+                    End If
 
                 End If
 
                 ' EnableComs.Address runs after both outcomes of the memory check. It takes no
                 ' ControlMain, unlike DisableComs.Address.
                 EnableComs.Address(ComPort, SetupInfoTemp)
+                ComsDisabled = False
 
                 ' Clearing the selection leaves no profile slot selected after every send, whether
                 ' it succeeded or not.
@@ -3730,8 +3744,8 @@ Partial Public Class Send
                     End If
                 Next
 
-                ' The progress bar is hidden on both the send path and the shortage path. It stays
-                ' visible only if the Catch ran.
+                ' The progress bar is hidden on both the send path and the shortage path. The
+                ' Catch hides it as well.
                 ProfileEditor.ProfileProgressBar1.Visible = False
 
             Else
@@ -3747,10 +3761,15 @@ Partial Public Class Send
             MainStartup.PauseSerialComPort = False
 
         Catch ex As Exception
-            ' Any exception ends the send here. Only the pause flag is lowered: no message is
-            ' shown, EnableComs.Address is not called, and the progress bar and FileLbl keep their
-            ' current state.
+            ' Any exception ends the send here. The pause flag is lowered, the comms are enabled
+            ' again if they were disabled, the progress bar is hidden and the message is shown.
+            ' FileLbl keeps its current state.
             MainStartup.PauseSerialComPort = False
+            If ComsDisabled = True Then
+                EnableComs.Address(ComPort, SetupInfoTemp)
+            End If
+            ProfileEditor.ProfileProgressBar1.Visible = False
+            MessageBox.Show("Error loading Profile in Step: " + CurrentStep.ToString + " Profile will not be saved. " + ex.Message)
         End Try
     End Sub
 
