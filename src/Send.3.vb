@@ -194,8 +194,8 @@ Partial Public Class Send
                     ProfileEditor.ProfileProgressBar1.Value = PBValue
                     If PBValue < 10 Then PBValue = PBValue + 1
                     ' A DataRow indexer returns DBNull.Value rather than Nothing for an empty
-                    ' cell, so this test does not skip rows whose StepType is blank.
-                    If ProfileEditor.TempProfile.Rows(i)("StepType") IsNot Nothing Then
+                    ' cell, so this test checks for DBNull and skips rows whose StepType is blank.
+                    If Not IsDBNull(ProfileEditor.TempProfile.Rows(i)("StepType")) Then
                         ' The cell's value is compared with each label. A type that matches none
                         ' of them sends no type-specific writes, but the event outputs after this
                         ' Select are still written for that row.
@@ -651,8 +651,8 @@ Partial Public Class Send
                     End If
                 Next
 
-                ' Chooses which ControlMain table receives the copy. Unlike ProfileOffset, this
-                ' index is read whether or not EditProfileFlag is set.
+                ' Chooses which ControlMain table receives the copy. Like ProfileOffset, this
+                ' index follows the selector only when EditProfileFlag is set.
                 Dim ProfileIndex As Integer = 0
                 ' The selector rule matches the earlier one: ProfileLstBx when PMProfCmBx is
                 ' hidden, otherwise PMProfCmBx.
@@ -661,6 +661,7 @@ Partial Public Class Send
                 Else
                     ProfileIndex = ProfileEditor.PMProfCmBx.SelectedIndex
                 End If
+                If ProfileEditor.EditProfileFlag = False Then ProfileIndex = ProfileNum
 
                 Select Case ProfileIndex
 
@@ -681,8 +682,8 @@ Partial Public Class Send
                     If frm.Text = SourceMemberName1 Then
                     End If
                 Next
-                ' The bar is hidden only after the copy is stored. An exception earlier leaves it
-                ' showing, since the Catch does not touch it.
+                ' The bar is hidden only after the copy is stored. An exception earlier has it
+                ' hidden by the Catch instead.
                 ProfileEditor.ProfileProgressBar1.Visible = False
 
                 ' Reselects the sent profile in the list box. Assigning SelectedIndex raises
@@ -696,10 +697,13 @@ Partial Public Class Send
             End If
 
             ' This flag is cleared on both the send path and the message path. Because it sits
-            ' inside the Try, any exception above skips this line and the flag keeps its previous
-            ' value.
+            ' inside the Try, any exception above skips this line and the Catch clears the flag
+            ' instead.
             MainStartup.PauseSerialComPort = False
         Catch ex As Exception
+            ProfileEditor.ProfileProgressBar1.Visible = False
+            MainStartup.PauseSerialComPort = False
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
