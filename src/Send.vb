@@ -209,8 +209,8 @@ Partial Public Class Send
             Else
 
                 ' The bar is made visible and set to 1 here. The step loop later drives it from 3
-                ' up to a cap of 10, and it is hidden again only after the list box has been
-                ' rebuilt.
+                ' up to a cap of 10, and it is hidden again after the list box has been rebuilt
+                ' or when the send fails.
                 ProfileEditor.ProfileProgressBar1.Visible = True
 
                 ProfileEditor.ProfileProgressBar1.Value = 1
@@ -449,7 +449,7 @@ Partial Public Class Send
 
                     ' Only rows that pass this check are sent. Both the step-specific registers
                     ' and the event outputs after the Select Case sit inside it.
-                    If ProfileEditor.TempProfile.Rows(n).Item("StepType") IsNot Nothing Then
+                    If ProfileEditor.TempProfile.Rows(n).Item("StepType") IsNot DBNull.Value Then
 
                         ' Compares the StepType cell with each label exactly. A label matching
                         ' none of them writes no step-specific registers for that row, but the
@@ -1165,9 +1165,9 @@ Partial Public Class Send
 
                                 End If
 
-                                ' Each condition is sent inside its own Try with an empty Catch. A
-                                ' failure on one condition does not end the send or reach the
-                                ' outer error message, and the next condition is still attempted.
+                                ' Each condition is sent inside its own Try. A failure on one
+                                ' condition is passed on to the outer error message, which ends
+                                ' the send.
                                 If ProfileEditor.TempProfile.Rows(n).Item("WaitCond1") IsNot DBNull.Value Then
                                     Try
                                         ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 19122 + (170 * n), MainStartup.UpdateRate0)
@@ -1194,7 +1194,7 @@ Partial Public Class Send
 
                                         End If
                                     Catch
-
+                                        Throw
                                     End Try
 
                                 End If
@@ -1223,7 +1223,7 @@ Partial Public Class Send
 
                                         End If
                                     Catch
-
+                                        Throw
                                     End Try
 
                                 End If
@@ -1250,7 +1250,7 @@ Partial Public Class Send
 
                                         End If
                                     Catch
-
+                                        Throw
                                     End Try
 
                                 End If
@@ -1275,14 +1275,14 @@ Partial Public Class Send
                                         If (WaitFor.F4CommOK(ComPort) = True) Then
                                         End If
                                     Catch
-
+                                        Throw
                                     End Try
 
                                 End If
                                 ' A wait value is sent only when the matching condition is "Above"
                                 ' or "Below". With "On", "Off" or "None", the value is not written
                                 ' even if the cell holds one. Like the conditions, a failure here
-                                ' is swallowed and the loop continues.
+                                ' is passed on to the outer error message.
                                 If ProfileEditor.TempProfile.Rows(n).Item("WaitValue1") IsNot DBNull.Value Then
                                     Try
                                         If ProfileEditor.TempProfile.Rows(n).Item("WaitCond1").ToString = "Above" Or ProfileEditor.TempProfile.Rows(n).Item("WaitCond1").ToString = "Below" Then
@@ -1298,7 +1298,7 @@ Partial Public Class Send
                                         End If
 
                                     Catch
-
+                                        Throw
                                     End Try
 
                                 End If
@@ -1315,7 +1315,7 @@ Partial Public Class Send
                                         End If
 
                                     Catch
-
+                                        Throw
                                     End Try
 
                                 End If
@@ -1337,7 +1337,7 @@ Partial Public Class Send
                                         End If
 
                                     Catch
-
+                                        Throw
                                     End Try
 
                                 End If
@@ -1361,7 +1361,7 @@ Partial Public Class Send
                                         End If
 
                                     Catch
-
+                                        Throw
                                     End Try
 
                                 End If
@@ -1539,11 +1539,13 @@ Partial Public Class Send
 
                     End If
                 Next
-                ' The sent table is stored by list box index, so index 0 goes to ProfileTable1 and
-                ' index 39 to ProfileTable40. DataTable.Copy copies structure and data, so later
+                ' The sent table is stored by slot index, so index 0 goes to ProfileTable1 and
+                ' index 39 to ProfileTable40. With a selection, the slot written to the controller
+                ' decides the index, which is the searched slot when one was searched for.
+                ' DataTable.Copy copies structure and data, so later
                 ' edits to TempProfile do not change the stored table. With no selection (index
                 ' -1), nothing is stored, even when a free slot was used.
-                Select Case ProfileEditor.ProfileLstBx.SelectedIndex
+                Select Case If(LogTime = 0 AndAlso ProfileEditor.ProfileLstBx.SelectedIndex <> -1, RegAddor - 1, ProfileEditor.ProfileLstBx.SelectedIndex)
                     Case 0
                         ControlMain.ProfileTable1 = ProfileEditor.TempProfile.Copy
                     Case 1
@@ -1636,8 +1638,11 @@ Partial Public Class Send
                 ' ControlMain.ProfileNameArray as it already stands.
                 If SetupInfoTemp.F4ChannelNumber = 0 Then
                     DisableComs.Address(ComPort, ControlMain, SetupInfoTemp)
-                    ReadF4Profile.WELVIMEXNames(ControlMain, ComPort, SetupInfoTemp, ProfileEditor)
-                    EnableComs.Address(ComPort, SetupInfoTemp)
+                    Try
+                        ReadF4Profile.WELVIMEXNames(ControlMain, ComPort, SetupInfoTemp, ProfileEditor)
+                    Finally
+                        EnableComs.Address(ComPort, SetupInfoTemp)
+                    End Try
                 End If
 
                 For Each frm As Form In Application.OpenForms
@@ -1660,8 +1665,8 @@ Partial Public Class Send
                         ProfileEditor.ProfileLstBx.Items.Add((i + 1).ToString & ": " & "(empty)")
                     End If
                 Next
-                ' Hidden only on the success path. The Catch below does not touch the progress
-                ' bar.
+                ' Hidden here on the success path. The Catch below hides it when the send
+                ' fails.
                 ProfileEditor.ProfileProgressBar1.Visible = False
                 ' Only the concrete ProfileEditor form exposes SendF4Btn. Other IProfileEditor
                 ' implementations skip this step.
@@ -1676,10 +1681,11 @@ Partial Public Class Send
             End If
 
         Catch ex As Exception
-            ' Every exception outside the wait-condition Try blocks lands here, including failures
+            ' Every exception lands here, including ones passed on by the wait-condition Try blocks and failures
             ' during slot selection, the name write and the list refresh. StepTypeInt gives the
             ' one-based row reached, or 0 before the loop. Register writes already sent are not
             ' undone by this handler.
+            ProfileEditor.ProfileProgressBar1.Visible = False
             MessageBox.Show(ex.Message & " There was an Error downloading the profile To the controller at Step number: " & StepTypeInt.ToString & " The profile was not updated!")
         End Try
 
