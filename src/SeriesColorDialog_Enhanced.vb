@@ -85,6 +85,8 @@ Public Class SeriesColorDialog_Enhanced
         Next
 
         InitializeComponent()
+        nudLineThickness.Value = Math.Max(nudLineThickness.Minimum, Math.Min(nudLineThickness.Maximum, lineThickness))
+        currentLineThickness = lineThickness
 
         ' Load recent colors
         LoadRecentColors()
@@ -379,10 +381,10 @@ Public Class SeriesColorDialog_Enhanced
 
                     For Each kvp In loadedStyles
                         If lineStyles.ContainsKey(kvp.Key) Then
-                            lineStyles(kvp.Key) = kvp.Value
                             ' Raises lineStyle_Changed; an index outside 0–4 throws here and the
                             ' Catch reports it.
                             lineStyleCombos(kvp.Key).SelectedIndex = kvp.Value
+                            lineStyles(kvp.Key) = kvp.Value
                         End If
                     Next
                 End If
@@ -455,6 +457,7 @@ Public Class SeriesColorDialog_Enhanced
                 previewCallback()
             End If
         End If
+        frmApply.Dispose()
     End Sub
 
     Private Sub ChangeSeriesColor(ByVal seriesName As String, ByVal colorPanel As Panel)
@@ -585,7 +588,11 @@ Public Class SeriesColorDialog_Enhanced
 
     Private Sub UpdateRecentColorsPanel()
         ' The strip is rebuilt from scratch on each call, in most-recent-first order.
+        Dim oldSwatches = recentColorsPanel.Controls.Cast(Of Control)().ToList()
         recentColorsPanel.Controls.Clear()
+        For Each oldSwatch In oldSwatches
+            oldSwatch.Dispose()
+        Next
 
         For Each color In recentColors
             Dim colorPanel As New Panel() With {
