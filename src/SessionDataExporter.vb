@@ -75,8 +75,7 @@ Public Class SessionDataExporter
                     ' Write session metadata as header comments
                     WriteHeader(writer, sessionInfo)
 
-                    ' Write CSV column headers
-                    writer.WriteLine("Id,Timestamp,Series Name,Value,Setpoint,Error")
+                    ' CSV column headers are written by WriteDataPoints
 
                     ' Write data points
                     Dim recordsWritten = WriteDataPoints(writer, conn, sessionId, totalRecords, progress)
@@ -144,7 +143,6 @@ Public Class SessionDataExporter
                     ' rangeInfo keeps the dates as passed, not the widened end bound; the
                     ' header prints only their date parts.
                     WriteHeaderForDateRange(writer, rangeInfo)
-                    writer.WriteLine("Id,Timestamp,Series Name,Value,Setpoint,Error,Session ID")
 
                     ' Write data points for the date range
                     Dim recordsWritten = WriteDataPointsDateRange(writer, conn, startDate, endDate, totalRecords, progress)
@@ -294,7 +292,7 @@ Public Class SessionDataExporter
         writer.WriteLine($"Session End:         {CDate(sessionInfo("EndTime")):yyyy-MM-dd HH:mm:ss.fff}")
         ' The custom TimeSpan format needs the colons and the dot escaped with backslashes,
         ' otherwise the format string is rejected.
-        writer.WriteLine($"Duration:            {CType(sessionInfo("Duration"), TimeSpan).ToString("hh\:mm\:ss\.fff")}")
+        writer.WriteLine($"Duration:            {FormatDuration(CType(sessionInfo("Duration"), TimeSpan))}")
         ' N0 uses the current culture's group separator, e.g. 12345 prints as "12,345" under
         ' an English culture.
         writer.WriteLine($"Total Records:       {sessionInfo("RecordCount"):N0}")
@@ -468,6 +466,13 @@ Public Class SessionDataExporter
     End Function
 
     ''' <summary>
+    ''' Format a duration as total hours, minutes, seconds and milliseconds
+    ''' </summary>
+    Private Function FormatDuration(duration As TimeSpan) As String
+        Return CLng(Math.Floor(duration.TotalHours)).ToString("00") & ":" & duration.ToString("mm\:ss\.fff")
+    End Function
+
+    ''' <summary>
     ''' Escape CSV values that contain commas, quotes, or newlines
     ''' </summary>
     Private Function EscapeCSV(value As String) As String
@@ -546,7 +551,7 @@ Public Class SessionDataExporter
             Using reader As SQLiteDataReader = cmd.ExecuteReader()
                 While reader.Read()
                     ' A NULL SessionId is mapped to an empty string, and an empty session is
-                    ' what switches off the session filter in the values query below.
+                    ' what selects the points without a session in the values query below.
                     Dim sessionId As String = If(reader.IsDBNull(2), "", reader.GetString(2))
                     dataByTimestamp.Add(New Tuple(Of DateTime, Long, String)(reader.GetDateTime(1), reader.GetInt64(0), sessionId))
                 End While
@@ -567,11 +572,12 @@ Public Class SessionDataExporter
             sql = "SELECT s.SeriesName, dp.Value FROM DataPoints dp " &
                   "JOIN Series s ON dp.SeriesId = s.SeriesId " &
                   "WHERE dp.Timestamp = @timestamp"
-            ' Without a session the values query matches every point at this timestamp across
-            ' all sessions; readings of the same series name then overwrite each other in
-            ' seriesValues, keeping the one read last.
+            ' Without a session the values query matches only points at this timestamp that
+            ' also have no session, so readings of other sessions are not mixed in.
             If Not String.IsNullOrEmpty(sessionId) Then
                 sql &= " AND dp.SessionId = @session"
+            Else
+                sql &= " AND (dp.SessionId IS NULL OR dp.SessionId = '')"
             End If
 
             Using cmd As New SQLiteCommand(sql, conn)
@@ -645,7 +651,7 @@ Public Class SessionDataExporter
         writer.WriteLine($"  Session ID:        {sessionInfo("SessionId")}")
         writer.WriteLine($"  Start Time:        {CDate(sessionInfo("StartTime")):yyyy-MM-dd HH:mm:ss.fff}")
         writer.WriteLine($"  End Time:          {CDate(sessionInfo("EndTime")):yyyy-MM-dd HH:mm:ss.fff}")
-        writer.WriteLine($"  Duration:          {CType(sessionInfo("Duration"), TimeSpan).ToString("hh\:mm\:ss\.fff")}")
+        writer.WriteLine($"  Duration:          {FormatDuration(CType(sessionInfo("Duration"), TimeSpan))}")
         writer.WriteLine($"  Total Records:     {sessionInfo("RecordCount"):N0}")
         writer.WriteLine($"  Active Series:     {sessionInfo("SeriesCount")}")
         writer.WriteLine()
