@@ -34,6 +34,11 @@ Public Class SessionExportDialog
     ''' </summary>
     Private _selectedSession As DataLogSessionInfo
 
+    ''' <summary>
+    ''' True while an export is running, so the form refuses to close until it finishes.
+    ''' </summary>
+    Private _exporting As Boolean
+
     Public Sub New(databasePath As String)
         _databasePath = databasePath
         _exporter = New SessionDataExporter(databasePath)
@@ -308,14 +313,14 @@ Public Class SessionExportDialog
 
         lblSessionInfo.Text = $"Session: {_selectedSession.SessionId}"
         lblRecordCount.Text = $"Records: {_selectedSession.RecordCount:N0}"
-        ' The hh specifier shows only the hours part of the TimeSpan, so a session of 26 hours
-        ' reads 02:00:00. The end time shows only HH:mm, without its date.
-        lblDuration.Text = $"Duration: {_selectedSession.Duration.ToString("hh\:mm\:ss")} " &
+        ' Whole hours come from TotalHours, so a session of 26 hours reads 26:00:00. The end
+        ' time shows only HH:mm, without its date.
+        lblDuration.Text = $"Duration: {Math.Floor(_selectedSession.Duration.TotalHours):00}:{_selectedSession.Duration.ToString("mm\:ss")} " &
                           $"({_selectedSession.StartTime:yyyy-MM-dd HH:mm} to {_selectedSession.EndTime:HH:mm})"
 
-        ' Export is enabled only in single-session mode. In date-range mode, ExportMode_Changed
-        ' has already decided whether the button is enabled.
-        btnExport.Enabled = rbExportSession.Checked
+        ' A real session is selected, and date-range mode always allows export, so export is
+        ' enabled in either mode.
+        btnExport.Enabled = True
     End Sub
 
     ''' <summary>
@@ -340,6 +345,13 @@ Public Class SessionExportDialog
 
     Private Sub btnRefresh_Click(sender As Object, e As EventArgs) Handles btnRefresh.Click
         LoadSessions()
+    End Sub
+
+    Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
+        If _exporting AndAlso e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+        End If
+        MyBase.OnFormClosing(e)
     End Sub
 
     Private Sub btnExport_Click(sender As Object, e As EventArgs) Handles btnExport.Click
@@ -367,9 +379,11 @@ Public Class SessionExportDialog
                 lblProgress.Text = "Preparing export..."
                 btnExport.Enabled = False
                 btnCancel.Enabled = False
+                btnRefresh.Enabled = False
+                _exporting = True
                 ' The export runs on the UI thread, so DoEvents is what lets the progress bar and
-                ' label repaint. The disabled buttons stop a second export or a close from
-                ' starting in the meantime.
+                ' label repaint. The disabled buttons and the _exporting flag stop a refresh or a
+                ' close from starting in the meantime.
                 Application.DoEvents()
 
                 ' Progress callback
@@ -408,6 +422,8 @@ Public Class SessionExportDialog
                 lblProgress.Visible = False
                 btnExport.Enabled = True
                 btnCancel.Enabled = True
+                btnRefresh.Enabled = True
+                _exporting = False
 
                 If success Then
                     Dim result = MessageBox.Show($"Export completed successfully!{vbCrLf}{vbCrLf}" &
@@ -441,6 +457,8 @@ Public Class SessionExportDialog
             lblProgress.Visible = False
             btnExport.Enabled = True
             btnCancel.Enabled = True
+            btnRefresh.Enabled = True
+            _exporting = False
 
             MessageBox.Show($"Export error: {ex.Message}",
                           "Error",
