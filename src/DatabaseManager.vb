@@ -1631,7 +1631,7 @@ Public Class DatabaseManager
         If config.Loop3Enabled Then
             Dim nextPid As Integer
             If config.Loop1IsCascade Then
-                nextPid = 5
+                nextPid = If(config.Loop2IsCascade, 5, 4)
             ElseIf config.Loop2IsCascade Then
                 nextPid = 4
             Else
@@ -1646,7 +1646,7 @@ Public Class DatabaseManager
         If config.Loop4Enabled Then
             Dim nextPid As Integer
             If config.Loop1IsCascade Then
-                nextPid = 6
+                nextPid = If(config.Loop2IsCascade, 6, 5)
             ElseIf config.Loop2IsCascade Then
                 nextPid = 5
             Else

@@ -190,17 +190,17 @@ Public Class SessionStatisticsManager
                         zoneToSeriesId(2) = 2
                     End If
                     If loopConfig.Loop3Enabled Then
-                        ' The zone number for series 3 moves up by two when loop 1 is cascade,
-                        ' and by one when only loop 2 is. For example, Loop1IsCascade False
+                        ' The zone number for series 3 moves up by one for each of loops 1
+                        ' and 2 that is cascade. For example, Loop1IsCascade False
                         ' and Loop2IsCascade True give zone 4, which pairs with "PID 3
                         ' Setpoint".
-                        Dim zone3Id As Integer = If(loopConfig.Loop1IsCascade, 5, If(loopConfig.Loop2IsCascade, 4, 3))
+                        Dim zone3Id As Integer = 3 + If(loopConfig.Loop1IsCascade, 1, 0) + If(loopConfig.Loop2IsCascade, 1, 0)
                         zoneToSeriesId(zone3Id) = 3
                     End If
                     If loopConfig.Loop4Enabled Then
-                        ' Same shift as series 3: loop 1 in cascade gives zone 6, loop 2 in
-                        ' cascade alone gives zone 5, and otherwise it is zone 4.
-                        Dim zone4Id As Integer = If(loopConfig.Loop1IsCascade, 6, If(loopConfig.Loop2IsCascade, 5, 4))
+                        ' Same shift as series 3: both loops 1 and 2 in cascade give zone 6,
+                        ' either one alone gives zone 5, and otherwise it is zone 4.
+                        Dim zone4Id As Integer = 4 + If(loopConfig.Loop1IsCascade, 1, 0) + If(loopConfig.Loop2IsCascade, 1, 0)
                         zoneToSeriesId(zone4Id) = 4
                     End If
                 Else
