@@ -1333,7 +1333,7 @@ Public Class SetExit
         End If
 
         ' Hide the limit menu and panels when neither limit is used
-        If info.LimitButton1 = "NO" AndAlso info.LimitButton2 = "NO" Then
+        If info.LimitButton1 = "NO" AndAlso info.LimitButton2 = "NO" AndAlso info.MCTLimit <> True Then
             cm.LimitMenuItem.Visible = False
             cm.LimitStatusPanel.Visible = False
             sg.LimitGrpBx.Visible = False
