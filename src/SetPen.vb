@@ -98,11 +98,9 @@ Public Class SetPen
                 SetupGraph.PenChkBx3.Visible = False
                 SetupGraph.AxisComboBox3.Visible = False
             Else
-                ' Unlike zones 1 and 2, this also requires the checkbox to be visible before the
-                ' assignments just below make it visible. For example, if the previous call hid
-                ' zone 3, then a call with ZoneButton3 set and PenCkBx3 True shows the controls
-                ' but leaves the series off. Only the call after that enables the series.
-                If SetupInfoTemp.PenCkBx3 = True And SetupGraph.PenChkBx3.Visible = True Then
+                ' As with zones 1 and 2, the series is switched on only when PenCkBx3 is True,
+                ' whatever the checkbox visibility was before this call.
+                If SetupInfoTemp.PenCkBx3 = True Then
                     ControlMain.ChartManager?.SetSeriesLegendVisible("Zone 3", True)
                     ControlMain.ChartManager?.SetSeriesEnabled("Zone 3", True)
                     SetupGraph.PenChkBx3.Text = "On"
