@@ -8,8 +8,8 @@ Public Class SetProfileGraph
 
     ''' <summary>
     ''' The ChartManager?. calls skip clearing when ChartManager is Nothing, but the label updates
-    ''' still run; any exception is swallowed by the empty Catch, so every step after the one that
-    ''' failed is silently skipped.
+    ''' still run; an exception while clearing skips the remaining clears but not the label updates,
+    ''' and every exception is written to the trace output.
     ''' </summary>
     Public Shared Sub Parameters(ByVal MainControl As Main1)
         Try
@@ -72,6 +72,11 @@ Public Class SetProfileGraph
             MainControl.ChartManager?.ClearSeriesData("Analog 62")
             MainControl.ChartManager?.ClearSeriesData("Analog 63")
             MainControl.ChartManager?.ClearSeriesData("Analog 64")
+        Catch ex As Exception
+            System.Diagnostics.Trace.TraceError(ex.ToString())
+        End Try
+
+        Try
 
 
             ' The start-time value and its label are always shown, whatever the profile state.
@@ -92,8 +97,8 @@ Public Class SetProfileGraph
             MainControl.GraphStatLbl.Text = "Trending"
             MainControl.GraphStatLbl.BackColor = Color.Lime
 
-        Catch
-
+        Catch ex As Exception
+            System.Diagnostics.Trace.TraceError(ex.ToString())
         End Try
 
     End Sub
