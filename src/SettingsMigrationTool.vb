@@ -695,8 +695,12 @@ Partial Public Class SettingsMigrationTool
                         successCount += 1
 
                         If chkDeleteXml.Checked Then
-                            File.Delete(xmlPath)
-                            LogWarning($"  Deleted: {xmlPath}")
+                            Try
+                                File.Delete(xmlPath)
+                                LogWarning($"  Deleted: {xmlPath}")
+                            Catch ex As Exception
+                                LogWarning($"  Could not delete {xmlPath}: {ex.Message}")
+                            End Try
                         End If
                     Else
                         LogWarning($"✗ WELVIMEX{i} failed")
@@ -745,8 +749,12 @@ Partial Public Class SettingsMigrationTool
                         successCount += 1
 
                         If chkDeleteXml.Checked Then
-                            File.Delete(xmlPath)
-                            LogWarning($"  Deleted: {xmlPath}")
+                            Try
+                                File.Delete(xmlPath)
+                                LogWarning($"  Deleted: {xmlPath}")
+                            Catch ex As Exception
+                                LogWarning($"  Could not delete {xmlPath}: {ex.Message}")
+                            End Try
                         End If
                     Else
                         LogWarning($"✗ WELVIMEX{i} failed")
