@@ -3,7 +3,7 @@ Partial Public Class Setup
 
     ''' <summary>
     ''' Links loop 1 to the first free SP slot of the profile block, trying SP1 to SP4 in order. A
-    ''' slot counts as free when no other row's status text claims it as a control loop. Taking a
+    ''' slot counts as free when no other row's status text claims it. Taking a
     ''' slot also needs LPBtn1 to read "YES" and that slot's PV input to be other than "None".
     ''' </summary>
     Private Sub LP1CkBx_CheckedChanged(sender As Object, e As EventArgs) Handles LP1CkBx.CheckedChanged
@@ -17,8 +17,8 @@ Partial Public Class Setup
         If LP1CkBx.Checked = True And LoopLbl1.Text.Contains("Cascade") And IsLoaded = True Then
 
             ' VB And and Or evaluate both sides. The SPLbl2 test passes if row 2 does not show a
-            ' control loop on SP1, or if it shows a cascade loop that is not connected.
-            If (SPLbl2.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True) And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = False Then
+            ' loop on SP1, or if it shows a cascade loop that is not connected.
+            If (SPLbl2.Text.Contains("Loop is connected" & vbCrLf & "to SP1") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True) And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = False Then
 
                 ' Example: LPBtn1 is "YES" and PVInputLbl1 is "Temp". SP1 is taken, PV1Title gets
                 ' the loop 1 name, SPLbl1 reads "Cascade Loop is connected to SP1…" and PV1Number
@@ -37,8 +37,10 @@ Partial Public Class Setup
 
                     ' Clearing Checked inside this handler raises CheckedChanged again. That
                     ' nested call takes the Else branch and rewrites SPLbl1, then the outer call
-                    ' carries on with the next SP block.
+                    ' returns without trying the next SP block.
                     LP1CkBx.Checked = False
+
+                    Exit Sub
 
                 End If
 
@@ -46,7 +48,7 @@ Partial Public Class Setup
 
             ' Runs only when SP1 was not taken above. The slot tests are the same as for SP1, but
             ' against "to SP2" and PVInputLbl2.
-            If (SPLbl2.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True) And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And Not CheckedCkBx Then
+            If (SPLbl2.Text.Contains("Loop is connected" & vbCrLf & "to SP2") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True) And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And Not CheckedCkBx Then
 
                 If LPBtn1.Text = "YES" And PVInputLbl2.Text <> "None" Then
 
@@ -64,11 +66,13 @@ Partial Public Class Setup
 
                     LP1CkBx.Checked = False
 
+                    Exit Sub
+
                 End If
 
             End If
 
-            If (SPLbl2.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True) And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False And Not CheckedCkBx Then
+            If (SPLbl2.Text.Contains("Loop is connected" & vbCrLf & "to SP3") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True) And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False And Not CheckedCkBx Then
 
                 If LPBtn1.Text = "YES" And PVInputLbl3.Text <> "None" Then
 
@@ -84,11 +88,13 @@ Partial Public Class Setup
 
                     LP1CkBx.Checked = False
 
+                    Exit Sub
+
                 End If
 
             End If
 
-            If (SPLbl2.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True) And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False And Not CheckedCkBx Then
+            If (SPLbl2.Text.Contains("Loop is connected" & vbCrLf & "to SP4") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True) And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False And Not CheckedCkBx Then
 
                 If LPBtn1.Text = "YES" And PVInputLbl4.Text <> "None" Then
 
@@ -135,12 +141,12 @@ Partial Public Class Setup
         If LP2CkBx.Checked = True And LoopLbl2.Text.Contains("Cascade") And IsLoaded = True Then
 
             ' SP1 is offered only while loop 1 shows "Cascade Loop is not connected" and rows 3
-            ' and 4 do not hold SP1 as control loops. Unlike the other slots, no PV input label is
-            ' checked here.
+            ' and 4 do not hold SP1 as control loops. As for the other slots, the PV input label is
+            ' checked too.
             If SPLbl1.Text.Contains("Cascade Loop is not connected") And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = False Then
 
-                ' Only LPBtn2 must read "YES" for SP1. PVInputLbl1 is not consulted.
-                If LPBtn2.Text = "YES" Then
+                ' LPBtn2 must read "YES" and PVInputLbl1 must be other than "None" for SP1.
+                If LPBtn2.Text = "YES" And PVInputLbl1.Text <> "None" Then
 
                     ControlMain.PV1Title = CntrlTxBx2.Text
 
@@ -154,13 +160,15 @@ Partial Public Class Setup
 
                     LP2CkBx.Checked = False
 
+                    Exit Sub
+
                 End If
 
             End If
 
-            ' For SP2, loop 1 blocks the slot only if its text says it is cascade-connected to
+            ' For SP2, loop 1 blocks the slot if its text says it is cascade- or control-connected to
             ' SP2. Rows 3 and 4 are tested for control-loop links as before.
-            If SPLbl1.Text.Contains("Cascade Loop is connected" & vbCrLf & "to SP2") = False And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And Not CheckedCkBx Then
+            If SPLbl1.Text.Contains("Cascade Loop is connected" & vbCrLf & "to SP2") = False And SPLbl1.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And Not CheckedCkBx Then
 
                 If LPBtn2.Text = "YES" And PVInputLbl2.Text <> "None" Then
 
@@ -176,13 +184,15 @@ Partial Public Class Setup
 
                     LP2CkBx.Checked = False
 
+                    Exit Sub
+
                 End If
 
             End If
 
-            ' For SP3 and SP4, loop 1 blocks the slot when its text shows a control loop on that
-            ' slot, unless row 2 itself still reads not connected.
-            If (SPLbl1.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True) And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False And Not CheckedCkBx Then
+            ' For SP3 and SP4, loop 1 blocks the slot when its text shows a loop on that
+            ' slot, unless loop 1's text reads not connected.
+            If (SPLbl1.Text.Contains("Loop is connected" & vbCrLf & "to SP3") = False Or SPLbl1.Text.Contains("Cascade Loop is not connected") = True) And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False And Not CheckedCkBx Then
 
                 If LPBtn2.Text = "YES" And PVInputLbl3.Text <> "None" Then
 
@@ -198,11 +208,13 @@ Partial Public Class Setup
 
                     LP2CkBx.Checked = False
 
+                    Exit Sub
+
                 End If
 
             End If
 
-            If (SPLbl1.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True) And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False And Not CheckedCkBx Then
+            If (SPLbl1.Text.Contains("Loop is connected" & vbCrLf & "to SP4") = False Or SPLbl1.Text.Contains("Cascade Loop is not connected") = True) And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False And Not CheckedCkBx Then
 
                 If LPBtn2.Text = "YES" And PVInputLbl4.Text <> "None" Then
 
