@@ -19,6 +19,7 @@ Partial Public Class Setup
         ' If the operator cancels the dialog, FileName stays empty and the If below skips writing
         ' anything.
         FileName = SaveDialog.FileName
+        SaveDialog.Dispose()
 
         If FileName <> "" Then
 
@@ -45,8 +46,6 @@ Partial Public Class Setup
                 Throw ex
 
             End Try
-
-            SaveFD.Dispose()
 
         End If
     End Sub
