@@ -296,8 +296,9 @@ Public Class Comms
 
         Else
             ' The accepted range is 1 to 247 inclusive: 0 and 248 are rejected, and 247 is
-            ' accepted.
-            Dim netAddr As Integer = Integer.Parse(Keyboard1.Display1.Text)
+            ' accepted. Text that is not a whole number leaves 0 and is rejected too.
+            Dim netAddr As Integer
+            Integer.TryParse(Keyboard1.Display1.Text, netAddr)
             If netAddr < 248 And netAddr > 0 Then
                 NetworkAddr.Text = Keyboard1.Display1.Text
             Else

@@ -188,9 +188,9 @@ Partial Public Class F4Setup
         Keyboard1.ShowDialog()
 
         If Keyboard1.Display1.Text <> "" Then
-            ' The keyboard text has to be a whole number here, because Integer.Parse is used
-            ' directly.
-            y = Integer.Parse(Keyboard1.Display1.Text)
+            ' Keyboard text that is not a whole number leaves y at 0, which the range check
+            ' rejects.
+            Integer.TryParse(Keyboard1.Display1.Text, y)
 
             ' Valid addresses run from 1 to 247 inclusive. For example, 247 goes on to the
             ' duplicate check, while 0 or 248 shows the range message below.

@@ -248,8 +248,9 @@ Partial Public Class PM_Setup
         Keyboard1.Display1.Text = ""
         Keyboard1.ShowDialog()
         If Keyboard1.Display1.Text <> "" Then
-            ' Integer.Parse throws on text that is not a whole number.
-            Dim tempNetwork As Integer = Integer.Parse(Keyboard1.Display1.Text)
+            ' Text that is not a whole number leaves 0, which the range check rejects.
+            Dim tempNetwork As Integer
+            Integer.TryParse(Keyboard1.Display1.Text, tempNetwork)
             ' Only values from 1 to 247 pass; 0 and 248 or above show the range message.
             If tempNetwork < 248 And tempNetwork > 0 Then
                 Dim DupFlag As Boolean = False

@@ -314,6 +314,8 @@ Partial Public Class Setup
                 Case 50
                     ComPort = MainStartup.AxMbaxp50
                 Case Else
+                    MessageBox.Show("No free controller slot is available.")
+                    Exit Sub
 
             End Select
             Keyboard1.Display1.Text = ""
@@ -334,10 +336,14 @@ Partial Public Class Setup
                     Dim s1 As String() = Keyboard1.Display1.Text.Split(CChar(".")) 'Splits the IP address leaving the proceding part
                     Try
                         If s1.Length < 4 Then Throw New FormatException()
-                        ComPort.IPAddr1 = CShort(s1(0))
-                        ComPort.IPAddr2 = CShort(s1(1))
-                        ComPort.IPAddr3 = CShort(s1(2))
-                        ComPort.IPAddr4 = CShort(s1(3))
+                        Dim o1 As Short = CShort(s1(0))
+                        Dim o2 As Short = CShort(s1(1))
+                        Dim o3 As Short = CShort(s1(2))
+                        Dim o4 As Short = CShort(s1(3))
+                        ComPort.IPAddr1 = o1
+                        ComPort.IPAddr2 = o2
+                        ComPort.IPAddr3 = o3
+                        ComPort.IPAddr4 = o4
                         IPLabel.Text = Keyboard1.Display1.Text
                         ' The entered address is appended and selected as the last item. Count - 1
                         ' is the index of the item just added.
@@ -400,7 +406,11 @@ Partial Public Class Setup
         If Keyboard1.Display1.Text <> "" Then
             ' The keyboard text is parsed as a whole number, which the duplicate comparison uses;
             ' the text is used unchanged for the label.
-            Dim enteredAddress As Integer = Integer.Parse(Keyboard1.Display1.Text)
+            Dim enteredAddress As Integer
+            If Not Integer.TryParse(Keyboard1.Display1.Text, enteredAddress) Then
+                MessageBox.Show("Network Address must be between 1 and 247")
+                Exit Sub
+            End If
 
             ' The valid range is 1 to 247. For example, 247 is accepted, while 0 and 248 both fall
             ' through to the range message.
@@ -538,10 +548,10 @@ Partial Public Class Setup
 
         ' Recursion safety check
         _checkConnectionCallCount += 1
-        ' The eleventh call that is still running resets the counter to zero and returns before
+        ' The eleventh call that is still running undoes its own increment and returns before
         ' the Try, so it makes no connection attempt and its Finally decrement does not run.
         If _checkConnectionCallCount > maxCalls Then
-            _checkConnectionCallCount = 0
+            _checkConnectionCallCount -= 1
             Return
         End If
 
@@ -578,7 +588,7 @@ Partial Public Class Setup
         WriteToLog($"Attempting to ping IP: {ipAddress}")
 
         Try
-            Dim pingSender As New System.Net.NetworkInformation.Ping()
+            Using pingSender As New System.Net.NetworkInformation.Ping()
             Dim reply As System.Net.NetworkInformation.PingReply
 
             ' Send ping and get reply
@@ -599,6 +609,7 @@ Partial Public Class Setup
                 WriteToLog($"Ping failed with status: {reply.Status}")
                 Return False
             End If
+            End Using
 
         Catch ex As Exception
             ' Errors such as an unresolvable host name end up here instead of reaching the caller.
