@@ -688,8 +688,8 @@ Partial Public Class Setup
 
     Private Sub IPAddressLstBx_SelectedIndexChanged(sender As Object, e As EventArgs) Handles IPAddressLstBx.SelectedIndexChanged
         Try
-            ' Runs only while ListBoxFlag is True and an entry is selected.
-            If ListBoxFlag And IPAddressLstBx.SelectedIndex <> -1 Then
+            ' Runs only while ListBoxFlag is True, the selection was not set from code, and an entry is selected.
+            If ListBoxFlag And Not _isUpdatingListBox And IPAddressLstBx.SelectedIndex <> -1 Then
                 Dim IPAddress As String = IPAddressLstBx.SelectedItem.ToString()
 
                 ' **Strip the device name if it exists**
