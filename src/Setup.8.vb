@@ -222,9 +222,11 @@ Partial Public Class Setup
             ' reattached.
             Exit Sub
         Catch ex As Exception
-            ' The exception is formatted with a timestamp and stack trace, then the tick returns
-            ' without rethrowing. The timer's Enabled state is left as it was.
+            ' The exception is formatted with a timestamp and stack trace and written to the
+            ' communication log, then the tick returns without rethrowing. The timer's Enabled
+            ' state is left as it was.
             Dim str As String = String.Format("Exception in WELVIMEXScanTimer_Tick at {0:yyyy-MM-dd HH:mm:ss.fff}: {1}{2}Stack Trace: {3}", DateTime.Now, ex.Message, vbCrLf, ex.StackTrace)
+            WriteToLog(str)
             Return
         Finally
             AddHandler IPAddressLstBx.SelectedIndexChanged, AddressOf IPAddressLstBx_SelectedIndexChanged
@@ -255,10 +257,10 @@ Partial Public Class Setup
         End If
     End Sub
     Private Sub Var5Type_Click(sender As Object, e As EventArgs)
-        If Var1Type.Text = "Digital" Then
-            Var1Type.Text = "Analog"
+        If Var5Type.Text = "Digital" Then
+            Var5Type.Text = "Analog"
         Else
-            Var1Type.Text = "Digital"
+            Var5Type.Text = "Digital"
         End If
     End Sub
     ''' <summary>
@@ -315,10 +317,10 @@ Partial Public Class Setup
         End If
     End Sub
     Private Sub VarButton5_Click(sender As Object, e As EventArgs)
-        If VarButton1.Text = "Used" Then
-            VarButton1.Text = "Not Used"
+        If VarButton5.Text = "Used" Then
+            VarButton5.Text = "Not Used"
         Else
-            VarButton1.Text = "Used"
+            VarButton5.Text = "Used"
         End If
     End Sub
     ''' <summary>
@@ -493,7 +495,6 @@ Partial Public Class Setup
                     SlotTxBx21.Text = "Slot 2 Input 1"
                     SlotTxBx31.Text = "Slot 3 Input 1"
                     SlotTxBx41.Text = "Slot 4 Input 1"
-                    SlotTxBx51.Text = "Slot 5 Input 1"
                     CntrlTxBx1.Text = "Product Temp"
                     InnerTxBx1.Text = "Air Temp"
                     CntrlUnitLbl1.Text = PV1UnitsTxBx.Text
