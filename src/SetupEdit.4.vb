@@ -7,8 +7,8 @@ Partial Public Class SetupEdit
     ''' <summary>
     ''' Runs when the form loads and fills it in a fixed order: theme and scaling, tab selection in
     ''' MainStartup, the SetupEditInit and Configure calls, then a copy of SetupInfoTemp into the
-    ''' controls, then showing the numbered setup window. Everything sits inside one Try with an
-    ''' empty Catch, so an exception at any step skips every later step without a message, and
+    ''' controls, then showing the numbered setup window. Everything sits inside one Try whose
+    ''' Catch shows the exception's message, so an exception at any step skips every later step, and
     ''' IsLoaded is not set by this method.
     ''' </summary>
     Private Sub Setup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -30,7 +30,7 @@ Partial Public Class SetupEdit
             ' objects. The same Text later picks which ISetupEdit window is shown.
             SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, Me, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             ' The name comes from the WelvimexName cell of the main grid's current row. If no row is
-            ' current, CurrentRow is Nothing and the resulting exception ends loading in the empty
+            ' current, CurrentRow is Nothing and the resulting exception ends loading in the
             ' Catch.
             Dim N As String = MainStartup.DataGridView1.CurrentRow.Cells("WelvimexName").Value
             ' The search starts at index 1, so tab page 0 is never matched. For example, if N is
@@ -323,7 +323,8 @@ Partial Public Class SetupEdit
             End If
             ' This is reached only if every step above completed without an exception.
             IsLoaded = True
-        Catch
+        Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message, Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
 
 
