@@ -152,7 +152,6 @@ Partial Public Class SetupEdit
                         SlotTxBx21.Text = "Slot 2 Input 1"
                         SlotTxBx31.Text = "Slot 3 Input 1"
                         SlotTxBx41.Text = "Slot 4 Input 1"
-                        SlotTxBx51.Text = "Slot 5 Input 1"
                         CntrlTxBx1.Text = "Product Temp"
                         InnerTxBx1.Text = "Air Temp"
                     Else
@@ -269,10 +268,10 @@ Partial Public Class SetupEdit
         ' The search runs only when the box is being checked, loop 1 is a cascade loop and the
         ' form has finished loading. All other changes go to the Else branch.
         If LP1CkBx.Checked = True And LoopLbl1.Text.Contains("Cascade") = True And IsLoaded = True Then
-            ' SP1 counts as free when loop 2 either does not report "Control Loop is connected to
-            ' SP1" or reports "Cascade Loop is not connected", and neither loop 3 nor loop 4
+            ' SP1 counts as free when loop 2 either does not report a loop connected to SP1 or
+            ' reports "Cascade Loop is not connected", and neither loop 3 nor loop 4
             ' claims SP1.
-            If (SPLbl2.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True) And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = False Then
+            If (SPLbl2.Text.Contains("Loop is connected" & vbCrLf & "to SP1") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True) And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = False Then
                 ' Besides a free SP1, the link needs loop 1 marked "YES" and a PV1 input label
                 ' other than "None". Otherwise the user is told and the box is unchecked. That
                 ' change raises CheckedChanged again, which runs the Else branch.
@@ -284,15 +283,17 @@ Partial Public Class SetupEdit
                 Else
                     MessageBox.Show("There is no input connection to PV1 of the Profile Block or Control Loop Used is set to NO")
                     LP1CkBx.Checked = False
+                    Exit Sub
                 End If
             ElseIf SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = True And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = True Then
                 MessageBox.Show("Control Loop 1 and Control Loop 2 are connected to SP1 and SP2, Cascade Loop cannot be connected to SP1 or SP2 of the Profile Block")
                 LP1CkBx.Checked = False
+                Exit Sub
             End If
             ' SP2 is tried only while FoundActiveFlag is still False. For example, if loop 3 holds
             ' SP1 and nothing holds SP2, the SP1 test fails. If PVInputLbl2 is not "None", the
             ' loop is then linked to SP2, and PV1Number becomes 2.
-            If SPLbl2.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True Then
+            If SPLbl2.Text.Contains("Loop is connected" & vbCrLf & "to SP2") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True Then
                 If SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False Then
                     If SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And FoundActiveFlag = False Then
                         If LPBtn1.Text = "YES" And PVInputLbl2.Text <> "None" Then
@@ -303,6 +304,7 @@ Partial Public Class SetupEdit
                         Else
                             MessageBox.Show("There is no input connection to PV2 of the Profile Block or Control Loop Used is set to NO")
                             LP1CkBx.Checked = False
+                            Exit Sub
                         End If
                     End If
 
@@ -310,7 +312,7 @@ Partial Public Class SetupEdit
             End If
             ' Same test for SP3. It is reached only when SP1 and SP2 gave no link. On success,
             ' PV3Title takes the loop 1 name and PV1Number becomes 3.
-            If SPLbl2.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True Then
+            If SPLbl2.Text.Contains("Loop is connected" & vbCrLf & "to SP3") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True Then
                 If SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False Then
                     If SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False And FoundActiveFlag = False Then
                         If LPBtn1.Text = "YES" And PVInputLbl3.Text <> "None" Then
@@ -321,6 +323,7 @@ Partial Public Class SetupEdit
                         Else
                             MessageBox.Show("There is no input connection to PV3 of the Profile Block or Control Loop Used is set to NO")
                             LP1CkBx.Checked = False
+                            Exit Sub
                         End If
                     End If
 
@@ -328,7 +331,7 @@ Partial Public Class SetupEdit
             End If
             ' The last candidate is SP4. On success, PV1Number becomes 4. If SP4 is free but has
             ' no input, the user is told and the box is unchecked.
-            If SPLbl2.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True Then
+            If SPLbl2.Text.Contains("Loop is connected" & vbCrLf & "to SP4") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True Then
                 If SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False Then
                     If SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False And FoundActiveFlag = False Then
                         If LPBtn1.Text = "YES" And PVInputLbl4.Text <> "None" Then
@@ -366,11 +369,11 @@ Partial Public Class SetupEdit
         Dim FoundActiveFlag As Boolean = False
         If LP2CkBx.Checked = True And LoopLbl2.Text.Contains("Cascade") = True And IsLoaded = True Then
             ' SP1 is considered only while SPLbl1 reports that cascade loop 1 is not connected.
-            ' This branch checks LPBtn2 but no PV input label.
+            ' As for the other slots, LPBtn2 and the PV input label are checked.
             If SPLbl1.Text.Contains("Cascade Loop is not connected") = True Then
                 If SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = False Then
                     If SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP1") = False Then
-                        If LPBtn2.Text = "YES" Then
+                        If LPBtn2.Text = "YES" And PVInputLbl1.Text <> "None" Then
                             PV1Title = CntrlTxBx2.Text
                             FoundActiveFlag = True
                             SPLbl2.Text = "Cascade Loop is connected" & vbCrLf & "to SP1 of Profile Block"
@@ -378,13 +381,14 @@ Partial Public Class SetupEdit
                         Else
                             MessageBox.Show("There is no input connection to PV1 of the Profile Block or Control Loop Used is set to NO")
                             LP2CkBx.Checked = False
+                            Exit Sub
                         End If
                     End If
                 End If
             End If
-            ' SP2 is tried when SPLbl1 does not report the cascade loop on SP2, and loops 3 and 4
+            ' SP2 is tried when SPLbl1 does not report a loop on SP2, and loops 3 and 4
             ' do not hold it. The PV2 input label must not be "None".
-            If SPLbl1.Text.Contains("Cascade Loop is connected" & vbCrLf & "to SP2") = False Then
+            If SPLbl1.Text.Contains("Loop is connected" & vbCrLf & "to SP2") = False Then
                 If SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False Then
                     If SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And FoundActiveFlag = False Then
                         If LPBtn2.Text = "YES" And PVInputLbl2.Text <> "None" Then
@@ -395,13 +399,14 @@ Partial Public Class SetupEdit
                         Else
                             MessageBox.Show("There is no input connection to PV2 of the Profile Block or Control Loop Used is set to NO")
                             LP2CkBx.Checked = False
+                            Exit Sub
                         End If
                     End If
                 End If
             End If
             ' SP3 is tried under the same rules. On success, PV3Title takes the loop 2 name and
             ' PV2Number becomes 3.
-            If SPLbl1.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True Then
+            If SPLbl1.Text.Contains("Loop is connected" & vbCrLf & "to SP3") = False Then
                 If SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False Then
                     If SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP3") = False And FoundActiveFlag = False Then
                         If LPBtn2.Text = "YES" And PVInputLbl3.Text <> "None" Then
@@ -412,13 +417,14 @@ Partial Public Class SetupEdit
                         Else
                             MessageBox.Show("There is no input connection to PV3 of the Profile Block or Control Loop Used is set to NO")
                             LP2CkBx.Checked = False
+                            Exit Sub
                         End If
                     End If
                 End If
             End If
             ' SP4 is the last candidate. A failure here clears the box, which raises
             ' CheckedChanged again and runs the Else branch.
-            If SPLbl1.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False Or SPLbl2.Text.Contains("Cascade Loop is not connected") = True Then
+            If SPLbl1.Text.Contains("Loop is connected" & vbCrLf & "to SP4") = False Then
                 If SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False Then
                     If SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP4") = False And FoundActiveFlag = False Then
                         If LPBtn2.Text = "YES" And PVInputLbl4.Text <> "None" Then
