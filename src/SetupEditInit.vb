@@ -73,9 +73,10 @@ Public Class SetupEditInit
 				Setup1.InnerTxBx1.Text = SetupInfoTemp.CASInnerName1
 			End If
 			' Same test for loop 2. In the non-control branch the outer name is read from
-			' ZoneName3, not ZoneName2, together with CASInnerName2.
+			' ZoneName3, not ZoneName2, together with CASInnerName2. A control loop 2 reads
+			' ZoneName3 too when loop 1 is a cascade, whose inner loop holds ZoneName2.
 			If SetupInfoTemp.LoopType2.Contains("Control") Then
-				Setup1.CntrlTxBx2.Text = SetupInfoTemp.ZoneName2
+				Setup1.CntrlTxBx2.Text = If(SetupInfoTemp.LoopType1.Contains("Cascade"), SetupInfoTemp.ZoneName3, SetupInfoTemp.ZoneName2)
 				Setup1.InnerTxBx2.Visible = False
 			Else
 				Setup1.CntrlTxBx2.Text = SetupInfoTemp.ZoneName3                       'changed from zonename7 to allow numbering to work...
@@ -83,7 +84,7 @@ Public Class SetupEditInit
 			End If
 			' Box 3 is written only when loop 3's type contains "Control" and loops 1 and 2
 			' match one of two patterns: Control/Control reads ZoneName3, and Cascade/Control
-			' reads ZoneName5. Any other combination, such as loop 2 being a cascade, leaves
+			' reads ZoneName4. Any other combination, such as loop 2 being a cascade, leaves
 			' CntrlTxBx3 as it was. VB's And evaluates both Contains calls, so both type
 			' strings must be non-Nothing.
 			If SetupInfoTemp.LoopType3.Contains("Control") Then
@@ -91,18 +92,17 @@ Public Class SetupEditInit
 					Setup1.CntrlTxBx3.Text = SetupInfoTemp.ZoneName3
 				End If
 				If SetupInfoTemp.LoopType1.Contains("Cascade") And SetupInfoTemp.LoopType2.Contains("Control") Then
-					Setup1.CntrlTxBx3.Text = SetupInfoTemp.ZoneName5
+					Setup1.CntrlTxBx3.Text = SetupInfoTemp.ZoneName4
 				End If
 			End If
-			' This block repeats the LoopType3 test. Because it runs after the block above, in
-			' the Cascade/Control case its ZoneName6 write to CntrlTxBx3 is the value that
-			' stays on screen. In the Control/Control case it fills CntrlTxBx4 from ZoneName4.
-			If SetupInfoTemp.LoopType3.Contains("Control") Then
+			' This block applies the same test to LoopType4 and fills CntrlTxBx4: from
+			' ZoneName4 in the Control/Control case and from ZoneName5 in the Cascade/Control case.
+			If SetupInfoTemp.LoopType4.Contains("Control") Then
 				If SetupInfoTemp.LoopType1.Contains("Control") And SetupInfoTemp.LoopType2.Contains("Control") Then
 					Setup1.CntrlTxBx4.Text = SetupInfoTemp.ZoneName4
 				End If
 				If SetupInfoTemp.LoopType1.Contains("Cascade") And SetupInfoTemp.LoopType2.Contains("Control") Then
-					Setup1.CntrlTxBx3.Text = SetupInfoTemp.ZoneName6
+					Setup1.CntrlTxBx4.Text = SetupInfoTemp.ZoneName5
 				End If
 			End If
 
