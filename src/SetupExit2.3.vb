@@ -733,7 +733,7 @@ Partial Public Class SetupExit2
             ' unchanged.
             ControlMain.ChartManager?.SetSeriesDisplayName("Current Setpoint", CStr(SetupInfoTemp.ZoneName3 & (" Profile Current SP")))
             ControlMain.ChartManager?.SetSeriesDisplayName("PID 1 Setpoint", CStr(SetupInfoTemp.ZoneName3 & (" Setpoint")))
-            ControlMain.ChartManager?.SetSeriesDisplayName("PID 1 Power", CStr(SetupInfoTemp.ZoneName3 & (" Power")))
+            ControlMain.ChartManager?.SetSeriesDisplayName("PID 1 Heat PWR", CStr(SetupInfoTemp.ZoneName3 & (" Power")))
         Else
             ControlMain.ChartManager?.SetSeriesDisplayName("Current Setpoint", CStr(SetupInfoTemp.ZoneName1 & (" Profile Current SP")))
             ControlMain.ChartManager?.SetSeriesDisplayName("PID 1 Setpoint", CStr(SetupInfoTemp.ZoneName1 & (" Setpoint")))
