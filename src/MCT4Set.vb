@@ -99,7 +99,7 @@ Public Class MCT4Set
         ControlMain.CurSPValue4.Visible = False
         ControlMain.CurSPLbl4.Visible = False
         ' Cascade inner readouts exist only for loops 1 and 2. Case 1 shows the first; case 3 sets
-        ' the second one's caption.
+        ' the second one's caption and shows it.
         ControlMain.CascadeInner1.Visible = False
         ControlMain.CascadeInnerValueLbl1.Visible = False
         ControlMain.CascadeInner2.Visible = False
@@ -611,6 +611,8 @@ Public Class MCT4Set
                 DataLogSetup.ZoneInnerCkBx2.Text = SetupInfoTemp.CASInnerName2
                 ControlMain.CascadeSecInput2 = SetupInfoTemp.CASInnerName2
                 ControlMain.CascadeInner2.Text = SetupInfoTemp.CASInnerName2
+                ControlMain.CascadeInner2.Visible = True
+                ControlMain.CascadeInnerValueLbl2.Visible = True
 
             ' Three plain loops using zone slots 1 to 3, with Unit1 and Unit3 refreshed from
             ' LoopUnits1 and LoopUnits3. Loop 2's power labels read "Heat PWR", where loops 1 and

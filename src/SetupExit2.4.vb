@@ -481,7 +481,7 @@ Partial Public Class SetupExit2
         ControlMain.CurSPValue4.Visible = False
         ControlMain.CurSPLbl4.Visible = False
         ' CascadeInner1 and its value label come back only for configuration 1; configuration 3
-        ' renames CascadeInner2 but leaves it hidden.
+        ' renames CascadeInner2 and shows it with its value label.
         ControlMain.CascadeInner1.Visible = False
         ControlMain.CascadeInnerValueLbl1.Visible = False
         ControlMain.CascadeInner2.Visible = False
@@ -646,13 +646,13 @@ Partial Public Class SetupExit2
             ControlMain.ChartManager?.SetSeriesEnabled("PID 3 Cool PWR", False)
             ControlMain.ChartManager?.SetSeriesLegendVisible("PID 3 Cool PWR", False)
 
-            ' Clearing all four PV names here has knock-on effects. The PV titles are blanked, the
-            ' Target SP and Current SP log checkboxes further down all stay hidden, and
-            ' configuration 1 builds its profile setpoint labels from an empty PV1Name. For
-            ' example, configuration 2 sets ZoneButton3 to "NO" in the selection above, so PV1Name
-            ' becomes empty and TargetSPCkBx is not shown.
-            SetupInfoTemp.PV1Name = ""
-            SetupInfoTemp.PV2Name = ""
+            ' Clearing PV names here has knock-on effects. PV3Name and PV4Name are always cleared,
+            ' and PV1Name and PV2Name only when their zone is off. A cleared name blanks its PV
+            ' title and keeps its Target SP and Current SP log checkboxes further down hidden. For
+            ' example, configuration 0 sets ZoneButton2 to "NO" in the selection above, so PV2Name
+            ' becomes empty and TargetSPCkBx2 is not shown.
+            If SetupInfoTemp.ZoneButton1 <> "YES" Then SetupInfoTemp.PV1Name = ""
+            If SetupInfoTemp.ZoneButton2 <> "YES" Then SetupInfoTemp.PV2Name = ""
             SetupInfoTemp.PV3Name = ""
             SetupInfoTemp.PV4Name = ""
             ControlMain.PV1Title = SetupInfoTemp.PV1Name
@@ -828,31 +828,30 @@ Partial Public Class SetupExit2
             ControlMain.AlarmLbl2.Text = SetupInfoTemp.AlarmName2
             Alarm1.AlarmLabel2.Text = ControlMain.AlarmLbl2.Text
 
-            ' For alarms 3 to 8, the name is written only when the matching AlarmText is not
-            ' Nothing. The guard tests AlarmText while the label takes AlarmName, so a Nothing
-            ' AlarmText3 leaves AlarmLabel3 with its previous text whatever AlarmName3 holds.
-            If SetupInfoTemp.AlarmText3 IsNot Nothing Then
+            ' For alarms 3 to 8, the name is written only when the matching AlarmName is not
+            ' Nothing.
+            If SetupInfoTemp.AlarmName3 IsNot Nothing Then
                 Alarm1.AlarmLabel3.Text = SetupInfoTemp.AlarmName3
             End If
 
-            If SetupInfoTemp.AlarmText4 IsNot Nothing Then
+            If SetupInfoTemp.AlarmName4 IsNot Nothing Then
                 Alarm1.AlarmLabel4.Text = SetupInfoTemp.AlarmName4
             End If
 
-            If SetupInfoTemp.AlarmText5 IsNot Nothing Then
+            If SetupInfoTemp.AlarmName5 IsNot Nothing Then
                 ' Alarms 5 to 8 live on the Alarm2 form, and alarms 1 to 4 on Alarm1.
                 Alarm2.AlarmLbl5.Text = SetupInfoTemp.AlarmName5
             End If
 
-            If SetupInfoTemp.AlarmText6 IsNot Nothing Then
+            If SetupInfoTemp.AlarmName6 IsNot Nothing Then
                 Alarm2.AlarmLabel6.Text = SetupInfoTemp.AlarmName6
             End If
 
-            If SetupInfoTemp.AlarmText7 IsNot Nothing Then
+            If SetupInfoTemp.AlarmName7 IsNot Nothing Then
                 Alarm2.AlarmLabel7.Text = SetupInfoTemp.AlarmName7
             End If
 
-            If SetupInfoTemp.AlarmText8 IsNot Nothing Then
+            If SetupInfoTemp.AlarmName8 IsNot Nothing Then
                 Alarm2.AlarmLabel8.Text = SetupInfoTemp.AlarmName8
             End If
 
@@ -1099,14 +1098,18 @@ Partial Public Class SetupExit2
             ControlMain.Alarms58MenuItem.Visible = False
         Else
             ControlMain.AlarmPanel.Visible = True
-            ' In this branch the menu items are only ever switched on, never off, so a range with
-            ' no alarms keeps the visibility it had before. For example, with only alarm 5 in use,
-            ' Alarms58MenuItem is turned on and Alarms14MenuItem stays as an earlier save left it.
+            ' In this branch each menu item is shown when any alarm of its range is in use and
+            ' hidden otherwise. For example, with only alarm 5 in use, Alarms58MenuItem is turned
+            ' on and Alarms14MenuItem is turned off.
             If Not (SetupInfoTemp.AlarmUsed1 = False And SetupInfoTemp.AlarmUsed2 = False And SetupInfoTemp.AlarmUsed3 = False And SetupInfoTemp.AlarmUsed4 = False) Then
                 ControlMain.Alarms14MenuItem.Visible = True
+            Else
+                ControlMain.Alarms14MenuItem.Visible = False
             End If
             If Not (SetupInfoTemp.AlarmUsed5 = False And SetupInfoTemp.AlarmUsed6 = False And SetupInfoTemp.AlarmUsed7 = False And SetupInfoTemp.AlarmUsed8 = False) Then
                 ControlMain.Alarms58MenuItem.Visible = True
+            Else
+                ControlMain.Alarms58MenuItem.Visible = False
             End If
         End If
 
@@ -1185,7 +1188,7 @@ Partial Public Class SetupExit2
                 ControlMain.TargetSPLbl1.Text = SetupInfoTemp.ZoneName1 & vbNewLine & "Profile Target SP"
                 ControlMain.CurrentSPLbl1.Text = SetupInfoTemp.ZoneName1 & vbNewLine & "Profile Current SP"
                 ' PV1Title takes ZoneName1 here, overriding the PV1Name value set before the
-                ' switch, which the zone-3 check may have cleared.
+                ' switch.
                 ControlMain.PV1Title = SetupInfoTemp.ZoneName1
                 ControlForm.SingleSPCkBx1.Visible = False
                 ControlForm.Monitor1.Visible = False
@@ -1288,9 +1291,8 @@ Partial Public Class SetupExit2
                 SetupGraph.PID1Heat.Text = SetupInfoTemp.ZoneName1 & " " & "Power"
                 SetupGraph.PIDGrpBx1.Text = SetupInfoTemp.ZoneName1 & " Cascade Loop"
                 ' This configuration builds the profile setpoint labels from PV1Name rather than
-                ' ZoneName1. The first selection sets ZoneButton3 to "NO" for configuration 1, so
-                ' PV1Name was cleared above and the label becomes a line break followed by
-                ' "Profile Target SP".
+                ' ZoneName1. The first selection sets ZoneButton1 to "YES" for configuration 1, so
+                ' the zone-3 check above keeps PV1Name and it heads the label.
                 ControlMain.TargetSPLbl1.Text = SetupInfoTemp.PV1Name & vbNewLine & "Profile Target SP"
                 ControlMain.CurrentSPLbl1.Text = SetupInfoTemp.PV1Name & vbNewLine & "Profile Current SP"
 
@@ -1490,9 +1492,9 @@ Partial Public Class SetupExit2
                 ControlMain.ZoneValue3.Visible = False
                 ControlMain.Zone3Lbl.Visible = False
 
-                ' The inner name goes into Monitor2's text, and MonitorLbl2 is made visible with
-                ' the text it already had.
-                Control1.Monitor2.Text = SetupInfoTemp.CASInnerName2
+                ' The inner name goes into MonitorLbl2's text, as configuration 1 does for
+                ' MonitorLbl1.
+                Control1.MonitorLbl2.Text = SetupInfoTemp.CASInnerName2
                 Control1.MonitorLbl2.Visible = True
                 Control1.Monitor2.Visible = True
                 Control1.SingleSPCkBx2.Visible = True
@@ -1553,8 +1555,10 @@ Partial Public Class SetupExit2
                 ControlMain.ChartManager?.SetSeriesDisplayName("Zone 4", SetupInfoTemp.CASInnerName2)
 
 
-                ' CascadeInner2 is renamed, but its visibility stays False from the reset.
+                ' CascadeInner2 is renamed and shown together with its value label.
                 ControlMain.CascadeInner2.Text = SetupInfoTemp.CASInnerName2
+                ControlMain.CascadeInner2.Visible = True
+                ControlMain.CascadeInnerValueLbl2.Visible = True
             ' Configuration 4 has three independent loops. Loops 1 and 2 are set up as in
             ' configuration 2, and loop 3 gets its own readouts, tuning group, data-log group and
             ' editor group.
@@ -1729,10 +1733,9 @@ Partial Public Class SetupExit2
             DataLogSetup.EventOutCkBx1.Visible = True
             ' ToString() is called on EventText1, so a Nothing text with output 1 in use throws
             ' NullReferenceException outside any Try, ending the method before the later outputs
-            ' and the final panel check. Replacements run in the order vbLf, vbCr, vbCrLf, so by
-            ' the third step no CRLF pair is left; "Door" + vbCrLf + "Open" becomes "Door  Open"
-            ' with two spaces.
-            DataLogSetup.EventOutCkBx1.Text = SetupInfoTemp.EventText1.ToString().Replace(vbLf, " ").Replace(vbCr, " ").Replace(vbCrLf, " ")
+            ' and the final panel check. Replacements run in the order vbCrLf, vbLf, vbCr, so a
+            ' CRLF pair becomes one space; "Door" + vbCrLf + "Open" becomes "Door Open".
+            DataLogSetup.EventOutCkBx1.Text = SetupInfoTemp.EventText1.ToString().Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " ")
             ProfileEditor.EventCmboBx1.Visible = True
             ProfileEditor.EventOutLbl1.Visible = True
             ' The editor label keeps the raw text with its line breaks, unlike the data-log
@@ -1750,7 +1753,7 @@ Partial Public Class SetupExit2
             ControlMain.Toggle2.Visible = True
             DataLogSetup.EventGrpBx.Visible = True
             DataLogSetup.EventOutCkBx2.Visible = True
-            DataLogSetup.EventOutCkBx2.Text = SetupInfoTemp.EventText2.ToString().Replace(vbLf, " ").Replace(vbCr, " ").Replace(vbCrLf, " ")
+            DataLogSetup.EventOutCkBx2.Text = SetupInfoTemp.EventText2.ToString().Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " ")
             ProfileEditor.EventCmboBx2.Visible = True
             ProfileEditor.EventOutLbl2.Visible = True
             ProfileEditor.EventOutLbl2.Text = SetupInfoTemp.EventText2
@@ -1766,7 +1769,7 @@ Partial Public Class SetupExit2
             ControlMain.Toggle3.Visible = True
             DataLogSetup.EventGrpBx.Visible = True
             DataLogSetup.EventOutCkBx3.Visible = True
-            DataLogSetup.EventOutCkBx3.Text = SetupInfoTemp.EventText3.ToString().Replace(vbLf, " ").Replace(vbCr, " ").Replace(vbCrLf, " ")
+            DataLogSetup.EventOutCkBx3.Text = SetupInfoTemp.EventText3.ToString().Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " ")
             ProfileEditor.EventCmboBx3.Visible = True
             ProfileEditor.EventOutLbl3.Visible = True
             ProfileEditor.EventOutLbl3.Text = SetupInfoTemp.EventText3
@@ -1782,7 +1785,7 @@ Partial Public Class SetupExit2
             ControlMain.Toggle4.Visible = True
             DataLogSetup.EventGrpBx.Visible = True
             DataLogSetup.EventOutCkBx4.Visible = True
-            DataLogSetup.EventOutCkBx4.Text = SetupInfoTemp.EventText4.ToString().Replace(vbLf, " ").Replace(vbCr, " ").Replace(vbCrLf, " ")
+            DataLogSetup.EventOutCkBx4.Text = SetupInfoTemp.EventText4.ToString().Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " ")
             ProfileEditor.EventCmboBx4.Visible = True
             ProfileEditor.EventOutLbl4.Visible = True
             ProfileEditor.EventOutLbl4.Text = SetupInfoTemp.EventText4
@@ -1798,7 +1801,7 @@ Partial Public Class SetupExit2
             ControlMain.Toggle5.Visible = True
             DataLogSetup.EventGrpBx.Visible = True
             DataLogSetup.EventOutCkBx5.Visible = True
-            DataLogSetup.EventOutCkBx5.Text = SetupInfoTemp.EventText5.ToString().Replace(vbLf, " ").Replace(vbCr, " ").Replace(vbCrLf, " ")
+            DataLogSetup.EventOutCkBx5.Text = SetupInfoTemp.EventText5.ToString().Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " ")
             ProfileEditor.EventCmboBx5.Visible = True
             ProfileEditor.EventOutLbl5.Visible = True
             ProfileEditor.EventOutLbl5.Text = SetupInfoTemp.EventText5
@@ -1814,7 +1817,7 @@ Partial Public Class SetupExit2
             ControlMain.Toggle6.Visible = True
             DataLogSetup.EventGrpBx.Visible = True
             DataLogSetup.EventOutCkBx6.Visible = True
-            DataLogSetup.EventOutCkBx6.Text = SetupInfoTemp.EventText6.ToString().Replace(vbLf, " ").Replace(vbCr, " ").Replace(vbCrLf, " ")
+            DataLogSetup.EventOutCkBx6.Text = SetupInfoTemp.EventText6.ToString().Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " ")
             ProfileEditor.EventCmboBx6.Visible = True
             ProfileEditor.EventOutLbl6.Visible = True
             ProfileEditor.EventOutLbl6.Text = SetupInfoTemp.EventText6
@@ -1830,7 +1833,7 @@ Partial Public Class SetupExit2
             ControlMain.Toggle7.Visible = True
             DataLogSetup.EventGrpBx.Visible = True
             DataLogSetup.EventOutCkBx7.Visible = True
-            DataLogSetup.EventOutCkBx7.Text = SetupInfoTemp.EventText7.ToString().Replace(vbLf, " ").Replace(vbCr, " ").Replace(vbCrLf, " ")
+            DataLogSetup.EventOutCkBx7.Text = SetupInfoTemp.EventText7.ToString().Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " ")
             ProfileEditor.EventCmboBx7.Visible = True
             ProfileEditor.EventOutLbl7.Visible = True
             ProfileEditor.EventOutLbl7.Text = SetupInfoTemp.EventText7
@@ -1846,7 +1849,7 @@ Partial Public Class SetupExit2
             ControlMain.Toggle8.Visible = True
             DataLogSetup.EventGrpBx.Visible = True
             DataLogSetup.EventOutCkBx8.Visible = True
-            DataLogSetup.EventOutCkBx8.Text = SetupInfoTemp.EventText8.ToString().Replace(vbLf, " ").Replace(vbCr, " ").Replace(vbCrLf, " ")
+            DataLogSetup.EventOutCkBx8.Text = SetupInfoTemp.EventText8.ToString().Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " ")
             ProfileEditor.EventCmboBx8.Visible = True
             ProfileEditor.EventOutLbl8.Visible = True
             ProfileEditor.EventOutLbl8.Text = SetupInfoTemp.EventText8
