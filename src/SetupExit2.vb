@@ -128,7 +128,7 @@ Partial Public Class SetupExit2
                     SetupInfoTemp.ZoneName2 = SetupEdit.CntrlTxBx2.Text
                 Else
                     SetupInfoTemp.ZoneButton2 = "NO"
-                    SetupInfoTemp.Loop2 = "YES"
+                    SetupInfoTemp.Loop2 = "NO"
                 End If
                 If SetupEdit.LPBtn3.Text = "YES" Then
                     SetupInfoTemp.Loop3 = "YES"
@@ -137,7 +137,7 @@ Partial Public Class SetupExit2
                     SetupInfoTemp.ZoneName3 = SetupEdit.CntrlTxBx3.Text
                 Else
                     SetupInfoTemp.ZoneButton3 = "NO"
-                    SetupInfoTemp.Loop3 = "YES"
+                    SetupInfoTemp.Loop3 = "NO"
                 End If
                 SetupInfoTemp.ZoneButton4 = "NO"
                 SetupInfoTemp.ZoneButton5 = "NO"
