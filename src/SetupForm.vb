@@ -238,7 +238,7 @@ Public Class SetupForm
         ' When no report folder is recorded, the default Reports folder under the common
         ' application data folder is used. It is created if absent and then stored in the setup
         ' record, so the folder button and the save both see it.
-        If currentSetup.PDFTimerFolder Is Nothing Then
+        If currentSetup Is Nothing OrElse currentSetup.PDFTimerFolder Is Nothing Then
             ' Create the directory if it doesn't exist
             Try
                 If Not Directory.Exists(folderPath) Then
@@ -256,7 +256,7 @@ Public Class SetupForm
             ' The label and the record take the default path even if the directory could not be
             ' created.
             PDFFolderPathLbl.Text = folderPath
-            currentSetup.PDFTimerFolder = folderPath
+            If currentSetup IsNot Nothing Then currentSetup.PDFTimerFolder = folderPath
         Else
             PDFFolderPathLbl.Text = currentSetup.PDFTimerFolder
         End If
@@ -340,6 +340,7 @@ Public Class SetupForm
             ' shows the error message.
             If File1.SaveXML(xmlFilePath, currentSetup, GetType(SetupInfo)) = False Then
                 MessageBox.Show("Save Error!")
+                Exit Sub
             End If
             MessageBox.Show("Settings saved successfully!", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
             ' Close the form with DialogResult.OK
@@ -348,7 +349,8 @@ Public Class SetupForm
             Me.Close()
 
         Catch ex As Exception
-            ' Handle any errors silently or log if needed
+            ' Report the error and keep the dialog open
+            MessageBox.Show("Save Error!" & vbCrLf & ReadException(ex))
         End Try
     End Sub
 
