@@ -56,6 +56,7 @@ Partial Public Class SetupGraph
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -191,6 +192,7 @@ Partial Public Class SetupGraph
                         Else
                             SetupInfoTemp.LAutoScale = False
                             ControlMain.LAutoScaleLbl.Text = "Left Auto Scale Off"
+                            ControlMain.LAutoScaleLbl.ForeColor = Color.Black
                             Try
                                 ' The saved manual limits are pushed to the chart first, then read
                                 ' back. SetupInfoTemp ends up holding the limits the chart
@@ -429,13 +431,15 @@ Partial Public Class SetupGraph
                     CalcTimeLbl.Text = "Maximum Trend Time: " & CStr(MaxTrendTime.Minutes.ToString & " Minutes " & MaxTrendTime.Seconds & " Seconds")
                 End If
                 If (MaxTrendTime.Days = 0) And (MaxTrendTime.Hours = 0) And (MaxTrendTime.Minutes = 0) Then
-                    CalcTimeLbl.Text = MaxTrendTime.Seconds & " Seconds"
+                    CalcTimeLbl.Text = "Maximum Trend Time: " & MaxTrendTime.Seconds & " Seconds"
                 End If
 
             Catch
 
             End Try
         Catch Ex As Exception
+            My.Forms.Keyboard1.Dispose()
+            MessageBox.Show(Ex.Message)
         End Try
     End Sub
 

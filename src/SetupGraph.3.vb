@@ -136,7 +136,7 @@ Partial Public Class SetupGraph
                 ' absorbs.
                 Dim TimeSpan1 As TimeSpan = TimeSpan.FromSeconds((Convert.ToInt32((MainStartup.MaxDataPoints * test) * temp)))
                 ' The four tests cannot overlap, so exactly one text is written, starting from the
-                ' largest non-zero unit. The seconds-only case writes just the seconds.
+                ' largest non-zero unit.
                 If TimeSpan1.Days <> 0 Then
                     CalcTimeLbl.Text = "Maximum Trend Time: " & TimeSpan1.Days.ToString & " Days " & TimeSpan1.Hours.ToString & " Hours " & TimeSpan1.Minutes.ToString & " Minutes " & TimeSpan1.Seconds & " Seconds"
                 End If
@@ -149,7 +149,7 @@ Partial Public Class SetupGraph
                 End If
                 If TimeSpan1.Days = 0 And TimeSpan1.Hours = 0 And
                         TimeSpan1.Minutes = 0 Then
-                    CalcTimeLbl.Text = TimeSpan1.Seconds & " Seconds"
+                    CalcTimeLbl.Text = "Maximum Trend Time: " & TimeSpan1.Seconds & " Seconds"
                 End If
                 test = Convert.ToDouble(SetupInfoTemp.SampleRateValue)
                 ' The interval is the rate times the milliseconds per unit: 0.5 seconds gives 500
