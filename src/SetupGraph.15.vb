@@ -55,7 +55,12 @@ Partial Public Class SetupGraph
                 Else
                     ' A seconds rate below 2.0 is rejected with a message and the text is forced
                     ' back to "2.0". The block below then recomputes the label from that value.
-                    If UnitsCmboBx.SelectedIndex = 0 Then MessageBox.Show("The minimum sample rate for the trend plot is 2.0 seconds!") : SamRateValue.Text = "2.0"
+                    If UnitsCmboBx.SelectedIndex = 0 Then
+                        MessageBox.Show("The minimum sample rate for the trend plot is 2.0 seconds!")
+                        SamRateValue.Text = "2.0"
+                        If Not SetupInfoTemp Is Nothing Then SetupInfoTemp.GraphSampleRate = CShort(UnitsCmboBx.SelectedIndex)
+                        TimeChangeFlag = True
+                    End If
                 End If
             End If
             ' Runs whether or not IsLoaded is set, so the label is also filled in while the form
@@ -79,9 +84,9 @@ Partial Public Class SetupGraph
                 If Time.Days <> 0 Then CalcTimeLbl.Text = "Maximum Trend Time: " & Time.Days.ToString & " Days " & Time.Hours.ToString & " Hours " & Time.Minutes.ToString & " Minutes " & Time.Seconds & " Seconds"
                 If Time.Days = 0 And Time.Hours <> 0 Then CalcTimeLbl.Text = "Maximum Trend Time: " & Time.Hours.ToString & " Hours " & Time.Minutes.ToString & " Minutes " & Time.Seconds & " Seconds"
                 If Time.Days = 0 And Time.Hours = 0 And Time.Minutes <> 0 Then CalcTimeLbl.Text = "Maximum Trend Time: " & Time.Minutes.ToString & " Minutes " & Time.Seconds & " Seconds"
-                ' When the time is under a minute, this branch writes only the seconds text,
-                ' without the "Maximum Trend Time:" prefix.
-                If Time.Days = 0 And Time.Hours = 0 And Time.Minutes = 0 Then CalcTimeLbl.Text = Time.Seconds & " Seconds"
+                ' When the time is under a minute, this branch writes only the seconds, with the
+                ' "Maximum Trend Time:" prefix.
+                If Time.Days = 0 And Time.Hours = 0 And Time.Minutes = 0 Then CalcTimeLbl.Text = "Maximum Trend Time: " & Time.Seconds & " Seconds"
             Catch
             End Try
         Catch
@@ -123,7 +128,6 @@ Partial Public Class SetupGraph
         ' between 0 (continuous) and 1 (batch) and relabels both forms to match.
         If ControlMain.Isloaded = True Then
             If ControlMain.GraphMode = 0 Then
-                ControlMain.GraphMode = 1
 
                 ControlMain.TrendModeLbl.Text = "Mode: Batch"
                 ' Batch mode starts idle on a white status label; continuous mode below shows
@@ -137,7 +141,6 @@ Partial Public Class SetupGraph
                 SetupInfoTemp.BatchRunFlag = True
                 SwitchGraphMode(1)
             Else
-                ControlMain.GraphMode = 0
 
                 TrendModeBtn.Text = "Continuous Mode"
                 ControlMain.TrendModeLbl.Text = "Mode: Continuous"
