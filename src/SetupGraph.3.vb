@@ -249,13 +249,16 @@ Partial Public Class SetupGraph
 
                     'Save changes to Startup file
                     Try
-                        ' Any exception from saving is caught and ignored, so the window still
-                        ' closes.
+                        ' A failed save (SaveXML returns False) is passed to the outer handler,
+                        ' which reports it, and the window stays open.
                         If (File1.SaveXML(filePath, SetupInfoTemp, GetType(SetupInfo))) Then
                             If ControlMain.ShowGraphPopupFlag = False Then
                             End If
+                        Else
+                            Throw New IOException("The settings could not be written to " & filePath)
                         End If
                     Catch ex As Exception
+                        Throw
                     End Try
                     ' An audit entry is written only when the main window has finished loading.
                     If ControlMain.Isloaded Then AddAudit.Controller(ControlMain, " ", " ", "Exit Graph Setup Window", SetupInfoTemp, DataLogSettingsTemp)
@@ -280,7 +283,7 @@ Partial Public Class SetupGraph
                 ' A non-numeric rate throws here, so the timer is not reset and the window does
                 ' not close.
                 SampleRate = Convert.ToDecimal(SamRateValue.Text)
-                SamRateValue.Text = String.Format("{0:0.0}", SamRateValue.Text)
+                SamRateValue.Text = String.Format("{0:0.0}", SampleRate)
                 If ControlMain.Isloaded Then
                     ' Unlike Load, any GraphSampleRate other than 0 or 1 is treated as hours. For
                     ' example, 1.5 minutes gives 1.5 × 1000 × 60 = 90000 ms. Convert.ToInt32
