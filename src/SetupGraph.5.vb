@@ -176,14 +176,18 @@ Partial Public Class SetupGraph
                         ' every operand. Channel 2 passes, channel 20 passes, and channels 0
                         ' and 4 fail.
                         If (SetupInfoTemp.F4ChannelNumber < 4) And (SetupInfoTemp.F4ChannelNumber <> 0) Or (SetupInfoTemp.F4ChannelNumber = 20) Then
-                            ' Only the right choice moves "Current Setpoint", "High Band" and
-                            ' "Low Band". Choosing left leaves them on whichever axis they are
-                            ' already on, unlike the zone 2 handler, which moves its band
-                            ' series both ways.
+                            ' Both choices move "Current Setpoint", "High Band" and
+                            ' "Low Band": index 0 sends them to axis 0, and any other index
+                            ' sends them to axis 1, like the zone 2 handler, which moves its
+                            ' band series both ways.
                             If AxisComboBox1.SelectedIndex <> 0 Then
                                 ControlMain.ChartManager?.SetSeriesYAxis("Current Setpoint", 1)
                                 ControlMain.ChartManager?.SetSeriesYAxis("High Band", 1)
                                 ControlMain.ChartManager?.SetSeriesYAxis("Low Band", 1)
+                            Else
+                                ControlMain.ChartManager?.SetSeriesYAxis("Current Setpoint", 0)
+                                ControlMain.ChartManager?.SetSeriesYAxis("High Band", 0)
+                                ControlMain.ChartManager?.SetSeriesYAxis("Low Band", 0)
                             End If
                         End If
                     Catch 'If F4 not installed
