@@ -20,7 +20,7 @@ Partial Public Class SetupGraph
             If ControlMain IsNot Nothing Then
                 If AxisComboBox4.SelectedIndex = 0 Then
                     ControlMain.ChartManager?.SetSeriesYAxis("Zone 4", 0)
-                    ' Setting 0 picks PID 1, settings 1 and 2 pick PID 3, setting 3 picks PID 4,
+                    ' Setting 0 picks PID 1, setting 1 picks PID 2, setting 2 picks PID 3, setting 3 picks PID 4,
                     ' settings 4 and 5 pick PID 1, and settings 6 and 7 pick PID 2. A value
                     ' outside 0 to 7 matches no case, so only the Zone 4 trace moves. The Setpoint
                     ' and Current SP series of the chosen loop always go to the same axis.
@@ -29,8 +29,8 @@ Partial Public Class SetupGraph
                             ControlMain.ChartManager?.SetSeriesYAxis("PID 1 Setpoint", 0)
                             ControlMain.ChartManager?.SetSeriesYAxis("PID 1 Current SP", 0)
                         Case 1
-                            ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Setpoint", 0)
-                            ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Current SP", 0)
+                            ControlMain.ChartManager?.SetSeriesYAxis("PID 2 Setpoint", 0)
+                            ControlMain.ChartManager?.SetSeriesYAxis("PID 2 Current SP", 0)
                         Case 2
                             ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Setpoint", 0)
                             ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Current SP", 0)
@@ -60,8 +60,8 @@ Partial Public Class SetupGraph
                             ControlMain.ChartManager?.SetSeriesYAxis("PID 1 Setpoint", 1)
                             ControlMain.ChartManager?.SetSeriesYAxis("PID 1 Current SP", 1)
                         Case 1
-                            ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Setpoint", 1)
-                            ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Current SP", 1)
+                            ControlMain.ChartManager?.SetSeriesYAxis("PID 2 Setpoint", 1)
+                            ControlMain.ChartManager?.SetSeriesYAxis("PID 2 Current SP", 1)
                         Case 2
                             ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Setpoint", 1)
                             ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Current SP", 1)
