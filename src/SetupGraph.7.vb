@@ -248,11 +248,12 @@ Partial Public Class SetupGraph
                 CurrentSPCkBx1.Text = "On"
             Else
                 ControlMain.ChartManager?.SetSeriesEnabled("Current Setpoint", False)
+                ControlMain.ChartManager?.SetSeriesEnabled("High Band", False)
+                ControlMain.ChartManager?.SetSeriesEnabled("Low Band", False)
                 CurrentSPCkBx1.Text = "Off"
             End If
             ' The tolerance bands are re-enabled only when the setpoint is on and the matching
-            ' SetupInfoTemp flag is True. Unchecking the setpoint disables only "Current
-            ' Setpoint"; neither line here turns the "High Band" or "Low Band" series off.
+            ' SetupInfoTemp flag is True. Unchecking the setpoint switches both band series off.
             If CurrentSPCkBx1.Checked And SetupInfoTemp.HighBandTolCkBx1 = True Then ControlMain.ChartManager?.SetSeriesEnabled("High Band", True)
             If CurrentSPCkBx1.Checked And SetupInfoTemp.LowBandTolCkBx1 = True Then ControlMain.ChartManager?.SetSeriesEnabled("Low Band", True)
             SetupInfoTemp.PenCkBx17 = CurrentSPCkBx1.CheckState

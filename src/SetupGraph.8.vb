@@ -269,12 +269,14 @@ Partial Public Class SetupGraph
                     CurrentSPCkBx2.Text = "On"
                 Else
                     ControlMain.ChartManager?.SetSeriesEnabled("Current Setpoint 2", False)
+                    ControlMain.ChartManager?.SetSeriesEnabled("High Band 2", False)
+                    ControlMain.ChartManager?.SetSeriesEnabled("Low Band 2", False)
                     CurrentSPCkBx2.Text = "Off"
                 End If
-                ' This handler only switches bands on. Each band is switched on when the trace is
+                ' Each band is switched on when the trace is
                 ' checked and its setup flag is True: HighBandTolCkBx2 for the high band,
-                ' LowBandTolCkBx2 for the low band. Unchecking the trace makes no call for either
-                ' band series, so both keep their current state.
+                ' LowBandTolCkBx2 for the low band. Unchecking the trace switches both band
+                ' series off.
                 If CurrentSPCkBx2.Checked = True And SetupInfoTemp.HighBandTolCkBx2 = True Then
                     ControlMain.ChartManager?.SetSeriesEnabled("High Band 2", True)
                 End If
