@@ -255,7 +255,7 @@ Partial Public Class SetupGraph
     Private Sub YmaxBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles YmaxBtn.Click
         ' Validate input
         Try
-            ' Here SelectForm.Used sits inside the Try, so an exception from it is swallowed like
+            ' Here SelectForm.Used sits inside the Try, so an exception from it is reported like
             ' any other in this handler.
             SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, Me, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
 
@@ -301,12 +301,12 @@ Partial Public Class SetupGraph
                 End If
             End If
         Catch ex As Exception
-            'do nothing
+            MessageBox.Show("Left Y-Axis Max not saved: " & ex.Message)
         End Try
     End Sub
     'Y-Min Y axis button is clicked, min Y axis value set ()========
     Private Sub YminBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles YminBtn.Click
-        ' Here SelectForm.Used runs outside the Try, so an exception from it is not swallowed as
+        ' Here SelectForm.Used runs outside the Try, so an exception from it is not reported as
         ' it is in the maximum handler.
         SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, Me, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
         Try
@@ -325,7 +325,7 @@ Partial Public Class SetupGraph
                     OldValue = 1000.0#
                 End Try
                 ' For example, with the left maximum at 200, typing 50 passes and 250 is refused.
-                ' Non-numeric text throws here and is caught silently.
+                ' Non-numeric text throws here and is reported by the Catch.
                 If Convert.ToDouble(Keyboard1.Display1.Text) < OldValue Or Double.IsNaN(OldValue) Then
                     ControlMain.ChartManager?.SetLeftAxisMin(Keyboard1.Display1.Text)
                     ' Kept on the main form as text, like MaxYAxisValue.
@@ -343,7 +343,7 @@ Partial Public Class SetupGraph
                 End If
             End If
         Catch ex As Exception
-            'do nothing
+            MessageBox.Show("Left Y-Axis Min not saved: " & ex.Message)
         End Try
     End Sub
 
@@ -387,7 +387,7 @@ Partial Public Class SetupGraph
             End If
 
         Catch ex As Exception
-            'do nothing
+            MessageBox.Show("Right Y-Axis Min not saved: " & ex.Message)
         End Try
     End Sub
 
