@@ -7,7 +7,7 @@ Imports System.Xml
 Imports System.Xml.Serialization
 Public Class Sign
     Public Shared Sub AndCreateSignedXMLFile(ByRef ProgressBar As ProgressBar, ByVal FileFullPath As String)
-        Dim rsaKey = New RSACryptoServiceProvider
+        Using rsaKey = New RSACryptoServiceProvider
 
         Dim xmlDoc As XmlDocument = New XmlDocument()
         xmlDoc.PreserveWhitespace = True
@@ -56,5 +56,6 @@ Public Class Sign
         FileFullPath = FileFullPath.Replace(".csv", "_csv_signed.xml")
         xmlDoc.Save(FileFullPath)
         ProgressBar.Value = 100
+        End Using
     End Sub
 End Class
