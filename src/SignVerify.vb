@@ -12,6 +12,9 @@ Public Class SignVerify
 
         Dim signedXml As SignedXml = New SignedXml(xmlDoc)
         Dim sig As XmlNodeList = xmlDoc.GetElementsByTagName("Signature", "http://www.w3.org/2000/09/xmldsig#")
+        If sig.Count = 0 Then
+            Return False
+        End If
         signedXml.LoadXml(sig(0))
 
         If signedXml.CheckSignature() Then

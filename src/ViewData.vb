@@ -928,8 +928,11 @@ Public Class ViewData
             ' Looks for Signature elements in the standard XML-DSig namespace. Only the first one
             ' found is checked.
             Dim nodeList As System.Xml.XmlNodeList = xmlDoc.GetElementsByTagName("Signature", System.Security.Cryptography.Xml.SignedXml.XmlDsigNamespaceUrl)
-            ' With no Signature element, nodeList(0) is Nothing and LoadXml throws. Nothing here
-            ' catches it.
+            ' A file with no Signature element is reported as an invalid signature.
+            If nodeList.Count = 0 Then
+                MessageBox.Show("Invalid signature!!! Do not use this file as it may have been tampered with!")
+                Return
+            End If
             signedXml.LoadXml(CType(nodeList(0), System.Xml.XmlElement))
             ' CheckSignature with no arguments validates against the key carried in the
             ' signature's own KeyInfo element.
