@@ -52,8 +52,8 @@ Public Class StartGraph
     ''' settings object changes as a side effect.
     ''' </summary>
     Public Shared Sub Trending(SetupInfoTemp As SetupInfo, ControlMain As Main1, SetupGraph As SetupGraph, MenuMgrTemp As MenuMgr, Analog As Analog)
-        ' Any exception from any step ends the method at that point. The Catch takes no action and
-        ' reports nothing, so every later step on that call is skipped while the earlier steps
+        ' Any exception from any step ends the method at that point. The Catch shows the error
+        ' message, but every later step on that call is skipped while the earlier steps
         ' stay applied. The skipped steps include setting the timer interval and enabling
         ' ChartTimer.
         Try
@@ -1255,6 +1255,7 @@ Public Class StartGraph
             ControlMain.ChartTimer.Enabled = True
             Dim begintime As DateTime = DateTime.Now
         Catch ex As Exception
+            MsgBox("Trending could not be started: " & ex.Message, MsgBoxStyle.Exclamation)
 
         End Try
 
