@@ -123,7 +123,9 @@ Public Class StepDetailPanel
         ' lost. The step is reloaded afterwards to rerun layout and refill the fields. Names and
         ' active loops keep their existing values.
         Me.ScaleFactor = scale
+        Dim wasLocked As Boolean = StepTypeCmboBx IsNot Nothing AndAlso Not StepTypeCmboBx.Enabled
         BuildControls()
+        If wasLocked Then SetLocked(True)
 
         ' Restore current step if any
         If _currentStepIndex >= 0 AndAlso _tempProfile IsNot Nothing Then
@@ -372,7 +374,10 @@ Public Class StepDetailPanel
     Private Sub BuildControls()
         ' Clearing first lets RebuildScaled call this again without the old children staying on
         ' the panel.
+        Dim oldControls(Me.Controls.Count - 1) As Control
+        Me.Controls.CopyTo(oldControls, 0)
         Me.Controls.Clear()
+        For Each oldCtrl As Control In oldControls : oldCtrl.Dispose() : Next
         Me.SuspendLayout()
 
         ' === Scroll container ===
@@ -970,11 +975,12 @@ Public Class StepDetailPanel
 
     ''' <summary>
     ''' An output is shown unless its setup button is "Not Used". Without setup, or if reading a
-    ''' setting throws, it stays shown. Shown outputs keep their fixed grid slots, while the group
-    ''' height depends only on how many are shown.
+    ''' setting throws, it stays shown. Shown outputs keep their fixed grid slots, and the group
+    ''' height covers the last row that holds a shown output.
     ''' </summary>
     Private Sub PlaceEventOutputs(ByVal y As Integer)
         Dim visibleCount As Integer = 0
+        Dim lastShown As Integer = 0
         For i As Integer = 0 To 7
             Dim show As Boolean = True
             Try
@@ -994,7 +1000,7 @@ Public Class StepDetailPanel
             End Try
             EventOutLabels(i).Visible = show
             EventOutCmboBx(i).Visible = show
-            If show Then visibleCount += 1
+            If show Then visibleCount += 1 : lastShown = i
         Next
 
         ' With every output marked "Not Used", the first two are forced visible so the group is
@@ -1007,9 +1013,9 @@ Public Class StepDetailPanel
             visibleCount = 2
         End If
 
-        ' Five visible outputs give 2 rows and a height of 35 + 52 + 10 = 97 (unscaled). One to
-        ' four outputs give 71.
-        Dim numRows As Integer = CInt(Math.Ceiling(visibleCount / 4.0))
+        ' Any shown output among 5 to 8 gives 2 rows and a height of 35 + 52 + 10 = 97 (unscaled).
+        ' Shown outputs only among 1 to 4 give 71.
+        Dim numRows As Integer = (lastShown \ 4) + 1
         Dim grpH As Integer = 35 + (numRows * 26) + 10
         EventOutGrpBx.Location = New Point(S(8), S(y))
         EventOutGrpBx.Size = New Size(S(640), S(grpH))
