@@ -42,9 +42,13 @@ Public Class ThemeMenuRenderer
         ' Use theme color instead of white
         Dim rect = New Drawing.Rectangle(Drawing.Point.Empty, e.Item.Size)
         Using pen As New Drawing.Pen(_colors.MenuSeparator)
-            ' Integer division picks the middle row: for an item 100 wide and 7 high, the line
-            ' runs from (0,3) to (100,3).
-            e.Graphics.DrawLine(pen, 0, rect.Height \ 2, rect.Width, rect.Height \ 2)
+            If e.Vertical Then
+                e.Graphics.DrawLine(pen, rect.Width \ 2, 0, rect.Width \ 2, rect.Height)
+            Else
+                ' Integer division picks the middle row: for an item 100 wide and 7 high, the line
+                ' runs from (0,3) to (100,3).
+                e.Graphics.DrawLine(pen, 0, rect.Height \ 2, rect.Width, rect.Height \ 2)
+            End If
         End Using
     End Sub
 
