@@ -1182,12 +1182,13 @@ Public NotInheritable Class ThemeManager
         Dim textColor = If(isSelected, colors.TextPrimary, colors.TextSecondary)
         ' Text is centred both ways in the tab rectangle, in TextPrimary when selected and
         ' TextSecondary otherwise.
-        Dim sf = New StringFormat()
-        sf.Alignment = StringAlignment.Center
-        sf.LineAlignment = StringAlignment.Center
+        Using sf = New StringFormat()
+            sf.Alignment = StringAlignment.Center
+            sf.LineAlignment = StringAlignment.Center
 
-        Using textBrush = New SolidBrush(textColor)
-            e.Graphics.DrawString(tabPage.Text, tabControl.Font, textBrush, tabRect, sf)
+            Using textBrush = New SolidBrush(textColor)
+                e.Graphics.DrawString(tabPage.Text, tabControl.Font, textBrush, tabRect, sf)
+            End Using
         End Using
     End Sub
 
