@@ -6,6 +6,8 @@ Public Class TimerPanelControl
     Public Shared MainFormInstance As MainForm
     Private _partTimer As PartTimer
     Private _setupInfo As SetupInfo
+    Private ReadOnly _partToolTip As New ToolTip()
+    Private ReadOnly _setupToolTip As New ToolTip()
 
     ' Event when pause/resume is clicked
     Public Event PauseClicked As EventHandler
@@ -43,8 +45,8 @@ Public Class TimerPanelControl
 
     ' Set tooltips for the main controls
     Private Sub UpdateTooltips()
-        ' A new ToolTip component is created on every call.
-        Dim toolTip1 As New ToolTip()
+        ' The same ToolTip component is reused on every call.
+        Dim toolTip1 As ToolTip = _partToolTip
 
         ' Set tooltips for all main controls to show job/part info
         toolTip1.SetToolTip(Me.pnlMain, "Part: " & _partTimer?.PartNumber)
@@ -153,7 +155,7 @@ Public Class TimerPanelControl
     End Sub
 
     ''' <summary>
-    ''' Attaches the monitor, setpoint and deviation text to pnlMain through a fresh ToolTip on each
+    ''' Attaches the monitor, setpoint and deviation text to pnlMain through the same ToolTip on each
     ''' refresh.
     ''' </summary>
     Private Sub DisplaySetupInfoParameters()
@@ -161,9 +163,14 @@ Public Class TimerPanelControl
             ' Create tooltip with setup info parameters
             Dim tooltipText As String = $"Monitor: {_setupInfo.MonitorLabel1}, Setpoint: {_setupInfo.MonitorTempSP}{_setupInfo.MonitorUnits}, Deviation: ±{_setupInfo.MonitorDev}{_setupInfo.MonitorUnits}"
 
-            Dim toolTip1 As New ToolTip()
+            Dim toolTip1 As ToolTip = _setupToolTip
             toolTip1.SetToolTip(Me.pnlMain, tooltipText)
         End If
+    End Sub
+
+    Private Sub TimerPanelControl_Disposed(sender As Object, e As EventArgs) Handles MyBase.Disposed
+        _partToolTip.Dispose()
+        _setupToolTip.Dispose()
     End Sub
 
     ' Button click handlers
