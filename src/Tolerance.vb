@@ -164,13 +164,14 @@ Public Class Tolerance
     ''' <summary>
     ''' If SaveParameters throws, the outer Catch skips saving and closing, so the form stays open.
     ''' Each file write has its own Try, so a failed setup-file write does not stop the data-log
-    ''' write, and the form closes either way.
+    ''' write; the form closes only if both writes succeed.
     ''' </summary>
     Private Sub ReturnBtn_Click(sender As Object, e As EventArgs) Handles ReturnBtn.Click
         Try
             SaveParameters()
 
             Dim folder As String, filePath As String
+            Dim saved As Boolean = True
             ' Both files go to ProcessView\Settings under the common application data folder,
             ' which is created on the first save.
             folder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
@@ -180,7 +181,10 @@ Public Class Tolerance
             End If
 
             Try
-                File1.SaveXML(filePath, SetupInfoTemp, GetType(SetupInfo))
+                If Not File1.SaveXML(filePath, SetupInfoTemp, GetType(SetupInfo)) Then
+                    saved = False
+                    MessageBox.Show("The settings could not be saved to " & filePath)
+                End If
             Catch ex As Exception
             End Try
 
@@ -191,14 +195,19 @@ Public Class Tolerance
                 filePath = Path.Combine(folder, FileName)
 
                 Try
-                    File1.SaveXML(filePath, DataLogSettingsTemp, GetType(DataLogSettings))
+                    If Not File1.SaveXML(filePath, DataLogSettingsTemp, GetType(DataLogSettings)) Then
+                        saved = False
+                        MessageBox.Show("The data-log settings could not be saved to " & filePath)
+                    End If
                 Catch
                 End Try
 
             Catch ex As Exception
 
             End Try
-            Me.Close()
+            If saved Then
+                Me.Close()
+            End If
 
         Catch ex As Exception
 
