@@ -881,7 +881,7 @@ Partial Public Class TrendComparisonForm
     ''' </summary>
     Private Sub DrawComparisonChart(viewer As WinChartViewer)
         Try
-            If _currentSessionIds.Count = 0 OrElse _currentParams.Count = 0 Then Return
+            If _currentSessionIds.Count = 0 OrElse _currentParams.Count = 0 OrElse Not _dataLoaded Then Return
 
             Dim dataRange As Double = _fullMaxX - _fullMinX
             ' The viewport fractions map onto the full extent. With a full range of 0..120
@@ -1322,6 +1322,7 @@ Partial Public Class TrendComparisonForm
     ''' </summary>
     Private Sub RebuildLegendPanel()
         pnlLegend.SuspendLayout()
+        Dim oldLegendControls As Control() = pnlLegend.Controls.Cast(Of Control)().ToArray()
         pnlLegend.Controls.Clear()
 
         For Each entry In _allSeriesEntries
@@ -1363,6 +1364,17 @@ Partial Public Class TrendComparisonForm
         Next
 
         pnlLegend.ResumeLayout(True)
+        ' Old entries may include the control whose click started this rebuild, so they are
+        ' disposed after the current event finishes.
+        BeginInvoke(New Action(Sub() DisposeLegendControls(oldLegendControls)))
+    End Sub
+
+    Private Sub DisposeLegendControls(oldControls As Control())
+        For Each old In oldControls
+            Dim oldFont As Font = If(TypeOf old Is Label, old.Font, Nothing)
+            old.Dispose()
+            If oldFont IsNot Nothing Then oldFont.Dispose()
+        Next
     End Sub
 
     ''' <summary>
@@ -1653,6 +1665,10 @@ Partial Public Class TrendComparisonForm
     Private Sub DrawGridView()
         ' Grid view draws each session as its own static image in a grid of at most two columns,
         ' all on the shared x range, with no legend, bands, deltas or annotations.
+        For Each oldPb In pnlGridView.Controls.OfType(Of PictureBox)().ToArray()
+            If oldPb.Image IsNot Nothing Then oldPb.Image.Dispose()
+            oldPb.Dispose()
+        Next
         pnlGridView.Controls.Clear()
 
         Dim sessionCount As Integer = _currentSessionIds.Count
@@ -1871,7 +1887,7 @@ Partial Public Class TrendComparisonForm
         Dim items As New List(Of String)
         For Each a In _annotations
             items.Add(String.Format("{{""x"":{0},""y"":{1},", a.XValue, a.YValue) &
-                      String.Format("""text"":""{0}"",""arrow"":{1}}}", a.Text.Replace("""", "\"""""), a.IsArrow.ToString().ToLower()))
+                      String.Format("""text"":""{0}"",""arrow"":{1}}}", a.Text.Replace("""", "\"""), a.IsArrow.ToString().ToLower()))
         Next
         Return "[" & String.Join(",", items) & "]"
     End Function
