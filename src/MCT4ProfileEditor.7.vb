@@ -280,9 +280,9 @@ Partial Public Class MCT4ProfileEditor
             ' the table headers.
             Dim xTable As Excel.ListObject = XlSheet.ListObjects.Add(Excel.XlListObjectSourceType.xlSrcRange, Xrange, , Excel.XlYesNoGuess.xlYes)
 
-            ' The comparison is exact and case-sensitive. Only a lower-case ".xlsx" takes the
-            ' first branch, and every other extension is saved with format 56.
-            If Path.GetExtension(FileNameExcel) = ".xlsx" Then
+            ' The comparison ignores letter case, so ".xlsx" and ".XLSX" take the first branch,
+            ' and every other extension is saved with format 56.
+            If String.Equals(Path.GetExtension(FileNameExcel), ".xlsx", StringComparison.OrdinalIgnoreCase) Then
                 XlBook.SaveAs(Filename:=FileNameExcel)
             Else
                 XlBook.SaveAs(Filename:=FileNameExcel, 56)

@@ -13,9 +13,12 @@ Partial Public Class ProfileEditor
     ''' Excel workbook, and saves it to the path chosen in the save dialog. The export table gets a
     ''' Step Number column, loses internal columns, moves soak and jump columns to the end, and
     ''' drops event-output and channel columns that are not in use. Any exception ends the export
-    ''' without a message.
+    ''' with a message.
     ''' </summary>
     Private Sub Button1_Click_5(sender As Object, e As EventArgs) Handles ExcelExportBtn.Click
+        Dim excelApp As Excel.Application = Nothing
+        Dim workbook As Excel.Workbook = Nothing
+        Dim worksheet As Excel.Worksheet = Nothing
         Try
             ' Every rename and removal below happens on this copy, so TempProfile keeps its
             ' original column names for the rest of the editor.
@@ -27,9 +30,9 @@ Partial Public Class ProfileEditor
             Dim FileName As String
             ' Opens a new Excel instance with one new workbook; everything is written to its first
             ' sheet.
-            Dim excelApp As Excel.Application = New Excel.ApplicationClass()
-            Dim workbook As Excel.Workbook = excelApp.Workbooks.Add()
-            Dim worksheet As Excel.Worksheet = workbook.Sheets(1)
+            excelApp = New Excel.ApplicationClass()
+            workbook = excelApp.Workbooks.Add()
+            worksheet = workbook.Sheets(1)
 
             ' ControlMain.ToggleN and SetupInfoTemp.PVnName are read after this call to decide
             ' which columns stay in the export.
@@ -68,9 +71,14 @@ Partial Public Class ProfileEditor
             ' The chosen extension later selects the save format.
             If result = DialogResult.OK Then
                 FileName = SaveFD.FileName
+            Else
+                ' A cancelled dialog discards the blank workbook and quits Excel without saving.
+                workbook.Close(False)
+                excelApp.Quit()
+                Exit Sub
             End If
             ' The title and sheet name come from the first row's ProfileName, so this line throws
-            ' on a table with no rows, and the empty Catch then ends the export.
+            ' on a table with no rows, and the Catch then reports it and ends the export.
             profName = dt.Rows(0)("ProfileName").ToString()
             ' Replaces each of \ / : * ? [ ] < > | with an underscore, so "Heat/Cool" becomes the
             ' sheet name "Profile_Heat_Cool".
@@ -203,6 +211,7 @@ Partial Public Class ProfileEditor
                 dt.Columns.Remove("WaitValue1")
                 dt.Columns.Remove("EndStep1")
                 dt.Columns.Remove("WaitAnlg1")
+                dt.Columns.Remove("WaitAnlgValue1")
             End If
 
             ' Channels 2 to 4 follow the same rename-or-drop rule, each keyed on its own PV name.
@@ -228,6 +237,7 @@ Partial Public Class ProfileEditor
                 dt.Columns.Remove("WaitValue2")
                 dt.Columns.Remove("EndStep2")
                 dt.Columns.Remove("WaitAnlg2")
+                dt.Columns.Remove("WaitAnlgValue2")
             End If
             If SetupInfoTemp.PV3Name <> "" Then
                 dt.Columns("GuarSoakDev3").ColumnName = SetupInfoTemp.PV3Name & " Garanteed Soak Deviation"
@@ -250,6 +260,7 @@ Partial Public Class ProfileEditor
                 dt.Columns.Remove("WaitValue3")
                 dt.Columns.Remove("EndStep3")
                 dt.Columns.Remove("WaitAnlg3")
+                dt.Columns.Remove("WaitAnlgValue3")
             End If
             If SetupInfoTemp.PV4Name <> "" Then
                 dt.Columns("GuarSoakDev4").ColumnName = SetupInfoTemp.PV4Name & " Garanteed Soak Deviation"
@@ -307,9 +318,9 @@ Partial Public Class ProfileEditor
             Dim profileTable As Excel.Range = worksheet.Range("A3:" & NewColumn & (dt.Rows.Count + 3).ToString())
             ' xlYes makes Excel treat row 3 as the table's header row.
             worksheet.ListObjects.Add(Excel.XlListObjectSourceType.xlSrcRange, profileTable, , Excel.XlYesNoGuess.xlYes)
-            ' Only an exact ".xlsx" extension saves in the default workbook format. Every other
-            ' extension, including .xls, saves as xlExcel8.
-            If System.IO.Path.GetExtension(FileName) = ".xlsx" Then
+            ' Only a ".xlsx" extension, in any letter case, saves in the default workbook format.
+            ' Every other extension, including .xls, saves as xlExcel8.
+            If String.Equals(System.IO.Path.GetExtension(FileName), ".xlsx", StringComparison.OrdinalIgnoreCase) Then
                 workbook.SaveAs(FileName)
             Else
                 workbook.SaveAs(FileName, Excel.XlFileFormat.xlExcel8)
@@ -317,14 +328,23 @@ Partial Public Class ProfileEditor
             ' The workbook is closed and Excel quits before the COM references are released.
             workbook.Close()
             excelApp.Quit()
-
-            ' Release COM objects
-            Marshal.ReleaseComObject(worksheet)
+        Catch ex As Exception
+            MessageBox.Show("Excel export failed: " & ex.Message)
+            Try
+                If workbook IsNot Nothing Then workbook.Close(False)
+                If excelApp IsNot Nothing Then excelApp.Quit()
+            Catch
+            End Try
+        Finally
+            ' Release COM objects, on every path, so the Excel process is not held open.
             ' References are released from the innermost object outward: worksheet, then workbook,
             ' then the application.
-            Marshal.ReleaseComObject(workbook)
-            Marshal.ReleaseComObject(excelApp)
-        Catch
+            Try
+                If worksheet IsNot Nothing Then Marshal.ReleaseComObject(worksheet)
+                If workbook IsNot Nothing Then Marshal.ReleaseComObject(workbook)
+                If excelApp IsNot Nothing Then Marshal.ReleaseComObject(excelApp)
+            Catch
+            End Try
         End Try
     End Sub
 
