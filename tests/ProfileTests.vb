@@ -252,7 +252,7 @@ Public Class ProfileTests
 
     ' The off-line Profile Editor (main menu): a profile of three steps exported to a file and to Excel, then imported
     ' back with each step's own values, the ramp step's setpoint box shown when it is picked; a minute of 75 is refused
-    ' and lands in no step.
+    ' and lands in no step, and the soak step's deviation does not show on the ramp step.
     <Fact>
     Public Sub OffLineProfileIsExportedToFileAndExcelAndImportedBack()
         InDialog(Of ProfileEditSelection)(Function(f)
@@ -278,9 +278,12 @@ Public Class ProfileTests
         Enter(editor, "MinTxBx", "75", "HourTxBx")
         Assert.Contains(Person.Said, Function(s) s.Contains("Not a valid minute value"))
         Enter(editor, "MinTxBx", "0", "HourTxBx")
+        Enter(editor, "GSDevTxBx1", "5", "HourTxBx")
         Click(editor, "InsertAfterBtn")
         type.SelectedItem = "End"
         steps.SelectedIndex = 0
+        ' The ramp step shows its own soak deviation, not the 5 of the soak step seen before.
+        Assert.Equal("0.00", Person.C(Of TextBox)(editor, "GSDevTxBx1").Text)
 
         Dim xml = IO.Path.Combine(Plant.Folder, "cure.xml")
         Dim sheet = IO.Path.Combine(Plant.Folder, "cure.xls")
