@@ -1169,7 +1169,7 @@ Public Class SetupEditExit
     ''' Calls ReadHoldingRegisters for one register at 1328 on the controller at NetworkAddr, then
     ''' UpdateOnce, and waits while IsBusy reports the transfer running. TimeoutCount limits the
     ''' number of polls, not the elapsed time. A register value of 30 gives degrees Fahrenheit; any
-    ''' other value gives degrees Celsius, including a stale value left after a timeout.
+    ''' other value gives degrees Celsius. After a timeout Units keeps its previous text.
     ''' </summary>
     Private Shared Sub ReadControllerUnits(ByVal setupInfoTemp As SetupInfo,
                                     ByVal controlMain As Main1,
@@ -1199,9 +1199,11 @@ Public Class SetupEditExit
         End If
 
         ' Update the Units based on the response from the controller
-        controlMain.Units = If(comPort.Register(0, 0) = 30,
-                         Chr(176) & "F",
-                         Chr(176) & "C")
+        If controlMain.CommError = False Then
+            controlMain.Units = If(comPort.Register(0, 0) = 30,
+                             Chr(176) & "F",
+                             Chr(176) & "C")
+        End If
     End Sub
 
     ''' <summary>

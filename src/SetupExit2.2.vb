@@ -449,9 +449,9 @@ Partial Public Class SetupExit2
                 ControlMain.SPBtn3.Visible = False
                 ControlMain.SPValue4.Visible = False
                 ControlMain.SPLbl4.Visible = False
-                ControlMain.SP1Value.Visible = False
-                ControlMain.SPLabel1.Visible = False
-                ControlMain.SPBtn1.Visible = False
+                ControlMain.SP4Value.Visible = False
+                ControlMain.SPLabel4.Visible = False
+                ControlMain.SPBtn4.Visible = False
                 ' The PID heat and cool readouts for all four loops are hidden here and are not
                 ' shown again anywhere in this method.
                 ControlMain.PIDHeatLbl1.Visible = False
@@ -669,9 +669,9 @@ Partial Public Class SetupExit2
                     SoftAlarms.AlarmGrpBx3.Visible = True
                 ElseIf SetupInfoTemp.ZoneButton3 = "YES" And SetupInfoTemp.ZoneButton1 = "NO" Then
                     ' When zone 3 is "YES" and zone 1 is exactly "NO", the same slot choice
-                    ' applies. In this case the "Zone 1" series and alarm group 1 are enabled
-                    ' instead of the zone 3 ones. If zone 1 holds any other text, this branch is
-                    ' not taken and zone 3 falls to the Else branch below.
+                    ' applies, and the "Zone 3" series and alarm group 3 are enabled. If zone 1
+                    ' holds any other text, this branch is not taken and zone 3 falls to the Else
+                    ' branch below.
                     If SetupInfoTemp.ZoneLoopComboBox3 = 0 Then
                         ControlMain.ZoneValue2.Visible = True
 
@@ -681,9 +681,9 @@ Partial Public Class SetupExit2
 
                         ControlMain.Zone3Lbl.Visible = True
                     End If
-                    ControlMain.ChartManager?.SetSeriesLegendVisible("Zone 1", True)
-                    ControlMain.ChartManager?.SetSeriesEnabled("Zone 1", True)
-                    SoftAlarms.AlarmGrpBx1.Visible = True
+                    ControlMain.ChartManager?.SetSeriesLegendVisible("Zone 3", True)
+                    ControlMain.ChartManager?.SetSeriesEnabled("Zone 3", True)
+                    SoftAlarms.AlarmGrpBx3.Visible = True
                 Else
                     ' The Else branch turns off every zone 3 and PID 3 series and legend entry.
                     ControlMain.ZoneValue3.Visible = False
@@ -967,20 +967,22 @@ Partial Public Class SetupExit2
 
 
             End If
-            ' The first value of request slot 0 is read back whether or not the poll timed out, so
-            ' after a timeout Units holds whatever that slot last contained.
-            ControlMain.Units = ComPort.Register(0, 0)
+            ' The first value of request slot 0 is read back only when no communication error is
+            ' set, so after a timeout Units keeps its previous text.
+            If ControlMain.CommError = False Then
+                ControlMain.Units = ComPort.Register(0, 0)
 
-            ' A raw value of exactly 30 selects the degree sign (character 176) followed by F.
-            ' Every other value, including a stale or zero reading, selects the degree sign
-            ' followed by C.
-            If ControlMain.Units = 30 Then
+                ' A raw value of exactly 30 selects the degree sign (character 176) followed by F.
+                ' Every other value, including a zero reading, selects the degree sign
+                ' followed by C.
+                If ControlMain.Units = 30 Then
 
-                ControlMain.Units = Chr(176) & "F"
-            Else
+                    ControlMain.Units = Chr(176) & "F"
+                Else
 
-                ControlMain.Units = Chr(176) & "C"
+                    ControlMain.Units = Chr(176) & "C"
 
+                End If
             End If
 
             ' RightAxis runs last so it sees the units text just set and the axis titles chosen

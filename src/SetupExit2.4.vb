@@ -449,9 +449,9 @@ Partial Public Class SetupExit2
         ControlMain.SPBtn3.Visible = False
         ControlMain.SPValue4.Visible = False
         ControlMain.SPLbl4.Visible = False
-        ControlMain.SP1Value.Visible = False
-        ControlMain.SPLabel1.Visible = False
-        ControlMain.SPBtn1.Visible = False
+        ControlMain.SP4Value.Visible = False
+        ControlMain.SPLabel4.Visible = False
+        ControlMain.SPBtn4.Visible = False
         ' Heat power readouts 1 to 3 return with their active loop; the cool power labels and
         ' values, and the fourth heat readout, stay hidden after this method.
         ControlMain.PIDHeatLbl1.Visible = False
@@ -627,9 +627,9 @@ Partial Public Class SetupExit2
                 ControlMain.ZoneValue3.Visible = True
                 ControlMain.Zone3Lbl.Visible = True
             End If
-            ControlMain.ChartManager?.SetSeriesLegendVisible("Zone 1", True)
-            ControlMain.ChartManager?.SetSeriesEnabled("Zone 1", True)
-            SoftAlarms.AlarmGrpBx1.Visible = True
+            ControlMain.ChartManager?.SetSeriesLegendVisible("Zone 3", True)
+            ControlMain.ChartManager?.SetSeriesEnabled("Zone 3", True)
+            SoftAlarms.AlarmGrpBx3.Visible = True
         Else
             ' With zone 3 off, its readout and all PID 3 series are hidden and removed from the
             ' legend.
