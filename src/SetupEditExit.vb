@@ -419,12 +419,12 @@ Public Class SetupEditExit
                             If pvNumberPropInfo IsNot Nothing Then
                                 pvNumberPropInfo.SetValue(setupInfoTemp, i + 1)
 
-                                ' ProfileUnitsN on Main1 is looked up as a property here. If no
-                                ' property by that name exists, only this copy is skipped.
-                                ' SaveLoopAndProfileUnits later reads the same name as a field.
-                                Dim profileUnitsPropInfo As Reflection.PropertyInfo = controlMain.GetType().GetProperty($"ProfileUnits{i + 1}", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic)
-                                If profileUnitsPropInfo IsNot Nothing Then
-                                    profileUnitsPropInfo.SetValue(controlMain, assignment.UnitLbl.Text)
+                                ' ProfileUnitsN on Main1 is looked up as a field here, as
+                                ' SaveLoopAndProfileUnits later reads it. If no field by that
+                                ' name exists, only this copy is skipped.
+                                Dim profileUnitsFieldInfo As Reflection.FieldInfo = controlMain.GetType().GetField($"ProfileUnits{i + 1}", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic)
+                                If profileUnitsFieldInfo IsNot Nothing Then
+                                    profileUnitsFieldInfo.SetValue(controlMain, assignment.UnitLbl.Text)
                                 End If
                             End If
                         End If
