@@ -262,6 +262,21 @@ Public Class CommsTests
             Assert.DoesNotContain(Sue.Said, Function(s) s.Contains("Already Exists") OrElse s.Contains("Communication Error"))
         End Using
     End Sub
+
+    ' Job: Add New WELVIMEX Online over a serial link: a network address typed on the keypad that is no whole number
+    ' (too many digits) is refused with the range message, and none is taken.
+    <Fact>
+    Public Sub AddOverSerialRefusesANetworkAddressThatIsNoWholeNumber()
+        Dim main = Started()
+        Person.Choose(main, "AddWELVIMEXMenuItem")
+        Dim setup = Person.Forms(Of Setup)("Setup")
+        Person.C(Of CheckBox)(setup, "ModbusRTUCkBx").Checked = True
+        Sue.Typed.Enqueue("99999999999")
+        Person.C(Of Button)(setup, "NetworkAddrBtn").PerformClick()
+        Assert.Contains(Sue.Said, Function(s) s.Contains("Network Address must be between 1 and 247"))
+        Assert.Equal("", Person.C(Of Label)(setup, "NetworkAddr").Text)
+        setup.Close()
+    End Sub
 End Class
 
 ' A later start with the controller files earlier Adds New WELVIMEX Online wrote (tests/data's for Oven A at 127.0.0.1,
