@@ -391,16 +391,19 @@ Public Class F4SetupExit
         Loop
         If ResVal < MainStartup.TimeoutCount Then ControlMain.CommError = False
         ' A raw value of 0 turns Units into the degree sign followed by "F". Any other value turns
-        ' it into the degree sign followed by "C". ProfileUnits1 set here lasts only when no later
+        ' it into the degree sign followed by "C". After a timeout the register is not read and
+        ' the units keep their previous text. ProfileUnits1 set here lasts only when no later
         ' zone branch runs: enabling zone 1, or zone 3 with loop type 0, replaces it with
         ' SetupInfoTemp.Unit1.
-        ControlMain.Units = ComPort.get_Register(0, 0)
-        If ControlMain.Units = 0 Then
-            ControlMain.Units = Chr(176) & "F"
-            ControlMain.ProfileUnits1 = Chr(176) & "F"
-        Else
-            ControlMain.Units = Chr(176) & "C"
-            ControlMain.ProfileUnits1 = Chr(176) & "C"
+        If ControlMain.CommError = False Then
+            ControlMain.Units = ComPort.get_Register(0, 0)
+            If ControlMain.Units = 0 Then
+                ControlMain.Units = Chr(176) & "F"
+                ControlMain.ProfileUnits1 = Chr(176) & "F"
+            Else
+                ControlMain.Units = Chr(176) & "C"
+                ControlMain.ProfileUnits1 = Chr(176) & "C"
+            End If
         End If
 
         ' The first of three identical divisor reads. Each reads one register whose address is

@@ -230,23 +230,25 @@ Public Class PMSetupExit
                 controlMain.CommError = False
             End If
 
-            ' Register 0 is read whether or not the wait ended in time. After a timeout it still
-            ' goes through the Select Case below.
-            controlMain.Units = comPort.Register(0, 0)
+            ' Register 0 is read only when the wait ended in time, so after a timeout the units
+            ' keep their previous text.
+            If controlMain.CommError = False Then
+                controlMain.Units = comPort.Register(0, 0)
 
-            ' Worked cases: a reading of 15 gives "°C" in both Units and ProfileUnits1. A reading
-            ' of 30, 0 or any other number gives "°F".
-            Select Case controlMain.Units
-                Case 30 'Units = F in decimal
-                    controlMain.Units = ChrW(176) & "F"
-                    controlMain.ProfileUnits1 = ChrW(176) & "F"
-                Case 15 'Units = C in decimal
-                    controlMain.Units = ChrW(176) & "C"
-                    controlMain.ProfileUnits1 = ChrW(176) & "C"
-                Case Else 'Default to F
-                    controlMain.Units = ChrW(176) & "F"
-                    controlMain.ProfileUnits1 = ChrW(176) & "F"
-            End Select
+                ' Worked cases: a reading of 15 gives "°C" in both Units and ProfileUnits1. A reading
+                ' of 30, 0 or any other number gives "°F".
+                Select Case controlMain.Units
+                    Case 30 'Units = F in decimal
+                        controlMain.Units = ChrW(176) & "F"
+                        controlMain.ProfileUnits1 = ChrW(176) & "F"
+                    Case 15 'Units = C in decimal
+                        controlMain.Units = ChrW(176) & "C"
+                        controlMain.ProfileUnits1 = ChrW(176) & "C"
+                    Case Else 'Default to F
+                        controlMain.Units = ChrW(176) & "F"
+                        controlMain.ProfileUnits1 = ChrW(176) & "F"
+                End Select
+            End If
         Catch ex As Exception
         End Try
     End Sub
