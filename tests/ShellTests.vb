@@ -103,6 +103,35 @@ Public Class ShellTests
         Next
     End Sub
 
+    ' Security > Edit Selected User's Permissions edits the user chosen in the list, also when a user made without a full
+    ' name (which the list leaves out) comes before it: the new password and role log that user in to its new menus.
+    <Fact>
+    Public Sub PermissionsEditedInSecurityGoToTheChosenUser()
+        Ready()
+        Sue.LogIn("sue", "Oven#2026")
+        Assert.True(Person.WaitFor(Function() LoggedIn() = "Current User: sue"))
+        Sue.AddUser("", "kim", "Kiln#2027", "Operator")
+        Sue.AddUser("Bob Operator", "bob", "Bake#2026", "Operator")
+        Choose(Main, "SecurityMenuItem")
+        Dim security = Forms(Of Security1)("Security1")
+        C(Of TabControl)(security, "SecureTab").SelectedTab = C(Of TabPage)(security, "EditUser")
+        Dim users = C(Of DataGridView)(security, "UsersDataGridView")
+        users.CurrentCell = users.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = "bob").Cells(1)
+        C(Of Button)(security, "ResetPWBtn").PerformClick()
+        Dim edit = Person.Open(Of ResetPW)()
+        Assert.Equal("Bob Operator", C(Of TextBox)(edit, "FullNameTxBx").Text)
+        C(Of TextBox)(edit, "PWTxBx").Text = "Tech#2027"
+        C(Of TextBox)(edit, "ConfirmPWTxBx").Text = "Tech#2027"
+        C(Of ComboBox)(edit, "RoleCmboBx").SelectedItem = "Technician"
+        C(Of Button)(edit, "SubmitBtn").PerformClick()
+        security.Close()
+        Choose(Main, "LogoutMenuItem")
+        Sue.LogIn("bob", "Tech#2027")
+        Assert.True(Person.WaitFor(Function() LoggedIn() = "Current User: bob"))
+        Assert.True(C(Of ToolStripMenuItem)(Main, "SecurityMenuItem").Enabled)
+        Choose(Main, "LogoutMenuItem")
+    End Sub
+
     ' A second controller is listed with its own tab, and so is each further one up to the seventh, the web pages' grid
     ' (/data) naming each too; Remove Selected takes them off the network again.
     <Fact>
