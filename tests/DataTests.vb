@@ -124,7 +124,7 @@ Public Class DataTests
 
     ' A log the program wrote, opened with Load Data, is signed (digital signatures on in Security): the Electronic
     ' Signature dialog checks the password, the signature is added to the log and kept as signed XML, which Verify
-    ' accepts, and refuses once the file is changed.
+    ' accepts, and refuses once the file is changed, as it refuses an XML file never signed.
     <Fact>
     Public Sub LogWrittenByTheProgramIsSignedAndVerifiedUntilChanged()
         Dim panel = Ready()
@@ -143,6 +143,10 @@ Public Class DataTests
             End Sub)
         Assert.Contains(File.ReadAllLines(log), Function(l) l.Contains("User: sue"))
         Dim signed = Path.Combine(Data, "Signed Data Log Files", Path.GetFileName(log.Replace("\", "/")).Replace(".csv", "_csv_signed.xml"))
+        Dim unsigned = Path.Combine(Data, "Signed Data Log Files", "Unsigned.xml") ' an XML file never signed
+        File.WriteAllText(unsigned, "<Data_Log><Row>151.0</Row></Data_Log>")
+        ChooseFile(Sub() C(Of Button)(window, "VerifyBtn").PerformClick(), unsigned)
+        Assert.Contains("Invalid signature", Sue.Said.Last())
         Dim said = Sue.Said.Count
         ChooseFile(Sub() C(Of Button)(window, "VerifyBtn").PerformClick(), signed)
         File.WriteAllText(signed, File.ReadAllText(signed).Replace("151.0", "155.0"))
