@@ -294,6 +294,12 @@ Public Class ChartTests
                 Assert.True(chart.getLayerCount() >= 2)
                 ChooseFile(Sub() C(Of Button)(f, "btnExportPNG").PerformClick(), png)
                 ChooseFile(Sub() C(Of Button)(f, "btnExportPDF").PerformClick(), pdf)
+                ' DataLog Sessions shown, so the drawn trends leave the list, then a legend entry clicked: no error.
+                C(Of ComboBox)(f, "cboSessionType").SelectedIndex = 1
+                Dim said = Sue.Said.Count
+                Dim entry = C(Of FlowLayoutPanel)(f, "pnlLegend").Controls.OfType(Of Label)().First()
+                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(entry, {EventArgs.Empty})
+                Assert.Empty(Sue.Said.Skip(said))
                 f.Close()
             End Sub)
         Assert.True(File.Exists(png), String.Join("|", Sue.Said))
