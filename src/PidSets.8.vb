@@ -242,8 +242,8 @@ Partial Public Class PidSets
 
     ''' <summary>
     ''' Handles the output A dead band at fixed index and register offset 5. The entry is rounded to
-    ''' a Short as in the PB handler. Here the scaling by F4Divisor1 happens before the range check,
-    ''' so the 0-30000 limit applies to the scaled value.
+    ''' a Short as in the PB handler. As there, the 0-30000 check applies before scaling by
+    ''' F4Divisor1.
     ''' </summary>
     Private Sub DB1ATxBx_Validating(sender As Object, e As CancelEventArgs) Handles DB1ATxBx.Validating
         Dim ChangedValue As Short
@@ -261,13 +261,10 @@ Partial Public Class PidSets
 
         If Decimal.TryParse(DB1ATxBx.Text, ChangedValueD) Then
             ChangedValue = Convert.ToInt16(Math.Max(Math.Min(ChangedValueD, 32767D), -32768D))
-            ' A scaled value outside 0-30000 is held to 30001 or -1 on this assignment, so the
-            ' range check rejects it.
-            ChangedValue = Math.Max(Math.Min(ChangedValue * ControlMain.F4Divisor1, 30001), -1)
-            ' Because the check follows scaling, whether an entry passes depends on F4Divisor1.
-            ' With a divisor of 10, an entry of 2500 gives 25000 and passes, while 3001 gives
-            ' 30010 and is rejected.
-            If (ChangedValue >= 0) And (ChangedValue < 30001) Then
+            ' The check applies to the unscaled entry, and the product with F4Divisor1 must still
+            ' fit a Short.
+            If (ChangedValue >= 0) And (ChangedValue < 30001) And CDec(ChangedValue) * ControlMain.F4Divisor1 <= Short.MaxValue Then
+                ChangedValue = ChangedValue * ControlMain.F4Divisor1
                 Select Case PidSetCmBx1.SelectedIndex
                     Case 0
                         OldValue = ControlMain.PidSet1A1(UnitOffset)
@@ -576,7 +573,7 @@ Partial Public Class PidSets
     End Sub
 
     ''' <summary>
-    ''' Handles the output B dead band at index and register offset 5. Unlike DB1ATxBx_Validating,
+    ''' Handles the output B dead band at index and register offset 5. As in DB1ATxBx_Validating,
     ''' the 0-30000 check here applies to the unscaled entry, and F4Divisor1 is applied afterwards,
     ''' as in the PB handlers.
     ''' </summary>
@@ -596,8 +593,7 @@ Partial Public Class PidSets
 
         If Decimal.TryParse(DB1BTxBx.Text, ChangedValueD) Then
             ChangedValue = Convert.ToInt16(Math.Max(Math.Min(ChangedValueD, 32767D), -32768D))
-            ' The same typed entry can therefore pass here and fail in the output A dead band
-            ' handler, or the reverse, depending on F4Divisor1.
+            ' The check applies to the typed entry, as in the output A dead band handler.
             If (ChangedValue >= 0) And (ChangedValue < 30001) And CDec(ChangedValue) * ControlMain.F4Divisor1 <= Short.MaxValue Then
                 ' The product fits a Short, since the check above requires it.
                 ChangedValue = ChangedValue * ControlMain.F4Divisor1
