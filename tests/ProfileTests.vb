@@ -99,6 +99,19 @@ Public Class ProfileTests
         turn.Start()
     End Sub
 
+    ' The text typed into the next input box of this title, then OK pressed.
+    Private Sub InputBoxTakes(title As String, text As String)
+        Dim turn As New Timer With {.Interval = 100}
+        AddHandler turn.Tick, Sub()
+                                  Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Text = title AndAlso x.Visible)
+                                  If f Is Nothing Then Return
+                                  turn.Dispose()
+                                  f.Controls.OfType(Of TextBox)().Single().Text = text
+                                  f.DialogResult = DialogResult.OK
+                              End Sub
+        turn.Start()
+    End Sub
+
     Private Shared Function Rows(grid As DataGridView) As String
         Return String.Join(" ; ", grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells("StepTypeColumn").Value} {r.Cells("DurationColumn").Value}"))
     End Function
@@ -181,8 +194,9 @@ Public Class ProfileTests
         Click(editor, "ReturnBtn")
     End Sub
 
-    ' The WELVIMEX panel's Profiles menu: the controller's 40 slots listed, a profile file imported, a step inserted and
-    ' edited, undone and redone, its chart drawn, sent to the first empty slot, read back from it and deleted.
+    ' The WELVIMEX panel's Profiles menu: the controller's 40 slots listed, a profile file imported (again after a
+    ' password locked it, editable), a step inserted and edited, undone and redone, its chart drawn, sent to the first
+    ' empty slot, read back from it and deleted.
     <Fact>
     Public Sub PanelProfileEditorImportsEditsSendsReadsAndDeletes()
         Dim file = IO.Path.Combine(AppContext.BaseDirectory, "data", "Cure.xml")
@@ -197,6 +211,12 @@ Public Class ProfileTests
                 Click(f, "ImportProfileBtn")
                 seen.Add(Rows(grid))
                 seen.Add(CStr(Person.C(Of ChartDirector.WinChartViewer)(f, "ChartViewer").Chart IsNot Nothing))
+                ' Locked by a password, then the file imported again: its steps can be edited.
+                InputBoxTakes("Password", "pw")
+                Click(f, "PasswordProtectBtn")
+                FileDialogTakes(file)
+                Click(f, "ImportProfileBtn")
+                seen.Add(CStr(Person.C(Of Button)(f, "InsertAfterBtn").Enabled))
 
                 grid.CurrentCell = grid.Rows(1).Cells("StepTypeColumn")
                 Click(f, "InsertAfterBtn")
@@ -243,7 +263,7 @@ Public Class ProfileTests
         Dim imported = "Ramp Time 2:30:00 ; Soak 1:00:00 ; End 0:00:00"
         Dim edited = "Ramp Time 2:30:00 ; Soak 1:00:00 ; Soak 2:00:00 ; End 0:00:00"
         Dim inserted = "Ramp Time 2:30:00 ; Soak 1:00:00 ; Soak 0:00:00 ; End 0:00:00"
-        Assert.Equal({"1: (empty)", imported, "True", edited, inserted, imported, inserted, edited, "1:Cure", "5", edited, "1: (empty)"}, seen.ToArray())
+        Assert.Equal({"1: (empty)", imported, "True", "True", edited, inserted, imported, inserted, edited, "1:Cure", "5", edited, "1: (empty)"}, seen.ToArray())
     End Sub
 
     Private Shared Function All(c As Control) As IEnumerable(Of Control)
