@@ -602,16 +602,16 @@ Partial Public Class ProfileEditor
                             ' Deviations are shown with two decimals; a DBNull cell is skipped.
                             Dim row = TempProfile.Rows(P)
                             If Not row.IsNull("GuarSoakDev1") Then
-                                GSDevTxBx1.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev1")), 2).ToString
+                                GSDevTxBx1.Text = FormatNumber(CDbl(row.Item("GuarSoakDev1")), 2).ToString
                             End If
                             If Not row.IsNull("GuarSoakDev2") Then
-                                GSDevTxBx2.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev2")), 2).ToString
+                                GSDevTxBx2.Text = FormatNumber(CDbl(row.Item("GuarSoakDev2")), 2).ToString
                             End If
                             If Not row.IsNull("GuarSoakDev3") Then
-                                GSDevTxBx3.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev3")), 2).ToString
+                                GSDevTxBx3.Text = FormatNumber(CDbl(row.Item("GuarSoakDev3")), 2).ToString
                             End If
                             If Not row.IsNull("GuarSoakDev4") Then
-                                GSDevTxBx4.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev4")), 2).ToString
+                                GSDevTxBx4.Text = FormatNumber(CDbl(row.Item("GuarSoakDev4")), 2).ToString
                             End If
 
                             ' Ramp Time reads its duration from Hours, Minutes and Seconds as raw

@@ -30,9 +30,10 @@ Public Class ResetPW
                     ' grid's selection must still point at the edited user. Only Password, Role
                     ' and Pin are overwritten, each stored as the string form of its encrypted
                     ' value.
-                    Security1.GetUserRow(Security1.UsersDataGridView.CurrentCell.RowIndex).Item("Password") = User.Encrypt(PWTxBx.Text).ToString()
-                    Security1.GetUserRow(Security1.UsersDataGridView.CurrentCell.RowIndex).Item("Role") = User.Encrypt(CStr(RoleCmboBx.SelectedItem)).ToString()
-                    Security1.GetUserRow(Security1.UsersDataGridView.CurrentCell.RowIndex).Item("Pin") = User.Encrypt(PinTxBx.Text).ToString()
+                    Dim userRow As DataRow = Security1.GetUserRow(Security1.UsersDataGridView.CurrentCell.RowIndex)
+                    userRow.Item("Password") = User.Encrypt(PWTxBx.Text).ToString()
+                    userRow.Item("Role") = User.Encrypt(CStr(RoleCmboBx.SelectedItem)).ToString()
+                    userRow.Item("Pin") = User.Encrypt(PinTxBx.Text).ToString()
 
                     ' The schema and the data go to separate files, which are presumably read back
                     ' as a pair. If either write throws, the table rows have already changed in

@@ -168,7 +168,7 @@ Partial Public Class Setup
 
             ' For SP2, loop 1 blocks the slot if its text says it is cascade- or control-connected to
             ' SP2. Rows 3 and 4 are tested for control-loop links as before.
-            If SPLbl1.Text.Contains("Cascade Loop is connected" & vbCrLf & "to SP2") = False And SPLbl1.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And Not CheckedCkBx Then
+            If SPLbl1.Text.Contains("Loop is connected" & vbCrLf & "to SP2") = False And SPLbl3.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And SPLbl4.Text.Contains("Control Loop is connected" & vbCrLf & "to SP2") = False And Not CheckedCkBx Then
 
                 If LPBtn2.Text = "YES" And PVInputLbl2.Text <> "None" Then
 
