@@ -9,7 +9,7 @@ Partial Public Class Tune
     ''' handlers below follow the same sequence with other addresses, labels and audit text.
     ''' </summary>
     Private Sub CoolPBBtn4_Click(sender As System.Object, e As System.EventArgs) Handles CoolPBBtn4.Click
-        ' Any exception in the sequence ends the handler without a message. Steps already done,
+        ' Any exception in the sequence ends the handler and shows its message. Steps already done,
         ' such as a completed write or an updated label, stay as they are.
         Try
             If IsLoaded Then
@@ -37,22 +37,20 @@ Partial Public Class Tune
                     ComPort.Float(0, 0) = value
                     ComPort.UpdateOnce(0)
                     Dim count As Integer = 0
-                    ' The loop ends on the first pass where the control is no longer busy, the
-                    ' counter reaches TimeoutCount, or CommError is nonzero. Passes follow each
-                    ' other with no wait in between.
-                    While ComPort.IsBusy(0) And count < MainStartup.TimeoutCount And ControlMain.CommError = 0
+                    ' The loop ends on the first pass where the control is no longer busy or the
+                    ' counter reaches TimeoutCount, whatever CommError held before the write.
+                    ' Passes follow each other with no wait in between.
+                    While ComPort.IsBusy(0) And count < MainStartup.TimeoutCount
                         count = count + 1
                         ' For example, if TimeoutCount were 500 and the control stayed busy, pass
-                        ' 500 warns the operator and sets CommError, which also ends the loop.
+                        ' 500 warns the operator and sets CommError, and the count ends the loop.
                         If count = MainStartup.TimeoutCount Then
                             MessageBox.Show("231-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                             ControlMain.CommError = True
                         End If
                     End While
                     ' A reply seen at pass 37 leaves count at 37, below the limit, so the flag is
-                    ' cleared. After a timeout, count equals the limit and the flag stays set. If
-                    ' CommError was already set on entry, the loop is skipped, count stays 0, and
-                    ' this line clears it.
+                    ' cleared. After a timeout, count equals the limit and the flag stays set.
                     If count < MainStartup.TimeoutCount Then ControlMain.CommError = False
                     ' A GetResult of 0 counts as success. Only then is the same register pair read
                     ' back, so the label reflects what the controller holds rather than what was
@@ -65,7 +63,7 @@ Partial Public Class Tune
                         Dim count1 As Integer = 0
                         ' Same polling and timeout rule as the write, with its own counter and
                         ' message number.
-                        While ComPort.IsBusy(0) And count1 < MainStartup.TimeoutCount And ControlMain.CommError = 0
+                        While ComPort.IsBusy(0) And count1 < MainStartup.TimeoutCount
                             count1 = count1 + 1
                             If count1 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("232-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -94,6 +92,7 @@ Partial Public Class Tune
 
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -127,6 +126,9 @@ Partial Public Class Tune
                         Else
                             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.IntAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         End If
+                    Else
+                        MessageBox.Show("Tune INT Load Error")
+                        Exit Sub
                     End If
 
                     ' The float and UpdateOnce act on whichever request index 0 was configured
@@ -134,7 +136,7 @@ Partial Public Class Tune
                     ComPort.Float(0, 0) = value
                     ComPort.UpdateOnce(0)
                     Dim count As Integer = 0
-                    While ComPort.IsBusy(0) And count < MainStartup.TimeoutCount And ControlMain.CommError = 0
+                    While ComPort.IsBusy(0) And count < MainStartup.TimeoutCount
                         count = count + 1
                         If count = MainStartup.TimeoutCount Then
                             MessageBox.Show("233-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -156,7 +158,7 @@ Partial Public Class Tune
                         End If
                         ComPort.UpdateOnce(0)
                         Dim count1 As Integer = 0
-                        While ComPort.IsBusy(0) And count1 < MainStartup.TimeoutCount And ControlMain.CommError = 0
+                        While ComPort.IsBusy(0) And count1 < MainStartup.TimeoutCount
                             count1 = count1 + 1
                             If count1 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("234-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -178,6 +180,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -201,7 +204,7 @@ Partial Public Class Tune
                     ComPort.Float(0, 0) = value
                     ComPort.UpdateOnce(0)
                     Dim count As Integer = 0
-                    While ComPort.IsBusy(0) And count < MainStartup.TimeoutCount And ControlMain.CommError = 0
+                    While ComPort.IsBusy(0) And count < MainStartup.TimeoutCount
                         count = count + 1
                         If count = MainStartup.TimeoutCount Then
                             MessageBox.Show("235-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -214,7 +217,7 @@ Partial Public Class Tune
                         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.IntAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         Dim count1 As Integer = 0
-                        While ComPort.IsBusy(0) And count1 < MainStartup.TimeoutCount And ControlMain.CommError = 0
+                        While ComPort.IsBusy(0) And count1 < MainStartup.TimeoutCount
                             count1 = count1 + 1
                             If count1 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("236-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -235,6 +238,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -258,7 +262,7 @@ Partial Public Class Tune
                     ComPort.Float(0, 0) = value
                     ComPort.UpdateOnce(0)
                     Dim count As Integer = 0
-                    While ComPort.IsBusy(0) And count < MainStartup.TimeoutCount And ControlMain.CommError = 0
+                    While ComPort.IsBusy(0) And count < MainStartup.TimeoutCount
                         count = count + 1
                         If count = MainStartup.TimeoutCount Then
                             MessageBox.Show("237-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -271,7 +275,7 @@ Partial Public Class Tune
                         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.IntAddr3, 2, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         Dim count1 As Integer = 0
-                        While ComPort.IsBusy(0) And count1 < MainStartup.TimeoutCount And ControlMain.CommError = 0
+                        While ComPort.IsBusy(0) And count1 < MainStartup.TimeoutCount
                             count1 = count1 + 1
                             If count1 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("238-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -292,6 +296,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -315,7 +320,7 @@ Partial Public Class Tune
                     ComPort.Float(0, 0) = value
                     ComPort.UpdateOnce(0)
                     Dim count As Integer = 0
-                    While ComPort.IsBusy(0) And count < MainStartup.TimeoutCount And ControlMain.CommError = 0
+                    While ComPort.IsBusy(0) And count < MainStartup.TimeoutCount
                         count = count + 1
                         If count = MainStartup.TimeoutCount Then
                             MessageBox.Show("239-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -329,7 +334,7 @@ Partial Public Class Tune
                         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.IntAddr4, 2, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         Dim count1 As Integer = 0
-                        While ComPort.IsBusy(0) And count1 < MainStartup.TimeoutCount And ControlMain.CommError = 0
+                        While ComPort.IsBusy(0) And count1 < MainStartup.TimeoutCount
                             count1 = count1 + 1
                             If count1 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("240-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -352,6 +357,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
