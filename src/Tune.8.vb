@@ -30,7 +30,8 @@ Partial Public Class Tune
                     ' Channel number 0 selects the outer-loop address. Above 9, ZoneLoopComboBox1
                     ' chooses between loop addresses, and a value of 0 maps to the Addr2 set. In
                     ' every case RuiOffset is added to the base address; for example, a base of
-                    ' 100 with an offset of 50 targets register 150.
+                    ' 100 with an offset of 50 targets register 150. Channels 1 to 9 have no
+                    ' address here, so nothing is sent and the load error is shown.
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
                         ' A count of 2 registers carries one 32-bit Single, since each Modbus
                         ' holding register is 16 bits.
@@ -42,6 +43,9 @@ Partial Public Class Tune
                             Else
                                 comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HeatPBAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
                             End If
+                        Else
+                            MessageBox.Show("Outer Heat PB 1 Load Error")
+                            Exit Sub
                         End If
                     End If
 
@@ -53,10 +57,9 @@ Partial Public Class Tune
                     ComPort.UpdateOnce(0)
                     Dim Count As Integer = 0
                     ' The limit counts loop passes, not elapsed time, because IsBusy is polled
-                    ' with no wait between checks. The loop ends when the port is idle, when
-                    ' TimeoutCount is reached, or when CommError is already set. If CommError was
-                    ' set before the loop, the loop runs zero times.
-                    Do While ComPort.IsBusy(0) And Count < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    ' with no wait between checks. The loop ends when the port is idle or when
+                    ' TimeoutCount is reached, whatever CommError held before the write.
+                    Do While ComPort.IsBusy(0) And Count < MainStartup.TimeoutCount
                         Count += 1
                         ' Fires once on the last pass. The number in the message tells which
                         ' handler and which step timed out.
@@ -65,9 +68,7 @@ Partial Public Class Tune
                             ControlMain.CommError = True
                         End If
                     Loop
-                    ' Any exit before the limit clears the shared error flag. This includes the
-                    ' zero-pass case where CommError was already True, so the next transaction
-                    ' gets a fresh attempt.
+                    ' Any exit before the limit clears the shared error flag.
                     If Count < MainStartup.TimeoutCount Then ControlMain.CommError = False
 
                     ' Zero is treated as success. Any other result skips the read-back and shows
@@ -94,7 +95,7 @@ Partial Public Class Tune
                         Dim Count11 As Integer = 0
                         ' Same iteration-limited wait as for the write, with its own message
                         ' number.
-                        Do While ComPort.IsBusy(0) And Count11 < MainStartup.TimeoutCount And Not ControlMain.CommError
+                        Do While ComPort.IsBusy(0) And Count11 < MainStartup.TimeoutCount
                             Count11 += 1
                             If Count11 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("275-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -127,6 +128,7 @@ Partial Public Class Tune
             End If
 
         Catch ex As Exception
+            MessageBox.Show("Outer Heat PB 1 Error: " & ex.Message)
         End Try
     End Sub
 
@@ -159,6 +161,9 @@ Partial Public Class Tune
                             Else
                                 comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CoolPBAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
                             End If
+                        Else
+                            MessageBox.Show("Outer Cool PB Load Error")
+                            Exit Sub
                         End If
                     End If
                     ' The buffer must be loaded before UpdateOnce, or the previous contents of
@@ -166,9 +171,8 @@ Partial Public Class Tune
                     ComPort.Float(0, 0) = TempInt
                     ComPort.UpdateOnce(0)
                     Dim Count As Integer = 0
-                    ' The wait ends on idle, on reaching TimeoutCount, or on an existing
-                    ' CommError.
-                    Do While ComPort.IsBusy(0) And Count < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    ' The wait ends on idle or on reaching TimeoutCount.
+                    Do While ComPort.IsBusy(0) And Count < MainStartup.TimeoutCount
                         Count += 1
                         If Count = MainStartup.TimeoutCount Then
                             MessageBox.Show("276-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -196,7 +200,7 @@ Partial Public Class Tune
                         End If
                         ComPort.UpdateOnce(0)
                         Dim Count11 As Integer = 0
-                        Do While ComPort.IsBusy(0) And Count11 < MainStartup.TimeoutCount And Not ControlMain.CommError
+                        Do While ComPort.IsBusy(0) And Count11 < MainStartup.TimeoutCount
                             Count11 += 1
                             If Count11 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("277-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -221,6 +225,7 @@ Partial Public Class Tune
             End If
 
         Catch ex As Exception
+            MessageBox.Show("Outer Cool PB Error: " & ex.Message)
         End Try
     End Sub
 
@@ -252,6 +257,9 @@ Partial Public Class Tune
                             Else
                                 comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.IntAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
                             End If
+                        Else
+                            MessageBox.Show("Tune Outer Heat Int 1 Load Error")
+                            Exit Sub
                         End If
                     End If
                     ' Loaded into slot 0 after the write request is configured and before it is
@@ -261,7 +269,7 @@ Partial Public Class Tune
                     Dim Count As Integer = 0
                     ' Polls without delay, so TimeoutCount limits passes rather than time.
                     ' Reaching the limit shows message 278 and sets CommError.
-                    Do While ComPort.IsBusy(0) And Count < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    Do While ComPort.IsBusy(0) And Count < MainStartup.TimeoutCount
                         Count += 1
                         If Count = MainStartup.TimeoutCount Then
                             MessageBox.Show("278-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -289,7 +297,7 @@ Partial Public Class Tune
                         ' carries the controller's value.
                         ComPort.UpdateOnce(0)
                         Dim Count11 As Integer = 0
-                        Do While ComPort.IsBusy(0) And Count11 < MainStartup.TimeoutCount And Not ControlMain.CommError
+                        Do While ComPort.IsBusy(0) And Count11 < MainStartup.TimeoutCount
                             Count11 += 1
                             If Count11 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("279-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -315,6 +323,7 @@ Partial Public Class Tune
             End If
 
         Catch ex As Exception
+            MessageBox.Show("Tune Outer Heat Int 1 Error: " & ex.Message)
         End Try
 
     End Sub
@@ -348,6 +357,9 @@ Partial Public Class Tune
                             Else
                                 comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.DerAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
                             End If
+                        Else
+                            MessageBox.Show("Outer Heat DER 1 Load Error")
+                            Exit Sub
                         End If
                     End If
                     ' Written into the request buffer between configuring the request and sending
@@ -355,9 +367,9 @@ Partial Public Class Tune
                     ComPort.Float(0, 0) = TempInt
                     ComPort.UpdateOnce(0)
                     Dim Count As Integer = 0
-                    ' Ends on idle, on the iteration limit, or on an already set CommError. Only
-                    ' reaching the limit shows message 280.
-                    Do While ComPort.IsBusy(0) And Count < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    ' Ends on idle or on the iteration limit. Only reaching the limit shows
+                    ' message 280.
+                    Do While ComPort.IsBusy(0) And Count < MainStartup.TimeoutCount
                         Count += 1
                         If Count = MainStartup.TimeoutCount Then
                             MessageBox.Show("280-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -385,7 +397,7 @@ Partial Public Class Tune
                         ' Reuses slot 0 for the read, replacing the write request just completed.
                         ComPort.UpdateOnce(0)
                         Dim Count11 As Integer = 0
-                        Do While ComPort.IsBusy(0) And Count11 < MainStartup.TimeoutCount And Not ControlMain.CommError
+                        Do While ComPort.IsBusy(0) And Count11 < MainStartup.TimeoutCount
                             Count11 += 1
                             If Count11 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("281-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -414,6 +426,7 @@ Partial Public Class Tune
             End If
 
         Catch ex As Exception
+            MessageBox.Show("Outer Heat DER 1 Error: " & ex.Message)
         End Try
     End Sub
 
