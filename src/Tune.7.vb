@@ -4,8 +4,8 @@ Partial Public Class Tune
     ''' <summary>
     ''' Reads a number from the keypad dialog and writes it as a float to loop 4's autotune setpoint
     ''' registers. If the write succeeds, it reads the same registers back, shows the value in
-    ''' AutoTuneLbl4 and logs the change. Any exception is caught and discarded, and the label keeps
-    ''' its old text.
+    ''' AutoTuneLbl4 and logs the change. Any exception is caught and shown in a message, and the
+    ''' label keeps its old text.
     ''' </summary>
     Private Sub AutoSPBtn4_Click(sender As System.Object, e As System.EventArgs) Handles AutoSPBtn4.Click
         Try
@@ -34,18 +34,16 @@ Partial Public Class Tune
                     ComPort.UpdateOnce(0)
                     Dim z As Integer = 0
                     ' The loop is a busy-wait counted in passes, not in time. It stops when the
-                    ' port is idle, when CommError is already set, or after TimeoutCount passes.
-                    ' On the last pass it shows the numbered error and sets CommError, so the
-                    ' waits that follow are skipped.
-                    Do While ComPort.IsBusy(0) = True And z < MainStartup.TimeoutCount And ControlMain.CommError = False
+                    ' port is idle or after TimeoutCount passes, whatever CommError held before.
+                    ' On the last pass it shows the numbered error and sets CommError.
+                    Do While ComPort.IsBusy(0) = True And z < MainStartup.TimeoutCount
                         z = z + 1
                         If z = MainStartup.TimeoutCount Then
                             MessageBox.Show("264-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                             ControlMain.CommError = True
                         End If
                     Loop
-                    ' Any exit before the limit clears CommError. That includes entering the loop
-                    ' with CommError already True, where z stays 0 and the flag is reset.
+                    ' Any exit before the limit clears CommError.
                     If z < MainStartup.TimeoutCount Then
                         ControlMain.CommError = False
                     End If
@@ -61,7 +59,7 @@ Partial Public Class Tune
                         ComPort.UpdateOnce(0)
                         Dim x As Integer = 0
                         ' The same bounded wait as for the write, with its own error number.
-                        Do While ComPort.IsBusy(0) = True And x < MainStartup.TimeoutCount And ControlMain.CommError = False
+                        Do While ComPort.IsBusy(0) = True And x < MainStartup.TimeoutCount
                             x = x + 1
                             If x = MainStartup.TimeoutCount Then
                                 MessageBox.Show("265-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -86,7 +84,7 @@ Partial Public Class Tune
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -121,7 +119,7 @@ Partial Public Class Tune
                 Dim D As Integer = 0
                 ' The same bounded wait described for the setpoint write. Its error number, 266,
                 ' identifies this handler.
-                Do While ComPort.IsBusy(0) = True And D < MainStartup.TimeoutCount And ControlMain.CommError = False
+                Do While ComPort.IsBusy(0) = True And D < MainStartup.TimeoutCount
                     D = D + 1
                     If D = MainStartup.TimeoutCount Then
                         MessageBox.Show("266-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -138,7 +136,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -162,7 +160,7 @@ Partial Public Class Tune
 
                 ComPort.UpdateOnce(0)
                 Dim D As Integer = 0
-                Do While ComPort.IsBusy(0) = True And D < MainStartup.TimeoutCount And ControlMain.CommError = False
+                Do While ComPort.IsBusy(0) = True And D < MainStartup.TimeoutCount
                     D = D + 1
                     If D = MainStartup.TimeoutCount Then
                         MessageBox.Show("267-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -177,7 +175,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -202,7 +200,7 @@ Partial Public Class Tune
 
                 ComPort.UpdateOnce(0)
                 Dim D As Integer = 0
-                Do While ComPort.IsBusy(0) = True And D < MainStartup.TimeoutCount And ControlMain.CommError = False
+                Do While ComPort.IsBusy(0) = True And D < MainStartup.TimeoutCount
                     D = D + 1
                     If D = MainStartup.TimeoutCount Then
                         MessageBox.Show("268-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -217,7 +215,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -242,7 +240,7 @@ Partial Public Class Tune
 
                 ComPort.UpdateOnce(0)
                 Dim D As Integer = 0
-                Do While ComPort.IsBusy(0) = True And D < MainStartup.TimeoutCount And ControlMain.CommError = False
+                Do While ComPort.IsBusy(0) = True And D < MainStartup.TimeoutCount
                     D = D + 1
                     If D = MainStartup.TimeoutCount Then
                         MessageBox.Show("269-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -257,7 +255,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -282,8 +280,8 @@ Partial Public Class Tune
                     If AutoCmboBx1.SelectedIndex = 2 Then
                         value = 69
                     End If
-                    ' An inner Catch discards errors from the Modbus calls. The outer Catch only
-                    ' sees failures raised before this point, such as in SelectForm.Used.
+                    ' An inner Catch shows errors from the Modbus calls in a message. The outer Catch
+                    ' only sees failures raised before this point, such as in SelectForm.Used.
                     Try
 
                         ' RuiOffset is added for loop 1, as in StartBtn1_Click_1.
@@ -294,7 +292,7 @@ Partial Public Class Tune
                         Dim A As Integer = 0
                         ' The bounded wait again. Its error number, 270, identifies loop 1's
                         ' aggressiveness write.
-                        Do While ComPort.IsBusy(0) = True And A < MainStartup.TimeoutCount And ControlMain.CommError = False
+                        Do While ComPort.IsBusy(0) = True And A < MainStartup.TimeoutCount
                             A = A + 1
                             If A = MainStartup.TimeoutCount Then
                                 MessageBox.Show("270-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -309,8 +307,8 @@ Partial Public Class Tune
                         If ComPort.GetResult(0) <> 0 Then
                             MessageBox.Show("AutoTune Aggressiveness Error")
                         End If
-                    Catch
-
+                    Catch ex As Exception
+                        MessageBox.Show(ex.Message)
                     End Try
                 End If
             End If
@@ -346,7 +344,7 @@ Partial Public Class Tune
                         ComPort.UpdateOnce(0)
                         ComPort.UpdateOnce(0)
                         Dim A As Integer = 0
-                        Do While ComPort.IsBusy(0) = True And A < MainStartup.TimeoutCount And ControlMain.CommError = False
+                        Do While ComPort.IsBusy(0) = True And A < MainStartup.TimeoutCount
                             A = A + 1
                             If A = MainStartup.TimeoutCount Then
                                 MessageBox.Show("271-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -359,8 +357,8 @@ Partial Public Class Tune
                         If ComPort.GetResult(0) <> 0 Then
                             MessageBox.Show("AutoTune Aggressivness Error")
                         End If
-                    Catch
-
+                    Catch ex As Exception
+                        MessageBox.Show(ex.Message)
                     End Try
                 End If
             End If
@@ -394,7 +392,7 @@ Partial Public Class Tune
                         ComPort.UpdateOnce(0)
                         ComPort.UpdateOnce(0)
                         Dim A As Integer = 0
-                        Do While ComPort.IsBusy(0) = True And A < MainStartup.TimeoutCount And ControlMain.CommError = False
+                        Do While ComPort.IsBusy(0) = True And A < MainStartup.TimeoutCount
                             A = A + 1
                             If A = MainStartup.TimeoutCount Then
                                 MessageBox.Show("272-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -411,8 +409,8 @@ Partial Public Class Tune
                         Else
                             MessageBox.Show("AutoTune Aggressivness 3 Error")
                         End If
-                    Catch
-
+                    Catch ex As Exception
+                        MessageBox.Show(ex.Message)
                     End Try
                 End If
             End If
@@ -447,7 +445,7 @@ Partial Public Class Tune
                         ComPort.UpdateOnce(0)
                         ComPort.UpdateOnce(0)
                         Dim A As Integer = 0
-                        Do While ComPort.IsBusy(0) = True And A < MainStartup.TimeoutCount And ControlMain.CommError = False
+                        Do While ComPort.IsBusy(0) = True And A < MainStartup.TimeoutCount
                             A = A + 1
                             If A = MainStartup.TimeoutCount Then
                                 MessageBox.Show("273-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -464,8 +462,8 @@ Partial Public Class Tune
                         Else
                             MessageBox.Show("AutoTune Aggressiveness 4 Error")
                         End If
-                    Catch
-
+                    Catch ex As Exception
+                        MessageBox.Show(ex.Message)
                     End Try
                 End If
             End If

@@ -7,7 +7,7 @@ Partial Public Class Tune
     ''' </summary>
     Private Sub SetpointBtn1_Click(sender As Object, e As EventArgs) Handles SetpointBtn1.Click
         ' Any exception from the keypad, the Modbus control or the audit call ends the handler
-        ' without a message. The label keeps its old text unless the exception came after it was
+        ' and shows its message. The label keeps its old text unless the exception came after it was
         ' set.
         Try
             If IsLoaded Then
@@ -43,22 +43,19 @@ Partial Public Class Tune
                     ' depends on how quickly IsBusy returns.
                     Dim Timeout As Integer = 0
                     ' The loop ends when the port is no longer busy or the pass count reaches
-                    ' TimeoutCount. It also ends at once if CommError is already True, in which
-                    ' case Timeout stays 0.
-                    Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    ' TimeoutCount, whatever CommError held before the write.
+                    Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount
                         Timeout = Timeout + 1
                         ' With a TimeoutCount of 3 and the port still busy, the passes count 1, 2,
-                        ' 3. On the third, the message is shown and CommError is set, which also
-                        ' ends the loop.
+                        ' 3. On the third, the message is shown and CommError is set, and the
+                        ' pass count ends the loop.
                         If Timeout = MainStartup.TimeoutCount Then
                             MessageBox.Show("282-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                             ControlMain.CommError = True
                         End If
                     Loop
                     ' Any exit short of the limit clears CommError. For example, if the port stops
-                    ' being busy after 2 of 3 passes, Timeout is 2 and the flag goes False. This
-                    ' also happens when the loop was skipped because CommError was already True,
-                    ' since Timeout is then 0.
+                    ' being busy after 2 of 3 passes, Timeout is 2 and the flag goes False.
                     If Timeout < MainStartup.TimeoutCount Then ControlMain.CommError = False
 
                     ' A result of zero is taken as a successful write. Any other result skips the
@@ -73,7 +70,7 @@ Partial Public Class Tune
                         ' Reset so the readback gets its own full count of passes; its timeout
                         ' message carries 283 instead of 282.
                         Timeout = 0
-                        Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount And Not ControlMain.CommError
+                        Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount
                             Timeout = Timeout + 1
                             If Timeout = MainStartup.TimeoutCount Then
                                 MessageBox.Show("283-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -104,6 +101,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -128,7 +126,7 @@ Partial Public Class Tune
                     ComPort.Float(0, 0) = NumVal
                     ComPort.UpdateOnce(0)
                     Dim Timeout As Integer = 0
-                    Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount
                         Timeout = Timeout + 1
                         If Timeout = MainStartup.TimeoutCount Then
                             MessageBox.Show("284-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -143,7 +141,7 @@ Partial Public Class Tune
                         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterHeatPBAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         Timeout = 0
-                        Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount And Not ControlMain.CommError
+                        Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount
                             Timeout = Timeout + 1
                             If Timeout = MainStartup.TimeoutCount Then
                                 MessageBox.Show("285-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -165,6 +163,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -186,7 +185,7 @@ Partial Public Class Tune
                     ComPort.Float(0, 0) = NumVal
                     ComPort.UpdateOnce(0)
                     Dim Timeout As Integer = 0
-                    Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount
                         Timeout = Timeout + 1
                         If Timeout = MainStartup.TimeoutCount Then
                             MessageBox.Show("286-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -200,7 +199,7 @@ Partial Public Class Tune
                         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterCoolPBAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         Timeout = 0
-                        Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount And Not ControlMain.CommError
+                        Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount
                             Timeout = Timeout + 1
                             If Timeout = MainStartup.TimeoutCount Then
                                 MessageBox.Show("287-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -223,6 +222,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -246,7 +246,7 @@ Partial Public Class Tune
                     ComPort.UpdateOnce(0)
 
                     Dim Timeout As Integer = 0
-                    Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount
                         Timeout = Timeout + 1
                         If Timeout = MainStartup.TimeoutCount Then
                             MessageBox.Show("288-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -259,7 +259,7 @@ Partial Public Class Tune
                         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterIntAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         Timeout = 0
-                        Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount And Not ControlMain.CommError
+                        Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount
                             Timeout = Timeout + 1
                             If Timeout = MainStartup.TimeoutCount Then
                                 MessageBox.Show("289-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -271,16 +271,17 @@ Partial Public Class Tune
                             ' Whole-number display with no suffix, the same format as the cool
                             ' band label.
                             OuterIntLbl2.Text = String.Format("{0:0}", ComPort.Float(0, 0))
-                            AddAudit.Controller(ControlMain, TempValue, OuterIntLbl2.Text, "Change Outer Cool PB 2", SetupInfoTemp, DataLogSettingsTemp)
+                            AddAudit.Controller(ControlMain, TempValue, OuterIntLbl2.Text, "Change Outer Integral 2", SetupInfoTemp, DataLogSettingsTemp)
                         Else
-                            MessageBox.Show("Outer Cool PB 2 Error")
+                            MessageBox.Show("Outer Integral 2 Error")
                         End If
                     Else
-                        MessageBox.Show("Outer Cool PB 2 Load Error")
+                        MessageBox.Show("Outer Integral 2 Load Error")
                     End If
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -302,7 +303,7 @@ Partial Public Class Tune
                     ComPort.UpdateOnce(0)
 
                     Dim Timeout As Integer = 0
-                    Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount
                         Timeout = Timeout + 1
                         If Timeout = MainStartup.TimeoutCount Then
                             MessageBox.Show("290-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -315,7 +316,7 @@ Partial Public Class Tune
                         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterDerAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         Timeout = 0
-                        Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount And Not ControlMain.CommError
+                        Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount
                             Timeout = Timeout + 1
                             If Timeout = MainStartup.TimeoutCount Then
                                 MessageBox.Show("291-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -336,6 +337,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -360,7 +362,7 @@ Partial Public Class Tune
                     ComPort.UpdateOnce(0)
 
                     Dim Timeout As Integer = 0
-                    Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount
                         Timeout = Timeout + 1
                         If Timeout = MainStartup.TimeoutCount Then
                             MessageBox.Show("292-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -374,7 +376,7 @@ Partial Public Class Tune
                         ComPort.UpdateOnce(0)
 
                         Timeout = 0
-                        Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount And Not ControlMain.CommError
+                        Do While ComPort.IsBusy(0) And Timeout < MainStartup.TimeoutCount
                             Timeout = Timeout + 1
                             If Timeout = MainStartup.TimeoutCount Then
                                 MessageBox.Show("293-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -404,6 +406,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
