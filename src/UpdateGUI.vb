@@ -113,8 +113,8 @@ Public Class UpdateGUI
                     ComPortNum = MainStartup.Ehandle25
             End Select
 
-            ' Any exception in these checks is swallowed by the empty Catch, and processing then
-            ' continues to the format selection.
+            ' Any exception in these checks ends the call, so nothing is updated when the checks
+            ' cannot finish.
             Try
                 'UpdateGUI should only occur when Control Main exists or Row Number is within the boundaries of the grid on the MainForm
                 'And also CurrentRowNum value must never be negative or any number higher than the number of rows in the datagridview minus 1
@@ -123,9 +123,9 @@ Public Class UpdateGUI
                     Exit Sub
                 End If
 
-                ' Rejects negative row numbers and those beyond the grid's row count. Nothing else
+                ' Rejects negative row numbers and those at or beyond the grid's row count. Nothing else
                 ' is updated in that case.
-                If RowNum < 0 OrElse RowNum > MainStartup.DataGridView1.Rows.Count Then
+                If RowNum < 0 OrElse RowNum >= MainStartup.DataGridView1.Rows.Count Then
                     Exit Sub
                 End If
 
@@ -137,7 +137,7 @@ Public Class UpdateGUI
                 End If
 
             Catch ex As Exception
-
+                Exit Sub
             End Try
 
             'This sets the format for the analog displays on controlform1, including analog setpoint, analog input and load current actual
