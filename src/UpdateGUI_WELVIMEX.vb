@@ -615,8 +615,8 @@ Public Class UpdateGUI_WELVIMEX
 
                 ' Handles 65 to 88 fill the variable columns of VariableDataTable, with suffix =
                 ' handle − 64. Handle 65 writes the columns ending in 1, and handle 88 those
-                ' ending in 24. Handle 65 also stores Analog1 from Float 4, which handles 67
-                ' onward do not read.
+                ' ending in 24. Handles 65 and 66 also store Analog1 and Analog2 from Float 2,
+                ' which handles 67 onward do not read.
                 Case 65
                     RowNumber = 65
                     Try
@@ -626,8 +626,8 @@ Public Class UpdateGUI_WELVIMEX
                             ' variable block. Both are stored as raw register values.
                             Row4("DataType1") = ComPort.Register(RowNumber, 0)
                             Row4("Digital1") = ComPort.Register(RowNumber, 2)
-                            Row4("Analog1") = ComPort.Float(RowNumber, 4)
-                            Row4("Units1") = ComPort.Register(RowNumber, 2)
+                            Row4("Analog1") = ComPort.Float(RowNumber, 2)
+                            Row4("Units1") = ComPort.Register(RowNumber, 6)
                         End If
                     Catch ex As Exception
 
@@ -642,7 +642,7 @@ Public Class UpdateGUI_WELVIMEX
                             Row4("DataType2") = ComPort.Register(RowNumber, 0)
                             Row4("Digital2") = ComPort.Register(RowNumber, 2)
                             Row4("Analog2") = ComPort.Float(RowNumber, 2)
-                            Row4("Units2") = ComPort.Float(RowNumber, 2)
+                            Row4("Units2") = ComPort.Register(RowNumber, 6)
                         End If
                     Catch ex As Exception
 
@@ -1333,7 +1333,7 @@ Public Class UpdateGUI_WELVIMEX
                         Row1("OuterLpDeadBnd2") = ComPort.Float(RowNumber, 18)
                         Row1("RangeLow2") = ComPort.Float(RowNumber, 19)
                         Row1("RangeHigh2") = ComPort.Float(RowNumber, 20)
-                        Row1("NumPIDSets2") = ComPort.Register(RowNumber, 21)
+                        Row1("NumPIDSets2") = ComPort.Register(RowNumber, 42)
                         Row1("CascadeHeatPwr2") = ComPort.Float(RowNumber, 22)
                         Row1("CascadeCoolPwr2") = ComPort.Float(RowNumber, 23)
                         Row1("CascadePwr2") = ComPort.Float(RowNumber, 24)
@@ -1463,7 +1463,7 @@ Public Class UpdateGUI_WELVIMEX
                     If ControlMain.WELVIMEXDataTable.Rows.Count > 0 Then
                         Row1("Cmode4") = ComPort.Register(RowNumber, 0)
                         Row1("HeatAlg4") = ComPort.Register(RowNumber, 2)
-                        Row1("CoolAlg4") = ComPort.Register(RowNumber, 3)
+                        Row1("CoolAlg4") = ComPort.Register(RowNumber, 4)
                         Row1("Integral4") = ComPort.Float(RowNumber, 3)
                         Row1("Der4") = ComPort.Float(RowNumber, 4)
                         Row1("DeadBand4") = ComPort.Float(RowNumber, 5)
@@ -1473,7 +1473,7 @@ Public Class UpdateGUI_WELVIMEX
                         Row1("OnOffCoolHys4") = ComPort.Float(RowNumber, 9)
                         Row1("AutoAg4") = ComPort.Register(RowNumber, 20)
                         Row1("AutoSP4") = ComPort.Float(RowNumber, 11)
-                        Row1("AutoTune4") = ComPort.Float(RowNumber, 24)
+                        Row1("AutoTune4") = ComPort.Register(RowNumber, 24)
                         Row1("TruTuneBD4") = ComPort.Register(RowNumber, 26)
                         Row1("TruTunGN4") = ComPort.Register(RowNumber, 28)
                         Row1("CoolOutputCv4") = ComPort.Register(RowNumber, 30)
@@ -1552,7 +1552,7 @@ Public Class UpdateGUI_WELVIMEX
                     If ControlMain.WELVIMEXDataTable.Rows.Count > 0 Then
                         Row1("Cmode5") = ComPort.Register(RowNumber, 0)
                         Row1("HeatAlg5") = ComPort.Register(RowNumber, 2)
-                        Row1("CoolAlg5") = ComPort.Register(RowNumber, 3)
+                        Row1("CoolAlg5") = ComPort.Register(RowNumber, 4)
                         Row1("Integral5") = ComPort.Float(RowNumber, 3)
                         Row1("Der5") = ComPort.Float(RowNumber, 4)
                         Row1("DeadBand5") = ComPort.Float(RowNumber, 5)
@@ -1561,8 +1561,8 @@ Public Class UpdateGUI_WELVIMEX
                         Row1("CoolPB5") = ComPort.Float(RowNumber, 8)
                         Row1("OnOffCoolHys5") = ComPort.Float(RowNumber, 9)
                         Row1("AutoAg5") = ComPort.Register(RowNumber, 20)
-                        Row1("AutoSP5") = ComPort.Register(RowNumber, 22)
-                        Row1("AutoTune5") = ComPort.Float(RowNumber, 12)
+                        Row1("AutoSP5") = ComPort.Float(RowNumber, 11)
+                        Row1("AutoTune5") = ComPort.Register(RowNumber, 24)
                         Row1("TruTuneBD5") = ComPort.Register(RowNumber, 26)
                         Row1("TruTunGN5") = ComPort.Register(RowNumber, 28)
                         Row1("CoolOutputCv5") = ComPort.Register(RowNumber, 30)
@@ -1641,7 +1641,7 @@ Public Class UpdateGUI_WELVIMEX
                     If ControlMain.WELVIMEXDataTable.Rows.Count > 0 Then
                         Row1("Cmode6") = ComPort.Register(RowNumber, 0)
                         Row1("HeatAlg6") = ComPort.Register(RowNumber, 2)
-                        Row1("CoolAlg6") = ComPort.Register(RowNumber, 3)
+                        Row1("CoolAlg6") = ComPort.Register(RowNumber, 4)
                         Row1("Integral6") = ComPort.Float(RowNumber, 3)
                         Row1("Der6") = ComPort.Float(RowNumber, 4)
                         Row1("DeadBand6") = ComPort.Float(RowNumber, 5)
@@ -1650,8 +1650,8 @@ Public Class UpdateGUI_WELVIMEX
                         Row1("CoolPB6") = ComPort.Float(RowNumber, 8)
                         Row1("OnOffCoolHys6") = ComPort.Float(RowNumber, 9)
                         Row1("AutoAg6") = ComPort.Register(RowNumber, 20)
-                        Row1("AutoSP6") = ComPort.Register(RowNumber, 22)
-                        Row1("AutoTune6") = ComPort.Float(RowNumber, 12)
+                        Row1("AutoSP6") = ComPort.Float(RowNumber, 11)
+                        Row1("AutoTune6") = ComPort.Register(RowNumber, 24)
                         Row1("TruTuneBD6") = ComPort.Register(RowNumber, 26)
                         Row1("TruTunGN6") = ComPort.Register(RowNumber, 28)
                         Row1("CoolOutputCv6") = ComPort.Register(RowNumber, 30)
@@ -2042,6 +2042,7 @@ Public Class UpdateGUI_WELVIMEX
                                     ' of the matching PV, each paired with the CurSPLbl label of
                                     ' the same number.
                                     ControlMain.CurrentSetpoint2.Text = "----"
+                                    ControlMain.CurSPValue2.Text = ControlMain.SPValue2.Text
                                     If SetupInfoTemp.PV1Number = 2 Then
                                         Try
                                             If MainStartup.WebGridView2.Rows(SetupInfoTemp.WELVIMEXRowNumber).Cells("PV2").Value <> "" Then
