@@ -163,7 +163,7 @@ Public Class UpdateGraph
             If SetupInfoTemp.PenCkBx23 = True Then
                 ControlMain.ChartManager.SetSeriesEnabled("PID 4 Setpoint", True)
                 If ControlMain.Cascade1Used = False Then
-                    If SetupGraph.AxisComboBox4.SelectedIndex = 1 And SetupGraph.AxisComboBox3.Visible = True Then
+                    If SetupGraph.AxisComboBox4.SelectedIndex = 1 And SetupGraph.AxisComboBox4.Visible = True Then
                         ControlMain.ChartManager.SetSeriesYAxis("PID 4 Setpoint", 1)
                         ControlMain.ChartManager.SetSeriesYAxis("PID 4 Current SP", 1)
                     Else
