@@ -62,7 +62,7 @@ Partial Public Class Variables
 
     ''' <summary>
     ''' Leaves SetupInfoTemp as Nothing. Load then throws when it reads the name at the title step,
-    ''' and the empty Catch skips all remaining setup.
+    ''' and the Catch shows the error and skips all remaining setup.
     ''' </summary>
     Public Sub New()
         ' This call is required by the designer.
@@ -131,6 +131,8 @@ Partial Public Class Variables
             UpdateValues()
 
         Catch ex As Exception
+            MessageBox.Show("Variables screen setup did not complete: " & ex.Message,
+                            "Variables", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         ' Both tab pages share one set of handlers.
