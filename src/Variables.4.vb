@@ -488,7 +488,7 @@ Partial Public Class Variables
                 ComPort.PresetMultipleRegisters(0, Val(SetupInfoTemp.NetworkAddr), GetVarAddr(varNum), Val(1), Val(MainStartup.TimeoutCount))
                 If ControlMain.DataTimer.Enabled = True Then
                     ' Log... if Logging is Enabled
-                    Call AddUser.Note(GetVarText(varNum).Replace(Chr(10), " ") & " Changed by User", ControlMain, ViewData, DataLogSetup, DataLogSettingsTemp)
+                    Call AddUser.Note(If(GetVarText(varNum), "Variable " & varNum).Replace(Chr(10), " ") & " Changed by User", ControlMain, ViewData, DataLogSetup, DataLogSettingsTemp)
                 End If
 
                 ' Writes 63 for ON, the same code UpdateValues reads as ON, and 62 for OFF. The
@@ -567,7 +567,11 @@ Partial Public Class Variables
             If Menus.ReAuthenticationCkBx = True Then Login1.ShowDialog()
             If (Login1.DialogResult = DialogResult.OK And LoginFlag) Or Menus.ReAuthenticationCkBx = False Then
                 ' Get Old Value
-                Dim ValOld As String = txt.Text
+                Dim ValOld As String = "---"
+                Dim oldCol As String = "Analog" & varNum
+                If _sourceTable IsNot Nothing AndAlso _sourceTable.Rows.Count > 0 AndAlso _sourceTable.Columns.Contains(oldCol) AndAlso Not _sourceTable.Rows(0).IsNull(oldCol) Then
+                    ValOld = CSng(_sourceTable.Rows(0)(oldCol)).ToString()
+                End If
 
                 ' Validate numeric input
                 Dim inputText As String = txt.Text.Trim()
@@ -587,7 +591,7 @@ Partial Public Class Variables
 
                 If ControlMain.DataTimer.Enabled = True Then
                     ' Log... if Logging is Enabled
-                    Call AddUser.Note(GetVarText(varNum).Replace(Chr(10), " ") & " Changed by User", ControlMain, ViewData, DataLogSetup, DataLogSettingsTemp)
+                    Call AddUser.Note(If(GetVarText(varNum), "Variable " & varNum).Replace(Chr(10), " ") & " Changed by User", ControlMain, ViewData, DataLogSetup, DataLogSettingsTemp)
                 End If
 
                 ' The floating-point value goes to two registers starting two past the variable's
