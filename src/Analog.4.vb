@@ -27,6 +27,8 @@ Partial Public Class Analog
             ' 5. Display confirmation or error
 
             ' Exit edit mode and disable label interactions to lock in current positions
+            EditMode = False
+            HideFlag = Not EditMode
             isEditMode = False
             ' DisableLabelInteraction runs before the minimum size is recalculated and before any
             ' position is read. Whatever it does to the labels is therefore already in place when

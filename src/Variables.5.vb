@@ -75,6 +75,8 @@ Partial Public Class Variables
 
             ' Edit mode is turned off before positions are read, so the saved layout is the one
             ' shown after the controls return to normal use.
+            EditMode = False
+            HideFlag = Not EditMode
             isEditMode = False
             DisableLabelInteraction()
 
