@@ -20,9 +20,8 @@ Public Class ViewModule
                                   Dim TestString As String = Instance.GetDataViewValue(Instance.DataGridView1, 2, 1)
 
                                   ' Columns("AlarmState") gives Nothing when the grid has no
-                                  ' such column, so reading Visible then throws inside the
-                                  ' request.
-                                  AlarmExists = Instance.DataGridView1.Columns("AlarmState").Visible
+                                  ' such column, in which case the alarm flag is False.
+                                  AlarmExists = Instance.DataGridView1.Columns("AlarmState") IsNot Nothing AndAlso Instance.DataGridView1.Columns("AlarmState").Visible
                                   Dim Test1String As String = MainStartup.Test1()
                                   Dim Test2 As DataTable = MainStartup.Test2
                                   Dim ImagePath As String = System.AppDomain.CurrentDomain.BaseDirectory
