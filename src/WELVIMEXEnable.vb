@@ -15,11 +15,11 @@ Public Class WELVIMEXEnable
     ''' <summary>
     ''' Enables points in one fixed order and never calls anything that disables a point. If
     ''' SetupInfoTemp is Nothing, reading WELVIMEXConfig throws a NullReferenceException, the catch
-    ''' swallows it, and nothing at all is enabled.
+    ''' logs it, and nothing at all is enabled.
     ''' </summary>
     Public Shared Sub Comms(ByVal SetupInfoTemp As SetupInfo, ByVal ComPort As AxMbaxp)
-        ' Any exception from a property read or an UpdateEnable call is caught and discarded
-        ' without logging. A failure part way through leaves the earlier points enabled and skips
+        ' Any exception from a property read or an UpdateEnable call is caught and written to the
+        ' trace log. A failure part way through leaves the earlier points enabled and skips
         ' every later one, and the caller gets no sign of it.
         Try
             ' The configuration code picks which register numbers each loop uses, and each enabled
@@ -318,6 +318,7 @@ Public Class WELVIMEXEnable
             ComPort.UpdateEnable(101)
 
         Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("WELVIMEXEnable.Comms failed: " & ex.ToString())
         End Try
 
 
