@@ -524,7 +524,7 @@ Partial Public Class Main1
     Dim PVMax2 As Double = -100000.0
     Dim PVMax3 As Double = -100000.0
     Friend PVMax4 As Double = -100000.0
-    Dim PVMax5 As Double = -100000.0
+    Friend PVMax5 As Double = -100000.0
     Friend PVMax6 As Double = -100000.0
     Dim PVMax7 As Double = -100000.0
     Dim PVMax8 As Double = -100000.0
@@ -532,7 +532,7 @@ Partial Public Class Main1
     Dim PVMin2 As Double = 1000000.0
     Dim PVMin3 As Double = 1000000.0
     Friend PVMin4 As Double = 1000000.0
-    Dim PVMin5 As Double = 1000000.0
+    Friend PVMin5 As Double = 1000000.0
     Friend PVMin6 As Double = 1000000.0
     Dim PVMin7 As Double = 1000000.0
     Dim PVMin8 As Double = 1000000.0

@@ -512,7 +512,7 @@ Public Class WELVIMEXLogic
                     UpdateZone5Display(ControlMain, ControlForm, TuneForm, SetupInfoTemp, InputFormat)
                 End If
 
-                TrackMinMax(ControlMain.DataTimer.Enabled, ControlMain.ZonePV6, ControlMain.PVMax6, ControlMain.PVMin6)
+                TrackMinMax(ControlMain.DataTimer.Enabled, ControlMain.ZonePV5, ControlMain.PVMax5, ControlMain.PVMin5)
 
             Catch
             End Try
@@ -1022,7 +1022,7 @@ Public Class WELVIMEXLogic
                     If Not isProfileSelected Then
                         ControlMain.SPLbl1.Text = ControlMain.SPLbl1.Text.Replace("Current SP", "Target SP")
                         ControlMain.SPLabel1.Text = ControlMain.SPLbl1.Text
-                        SetupGraph.SPLabel1.Text = SetupGraph.SPLabel1.Text.Replace("Current SP", "Target SP")
+                        SetupGraph.SPLabel1.Text = SetupGraph.SPLabel1.Text.Replace("Setpoint", "Target SP")
                     End If
                     SetupGraph.CurSPBtn1.Visible = True
                     SetupGraph.CurSPCkBx1.Visible = True
@@ -2432,7 +2432,7 @@ Public Class WELVIMEXLogic
                 TuneForm.AutoCmboBx2.SelectedIndex = 2
         End Select
 
-        ControlMain.SingleSetpointEnabled1 = False
+        ControlMain.SingleSetpointEnabled1 = (CInt(row.Item("SimpleSPEnable1")) = SIMPLE_SP_ON)
         ' These captions are rebuilt for every config. With simple setpoint off they use the
         ' primary input name; with it on they use the secondary input name.
         Select Case CInt(row.Item("SimpleSPEnable1"))
@@ -2488,7 +2488,7 @@ Public Class WELVIMEXLogic
                 ControlMain.RateLbl1.Text = ControlMain.CascadeSecInput1 & vbCrLf & "Rate Rate:"
         End Select
 
-        ' Loop 2 follows the same rules as loop 1. SingleSetpointEnabled2, unlike
+        ' Loop 2 follows the same rules as loop 1. SingleSetpointEnabled2, like
         ' SingleSetpointEnabled1, is set from the enable code.
         Select Case CInt(row.Item("SimpleSPEnable2"))
             Case SIMPLE_SP_OFF
