@@ -788,6 +788,8 @@ Public Class WELVIMEXProfile
             'Profile running or paused, use setpoint from process
             SetSPValueForChannel(ControlMain, setup, inputFormat, currentSP2, 2, Sub(txt) ControlMain.CurrentSetpoint2.Text = txt)
 
+            UpdateWebGridSP(setup, "PV2", "SP2", ControlMain.CurSPLbl1.Text, 2, ControlMain.CurSPValue1.Text, ControlMain.CurSPValue2.Text, ControlMain.CurSPValue3.Text, ControlMain.CurSPValue4.Text)
+
         Else
             'Alarm running or idle. Use alarm setpoint if setup.ProfileUsed is false
             If ControlMain.RampEnabled2 Then
