@@ -30,9 +30,8 @@ Public Class WELVIMEXSetStatic
             ' An empty address is replaced with a default, and that value is written back into the
             ' caller's SetupInfoTemp.
             If SetupInfoTemp.IPAddress = "" Then SetupInfoTemp.IPAddress = "192.168.0.222"
-            ' If the address has fewer than four parts, parsing stops at the missing part. The
-            ' remaining IPAddr fields then keep whatever the shared control held from an earlier
-            ' call.
+            ' If the address has fewer than four parts or a part is not a number, an error is
+            ' shown and no setpoint is written.
             Dim s = SetupInfoTemp.IPAddress.ToString.Split(".")
             Try
                 PIDClient.IPAddr1 = Integer.Parse(s(0))
@@ -41,7 +40,9 @@ Public Class WELVIMEXSetStatic
                 PIDClient.IPAddr4 = Integer.Parse(s(3))
                 PIDClient.ConnectTimeout = 5000
             Catch
-
+                MessageBox.Show("Invalid Ethernet IP Address: " & SetupInfoTemp.IPAddress)
+                MainStartup.Close()
+                Exit Sub
             End Try
         End If
         If MainStartup.LicenseFlag = False Then
