@@ -32,7 +32,9 @@ Public Class WELVIMEXStop
                 WelvimexClient.IPAddr4 = Integer.Parse(s(3))
                 WelvimexClient.ConnectTimeout = 5000
             Catch
-
+                MessageBox.Show("Cant Stop Profile, Please check Ethernet IP Adress")
+                MainStartup.Close()
+                Exit Sub
             End Try
         End If
         If MainStartup.LicenseFlag = False Then
