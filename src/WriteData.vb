@@ -15,7 +15,7 @@ Public Class WriteData
     ''' <param name="dataLogSettingsTemp">Logging settings</param>
     ''' <param name="dt">DataTable to update with new data row</param>
     ''' <param name="viewData">ViewData form for UI updates</param>
-    ''' <param name="updateDGV">Whether to update the DataGridView</param>
+    ''' <param name="updateDGV">Not used here: each caller refreshes the DataGridView itself after the write</param>
     ''' <param name="addToDataTable">Whether to add the data row to the DataTable</param>
     ''' <param name="summaryData">Optional: Summary rows to write (one or more) after the main data row</param>
     Public Shared Sub CreateCSVfile(ByVal backupPath As String, ByVal dataLogPath As String,
@@ -31,6 +31,7 @@ Public Class WriteData
         ' update.
         Dim mainFolder = System.IO.Path.GetDirectoryName(dataLogPath)
         Dim backupFolder = System.IO.Path.GetDirectoryName(backupPath)
+        Dim summaryWritten As Boolean = False
 
         ' One Try covers everything. An exception in the main-file or DataTable step, such as
         ' a date parse failure, also skips the backup write, and the error is silently
@@ -87,9 +88,9 @@ Public Class WriteData
                             Dim summaryStr = String.Join(",", summaryRow.ItemArray.Select(Function(x) x.ToString().Replace(",", " ")))
                             sw.WriteLine(summaryStr)
                         Next
-                        ' Empties the caller's table in place once its rows are in the main
-                        ' file, so the same rows are not appended on a later call.
-                        summaryData.Rows.Clear()
+                        ' Marks the caller's table to be emptied in place at the end, after the
+                        ' backup write, so the same rows are not appended on a later call.
+                        summaryWritten = True
                     End If
                 End Using
 
@@ -211,7 +212,7 @@ Public Class WriteData
                         backupDataStr = dataStr  ' Edge case: If there's only one field, do not modify
                     End If
 
-                    ' Appends the row, then any rows still left in summaryData, in the same
+                    ' Appends the row, then the summary rows the main file got, in the same
                     ' comma-safe format as the main file.
                     Using sw2 As StreamWriter = File.AppendText(backupPath)
                         sw2.WriteLine(backupDataStr)
@@ -226,6 +227,8 @@ Public Class WriteData
                 End If
             End If
         Catch ex As Exception
+        Finally
+            If summaryWritten Then summaryData.Rows.Clear()
         End Try
     End Sub
 
