@@ -15,6 +15,7 @@ Public Class WriteTo
             Next
             DataTable.Rows.Add(eachRow)
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
