@@ -277,6 +277,7 @@ Partial Public Class HistoricalViewerForm
                 btnLoadData_Click(sender, e)
             End If
         Catch ex As Exception
+            MessageBox.Show("Error changing frequency: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -374,6 +375,10 @@ Partial Public Class HistoricalViewerForm
 
             ' Text is inset 2 px from the left and 1 px from the top of the item bounds.
             e.Graphics.DrawString(item.DisplayText, itemFont, textBrush, e.Bounds.Left + 2, e.Bounds.Top + 1)
+
+            If textBrush IsNot Brushes.White AndAlso textBrush IsNot Brushes.Black Then
+                textBrush.Dispose()
+            End If
 
             If item.IsTrendSession Then
                 itemFont.Dispose()
@@ -483,8 +488,8 @@ Partial Public Class HistoricalViewerForm
                                                  timestamps As List(Of DateTime),
                                                  seriesData As Dictionary(Of String, List(Of Double))) As Boolean
         ' Fills the caller's lists so that every series list has one value per timestamp; returns
-        ' False when the session has no parameters, no non-null rows, or any step throws, and in
-        ' that last case the lists may be partly filled.
+        ' False when the session has no parameters or no non-null rows; an error in any step is
+        ' passed on to the caller, and the lists may then be partly filled.
         Try
             Using conn As New SQLiteConnection(_connectionString)
                 conn.Open()
@@ -585,7 +590,7 @@ Partial Public Class HistoricalViewerForm
             End Using
 
         Catch ex As Exception
-            Return False
+            Throw
         End Try
     End Function
 
@@ -692,9 +697,11 @@ Partial Public Class HistoricalViewerForm
                         ' The settings folder is created if needed before writing.
                         If Not IO.Directory.Exists(dataFolder) Then IO.Directory.CreateDirectory(dataFolder)
                         Try
-                            ' A failed save is ignored, so the applied settings still take effect
-                            ' on screen.
-                            File1.SaveXML(filePath, _dataLogSettings, GetType(DataLogSettings))
+                            ' A failed save is reported, while the applied settings still take
+                            ' effect on screen.
+                            If Not File1.SaveXML(filePath, _dataLogSettings, GetType(DataLogSettings)) Then
+                                MessageBox.Show("Settings could not be saved.", "Save Failed", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            End If
                         Catch ex As Exception
                         End Try
                     ElseIf _setupInfo IsNot Nothing Then
@@ -706,7 +713,9 @@ Partial Public Class HistoricalViewerForm
                         Dim filePath As String = IO.Path.Combine(dataFolder, "SettingsWELVIMEX" & _setupInfo.WelvimexNumber & ".XML")
                         If Not IO.Directory.Exists(dataFolder) Then IO.Directory.CreateDirectory(dataFolder)
                         Try
-                            File1.SaveXML(filePath, _setupInfo, GetType(SetupInfo))
+                            If Not File1.SaveXML(filePath, _setupInfo, GetType(SetupInfo)) Then
+                                MessageBox.Show("Settings could not be saved.", "Save Failed", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            End If
                         Catch ex As Exception
                         End Try
                     End If
