@@ -33,7 +33,9 @@ Public Class WELVIMEXStart
                 WelvimexClient.IPAddr4 = Integer.Parse(s(3))
                 WelvimexClient.ConnectTimeout = 5000
             Catch
-
+                MessageBox.Show("Invalid Ethernet IP Address: " & SetupInfoTemp.IPAddress)
+                MainStartup.Close()
+                Exit Sub
             End Try
         End If
         ' LicenseFlag is shared with the setpoint and stop routines, so the key is applied once
@@ -61,7 +63,10 @@ Public Class WELVIMEXStart
                 MessageBox.Show("85-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
             End If
         End While
-
+        Dim FirstResult As Integer = WelvimexClient.GetResult(0)
+        If FirstResult <> 0 And FirstResult <> 23 Then
+            MessageBox.Show("Cant set profile number")
+        End If
 
         WelvimexClient.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 16562, MainStartup.UpdateRate0)
         WelvimexClient.Register(0, 0) = 1782
@@ -76,8 +81,8 @@ Public Class WELVIMEXStart
 
         Dim Temp4 As Long = TotalCnt
         Dim TimeOutCnt As ULong = MainStartup.TimeoutCount
-        ' GetResult(0) reflects only the last operation on slot 0, so a failure of the first write
-        ' is not reported here.
+        ' GetResult(0) reflects only the last operation on slot 0; the first write's result is
+        ' checked after its own wait.
         Dim Result As Integer = WelvimexClient.GetResult(0) ' message code 23 - copy successful
 
         If Result <> 0 And Result <> 23 Then
