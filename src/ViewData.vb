@@ -67,7 +67,7 @@ Public Class ViewData
 
     ''' <summary>
     ''' Sets up the buttons from the controller's logging state. Several blocks below write the same
-    ''' Enabled flags, so the last matching block wins. Any exception is swallowed and leaves the
+    ''' Enabled flags, so the last matching block wins. Any exception is reported and leaves the
     ''' remaining setup undone.
     ''' </summary>
     Private Sub ViewData_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -102,15 +102,15 @@ Public Class ViewData
                 EndDataLogBtn.Enabled = True
             End If
             ' The label is the value the sign, graph and decrypt handlers later inspect, so its
-            ' form matters. A plain log shows its full path. An encrypted log shows only the file
-            ' name with ".csv" turned into "_csv.encrypt", so "Run1.csv" shows as
+            ' form matters. A plain log shows its full path. An encrypted log shows the full path
+            ' with ".csv" turned into "_csv.encrypt", so "Run1.csv" shows as
             ' "Run1_csv.encrypt".
             If Not ControlMain.DataLogFile = "" Then ' disable other fuctions until data starts logging
                 MainStartup.DataFileNameTemp = ControlMain.DataLogFile 'assign the data log file from the setup menu to the variable.
                 If DataLogSettingsTemp.EncryptCkBx = False Then
                     FileLbl.Text = Path.GetFullPath(ControlMain.DataLogFile)
                 Else
-                    FileLbl.Text = Path.GetFileName(ControlMain.DataLogFile).Replace(".csv", "_csv.encrypt")
+                    FileLbl.Text = Path.GetFullPath(ControlMain.DataLogFile).Replace(".csv", "_csv.encrypt")
                 End If
             End If
             ' Profile mode or an active logger (label text exactly " ON ", with spaces) means
@@ -144,7 +144,8 @@ Public Class ViewData
             ' The decrypt button is only revealed by LoadDataBtn when an .encrypt file is opened.
             ProgressBar.Visible = False
             DecryptBtn.Visible = False
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
         Isloaded = True
     End Sub
@@ -222,7 +223,8 @@ Public Class ViewData
                 NoteTxtBx.Text = "Enter Text To Add To The Data Log File Here"
                 DataViewerDGV.Refresh()
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -412,9 +414,9 @@ Public Class ViewData
                     BUPathFile = My.Computer.FileSystem.CombinePath(My.Computer.FileSystem.SpecialDirectories.Temp, "DataLogTemp")
 
                     If IO.Path.GetExtension(FileLbl.Text.ToString) = ".csv" Then
-                        ' The signature rows are appended to the file of the same name in the
-                        ' configured data folder, not at the path where it was loaded from.
-                        ControlMain.FolderPath = DataLogSettingsTemp.DataFileFolderPath
+                        ' The signature rows are appended to the loaded file, in the folder it
+                        ' was loaded from.
+                        ControlMain.FolderPath = Path.GetDirectoryName(Path.GetFullPath(FileLbl.Text.ToString))
                         ControlMain.FullPath = ControlMain.FolderPath & "\" & Path.GetFileName(FileLbl.Text.ToString)
                     Else
                         ControlMain.FolderPath = (Path.GetFullPath(BUPathFile))
@@ -603,7 +605,7 @@ Public Class ViewData
                         Dim key() As Byte
                         Dim IV() As Byte
 
-                        Dim strSourceFile As String = ControlMain.DataLogFile
+                        Dim strSourceFile As String = strFileToDecrypt
 
                         ' Key and IV are both derived from the audit password. The same derivation
                         ' is used in every encrypt and decrypt call in this class, which lets
@@ -611,14 +613,13 @@ Public Class ViewData
                         key = Profile.Utility.Key.CreateKey(MainStartup.AuditPassword) ' the key used to decrypt the target file
                         IV = IVector.CreateIV(MainStartup.AuditPassword)
 
-                        ' The source of the decryption is the controller's current data log file,
-                        ' not the label text.
+                        ' The source of the decryption is the file named in the label.
                         EncryptOrDecryptFile(strSourceFile, Path.GetFullPath(strdecryptfile), key, IV, CryptoAction.ActionDecrypt, ControlMain, False)
                         MainStartup.DataFileNameTemp = strdecryptfile
                     End If
 
                     MainStartup.ViewDataFile = FileLbl.Text
-                    MainStartup.DataFileNameTemp = FileLbl.Text
+                    If Not FileLbl.Text.Contains(".encrypt") Then MainStartup.DataFileNameTemp = FileLbl.Text
 
                     Try
                         ' Records which numbered viewer asked for the graph. Any failure here is
@@ -709,7 +710,7 @@ Public Class ViewData
                 For iCount = 0 To ControlMain.DataLogTable.Columns.Count - 1 'This statement reformats the column width to autosize so data is easier to view if longer values are present.
                     DataViewerDGV.Columns(iCount).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
                 Next
-                ' Errors anywhere in this handler are swallowed, leaving the grid cleared or
+                ' Errors anywhere in this handler are reported, and may leave the grid cleared or
                 ' partly bound.
                 If ControlMain.NetworkError = False Then
                     DataViewerDGV.Refresh() 'This line forces screen refresh
@@ -717,7 +718,7 @@ Public Class ViewData
             End If
             OpenDataLogFileDialog.Dispose()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -765,12 +766,17 @@ Public Class ViewData
                     FileLbl.Text = ControlMain.DataLogFile.Replace(".csv", "_csv.encrypt")
                 End If
                 ' The timer only starts when a file name exists and the prepared row has more than
-                ' two characters. Otherwise the error message is shown, but the buttons below
-                ' still switch to the stop state.
+                ' two characters. Otherwise the indicator returns to OFF, the error message is
+                ' shown, and the buttons keep their start state.
                 If ControlMain.DataLogFile IsNot Nothing And ControlMain.DataRow.Length > 2 Then
                     ControlMain.DataTimer.Enabled = True
                 Else
+                    ControlMain.EnableLbl.Text = "OFF"
+                    ControlMain.EnableLbl.ForeColor = Color.Gray
+                    ControlMain.DataLogOffPxBx.Visible = True
+                    ControlMain.DataLogPxBx.Visible = False
                     MessageBox.Show("Data File or Data Error!")
+                    Exit Sub
                 End If
                 'setup view data buttons accordingly
                 StartDataLogBtn.Enabled = False
@@ -871,7 +877,8 @@ Public Class ViewData
                 ControlMain.DataLogPxBx.Visible = False
                 MessageBox.Show("Data Logging is not active!")
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
