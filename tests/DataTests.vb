@@ -101,6 +101,15 @@ Public Class DataTests
         RunProfile(panel)
         Dim plain = WriteLog(panel, False)
         Dim encrypted = WriteLog(panel, True)
+        ' View Data Log closed while the encrypted log runs and opened again: End Data Log keeps the log in that folder.
+        C(Of Button)(Forms(Of ViewData)("IViewData1"), "StartDataLogBtn").PerformClick()
+        Pump(6)
+        C(Of Button)(Forms(Of ViewData)("IViewData1"), "ReturnBtn").PerformClick()
+        Choose(panel, "ViewDataLogMenuItem")
+        C(Of Button)(Forms(Of ViewData)("IViewData1"), "EndDataLogBtn").PerformClick()
+        Dim reopened = C(Of Label)(Forms(Of ViewData)("IViewData1"), "FileLbl").Text
+        Assert.Equal(Path.GetDirectoryName(encrypted.Replace("\", "/")), Path.GetDirectoryName(reopened.Replace("\", "/")))
+        Assert.DoesNotContain("Date,Time", File.ReadAllText(reopened))
         LogEverything(panel, False)
         Controller.Register(1, 16568) = 251
 
