@@ -162,6 +162,19 @@ Public Class DataTests
         ChooseFile(Sub() C(Of Button)(window, "VerifyBtn").PerformClick(), signed)
         Assert.Contains(Sue.Said.Skip(said), Function(m) m.Contains("Signature verified"))
         Assert.Contains(Sue.Said.Skip(said), Function(m) m.Contains("Invalid signature"))
+        ' A copy of the log in another folder, opened with Load Data and signed again, takes the new signature itself.
+        Dim copy = Path.Combine(Data, "Copied Logs", Path.GetFileName(log.Replace("\", "/")))
+        Directory.CreateDirectory(Path.GetDirectoryName(copy))
+        File.Copy(log, copy)
+        ChooseFile(Sub() C(Of Button)(window, "LoadDataBtn").PerformClick(), copy)
+        WithDialog(Of ElectronicSignature)(Sub() C(Of Button)(window, "SignBtn").PerformClick(),
+            Sub(d)
+                C(Of TextBox)(d, "UserNameTxBx").Text = "sue"
+                C(Of TextBox)(d, "PasswordTxBx").Text = "Oven#2026"
+                C(Of RadioButton)(d, "AcceptRBtn").Checked = True
+                C(Of Button)(d, "SignBtn").PerformClick()
+            End Sub)
+        Assert.Equal(2, File.ReadAllLines(copy).Count(Function(l) l.Contains("User: sue")))
         C(Of Button)(window, "ReturnBtn").PerformClick()
     End Sub
 
