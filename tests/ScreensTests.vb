@@ -158,6 +158,30 @@ Public Class PanelsTests
         Assert.True(Person.WaitFor(Function() pm.Text.StartsWith("151")), pm.Text)
     End Sub
 
+    ' Two variables of the WELVIMEX made analog ones in its Edit Setup: the Variables window shows the values the
+    ' controller holds.
+    <Fact>
+    Public Sub VariablesWindowShowsTheControllersAnalogVariables()
+        Plant.Oven.Register(1, 15816) = 1215US ' variable 1 is analog
+        SetFloat(Plant.Oven, 15820, 12.5F)
+        Plant.Oven.Register(1, 15846) = 1215US ' so is variable 2
+        SetFloat(Plant.Oven, 15850, 22.5F)
+        Person.C(Of TabControl)(Plant.Main, "MainTab").SelectedIndex = 0
+        Person.Choose(Plant.Main, "LabelsMenuItem")
+        Dim setup = Person.Open(Of SetupEdit)()
+        Person.C(Of TabControl)(setup, "SetupTab").SelectedTab = Person.C(Of TabPage)(setup, "IOVariables")
+        For n = 1 To 2
+            Person.C(Of CheckBox)(setup, "VarButton" & n).Checked = True
+            Person.C(Of ComboBox)(setup, "Var" & n & "Type").SelectedItem = "Analog"
+        Next
+        Click(setup, "ExitButton")
+        Person.Choose(Panel(1), "RemoteControlMenuItem")
+        Dim variables = Person.Open(Of Variables)()
+        Dim value = Function(n As Integer) Person.C(Of TextBox)(variables, "VarValueTxt" & n).Text
+        Assert.True(Person.WaitFor(Function() value(1) = "12.50" AndAlso value(2) = "22.50", 30), value(1) & " " & value(2))
+        variables.Close()
+    End Sub
+
     <Fact>
     Public Sub ControlWindowSetsTheModeSetpointAndRampOfALoop()
         Dim oven = Panel(1)
