@@ -185,10 +185,27 @@ Public Class DataTests
         Dim panel = Ready()
         SecurityOption("AuditEnableCkBx")
         WithDialog(Of ChartCustomizationDialog)(Sub() Choose(panel, "GraphSetupMenuItem"), Sub(d) C(Of Button)(d, "btnOK").PerformClick())
+        ' So is a number entered in Remote Control for variable 5 (made writable in Edit Units/Labels), with the value it
+        ' replaced as the old value.
+        Controller.Register(1, 15936) = 1215 ' variable 5 is analog
         Dim main = Sue.Start()
+        Dim controllers = C(Of DataGridView)(main, "DataGridView1")
+        controllers.CurrentCell = controllers.Rows(0).Cells(0)
+        Choose(main, "LabelsMenuItem")
+        Assert.True(Person.WaitFor(Function() Open(Of SetupEdit)() IsNot Nothing))
+        C(Of CheckBox)(Open(Of SetupEdit)(), "ReadOnlyCkBx5").Checked = False
+        C(Of Button)(Open(Of SetupEdit)(), "ExitButton").PerformClick()
+        Choose(panel, "RemoteControlMenuItem")
+        Dim box = C(Of TextBox)(Open(Of Variables)(), "VarValueTxt5")
+        box.Focus()
+        box.Text = "12.5"
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.Enter)})
+        Open(Of Variables)().Close()
         Choose(main, "ViewAuditTrailMenuItem")
         Dim active = Forms(Of AuditTrail)("AuditTrail")
         Assert.Contains(C(Of DataGridView)(active, "AuditGridView").Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)), Function(c) CStr(c.Value) = "Chart Customization Applied")
+        Dim entered = C(Of DataGridView)(active, "AuditGridView").Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Description").Value) = "Variable 5 Changed")
+        Assert.Equal({"0", "12.5"}, {CStr(entered.Cells("OldValue").Value), CStr(entered.Cells("NewValue").Value)})
         Dim file = C(Of Label)(active, "AuditTrailFileLbl").Text
         Assert.DoesNotContain("Chart Customization Applied", IO.File.ReadAllText(file))
         C(Of Button)(active, "ReturnBtn").PerformClick()
