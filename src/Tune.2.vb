@@ -4,7 +4,7 @@ Partial Public Class Tune
     ''' <summary>
     ''' Runs the setup in a fixed order: theme, scaling, filling the fields, InitTune, enabling
     ''' comms and finally the tab layout. An exception at any step skips the remaining steps,
-    ''' including setting IsLoaded.
+    ''' including setting IsLoaded, and is shown in a message.
     ''' </summary>
     Private Sub Tune_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
@@ -34,7 +34,8 @@ Partial Public Class Tune
             ' Because it is the last step, a failure anywhere above leaves the Heat PB button
             ' inactive.
             IsLoaded = True
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -206,7 +207,7 @@ Partial Public Class Tune
                     ' when it is above 9 and ZoneLoopComboBox1 is 0. For other values above 9 it
                     ' is HeatPBAddr2 plus RuiOffset. For example, HeatPBAddr1 = 100 and RuiOffset
                     ' = 0 give registers 100 and 101. Channel numbers 1 to 9 match neither branch,
-                    ' so no preset is set up here.
+                    ' so nothing is sent and the load error is shown.
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
                         ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HeatPBAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                     ElseIf SetupInfoTemp.F4ChannelNumber > 9 Then
@@ -215,6 +216,9 @@ Partial Public Class Tune
                         Else
                             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HeatPBAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         End If
+                    Else
+                        MessageBox.Show("Tune PB Load Error")
+                        Exit Sub
                     End If
 
                     ' The float is placed in slot 0 after the command is defined; UpdateOnce then
@@ -223,10 +227,8 @@ Partial Public Class Tune
                     ComPort.UpdateOnce(0)
                     Dim Attempt As Integer = 0
                     ' Waits for the transfer by counting loop passes up to TimeoutCount. Reaching
-                    ' the limit shows error 217 and sets CommError. If CommError is already True
-                    ' on entry, the loop never runs, Attempt stays 0 and the next line resets
-                    ' CommError to False.
-                    Do While ComPort.IsBusy(0) And Attempt < MainStartup.TimeoutCount And ControlMain.CommError = False
+                    ' the limit shows error 217 and sets CommError, whatever CommError held before.
+                    Do While ComPort.IsBusy(0) And Attempt < MainStartup.TimeoutCount
                         Attempt += 1
                         If Attempt = MainStartup.TimeoutCount Then
                             MessageBox.Show("217-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -252,7 +254,7 @@ Partial Public Class Tune
                         ComPort.UpdateOnce(0)
                         Dim Attempt1 As Integer = 0
                         ' Same bounded wait as for the write, but it reports error 218.
-                        Do While ComPort.IsBusy(0) And Attempt1 < MainStartup.TimeoutCount And ControlMain.CommError = False
+                        Do While ComPort.IsBusy(0) And Attempt1 < MainStartup.TimeoutCount
                             Attempt1 += 1
                             If Attempt1 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("218-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -278,7 +280,8 @@ Partial Public Class Tune
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class
