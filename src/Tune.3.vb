@@ -41,16 +41,14 @@ Partial Public Class Tune
                     ' rate.
                     ComPort.UpdateOnce(0)
                     I = 0
-                    Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount) And ControlMain.CommError = False
+                    Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount)
                         I = I + 1
                         If I = MainStartup.TimeoutCount Then
                             MessageBox.Show("219-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                             ControlMain.CommError = True
                         End If
                     Loop
-                    ' Any count below the limit clears CommError. That includes a loop skipped
-                    ' because the flag was already True, so one earlier failure does not block the
-                    ' next attempt.
+                    ' Any count below the limit clears CommError.
                     If I < MainStartup.TimeoutCount Then
                         ControlMain.CommError = False
                     End If
@@ -65,7 +63,7 @@ Partial Public Class Tune
                         I = 0
                         ' Same counting wait as the write, with its own message number so the
                         ' operator's report shows which step stalled.
-                        Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount) And ControlMain.CommError = False
+                        Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount)
                             I = I + 1
                             If I = MainStartup.TimeoutCount Then
                                 MessageBox.Show("220-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -93,7 +91,8 @@ Partial Public Class Tune
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -127,7 +126,7 @@ Partial Public Class Tune
                     I = 0
                     ' Counted wait for the write. Reaching TimeoutCount shows message 221 and sets
                     ' CommError.
-                    Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount) And ControlMain.CommError = False
+                    Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount)
                         I = I + 1
                         If I = MainStartup.TimeoutCount Then
                             MessageBox.Show("221-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -144,7 +143,7 @@ Partial Public Class Tune
                         ComPort.UpdateOnce(0)
                         I = 0
                         ' Counted wait for the read, reporting message 222 on timeout.
-                        Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount) And ControlMain.CommError = False
+                        Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount)
                             I = I + 1
                             If I = MainStartup.TimeoutCount Then
                                 MessageBox.Show("222-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -167,6 +166,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -196,9 +196,8 @@ Partial Public Class Tune
                     ComPort.Float(0, 0) = Value
                     ComPort.UpdateOnce(0)
                     I = 0
-                    ' Counted wait. A timeout shows message 223 and sets CommError, which also
-                    ' cuts short the read wait if that were reached.
-                    Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount) And ControlMain.CommError = False
+                    ' Counted wait. A timeout shows message 223 and sets CommError.
+                    Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount)
                         I = I + 1
                         If I = MainStartup.TimeoutCount Then
                             MessageBox.Show("223-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -214,7 +213,7 @@ Partial Public Class Tune
                         ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.HeatPBAddr4, 2, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         I = 0
-                        Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount) And ControlMain.CommError = False
+                        Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount)
                             I = I + 1
                             If I = MainStartup.TimeoutCount Then
                                 MessageBox.Show("224-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -238,6 +237,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -245,7 +245,8 @@ Partial Public Class Tune
     ''' <summary>
     ''' Cool band 1 chooses its register from the channel settings. F4ChannelNumber 0 uses
     ''' CoolPBAddr1. Above 9, ZoneLoopComboBox1 0 uses CoolPBAddr1 and any other value uses
-    ''' CoolPBAddr2. RuiOffset is added in every case.
+    ''' CoolPBAddr2. RuiOffset is added in every case. Channels 1 to 9 have no address here: the
+    ''' load error is shown and nothing is sent.
     ''' </summary>
     Private Sub CoolPBBtn_Click(sender As Object, e As EventArgs) Handles CoolPBBtn1.Click
         Try
@@ -271,6 +272,9 @@ Partial Public Class Tune
                             ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.CoolPBAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         End If
 
+                    Else
+                        MessageBox.Show("Tune PB Load Cool Error")
+                        Exit Sub
                     End If
 
                     ' The value is stored into slot 0 only after the address choice above, then
@@ -280,7 +284,7 @@ Partial Public Class Tune
                     I = 0
                     ' Counted wait for the cool write. A timeout shows message 225 and sets
                     ' CommError.
-                    Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount) And ControlMain.CommError = False
+                    Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount)
                         I = I + 1
                         If I = MainStartup.TimeoutCount Then
                             MessageBox.Show("225-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -310,7 +314,7 @@ Partial Public Class Tune
                         ComPort.UpdateOnce(0)
                         I = 0
                         ' Counted wait for the cool read, reporting message 226 on timeout.
-                        Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount) And ControlMain.CommError = False
+                        Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount)
                             I = I + 1
                             If I = MainStartup.TimeoutCount Then
                                 MessageBox.Show("226-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -336,6 +340,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -367,7 +372,7 @@ Partial Public Class Tune
                     ComPort.UpdateOnce(0)
                     I = 0
                     ' Counted wait. Message 227 and CommError mark a write that stayed busy.
-                    Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount) And ControlMain.CommError = False
+                    Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount)
                         I = I + 1
                         If I = MainStartup.TimeoutCount Then
                             MessageBox.Show("227-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -385,7 +390,7 @@ Partial Public Class Tune
 
                         ComPort.UpdateOnce(0)
                         I = 0
-                        Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount) And ControlMain.CommError = False
+                        Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount)
                             I = I + 1
                             If I = MainStartup.TimeoutCount Then
                                 MessageBox.Show("228-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -409,6 +414,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -440,7 +446,7 @@ Partial Public Class Tune
                     I = 0
                     ' Counted wait for the write. A timeout reports message 229 and sets
                     ' CommError.
-                    Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount) And ControlMain.CommError = False
+                    Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount)
                         I = I + 1
                         If I = MainStartup.TimeoutCount Then
                             MessageBox.Show("229-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -457,7 +463,7 @@ Partial Public Class Tune
                         ComPort.UpdateOnce(0)
                         I = 0
                         ' Counted wait for the read, reporting message 230 on timeout.
-                        Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount) And ControlMain.CommError = False
+                        Do While (ComPort.IsBusy(0) And I < MainStartup.TimeoutCount)
                             I = I + 1
                             If I = MainStartup.TimeoutCount Then
                                 MessageBox.Show("230-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -481,6 +487,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
