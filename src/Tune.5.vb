@@ -34,7 +34,8 @@ Partial Public Class Tune
                     ' F4ChannelNumber 0 always writes DerAddr1. Above 9, ZoneLoopComboBox1 picks
                     ' the pair: 0 gives DerAddr1, anything else gives DerAddr2. RuiOffset is added
                     ' in both cases, so with a DerAddr2 of 40 and a RuiOffset of 1000, the request
-                    ' targets register 1040.
+                    ' targets register 1040. Channels 1 to 9 have no address: the load error is
+                    ' shown and nothing is sent.
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
 
                         ' A count of 2 registers holds one 32-bit float. The read-back further
@@ -49,6 +50,9 @@ Partial Public Class Tune
 
                             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.DerAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         End If
+                    Else
+                        MessageBox.Show("Tune DER Load Error")
+                        Exit Sub
                     End If
                     ' Fills the data of the request just defined. This must happen before
                     ' UpdateOnce so that the new value, not stale data, goes out.
@@ -58,9 +62,8 @@ Partial Public Class Tune
                     ComPort.UpdateOnce(0)
                     Dim i As Integer = 0
                     ' Example with a TimeoutCount of 3: i goes 1, 2, 3, and on reaching 3 the
-                    ' message is shown, CommError is set and the loop ends. If CommError is
-                    ' already True on arrival, the body never runs and i stays 0.
-                    While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount And ControlMain.CommError = False
+                    ' message is shown, CommError is set and the loop ends.
+                    While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount
                         i += 1
                         If CBool(i = MainStartup.TimeoutCount) Then
                             ' The number at the front of each message identifies the handler and
@@ -101,7 +104,7 @@ Partial Public Class Tune
                         ' Same poll-count wait as the write, with its own counter and message
                         ' number.
                         Dim j As Integer = 0
-                        While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount And ControlMain.CommError = False
+                        While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount
                             j += 1
                             If CBool(j = MainStartup.TimeoutCount) Then
                                 MessageBox.Show("242-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -127,7 +130,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -157,7 +160,7 @@ Partial Public Class Tune
                     ComPort.set_Float(0, 0, NewValue)
                     ComPort.UpdateOnce(0)
                     Dim i As Integer = 0
-                    While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount And ControlMain.CommError = False
+                    While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount
                         i += 1
                         If CBool(i = MainStartup.TimeoutCount) Then
                             MessageBox.Show("243-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -174,7 +177,7 @@ Partial Public Class Tune
                         ComPort.UpdateOnce(0)
 
                         Dim j As Integer = 0
-                        While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount And ControlMain.CommError = False
+                        While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount
                             j += 1
                             If CBool(j = MainStartup.TimeoutCount) Then
                                 MessageBox.Show("244-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -197,7 +200,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -227,7 +230,7 @@ Partial Public Class Tune
                     ComPort.set_Float(0, 0, NewValue)
                     ComPort.UpdateOnce(0)
                     Dim i As Integer = 0
-                    While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount And ControlMain.CommError = False
+                    While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount
                         i += 1
                         If CBool(i = MainStartup.TimeoutCount) Then
                             ' Message 245 marks a write timeout on this button. 246 below marks
@@ -245,7 +248,7 @@ Partial Public Class Tune
                         ComPort.UpdateOnce(0)
 
                         Dim j As Integer = 0
-                        While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount And ControlMain.CommError = False
+                        While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount
                             j += 1
                             If CBool(j = MainStartup.TimeoutCount) Then
                                 MessageBox.Show("246-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -268,7 +271,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -297,7 +300,7 @@ Partial Public Class Tune
                     ComPort.set_Float(0, 0, NewValue)
                     ComPort.UpdateOnce(0)
                     Dim i As Integer = 0
-                    While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount And ControlMain.CommError = False
+                    While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount
                         i += 1
                         If CBool(i = MainStartup.TimeoutCount) Then
                             MessageBox.Show("247-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -313,7 +316,7 @@ Partial Public Class Tune
                         ComPort.UpdateOnce(0)
 
                         Dim j As Integer = 0
-                        While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount And ControlMain.CommError = False
+                        While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount
                             j += 1
                             If CBool(j = MainStartup.TimeoutCount) Then
                                 MessageBox.Show("248-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -335,7 +338,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -362,7 +365,7 @@ Partial Public Class Tune
                 If Keyboard1.Display1.Text <> "" Then
                     ' F4ChannelNumber 0 always writes DeadBandAddr1. Above 9, ZoneLoopComboBox1
                     ' equal to 0 picks DeadBandAddr1 and any other value picks DeadBandAddr2.
-                    ' RuiOffset is added to each.
+                    ' RuiOffset is added to each. Channels 1 to 9 get the load error instead.
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
                         ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.DeadBandAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                     ElseIf SetupInfoTemp.F4ChannelNumber > 9 Then
@@ -373,11 +376,14 @@ Partial Public Class Tune
 
                             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.DeadBandAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         End If
+                    Else
+                        MessageBox.Show("Tune DB Load Error")
+                        Exit Sub
                     End If
                     ComPort.set_Float(0, 0, NewValue)
                     ComPort.UpdateOnce(0)
                     Dim i As Integer = 0
-                    While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount And ControlMain.CommError = False
+                    While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount
                         i += 1
                         If CBool(i = MainStartup.TimeoutCount) Then
                             ' Message 249 marks a dead band write timeout, and 250 below marks its
@@ -406,7 +412,7 @@ Partial Public Class Tune
                         ComPort.UpdateOnce(0)
 
                         Dim j As Integer = 0
-                        While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount And ControlMain.CommError = False
+                        While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount
                             j += 1
                             If CBool(j = MainStartup.TimeoutCount) Then
                                 MessageBox.Show("250-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -433,7 +439,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
