@@ -12,7 +12,7 @@ Partial Public Class Tune
     ''' auto-tune 1 and 2. Dead band 3 and 4 and auto-tune 3 use their base address alone.
     ''' </summary>
     Private Sub DeadBandBtn2_Click(sender As Object, e As EventArgs) Handles DeadBandBtn2.Click
-        ' Any exception in the steps below is caught and dropped without a message. A write that
+        ' Any exception in the steps below is caught and reported in a message. A write that
         ' already completed stays on the controller even if the label and audit are never updated.
         Try
             If IsLoaded Then
@@ -47,7 +47,7 @@ Partial Public Class Tune
                 ' Starts a single transfer on handle 0; the loop below waits for it to end.
                 ComPort.UpdateOnce(0)
                 Dim I As Integer = 0
-                While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount And Not ControlMain.CommError
+                While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount
                     I = I + 1
 
                     If I = MainStartup.TimeoutCount Then
@@ -65,7 +65,7 @@ Partial Public Class Tune
                     ' afterwards holds the controller's copy rather than the value written.
                     ComPort.UpdateOnce(0)
                     Dim I1 As Integer = 0
-                    While ComPort.IsBusy(0) And I1 < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    While ComPort.IsBusy(0) And I1 < MainStartup.TimeoutCount
                         I1 = I1 + 1
 
                         ' Code 252 marks a timeout on the read-back and 251 a timeout on the
@@ -95,6 +95,7 @@ Partial Public Class Tune
                 End If
             End If 'If (IsLoaded = True)
         Catch ex As Exception
+            Windows.Forms.MessageBox.Show("Tune DB Error: " & ex.Message)
         End Try
     End Sub
 
@@ -122,7 +123,7 @@ Partial Public Class Tune
                 ComPort.Float(0, 0) = Var1
                 ComPort.UpdateOnce(0)
                 Dim I As Integer = 0
-                While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount And Not ControlMain.CommError
+                While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount
                     I = I + 1
 
                     If I = MainStartup.TimeoutCount Then
@@ -136,7 +137,7 @@ Partial Public Class Tune
                     ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr3, 2, MainStartup.UpdateRate0)
                     ComPort.UpdateOnce(0)
                     Dim I1 As Integer = 0
-                    While ComPort.IsBusy(0) And I1 < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    While ComPort.IsBusy(0) And I1 < MainStartup.TimeoutCount
                         I1 = I1 + 1
 
                         If I1 = MainStartup.TimeoutCount Then
@@ -157,6 +158,7 @@ Partial Public Class Tune
                 End If
             End If 'If (IsLoaded = True)
         Catch ex As Exception
+            Windows.Forms.MessageBox.Show("Tune DB Error: " & ex.Message)
         End Try
 
     End Sub
@@ -181,7 +183,7 @@ Partial Public Class Tune
                 ComPort.Float(0, 0) = Var1
                 ComPort.UpdateOnce(0)
                 Dim I As Integer = 0
-                While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount And Not ControlMain.CommError
+                While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount
                     I = I + 1
 
                     If I = MainStartup.TimeoutCount Then
@@ -189,16 +191,14 @@ Partial Public Class Tune
                         ControlMain.CommError = True
                     End If
                 End While
-                ' After a write timeout, CommError stays True here. The read-back wait below is
-                ' then skipped, and with I1 at 0 the flag is cleared again before GetResult is
-                ' checked.
+                ' After a write timeout, CommError stays True here.
                 If I < MainStartup.TimeoutCount Then ControlMain.CommError = False 'Reset to Display Error 
                 If (ComPort.GetResult(0) = 0) Then 'Preset_Multiple completed succeeded. Now read back for verification()
                     'Verify the preset by reading the setup data back from the Controller
                     ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr4, 2, MainStartup.UpdateRate0)
                     ComPort.UpdateOnce(0)
                     Dim I1 As Integer = 0
-                    While ComPort.IsBusy(0) And I1 < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    While ComPort.IsBusy(0) And I1 < MainStartup.TimeoutCount
                         I1 = I1 + 1
 
                         If I1 = MainStartup.TimeoutCount Then
@@ -220,6 +220,7 @@ Partial Public Class Tune
                 End If
             End If 'If (IsLoaded = True)
         Catch ex As Exception
+            Windows.Forms.MessageBox.Show("Tune DB Error: " & ex.Message)
         End Try
     End Sub
 
@@ -245,7 +246,7 @@ Partial Public Class Tune
                 ComPort.Float(0, 0) = Var1
                 ComPort.UpdateOnce(0)
                 Dim I As Integer = 0
-                While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount And Not ControlMain.CommError
+                While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount
                     I = I + 1
 
                     If I = MainStartup.TimeoutCount Then
@@ -259,7 +260,7 @@ Partial Public Class Tune
                     ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.AutoSPAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                     ComPort.UpdateOnce(0)
                     Dim I1 As Integer = 0
-                    While ComPort.IsBusy(0) And I1 < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    While ComPort.IsBusy(0) And I1 < MainStartup.TimeoutCount
                         I1 = I1 + 1
 
                         If I1 = MainStartup.TimeoutCount Then
@@ -282,6 +283,7 @@ Partial Public Class Tune
                 End If
             End If 'If (IsLoaded = True)
         Catch ex As Exception
+            Windows.Forms.MessageBox.Show("Tune Auto SP Error: " & ex.Message)
         End Try
     End Sub
 
@@ -305,7 +307,7 @@ Partial Public Class Tune
                 ComPort.Float(0, 0) = Var1
                 ComPort.UpdateOnce(0)
                 Dim I As Integer = 0
-                While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount And Not ControlMain.CommError
+                While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount
                     I = I + 1
 
                     If I = MainStartup.TimeoutCount Then
@@ -319,7 +321,7 @@ Partial Public Class Tune
                     ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.AutoSPAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                     ComPort.UpdateOnce(0)
                     Dim I1 As Integer = 0
-                    While ComPort.IsBusy(0) And I1 < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    While ComPort.IsBusy(0) And I1 < MainStartup.TimeoutCount
                         I1 = I1 + 1
 
                         If I1 = MainStartup.TimeoutCount Then
@@ -344,6 +346,7 @@ Partial Public Class Tune
                 End If
             End If 'If (IsLoaded = True)
         Catch ex As Exception
+            Windows.Forms.MessageBox.Show("Tune Auto SP Error: " & ex.Message)
         End Try
     End Sub
 
@@ -368,7 +371,7 @@ Partial Public Class Tune
                 ComPort.Float(0, 0) = Var1
                 ComPort.UpdateOnce(0)
                 Dim I As Integer = 0
-                While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount And Not ControlMain.CommError
+                While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount
                     I = I + 1
 
                     If I = MainStartup.TimeoutCount Then
@@ -382,7 +385,7 @@ Partial Public Class Tune
                     ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.AutoSPAddr3, 2, MainStartup.UpdateRate0)
                     ComPort.UpdateOnce(0)
                     Dim I1 As Integer = 0
-                    While ComPort.IsBusy(0) And I1 < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    While ComPort.IsBusy(0) And I1 < MainStartup.TimeoutCount
                         I1 = I1 + 1
 
                         If I1 = MainStartup.TimeoutCount Then
@@ -408,6 +411,7 @@ Partial Public Class Tune
                 End If
             End If 'If (IsLoaded = True)
         Catch ex As Exception
+            Windows.Forms.MessageBox.Show("Tune Auto Tune SP Error: " & ex.Message)
         End Try
     End Sub
 
