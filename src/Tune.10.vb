@@ -12,7 +12,7 @@ Partial Public Class Tune
     ''' written as one float across two holding registers starting at SetPoint3Addr, and those
     ''' registers are read back. The read value is shown with Unit3, and the old and new label texts
     ''' are logged. Each step runs only if the step before it finished with result 0. Any exception
-    ''' ends the handler through the empty Catch, with no message.
+    ''' ends the handler through the Catch, which shows its message.
     ''' </summary>
     Private Sub SetpointBtn3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetpointBtn3.Click
         Try
@@ -45,10 +45,9 @@ Partial Public Class Tune
                     ComPort.UpdateOnce(CShort(0))
                     Dim TimoutCount As Integer = 0
                     ' A busy-wait bounded by TimeoutCount polls. With TimeoutCount of 1000, the
-                    ' 1000th busy poll shows the message once and sets CommError, and both
-                    ' conditions then end the loop. If CommError is already True on entry, the
-                    ' loop body never runs.
-                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount And ControlMain.CommError = False))
+                    ' 1000th busy poll shows the message once and sets CommError, and the count
+                    ' then ends the loop, whatever CommError held on entry.
+                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount))
                         TimoutCount += 1
                         If TimoutCount = MainStartup.TimeoutCount Then
                             ' The count equals the limit only on the last pass, so one timeout
@@ -58,8 +57,7 @@ Partial Public Class Tune
                         End If
                     End While
                     ' A count below the limit means the poll ended before the limit, or never ran,
-                    ' so the shared flag is cleared. For example, CommError True on entry leaves
-                    ' the count at 0 and is reset here, so the next exchange polls normally.
+                    ' so the shared flag is cleared.
                     If TimoutCount < MainStartup.TimeoutCount Then
                         ControlMain.CommError = False
                     End If
@@ -74,7 +72,7 @@ Partial Public Class Tune
                         ' The same bounded poll as the write, with its own counter and message
                         ' number. Each number from 294 to 305 appears once on this form, so a
                         ' reported message names the exact exchange that timed out.
-                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount And ControlMain.CommError = False))
+                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount))
                             TimoutCount1 += 1
                             If TimoutCount1 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("295-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -104,7 +102,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -130,7 +128,7 @@ Partial Public Class Tune
                     ComPort.Float(CShort(0), CShort(0)) = InputValue
                     ComPort.UpdateOnce(CShort(0))
                     Dim TimoutCount As Integer = 0
-                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount And ControlMain.CommError = False))
+                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount))
                         TimoutCount += 1
                         If TimoutCount = MainStartup.TimeoutCount Then
                             MessageBox.Show("296-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -146,7 +144,7 @@ Partial Public Class Tune
                         ComPort.ReadHoldingRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.SetPoint4Addr, CShort(2), MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(CShort(0))
                         Dim TimoutCount1 As Integer = 0
-                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount And ControlMain.CommError = False))
+                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount))
                             TimoutCount1 += 1
                             If TimoutCount1 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("297-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -169,7 +167,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -212,7 +210,7 @@ Partial Public Class Tune
                     ComPort.Float(CShort(0), CShort(0)) = InputValue
                     ComPort.UpdateOnce(CShort(0))
                     Dim TimoutCount As Integer = 0
-                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount And ControlMain.CommError = False))
+                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount))
                         TimoutCount += 1
                         If TimoutCount = MainStartup.TimeoutCount Then
                             MessageBox.Show("298-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -228,7 +226,7 @@ Partial Public Class Tune
                         ComPort.ReadHoldingRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeRangeHighAddr1 + SetupInfoTemp.RuiOffset, CShort(2), MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(CShort(0))
                         Dim TimoutCount1 As Integer = 0
-                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount And ControlMain.CommError = False))
+                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount))
                             TimoutCount1 += 1
                             If TimoutCount1 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("299-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -255,7 +253,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -277,7 +275,7 @@ Partial Public Class Tune
                     ComPort.Float(CShort(0), CShort(0)) = InputValue
                     ComPort.UpdateOnce(CShort(0))
                     Dim TimoutCount As Integer = 0
-                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount And ControlMain.CommError = False))
+                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount))
                         TimoutCount += 1
                         If TimoutCount = MainStartup.TimeoutCount Then
                             MessageBox.Show("300-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -293,7 +291,7 @@ Partial Public Class Tune
                         ComPort.ReadHoldingRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeRangeLowAddr1 + SetupInfoTemp.RuiOffset, CShort(2), MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(CShort(0))
                         Dim TimoutCount1 As Integer = 0
-                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount And ControlMain.CommError = False))
+                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount))
                             TimoutCount1 += 1
                             If TimoutCount1 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("301-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -316,7 +314,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -340,7 +338,7 @@ Partial Public Class Tune
                     ComPort.Float(CShort(0), CShort(0)) = InputValue
                     ComPort.UpdateOnce(CShort(0))
                     Dim TimoutCount As Integer = 0
-                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount And ControlMain.CommError = False))
+                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount))
                         TimoutCount += 1
                         If TimoutCount = MainStartup.TimeoutCount Then
                             MessageBox.Show("302-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -354,7 +352,7 @@ Partial Public Class Tune
                         ComPort.ReadHoldingRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeRangeHighAddr2 + SetupInfoTemp.RuiOffset, CShort(2), MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(CShort(0))
                         Dim TimoutCount1 As Integer = 0
-                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount And ControlMain.CommError = False))
+                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount))
                             TimoutCount1 += 1
                             If TimoutCount1 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("303-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -378,7 +376,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -400,7 +398,7 @@ Partial Public Class Tune
                     ComPort.Float(CShort(0), CShort(0)) = InputValue
                     ComPort.UpdateOnce(CShort(0))
                     Dim TimoutCount As Integer = 0
-                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount And ControlMain.CommError = False))
+                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount))
                         TimoutCount += 1
                         If TimoutCount = MainStartup.TimeoutCount Then
                             MessageBox.Show("304-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -415,7 +413,7 @@ Partial Public Class Tune
                         ComPort.ReadHoldingRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeRangeLowAddr2 + SetupInfoTemp.RuiOffset, CShort(2), MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(CShort(0))
                         Dim TimoutCount1 As Integer = 0
-                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount And ControlMain.CommError = False))
+                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount))
                             TimoutCount1 += 1
                             If TimoutCount1 = MainStartup.TimeoutCount Then
                                 MessageBox.Show("305-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -439,7 +437,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
