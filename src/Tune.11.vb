@@ -5,7 +5,8 @@ Partial Public Class Tune
     ''' Writes the keypad value as one float to a dead band register pair and waits for the write.
     ''' It then reads the same pair back, and only if both steps succeed does it show the read-back
     ''' value and log an audit entry. Channel 0 targets OuterDeadBandAddr1. Channels above 9 target
-    ''' DeadBandAddr2 in zone mode and DeadBandAddr1 otherwise.
+    ''' DeadBandAddr2 in zone mode and DeadBandAddr1 otherwise. Channels 1 to 9 have no address
+    ''' here: the load error is shown and nothing is sent.
     ''' </summary>
     Private Sub OuterDBBtn1_Click(sender As System.Object, e As System.EventArgs) Handles OuterDBBtn1.Click
         Try
@@ -33,6 +34,9 @@ Partial Public Class Tune
                         Else
                             ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
                         End If
+                    Else
+                        MessageBox.Show("Outer DB 1 Load Error")
+                        Exit Sub
                     End If
                     ' The value goes into slot 0 only after the slot is configured for the write,
                     ' and UpdateOnce then sends that single transaction.
@@ -40,9 +44,8 @@ Partial Public Class Tune
                     ComPort.UpdateOnce(0)
                     Dim counter As Integer = 0
                     ' Busy-waits by counting loop passes, not time. It stops when the control goes
-                    ' idle, when the count reaches MainStartup.TimeoutCount, or straight away if
-                    ' CommError is already set.
-                    Do While ComPort.IsBusy(0) And counter < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    ' idle or when the count reaches MainStartup.TimeoutCount.
+                    Do While ComPort.IsBusy(0) And counter < MainStartup.TimeoutCount
                         counter += 1
                         ' The message appears only on the pass that reaches the limit. With
                         ' TimeoutCount 3, passes 1 and 2 stay silent and pass 3 shows the message
@@ -52,9 +55,7 @@ Partial Public Class Tune
                             ControlMain.CommError = True
                         End If
                     Loop
-                    ' Only a wait that ended below the limit clears the flag. A call that starts
-                    ' with CommError already set leaves the loop at counter 0 and so clears it
-                    ' here, which lets the next click wait normally again.
+                    ' Only a wait that ended below the limit clears the flag.
                     If counter < MainStartup.TimeoutCount Then ControlMain.CommError = False
                     ' A result of 0 is treated as success. Any other code skips the read-back and
                     ' shows the load error instead.
@@ -75,7 +76,7 @@ Partial Public Class Tune
                         ' with error code 307.
                         ComPort.UpdateOnce(0)
                         counter = 0
-                        Do While ComPort.IsBusy(0) And counter < MainStartup.TimeoutCount And Not ControlMain.CommError
+                        Do While ComPort.IsBusy(0) And counter < MainStartup.TimeoutCount
                             counter += 1
                             If counter = MainStartup.TimeoutCount Then
                                 MessageBox.Show("307-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -100,6 +101,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As System.Exception
+            MessageBox.Show("Outer DB 1 Error: " & ex.Message)
         End Try
     End Sub
 
@@ -125,7 +127,7 @@ Partial Public Class Tune
                     ComPort.Float(0, 0) = getvalue
                     ComPort.UpdateOnce(0)
                     Dim counter As Integer = 0
-                    Do While ComPort.IsBusy(0) And counter < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    Do While ComPort.IsBusy(0) And counter < MainStartup.TimeoutCount
                         counter += 1
                         If counter = MainStartup.TimeoutCount Then
                             MessageBox.Show("308-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -140,7 +142,7 @@ Partial Public Class Tune
                         ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.OuterDeadBandAddr2 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
                         ComPort.UpdateOnce(0)
                         counter = 0
-                        Do While ComPort.IsBusy(0) And counter < MainStartup.TimeoutCount And Not ControlMain.CommError
+                        Do While ComPort.IsBusy(0) And counter < MainStartup.TimeoutCount
                             counter += 1
                             If counter = MainStartup.TimeoutCount Then
                                 MessageBox.Show("309-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -162,6 +164,7 @@ Partial Public Class Tune
                 End If
             End If
         Catch ex As System.Exception
+            MessageBox.Show("Outer DB 2 Error: " & ex.Message)
         End Try
     End Sub
 
@@ -185,14 +188,15 @@ Partial Public Class Tune
                 End If
                 ' The write is only started here. Unlike the dead band handlers, there is no busy
                 ' wait, result check, read-back or audit, and any exception raised by the control
-                ' is discarded by this inner block.
+                ' is shown in a message by this inner block.
                 Try
                     ComPort.PresetSingleRegister(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeFunctionAddr1 + SetupInfoTemp.RuiOffset, CInt(MainStartup.UpdateRate0))
                     ' The register value is set after PresetSingleRegister configures slot 0, and
                     ' UpdateOnce then sends it.
                     ComPort.Register(0, 0) = selected
                     ComPort.UpdateOnce(0)
-                Catch
+                Catch ex As System.Exception
+                    MessageBox.Show("Cascade Function 1 Error: " & ex.Message)
                 End Try
             End If
         Catch ex As System.Exception
@@ -222,7 +226,8 @@ Partial Public Class Tune
                         ' for it or checking its result.
                         ComPort.UpdateOnce(0)
                     End If
-                Catch
+                Catch ex As System.Exception
+                    MessageBox.Show("Cascade Function 2 Error: " & ex.Message)
                 End Try
             End If
         Catch ex As System.Exception
