@@ -13,6 +13,7 @@ Public Class PanelsTests
         Public ReadOnly Oven As ControllerStandIn.ModbusController = Person.StandIn("127.0.0.21")
         Public ReadOnly Pm As New ControllerStandIn.ModbusController("127.0.0.22")
         Public ReadOnly Chamber As New ControllerStandIn.ModbusController("127.0.0.23")
+        Public ReadOnly Twin As ControllerStandIn.ModbusController = Person.StandIn("127.0.0.24", "F4T1D1AAAAAAAAA") ' two cascade loops
         Public ReadOnly Main As MainStartup
 
         Public Sub New()
@@ -43,7 +44,7 @@ Public Class PanelsTests
         ' The controllers stop answering and the files the class made go, so the next class starts with none.
         Public Sub Dispose() Implements IDisposable.Dispose
             KillComs.Now()
-            For Each controller In {Oven, Pm, Chamber}
+            For Each controller In {Oven, Pm, Chamber, Twin}
                 controller.Dispose()
             Next
             For Each file In IO.Directory.GetFiles(Person.SettingsFolder)
@@ -276,6 +277,41 @@ Public Class PanelsTests
         Click(tune, "StartBtn1")
         Assert.Equal({59US, "Start Autotune"}, {Plant.Oven.Register(1, 4020), Person.C(Of Button)(tune, "StartBtn1").Text})
         Click(tune, "ReturnBtn")
+    End Sub
+
+    ' A controller with two cascade loops, loop 2 turned on in Edit Units/Labels and the audit trail on (Security):
+    ' Tuning writes loop 2's outer integral and audits it under its own name.
+    <Fact>
+    Public Sub TuningAuditsTheOuterIntegralOfLoopTwo()
+        Person.AddWelvimex("127.0.0.24", "Oven D")
+        Dim tabs = Person.C(Of TabControl)(Plant.Main, "MainTab")
+        tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text = "Oven D")
+        Person.Pump(1)
+        Person.LogIn("sue", "Oven#2026")
+        Dim grid = Person.C(Of DataGridView)(Plant.Main, "DataGridView1")
+        grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("WelvimexName").Value) = "Oven D").Cells(0)
+        Person.Choose(Plant.Main, "LabelsMenuItem")
+        Assert.True(Person.WaitFor(Function() Person.Open(Of SetupEdit)() IsNot Nothing))
+        Dim edit = Person.Open(Of SetupEdit)()
+        Click(edit, "LPBtn2") ' loop 2 on
+        Click(edit, "ExitButton")
+        Person.Choose(Plant.Main, "SecurityMenuItem")
+        Dim security = Person.Forms(Of Security1)("Security1")
+        Person.C(Of CheckBox)(security, "AuditEnableCkBx").Checked = True
+        Click(security, "ReturnBtn")
+        tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text = "Oven D")
+        Person.Pump(1)
+        Person.Choose(tabs.SelectedTab.Controls(0), "TuningMenuItem")
+        Dim tune = Person.Open(Of Tune)()
+        Person.C(Of TabControl)(tune, "TuneTabControl").SelectedIndex = 1
+        Person.Typed.Enqueue("45")
+        Click(tune, "OuterIntBtn2")
+        Assert.Equal(45.0F, Float(Plant.Twin, 4330))
+        Click(tune, "ReturnBtn")
+        Person.Choose(Plant.Main, "ViewAuditTrailMenuItem")
+        Dim audit = Person.Forms(Of AuditTrail)("AuditTrail")
+        Assert.Contains(Person.C(Of DataGridView)(audit, "AuditGridView").Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)), Function(c) CStr(c.Value) = "Change Outer Integral 2")
+        Click(audit, "ReturnBtn")
     End Sub
 
     <Fact>
