@@ -275,7 +275,7 @@ Partial Public Class Main1
                     ' The raw status text goes to the grid. Only "Completed", "Paused" and
                     ' "Running" change the label colour, and only "Running" also sets its text.
                     ' Any other status leaves the label as it was.
-                    MainStartup.DataGridView1.Rows(SetupInfoTemp.WELVIMEXRowNumber).Cells("ProfileStatus").Value = CStr(modbusProcessor.DataModel.ProgramStatus)
+                    MainStartup.DataGridView1.Rows(SetupInfoTemp.WELVIMEXRowNumber).Cells("ProfileStatus").Value = modbusProcessor.DataModel.ProgramStatus
                     If modbusProcessor.DataModel.ProgramStatus = "Completed" Then
                         ProfileStatusValue1.BackColor = Color.White
                     End If
@@ -295,7 +295,7 @@ Partial Public Class Main1
                     ' The operational status ("Ramp", "Soak" and so on) is written to the
                     ' CurrentStep column, while the step number goes to StepNumber in the
                     ' CurrentStep case above.
-                    MainStartup.DataGridView1.Rows(SetupInfoTemp.WELVIMEXRowNumber).Cells("CurrentStep").Value = CStr(modbusProcessor.DataModel.ProgramOperationalStatus)
+                    MainStartup.DataGridView1.Rows(SetupInfoTemp.WELVIMEXRowNumber).Cells("CurrentStep").Value = modbusProcessor.DataModel.ProgramOperationalStatus
                     If modbusProcessor.DataModel.ProgramOperationalStatus = "Ramp" Then
                         ' For ramps, MCT4RampUnit 0 to 3 selects the time-label caption. For
                         ' soaks, MCT4DwellUnit only 0 and 1 are handled. Out-of-range units, or

@@ -44,7 +44,7 @@ Partial Public Class Main1
                 Next
                 ' The slashes are stripped from the configured date format, so "MM/dd/yyyy"
                 ' becomes "MMddyyyy", which keeps commas and slashes out of the first CSV field.
-                Dim TmpFmt As String = CStr(DataLogSettingsTemp.DateFormat.Replace("/", ""))
+                Dim TmpFmt As String = DataLogSettingsTemp.DateFormat.Replace("/", "")
                 ' TimeOfDay is formatted with "HH:mm:ss", so 14:35:07 is written as "14:35:07" in
                 ' the second field, and this assignment starts a new row on every cycle.
                 DataRow = DateTime.Now.ToString(TmpFmt) & "," & TimeOfDay.ToString("HH:mm:ss")

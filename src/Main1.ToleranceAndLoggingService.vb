@@ -368,7 +368,7 @@ Partial Public Class Main1
             Try
                 If DataLogSettingsTemp IsNot Nothing Then
                     Dim intervalValue As Integer = 0
-                    If Integer.TryParse(CStr(DataLogSettingsTemp.LogIntervalValue), intervalValue) Then
+                    If Integer.TryParse(DataLogSettingsTemp.LogIntervalValue, intervalValue) Then
                         Select Case DataLogSettingsTemp.UnitsCmboBx
                             Case 0 : logIntervalSeconds = intervalValue
                             Case 1 : logIntervalSeconds = intervalValue * 60

@@ -105,7 +105,7 @@ Partial Public Class Main1
                     Try
                         Dim converter As New FontConverter()
                         Dim currentFont As Font =
-                            CType(converter.ConvertFromString(CStr(MainStartup.Menus.AnnoFont)), Font)
+                            CType(converter.ConvertFromString(MainStartup.Menus.AnnoFont), Font)
                         dialog.Font = currentFont
                     Catch
                         ' If conversion fails, use default
