@@ -7,25 +7,25 @@ Partial Public Class Main1
         ' written.
         Dim PMChannel As Integer = ProfileCmBx.SelectedIndex + 1
         'select the Profile Number
-        ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 4340 + SetupInfoTemp.RuiOffset, CInt(MainStartup.UpdateRate0))
+        ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 4340 + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
         ComPort.Register(0, 0) = CShort(PMChannel)
         ComPort.UpdateOnce(0)
         WaitFor.F4CommOK(ComPort)
         ' This second write is queued in slot 0 but not sent here; StartControllerProfile's
         ' UpdateOnce(0) sends it, so the configure step must come directly before the start.
-        ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 4360 + SetupInfoTemp.RuiOffset, CInt(MainStartup.UpdateRate0))
+        ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 4360 + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
         ComPort.Register(0, 0) = CShort(77)
     End Sub
 
     Private Sub ConfigureMCT4Controller()
         'select the new profile number
         Dim ProfileNumber As Integer = Integer.Parse(StartStepTxBx.Text)
-        ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 14, CInt(MainStartup.UpdateRate0))
+        ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 14, MainStartup.UpdateRate0)
         ComPort.Register(0, 0) = CShort(ProfileNumber)
         ComPort.UpdateOnce(0)
         WaitFor.F4CommOK(ComPort)
         'Re-select run of ramp/soak
-        ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 15, CInt(MainStartup.UpdateRate0))
+        ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 15, MainStartup.UpdateRate0)
         ComPort.Register(0, 0) = CShort(0)
     End Sub
 
@@ -85,11 +85,11 @@ Partial Public Class Main1
         ' such as 20, set up no read here before UpdateOnce.
         Select Case SetupInfoTemp.F4ChannelNumber
             Case 0
-                ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, StepNumberAddr, 3, CInt(MainStartup.UpdateRate0))
+                ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, StepNumberAddr, 3, MainStartup.UpdateRate0)
             Case 1 To 3 'Ramp/Soak
-                ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, StepNumberAddr, 2, CInt(MainStartup.UpdateRate0))
+                ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, StepNumberAddr, 2, MainStartup.UpdateRate0)
             Case -2, 10
-                ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, StepNumberAddr + SetupInfoTemp.RuiOffset, 1, CInt(MainStartup.UpdateRate0))
+                ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, StepNumberAddr + SetupInfoTemp.RuiOffset, 1, MainStartup.UpdateRate0)
         End Select
         ComPort.UpdateOnce(0)
         If WaitFor.F4CommOK(ComPort) Then
@@ -189,9 +189,9 @@ Partial Public Class Main1
         ' read three without it; channel 20 sets up no read because its times come from the
         ' DataModel.
         If SetupInfoTemp.F4ChannelNumber = 0 Or (SetupInfoTemp.F4ChannelNumber > 9 And SetupInfoTemp.F4ChannelNumber < 11) Then
-            ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, StepTimeSecAddr + SetupInfoTemp.RuiOffset, 6, CInt(MainStartup.UpdateRate0))
+            ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, StepTimeSecAddr + SetupInfoTemp.RuiOffset, 6, MainStartup.UpdateRate0)
         ElseIf SetupInfoTemp.F4ChannelNumber < 4 And SetupInfoTemp.F4ChannelNumber <> 0 Then
-            ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, StepTimeSecAddr, 3, CInt(MainStartup.UpdateRate0))
+            ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, StepTimeSecAddr, 3, MainStartup.UpdateRate0)
         End If
         ComPort.UpdateOnce(0)
         If WaitFor.F4CommOK(ComPort) Then
@@ -241,7 +241,7 @@ Partial Public Class Main1
         ' True only for channel 0 or 20; every other channel leaves TotalTimeRaimLbl unchanged.
         If Not (SetupInfoTemp.F4ChannelNumber <> 0 And SetupInfoTemp.F4ChannelNumber <> 20) Then
             If SetupInfoTemp.F4ChannelNumber = 0 Then
-                ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ProfileStatusAddr, 6, CInt(MainStartup.UpdateRate0))
+                ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ProfileStatusAddr, 6, MainStartup.UpdateRate0)
                 ComPort.UpdateOnce(0)
                 If WaitFor.F4CommOK(ComPort) Then
                     Dim ProfileTime1 As String = String.Format("{0:00}", ComPort.Register(0, 2))
