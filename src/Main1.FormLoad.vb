@@ -367,7 +367,7 @@ Partial Public Class Main1
                     Dim settingsFileName As String = $"DataLogSettingsWELVIMEX{rowNumber}.XML"
                     Dim filepath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings", settingsFileName)
                     If File.Exists(filepath) Then
-                        Dim xmlDataLogSettings = CType(GetDataLogSettings.Readfile(New DataLogSettings(), settingsFileName), DataLogSettings)
+                        Dim xmlDataLogSettings = GetDataLogSettings.Readfile(New DataLogSettings(), settingsFileName)
                         If xmlDataLogSettings IsNot Nothing Then
                             ' Only the appearance fields picked out by ChartAppearanceSettings are
                             ' written back onto DataLogSettingsTemp, so all other database values
@@ -553,7 +553,7 @@ Partial Public Class Main1
         Dim dataLogSettingsFile = Path.Combine(settingsFolder, settingsFileName)
 
         If File.Exists(dataLogSettingsFile) Then
-            DataLogSettingsTemp = CType(GetDataLogSettings.Readfile(DataLogSettingsTemp, settingsFileName), DataLogSettings)
+            DataLogSettingsTemp = GetDataLogSettings.Readfile(DataLogSettingsTemp, settingsFileName)
             StoreDataLogSettingsInMemory()
             Try
                 ' The read settings are written straight back; a failed write is ignored and the
@@ -575,7 +575,7 @@ Partial Public Class Main1
         Dim reportSettingsFile = Path.Combine(settingsFolder, settingsFileName)
 
         If File.Exists(reportSettingsFile) Then
-            ReportSettingsTemp = CType(GetReport.Readfile(ReportSettingsTemp, settingsFileName), ReportMgr)
+            ReportSettingsTemp = GetReport.Readfile(ReportSettingsTemp, settingsFileName)
             StoreReportSettingsInMemory()
         End If
     End Sub
