@@ -276,7 +276,7 @@ Partial Public Class Main1
         Try
             ' Counts the commas in the header: total length minus the length with commas removed.
             ' For "Time,PV,SP", that is 10 − 8 = 2, so HeaderCnt > 1 means at least three columns.
-            HeaderCnt = HeaderRow.ToString.Count - HeaderRow.ToString.Replace(",", "").Count
+            HeaderCnt = HeaderRow.Count - HeaderRow.Replace(",", "").Count
 
             If HeaderCnt > 1 Then
 

@@ -59,8 +59,8 @@ Partial Public Class Main1
                     DiagnosticCode = 1
                     ' Each comma count is the string length minus the length with commas removed;
                     ' for example, "a,b,c" gives 5 - 3 = 2.
-                    HeaderCnt = HeaderRow.ToString().Count - HeaderRow.ToString().Replace(",", "").Count
-                    DataRowCnt = DataRow.ToString().Count - DataRow.ToString().Replace(",", "").Count
+                    HeaderCnt = HeaderRow.Count - HeaderRow.Replace(",", "").Count
+                    DataRowCnt = DataRow.Count - DataRow.Replace(",", "").Count
 
                     If HeaderCnt >= DataRowCnt Then 'Data Rows column count and Header Row data column count must be the same in order to write file
                         ' A DataLogTemp folder under the user's temp directory is created on

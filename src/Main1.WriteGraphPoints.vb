@@ -114,10 +114,10 @@ Partial Public Class Main1
             ' is skipped. Any other text is handed over unconverted through AddDataPointToChart
             ' rather than through CDbl.
             If SetupInfoTemp.PenCkBx20 = True AndAlso Setpoint1 <> vbNullString AndAlso Not Setpoint1.Contains("Off") Then
-                AddDataPointToChart("PID 1 Setpoint", DataPointsLocal, Setpoint1.ToString())
+                AddDataPointToChart("PID 1 Setpoint", DataPointsLocal, Setpoint1)
             End If
             If SetupInfoTemp.PenCkBx21 = True AndAlso Setpoint2 <> vbNullString AndAlso Not Setpoint2.Contains("Off") Then
-                AddDataPointToChart("PID 2 Setpoint", DataPointsLocal, Setpoint2.ToString())
+                AddDataPointToChart("PID 2 Setpoint", DataPointsLocal, Setpoint2)
             End If
             ' Setpoint3 and Setpoint4 get only the empty check before CDbl, so they need text that
             ' CDbl can convert to a number.
@@ -130,10 +130,10 @@ Partial Public Class Main1
             ' Current setpoints split the same way: loops 1 and 2 skip any text containing Off and
             ' pass strings, while loops 3 and 4 are converted with CDbl.
             If SetupInfoTemp.PIDCurSPCkBx1 = True AndAlso CurrentSP1 <> vbNullString AndAlso Not CurrentSP1.Contains("Off") Then
-                AddDataPointToChart("PID 1 Current SP", DataPointsLocal, CurrentSP1.ToString())
+                AddDataPointToChart("PID 1 Current SP", DataPointsLocal, CurrentSP1)
             End If
             If SetupInfoTemp.PIDCurSPCkBx2 = True AndAlso CurrentSP2 <> vbNullString AndAlso Not CurrentSP2.Contains("Off") Then
-                AddDataPointToChart("PID 2 Current SP", DataPointsLocal, CurrentSP2.ToString())
+                AddDataPointToChart("PID 2 Current SP", DataPointsLocal, CurrentSP2)
             End If
             If SetupInfoTemp.PIDCurSPCkBx3 = True And CurrentSP3 <> vbNullString Then
                 AddNumericDataPointToChart("PID 3 Current SP", DataPointsLocal, CDbl(CurrentSP3))
@@ -145,12 +145,12 @@ Partial Public Class Main1
             ' Any other non-empty text, such as a number, is plotted as text.
             If SetupInfoTemp.PenCkBx17 = True And SetpointTemperature <> vbNullString Then
                 If SetpointTemperature <> "---" And SetpointTemperature <> "----" Then
-                    AddDataPointToChart("Current Setpoint", DataPointsLocal, SetpointTemperature.ToString())
+                    AddDataPointToChart("Current Setpoint", DataPointsLocal, SetpointTemperature)
                 End If
             End If
             If SetupInfoTemp.PenCkBx24 = True And SetpointTemperature2 <> vbNullString Then
                 If SetpointTemperature2 <> "---" And SetpointTemperature2 <> "----" Then
-                    AddDataPointToChart("Current Setpoint 2", DataPointsLocal, SetpointTemperature2.ToString())
+                    AddDataPointToChart("Current Setpoint 2", DataPointsLocal, SetpointTemperature2)
                 End If
             End If
             ' Band lines are gated on the current setpoint, not on their own text. While
@@ -158,24 +158,24 @@ Partial Public Class Main1
             ' plotted, even if BandHighTxt or BandLowTxt holds a value.
             If SetupInfoTemp.BandHighCkBx = True And BandHighTxt <> vbNullString Then
                 If SetpointTemperature <> "---" And SetpointTemperature <> "----" Then
-                    AddDataPointToChart("High Band", DataPointsLocal, BandHighTxt.ToString())
+                    AddDataPointToChart("High Band", DataPointsLocal, BandHighTxt)
                 End If
             End If
             If SetupInfoTemp.BandLowCkBx = True And BandLowTxt <> vbNullString Then
                 If SetpointTemperature <> "---" And SetpointTemperature <> "----" Then
-                    AddDataPointToChart("Low Band", DataPointsLocal, BandLowTxt.ToString())
+                    AddDataPointToChart("Low Band", DataPointsLocal, BandLowTxt)
                 End If
             End If
             ' The second band pair is tied to SetpointTemperature2 in the same way, so it appears
             ' and disappears together with Current Setpoint 2.
             If SetupInfoTemp.BandHighCkBx2 = True And BandHighTxt2 <> vbNullString Then
                 If SetpointTemperature2 <> "---" And SetpointTemperature2 <> "----" Then
-                    AddDataPointToChart("High Band 2", DataPointsLocal, BandHighTxt2.ToString())
+                    AddDataPointToChart("High Band 2", DataPointsLocal, BandHighTxt2)
                 End If
             End If
             If SetupInfoTemp.BandLowCkBx2 = True And BandLowTxt2 <> vbNullString Then
                 If SetpointTemperature2 <> "---" And SetpointTemperature2 <> "----" Then
-                    AddDataPointToChart("Low Band 2", DataPointsLocal, BandLowTxt2.ToString())
+                    AddDataPointToChart("Low Band 2", DataPointsLocal, BandLowTxt2)
                 End If
             End If
 
