@@ -282,8 +282,7 @@ Partial Public Class Main1
         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 4100, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0)
         If WaitFor.F4CommOK(ComPort) Then
-            Dim profileNumber As Integer = ComPort.Register(0, 0)
-            Return profileNumber
+            Return ComPort.Register(0, 0)
         Else
             CommError = True
             ' On failure this returns 1 rather than 0, so the caller selects the first profile
@@ -296,8 +295,7 @@ Partial Public Class Main1
         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 4101, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0)
         If WaitFor.F4CommOK(ComPort) Then
-            Dim stepNumber As Integer = ComPort.Register(0, 0)
-            Return stepNumber
+            Return ComPort.Register(0, 0)
         Else
             CommError = True
             ' On failure this returns 0, which the caller treats the same as a step of 0.
