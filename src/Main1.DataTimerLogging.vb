@@ -78,9 +78,9 @@ Partial Public Class Main1
                 End If
 
 
-                GraphMode = 0
+                GraphMode = GraphModeEnum.Continuous
 
-                SwitchGraphMode(0)
+                SwitchGraphMode(GraphModeEnum.Continuous)
 
                 Dim CurrentDateTime As DateTime = DateTime.Now
 

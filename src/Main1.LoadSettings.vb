@@ -416,17 +416,17 @@ Partial Public Class Main1
         ' Continuous mode sets GraphMode to 0 and shows a lime-green status that reads Trending.
         ' In both cases SwitchGraphMode receives the same value as GraphMode.
         If SetupInfoTemp.BatchRunFlag Then
-            GraphMode = 1
+            GraphMode = GraphModeEnum.Batch
             TrendModeLbl.Text = "Mode: Batch"
             GraphStatLbl.Text = "IDLE: Waiting For Start"
             GraphStatLbl.BackColor = Color.White
-            SwitchGraphMode(1)
+            SwitchGraphMode(GraphModeEnum.Batch)
         Else
-            GraphMode = 0
+            GraphMode = GraphModeEnum.Continuous
             TrendModeLbl.Text = "Mode: Continuous"
             GraphStatLbl.Text = "Trending"
             GraphStatLbl.BackColor = Color.LimeGreen
-            SwitchGraphMode(0)
+            SwitchGraphMode(GraphModeEnum.Continuous)
         End If
 
         AlarmTimer.Enabled = True

@@ -287,7 +287,7 @@ Partial Public Class Main1
         ' Setup graph display
         GraphStatLbl.Text = "Trending"
         GraphStatLbl.BackColor = Color.Lime
-        If GraphMode = 1 Then
+        If GraphMode = GraphModeEnum.Batch Then
             StartChart()
             GraphStopFlag = True
             If ChartManager IsNot Nothing Then ChartManager.DisplayPaused = False

@@ -145,7 +145,7 @@ Partial Public Class Main1
             End If
 
             ' Freeze chart if in graph mode 1
-            If GraphMode = 1 Then
+            If GraphMode = GraphModeEnum.Batch Then
                 ' In batch mode the finished plot is frozen, so later samples are dropped by
                 ' SafeAddDataPoint.
                 FreezeChart()
@@ -221,7 +221,7 @@ Partial Public Class Main1
             If GraphStatLbl IsNot Nothing Then
                 ' Only trend mode gets the green "Trending" status here. In batch mode the
                 ' existing text and back colour stay, and only the fore colour changes.
-                If GraphMode = 0 Then
+                If GraphMode = GraphModeEnum.Continuous Then
                     GraphStatLbl.Text = "Trending"
                     GraphStatLbl.BackColor = Color.Lime
                 End If
@@ -276,7 +276,7 @@ Partial Public Class Main1
             ' The mode label switches at 500 points in trend mode: 500 gives "TREND_CUSTOM" and
             ' 501 gives "TREND_AUTO". Batch mode always gives "BATCH_CUSTOM" and turns auto-scroll
             ' off without touching point tracking.
-            If GraphMode = 0 Then ' Trend mode
+            If GraphMode = GraphModeEnum.Continuous Then ' Trend mode
                 currentGraphMode = If(currentDataPointCount <= 500, "TREND_CUSTOM", "TREND_AUTO")
             Else ' Batch mode
                 currentGraphMode = "BATCH_CUSTOM"
@@ -292,7 +292,7 @@ Partial Public Class Main1
             Dim pointsSinceChange As Integer = currentDataPointCount Mod 100
 
             ' Handle different behavior based on graph mode
-            If GraphMode = 0 Then ' Trend mode
+            If GraphMode = GraphModeEnum.Continuous Then ' Trend mode
 
                 If currentDataPointCount <= 500 Then
                     ' Reset counter ONLY during active trending AND only at the very beginning
@@ -377,7 +377,7 @@ Partial Public Class Main1
             End If
 
             ' Only show the stop time in Graph Mode 1 or when not in trend run mode
-            If GraphMode = 1 Or Not SetupInfoTemp.TrendRunFlag Then
+            If GraphMode = GraphModeEnum.Batch Or Not SetupInfoTemp.TrendRunFlag Then
                 ' The stop time uses the logging date format followed by a 24-hour time. It is
                 ' shown in batch mode or whenever TrendRunFlag is off.
                 StopTimeValue.Text = Format(Date.Now, DataLogSettingsTemp.DateFormat & " HH:mm:ss")
@@ -535,7 +535,7 @@ Partial Public Class Main1
             Case "TERMINATED", "COMPLETED", "OFF", "IDLE"
                 ' In trend mode the chart keeps trending after the profile ends and offers the
                 ' stop-trend button. In batch mode Resume is only hidden.
-                If GraphMode = 0 Then
+                If GraphMode = GraphModeEnum.Continuous Then
                     StopTrendButton.Enabled = True
                     StopTrendButton.Show()
                     ResumeButton.Hide()
@@ -543,7 +543,7 @@ Partial Public Class Main1
                     BatchGrpBx.Visible = False
                     GraphStatLbl.Text = "Trending"
                     GraphStatLbl.BackColor = Color.Lime
-                ElseIf GraphMode = 1 Then
+                ElseIf GraphMode = GraphModeEnum.Batch Then
                     ResumeButton.Visible = False
                     PausedFlag = False
                     BatchGrpBx.Visible = False
@@ -553,7 +553,7 @@ Partial Public Class Main1
 
     Private Sub HandleDatabaseUpload()
         ' The database upload runs only in trend mode with the database option checked.
-        If DataLogSettingsTemp.DBCkBx AndAlso GraphMode = 0 Then
+        If DataLogSettingsTemp.DBCkBx AndAlso GraphMode = GraphModeEnum.Continuous Then
             Try
                 Dim formFound As Boolean = False
 
@@ -615,7 +615,7 @@ Partial Public Class Main1
     End Sub
 
     Private Sub ConfigureContinuousTrend()
-        If GraphMode = 0 Then
+        If GraphMode = GraphModeEnum.Continuous Then
             ' In trend mode the stop time is hidden while TrendStopLbl stays visible. Batch mode
             ' displays are left as they are.
             StopTimeValue.Visible = False

@@ -103,11 +103,11 @@ Partial Public Class Main1
         If SetupInfoTemp.BatchRunFlag Then
             ' GraphMode and SwitchGraphMode are kept in step: 1 for a batch run and 0
             ' otherwise.
-            GraphMode = 1
-            SwitchGraphMode(1)
+            GraphMode = GraphModeEnum.Batch
+            SwitchGraphMode(GraphModeEnum.Batch)
         Else
-            GraphMode = 0
-            SwitchGraphMode(0)
+            GraphMode = GraphModeEnum.Continuous
+            SwitchGraphMode(GraphModeEnum.Continuous)
         End If
 
         ' A zero sample rate is replaced with a default of 4 when the channel number is 0, or
