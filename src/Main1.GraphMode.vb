@@ -30,7 +30,7 @@ Partial Public Class Main1
     ''' Draws the chart page of the print preview: the current chart with its header, through
     ''' RenderChartPage, inside the page margins.
     ''' </summary>
-    Private Sub PaintT22(sender As Object, e As PrintPageEventArgs)
+    Private Sub PaintChartPage(sender As Object, e As PrintPageEventArgs)
         Using ms As New MemoryStream(ChartManager.ChartViewer.Chart.makeChart2(ChartDirector.Chart.PNG)),
               bmp As New Bitmap(ms)
             RenderChartPage(e.Graphics, e.MarginBounds, bmp)
@@ -41,7 +41,7 @@ Partial Public Class Main1
     ''' <summary>
     ''' The same chart page for the document of the PDF export.
     ''' </summary>
-    Private Sub PaintT12(sender As Object, e As PrintPageEventArgs)
-        PaintT22(sender, e)
+    Private Sub PaintPdfChartPage(sender As Object, e As PrintPageEventArgs)
+        PaintChartPage(sender, e)
     End Sub
 End Class

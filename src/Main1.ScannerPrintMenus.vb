@@ -228,7 +228,7 @@ Partial Public Class Main1
                             ' The PrintPage handler is attached to this document, while the file
                             ' itself is written by WriteSingleImagePdf from the chosen path and
                             ' the decoded bitmap.
-                            AddHandler pd.PrintPage, AddressOf PaintT12
+                            AddHandler pd.PrintPage, AddressOf PaintPdfChartPage
                             WriteSingleImagePdf(filePath, bmp)
 
                         End Using
@@ -272,9 +272,9 @@ Partial Public Class Main1
                         pd.DefaultPageSettings.Landscape = True
                         pd.DefaultPageSettings.Margins = New Printing.Margins(40, 40, 40, 40)
 
-                        ' The page is drawn by PaintT22, which runs on each PrintPage event the
+                        ' The page is drawn by PaintChartPage, which runs on each PrintPage event the
                         ' preview or the print raises.
-                        AddHandler pd.PrintPage, AddressOf PaintT22
+                        AddHandler pd.PrintPage, AddressOf PaintChartPage
                         'Add the document to the dialog box...        
                         Using printPrvDlg As New System.Windows.Forms.PrintPreviewDialog()
                             ' The dialog draws pages through this document, so the landscape
