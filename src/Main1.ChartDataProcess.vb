@@ -322,9 +322,9 @@ Partial Public Class Main1
                 ' leaving the last band limits unchanged.
                 If (SetpointTemperature.Contains("X") = False And SetpointTemperature.Contains("--") = False) Then
                     Try
-                        ' A parse failure shows the string that failed and leaves TempSPTemp at
+                        ' A parse failure shows the string that failed and leaves ParsedSetpoint at
                         ' its earlier value.
-                        TempSPTemp = Double.Parse(SetpointTemperature)
+                        ParsedSetpoint = Double.Parse(SetpointTemperature)
                     Catch ex As Exception
                         MessageBox.Show("Error2 String:" + SetpointTemperature)
                     End Try
@@ -333,20 +333,20 @@ Partial Public Class Main1
                         BandHigh = Double.Parse(SetupInfoTemp.BandHigh)
                     Catch ex As Exception
                         MessageBox.Show("Error3")
-                        BandHigh = BandHigh - TempSPTemp
+                        BandHigh = BandHigh - ParsedSetpoint
                     End Try
 
                     Try
                         BandLow = Double.Parse(SetupInfoTemp.BandLow)
                     Catch ex As Exception
                         MessageBox.Show("Error4")
-                        BandLow = BandLow - TempSPTemp
+                        BandLow = BandLow - ParsedSetpoint
                     End Try
 
                     ' The setup bands are offsets from the setpoint: with setpoint 25.0, BandHigh
                     ' 2 and BandLow -2, the limits become 27 and 23.
-                    BandHigh = BandHigh + TempSPTemp
-                    BandLow = BandLow + TempSPTemp
+                    BandHigh = BandHigh + ParsedSetpoint
+                    BandLow = BandLow + ParsedSetpoint
 
                     ' Convert.ToString and Double.Parse both use the current culture, so the
                     ' decimal separator in these texts follows the machine's settings.
@@ -359,7 +359,7 @@ Partial Public Class Main1
                 ' with suffix 2.
                 If (SetpointTemperature2.Contains("X") = False And SetpointTemperature2.Contains("--") = False) Then
                     Try
-                        TempSPTemp2 = Double.Parse(SetpointTemperature2)
+                        ParsedSetpoint2 = Double.Parse(SetpointTemperature2)
                     Catch ex As Exception
                         MessageBox.Show("Error5 String:" + SetpointTemperature2)
                     End Try
@@ -368,18 +368,18 @@ Partial Public Class Main1
                         BandHigh2 = Double.Parse(SetupInfoTemp.BandHigh2)
                     Catch ex As Exception
                         MessageBox.Show("Error7")
-                        BandHigh2 = BandHigh2 - TempSPTemp2
+                        BandHigh2 = BandHigh2 - ParsedSetpoint2
                     End Try
 
                     Try
                         BandLow2 = Double.Parse(SetupInfoTemp.BandLow2)
                     Catch ex As Exception
                         MessageBox.Show("Error6")
-                        BandLow2 = BandLow2 - TempSPTemp2
+                        BandLow2 = BandLow2 - ParsedSetpoint2
                     End Try
 
-                    BandHigh2 = BandHigh2 + TempSPTemp2
-                    BandLow2 = BandLow2 + TempSPTemp2
+                    BandHigh2 = BandHigh2 + ParsedSetpoint2
+                    BandLow2 = BandLow2 + ParsedSetpoint2
 
                     BandHighTxt2 = Convert.ToString(BandHigh2)
                     BandLowTxt2 = Convert.ToString(BandLow2)

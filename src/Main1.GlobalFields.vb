@@ -384,7 +384,7 @@ Partial Public Class Main1
     ''' their text forms start empty. Nothing here keeps the numeric and text fields in step.
     ''' </summary>
     Friend BandLow As Double = 1.0
-    Dim TempSPTemp As Double = 0.0
+    Dim ParsedSetpoint As Double = 0.0
     Friend BandHighTxt As String = ""
     Dim BandLowTxt As String = ""
 
@@ -394,7 +394,7 @@ Partial Public Class Main1
     ' Used for Cascade
     Dim BandHigh2 As Double = 1.0
     Friend BandLow2 As Double = 1.0
-    Dim TempSPTemp2 As Double = 0.0
+    Dim ParsedSetpoint2 As Double = 0.0
     Friend BandHighTxt2 As String = ""
     Dim BandLowTxt2 As String = ""
 
