@@ -150,44 +150,44 @@ Partial Public Class Main1
         Try
             ' Register zone series (Zone 1-6)
             ' Colors are stored as string integers (handles negative values for transparent colors)
-            ChartManager.RegisterSeries("Zone 1", ColorStringToChartInt(CStr(SetupInfoTemp.Color1)), 0, "")
+            ChartManager.RegisterSeries("Zone 1", ColorStringToChartInt(CStr(SetupInfoTemp.Color1)), AxisIDc.Left, "")
             ' If SetupInfoTemp is Nothing, the first access throws and the Catch ends the method.
             ' No series is registered then, and UpdateSeriesEnabledStates is not reached either.
-            ChartManager.RegisterSeries("Zone 2", ColorStringToChartInt(CStr(SetupInfoTemp.Color2)), 0, "")
-            ChartManager.RegisterSeries("Zone 3", ColorStringToChartInt(CStr(SetupInfoTemp.Color3)), 0, "")
-            ChartManager.RegisterSeries("Zone 4", ColorStringToChartInt(CStr(SetupInfoTemp.Color4)), 0, "")
-            ChartManager.RegisterSeries("Zone 5", ColorStringToChartInt(CStr(SetupInfoTemp.Color5)), 0, "")
-            ChartManager.RegisterSeries("Zone 6", ColorStringToChartInt(CStr(SetupInfoTemp.Color6)), 0, "")
+            ChartManager.RegisterSeries("Zone 2", ColorStringToChartInt(CStr(SetupInfoTemp.Color2)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Zone 3", ColorStringToChartInt(CStr(SetupInfoTemp.Color3)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Zone 4", ColorStringToChartInt(CStr(SetupInfoTemp.Color4)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Zone 5", ColorStringToChartInt(CStr(SetupInfoTemp.Color5)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Zone 6", ColorStringToChartInt(CStr(SetupInfoTemp.Color6)), AxisIDc.Left, "")
 
             ' Register PID power series (Heat and Cool) - these should be on right axis (1)
-            ChartManager.RegisterSeries("PID 1 Heat PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color7)), 1, "")
+            ChartManager.RegisterSeries("PID 1 Heat PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color7)), AxisIDc.Right, "")
             ' Heat and cool power series alternate on consecutive colour slots, Color7 to Color14,
             ' and all sit on axis 1.
-            ChartManager.RegisterSeries("PID 1 Cool PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color8)), 1, "")
-            ChartManager.RegisterSeries("PID 2 Heat PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color9)), 1, "")
-            ChartManager.RegisterSeries("PID 2 Cool PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color10)), 1, "")
-            ChartManager.RegisterSeries("PID 3 Heat PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color11)), 1, "")
-            ChartManager.RegisterSeries("PID 3 Cool PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color12)), 1, "")
-            ChartManager.RegisterSeries("PID 4 Heat PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color13)), 1, "")
-            ChartManager.RegisterSeries("PID 4 Cool PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color14)), 1, "")
+            ChartManager.RegisterSeries("PID 1 Cool PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color8)), AxisIDc.Right, "")
+            ChartManager.RegisterSeries("PID 2 Heat PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color9)), AxisIDc.Right, "")
+            ChartManager.RegisterSeries("PID 2 Cool PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color10)), AxisIDc.Right, "")
+            ChartManager.RegisterSeries("PID 3 Heat PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color11)), AxisIDc.Right, "")
+            ChartManager.RegisterSeries("PID 3 Cool PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color12)), AxisIDc.Right, "")
+            ChartManager.RegisterSeries("PID 4 Heat PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color13)), AxisIDc.Right, "")
+            ChartManager.RegisterSeries("PID 4 Cool PWR", ColorStringToChartInt(CStr(SetupInfoTemp.Color14)), AxisIDc.Right, "")
 
             ' Register other PID series (Limit, Setpoint, etc.) - these should be on left axis (0)
-            ChartManager.RegisterSeries("Limit 1", ColorStringToChartInt(CStr(SetupInfoTemp.Color16)), 0, "")
-            ChartManager.RegisterSeries("Limit 2", ColorStringToChartInt(CStr(SetupInfoTemp.Color17)), 0, "")
-            ChartManager.RegisterSeries("PID 1 Setpoint", ColorStringToChartInt(CStr(SetupInfoTemp.Color18)), 0, "")
-            ChartManager.RegisterSeries("PID 2 Setpoint", ColorStringToChartInt(CStr(SetupInfoTemp.Color19)), 0, "")
-            ChartManager.RegisterSeries("PID 3 Setpoint", ColorStringToChartInt(CStr(SetupInfoTemp.Color20)), 0, "")
-            ChartManager.RegisterSeries("PID 4 Setpoint", ColorStringToChartInt(CStr(SetupInfoTemp.Color21)), 0, "")
-            ChartManager.RegisterSeries("PID 1 Current SP", ColorStringToChartInt(CStr(SetupInfoTemp.Color22)), 0, "")
-            ChartManager.RegisterSeries("PID 2 Current SP", ColorStringToChartInt(CStr(SetupInfoTemp.Color23)), 0, "")
-            ChartManager.RegisterSeries("PID 3 Current SP", ColorStringToChartInt(CStr(SetupInfoTemp.Color24)), 0, "")
-            ChartManager.RegisterSeries("PID 4 Current SP", ColorStringToChartInt(CStr(SetupInfoTemp.Color25)), 0, "")
+            ChartManager.RegisterSeries("Limit 1", ColorStringToChartInt(CStr(SetupInfoTemp.Color16)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Limit 2", ColorStringToChartInt(CStr(SetupInfoTemp.Color17)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("PID 1 Setpoint", ColorStringToChartInt(CStr(SetupInfoTemp.Color18)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("PID 2 Setpoint", ColorStringToChartInt(CStr(SetupInfoTemp.Color19)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("PID 3 Setpoint", ColorStringToChartInt(CStr(SetupInfoTemp.Color20)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("PID 4 Setpoint", ColorStringToChartInt(CStr(SetupInfoTemp.Color21)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("PID 1 Current SP", ColorStringToChartInt(CStr(SetupInfoTemp.Color22)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("PID 2 Current SP", ColorStringToChartInt(CStr(SetupInfoTemp.Color23)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("PID 3 Current SP", ColorStringToChartInt(CStr(SetupInfoTemp.Color24)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("PID 4 Current SP", ColorStringToChartInt(CStr(SetupInfoTemp.Color25)), AxisIDc.Left, "")
             ' Colour slots are not in series order here. Color15 sits between the power colours
             ' and the Limit colours (Color16 onwards), so renumbering one group moves another.
-            ChartManager.RegisterSeries("Current Setpoint", ColorStringToChartInt(CStr(SetupInfoTemp.Color15)), 0, "") ' PID1 uses Color15
-            ChartManager.RegisterSeries("Current Setpoint 2", ColorStringToChartInt(CStr(SetupInfoTemp.Color26)), 0, "")
-            ChartManager.RegisterSeries("High Band", ColorStringToChartInt(CStr(SetupInfoTemp.Color7)), 0, "")
-            ChartManager.RegisterSeries("Low Band", ColorStringToChartInt(CStr(SetupInfoTemp.Color8)), 0, "")
+            ChartManager.RegisterSeries("Current Setpoint", ColorStringToChartInt(CStr(SetupInfoTemp.Color15)), AxisIDc.Left, "") ' PID1 uses Color15
+            ChartManager.RegisterSeries("Current Setpoint 2", ColorStringToChartInt(CStr(SetupInfoTemp.Color26)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("High Band", ColorStringToChartInt(CStr(SetupInfoTemp.Color7)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Low Band", ColorStringToChartInt(CStr(SetupInfoTemp.Color8)), AxisIDc.Left, "")
 
             ' Register analog series (up to 64)
             For i = 1 To 64
@@ -196,32 +196,32 @@ Partial Public Class Main1
                 ' default grey.
                 Dim colorPropertyName = $"AinColor{i}"
                 Dim colorStr = GetSetupInfoProperty(Of String)(colorPropertyName, "")
-                ChartManager.RegisterSeries($"Analog {i}", ColorStringToChartInt(colorStr), 0, "")
+                ChartManager.RegisterSeries($"Analog {i}", ColorStringToChartInt(colorStr), AxisIDc.Left, "")
             Next
 
             ' These reuse the Zone 1 and Zone 3 colour slots, so changing either zone colour also
             ' recolours the matching second band.
-            ChartManager.RegisterSeries("High Band 2", ColorStringToChartInt(CStr(SetupInfoTemp.Color1)), 0, "") ' Uses Color1 (Zone 1 color)
-            ChartManager.RegisterSeries("Low Band 2", ColorStringToChartInt(CStr(SetupInfoTemp.Color3)), 0, "")  ' Uses Color3 (Zone 3 color)
+            ChartManager.RegisterSeries("High Band 2", ColorStringToChartInt(CStr(SetupInfoTemp.Color1)), AxisIDc.Left, "") ' Uses Color1 (Zone 1 color)
+            ChartManager.RegisterSeries("Low Band 2", ColorStringToChartInt(CStr(SetupInfoTemp.Color3)), AxisIDc.Left, "")  ' Uses Color3 (Zone 3 color)
 
             ' Variables take their colours from VarColor1 to VarColor16 on SetupInfoTemp, while
             ' their on/off flags come from DataLogSettingsTemp.
-            ChartManager.RegisterSeries("Variable 1", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor1)), 0, "")
-            ChartManager.RegisterSeries("Variable 2", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor2)), 0, "")
-            ChartManager.RegisterSeries("Variable 3", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor3)), 0, "")
-            ChartManager.RegisterSeries("Variable 4", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor4)), 0, "")
-            ChartManager.RegisterSeries("Variable 5", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor5)), 0, "")
-            ChartManager.RegisterSeries("Variable 6", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor6)), 0, "")
-            ChartManager.RegisterSeries("Variable 7", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor7)), 0, "")
-            ChartManager.RegisterSeries("Variable 8", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor8)), 0, "")
-            ChartManager.RegisterSeries("Variable 9", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor9)), 0, "")
-            ChartManager.RegisterSeries("Variable 10", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor10)), 0, "")
-            ChartManager.RegisterSeries("Variable 11", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor11)), 0, "")
-            ChartManager.RegisterSeries("Variable 12", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor12)), 0, "")
-            ChartManager.RegisterSeries("Variable 13", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor13)), 0, "")
-            ChartManager.RegisterSeries("Variable 14", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor14)), 0, "")
-            ChartManager.RegisterSeries("Variable 15", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor15)), 0, "")
-            ChartManager.RegisterSeries("Variable 16", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor16)), 0, "")
+            ChartManager.RegisterSeries("Variable 1", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor1)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 2", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor2)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 3", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor3)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 4", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor4)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 5", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor5)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 6", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor6)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 7", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor7)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 8", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor8)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 9", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor9)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 10", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor10)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 11", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor11)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 12", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor12)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 13", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor13)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 14", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor14)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 15", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor15)), AxisIDc.Left, "")
+            ChartManager.RegisterSeries("Variable 16", ColorStringToChartInt(CStr(SetupInfoTemp.VarColor16)), AxisIDc.Left, "")
             ' Called last because SetSeriesEnabled needs each series name to be registered
             ' already.
             UpdateSeriesEnabledStates()
