@@ -74,7 +74,7 @@ Partial Public Class Main1
                 Else
                     ' Without a configured sample rate, it falls back to a fixed 4-second step
                     ' after Time.
-                    MinHourTimer = DateAdd("s", Convert.ToDouble(4), Time)
+                    MinHourTimer = DateAdd("s", 4, Time)
                 End If
 
 
