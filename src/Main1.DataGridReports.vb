@@ -250,12 +250,11 @@ Partial Public Class Main1
                                      ' even when the name matches no case.
                                      ReportFlag = True
                                      ReportGoFlag = True
-                                     Dim ControlName As String = Name
                                      ' Each name picks the default form instance with the same
                                      ' number; for example, "ControlMain7" shows IReport7 titled
                                      ' "Report 7" and stores it in ReportTemp. Any other name
                                      ' leaves ReportTemp unchanged.
-                                     Select Case ControlName
+                                     Select Case Name
                                          Case "ControlMain1"
                                              My.Forms.IReport1.Text = "Report 1"
                                              My.Forms.IReport1.Show()

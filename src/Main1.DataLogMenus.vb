@@ -59,8 +59,7 @@ Partial Public Class Main1
     ''' outside ControlMain1 to ControlMain50 matches no case and nothing is shown.
     ''' </summary>
     Private Sub ViewDataLogMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ViewDataLogMenuItem.Click
-        Dim Page As String = Me.Name
-        Select Case Page
+        Select Case Me.Name
             Case "ControlMain1"
                 IViewData1.Text = "View Data 1"
                 IViewData1.Show()

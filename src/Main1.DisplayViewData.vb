@@ -545,16 +545,14 @@ Partial Public Class Main1
                                     Dim SkipStepFlag As Boolean = False
                                     If StepCurrentType = "Soak" Then
                                         If TargetSetpoint1.Visible = True Then
-                                            Dim result As Double = Convert.ToDouble(New String(TargetSetpoint1.Text.Where(Function(c) Char.IsDigit(c) OrElse c = "."c OrElse c = "-"c).ToArray()))
-                                            TargetSP = result
+                                            TargetSP = Convert.ToDouble(New String(TargetSetpoint1.Text.Where(Function(c) Char.IsDigit(c) OrElse c = "."c OrElse c = "-"c).ToArray()))
                                         Else
                                             TargetSP = 0
                                         End If
                                     End If
                                     If StepCurrentType = "Soak" Then
                                         If TargetSetpoint2.Visible = True Then
-                                            Dim result As Double = Convert.ToDouble(New String(TargetSetpoint2.Text.Where(Function(c) Char.IsDigit(c) OrElse c = "."c OrElse c = "-"c).ToArray()))
-                                            TargetSP2 = result
+                                            TargetSP2 = Convert.ToDouble(New String(TargetSetpoint2.Text.Where(Function(c) Char.IsDigit(c) OrElse c = "."c OrElse c = "-"c).ToArray()))
                                         Else
                                             TargetSP2 = 0
                                         End If

@@ -385,10 +385,9 @@ Partial Public Class Main1
                 ' Step 4: Insert formatted note into correct position
                 fieldList.Insert(colIndex, "Soak Timer Started: " & SetupInfoTemp.MonitorLabel1 & ":" & e.OpID & " " & SetupInfoTemp.MonitorLabel2 & ":" & e.JobNumber & " " & SetupInfoTemp.MonitorLabel3 & ":" & e.PartNumber & " " & SetupInfoTemp.MonitorLabel4 & ":" & e.SerialNumber & " Target Duration: " & e.TargetDuration.ToString())
                 ' Step 5: Rejoin into final row
-                Dim updatedRow As String = String.Join(",", fieldList)
                 ' The field itself is replaced, so the inserted note stays in DataRow after this
                 ' handler returns.
-                DataRow = updatedRow
+                DataRow = String.Join(",", fieldList)
             Else
                 ' The row is still written below, just without the note.
                 MessageBox.Show("Column not found or index out of range.")
@@ -437,9 +436,8 @@ Partial Public Class Main1
                 fieldList.Insert(colIndex, "Soak Timer Completed: " & SetupInfoTemp.MonitorLabel1 & ":" & e.OpID & " " & SetupInfoTemp.MonitorLabel2 & ":" & e.JobNumber & " " & SetupInfoTemp.MonitorLabel3 & ":" & e.PartNumber & " " & SetupInfoTemp.MonitorLabel4 & ":" & e.SerialNumber & " Actual Run Time: " & e.ActualRunTime.ToString() & " Total Elapsed Time: " & e.TotalElapsedTime.ToString())
 
                 ' Step 5: Rejoin into final row
-                Dim updatedRow As String = String.Join(",", fieldList)
                 ' Overwrites the shared row, as OnTimerStarted does.
-                DataRow = updatedRow
+                DataRow = String.Join(",", fieldList)
             Else
                 ' The unmodified row is still written to the log below.
                 MessageBox.Show("Column not found or index out of range.")
