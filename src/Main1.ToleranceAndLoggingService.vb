@@ -586,7 +586,7 @@ Partial Public Class Main1
             viewer.SetExportContext(BatchInfo, UserNotes,
                                     ProfileCmBx.SelectedItem?.ToString(),
                                     PV1Title,
-                                    GlobalVariables.Version.ToString())
+                                    GlobalVariables.Version)
             viewer.Show()
         Catch ex As Exception
             MessageBox.Show("Error opening Historical Viewer:" & vbCrLf & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
