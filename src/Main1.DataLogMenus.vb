@@ -225,12 +225,12 @@ Partial Public Class Main1
             ' The database lives in a ProcessView folder under the machine-wide application data
             ' folder, so every user of the machine shares it.
             Dim dbDirectory As String = System.IO.Path.Combine(appDataPath, "ProcessView")
-            ' Despite its name this is a file path, ProcessData.db, which is passed straight to
-            ' the configuration manager.
-            Dim connectionString As String = System.IO.Path.Combine(dbDirectory, "ProcessData.db")
+            ' The database file, ProcessData.db, whose path is passed straight to the
+            ' configuration manager.
+            Dim databasePath As String = System.IO.Path.Combine(dbDirectory, "ProcessData.db")
 
             ' Load settings from database using the configuration manager
-            Dim configManager As New DataLogConfigurationManager(connectionString)
+            Dim configManager As New DataLogConfigurationManager(databasePath)
             ' Settings are keyed by the controller number in SetupInfoTemp, so each controller
             ' keeps its own logging configuration.
             Dim settings As DataLogSettings = configManager.LoadConfiguration(SetupInfoTemp.WelvimexNumber)
