@@ -35,8 +35,8 @@ Partial Public Class MainStartup
                 ' below. a + 1 selects the slot, a itself goes to the Delete calls, and a
                 ' addresses the grid row. Example: the third row gives a = 2, slot 3
                 ' (ControlMain3, SetupInfo3, AxMbaxp3) and Delete.WELVIMEXFile(2).
-                a = CType(DataGridView1.CurrentRow, System.Windows.Forms.DataGridViewBand).Index
-                a = CType(DataGridView1.CurrentRow, System.Windows.Forms.DataGridViewBand).Index
+                a = DataGridView1.CurrentRow.Index
+                a = DataGridView1.CurrentRow.Index
                 ' The cell value is compared as a string, and in that comparison a Value of
                 ' Nothing also equals "". Rows blanked by an earlier removal, whose cells were set
                 ' to Nothing by the loop near the end of this handler, are therefore refused here

@@ -20,13 +20,12 @@ Partial Public Class MainStartup
     ''' fields hold.
     ''' </summary>
     Private Sub SensorLabelAlertsToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        ' Index is the row's position in the grid's Rows collection, read through
-        ' DataGridViewBand, the base type that declares it; the cast does not change the value.
+        ' Index is the row's position in the grid's Rows collection.
         ' The mapping uses position only, not any cell content, so rows must stay in slot order:
         ' if the grid is sorted or rows are inserted, the same click opens a different slot. A
         ' current row must exist, because CurrentRow is Nothing when the grid has no current cell,
         ' and reading Index then fails. A position that matches no Case below opens nothing.
-        Select Case CType(DataGridView1.CurrentRow, DataGridViewBand).Index
+        Select Case DataGridView1.CurrentRow.Index
             ' Position 0 is the first grid row, so it maps to slot 1: SetupInfo1 decides, and the
             ' editors numbered 1 are used.
             Case 0
