@@ -399,13 +399,13 @@ Partial Public Class MainStartup
                 Dim NewSize2 = (DataGridView1.RowHeadersDefaultCellStyle.Font.Size) * fontScale
                 ' Fonts only ever grow: at a scale of 1 or less the grid keeps its designed fonts.
                 If fontScale > 1 Then
-                    DataGridView1.Font = New Font(DataGridView1.DefaultCellStyle.Font.Name, CSng(NewSize), DataGridView1.DefaultCellStyle.Font.Style)
-                    DataGridView1.RowHeadersDefaultCellStyle.Font = New Font(DataGridView1.DefaultCellStyle.Font.Name, CSng(NewSize), DataGridView1.DefaultCellStyle.Font.Style)
-                    DataGridView1.ColumnHeadersDefaultCellStyle.Font = New Font(DataGridView1.DefaultCellStyle.Font.Name, CSng(NewSize), DataGridView1.DefaultCellStyle.Font.Style)
-                    DataGridView1.RowsDefaultCellStyle.Font = New Font(DataGridView1.DefaultCellStyle.Font.Name, CSng(NewSize), DataGridView1.DefaultCellStyle.Font.Style)
+                    DataGridView1.Font = New Font(DataGridView1.DefaultCellStyle.Font.Name, NewSize, DataGridView1.DefaultCellStyle.Font.Style)
+                    DataGridView1.RowHeadersDefaultCellStyle.Font = New Font(DataGridView1.DefaultCellStyle.Font.Name, NewSize, DataGridView1.DefaultCellStyle.Font.Style)
+                    DataGridView1.ColumnHeadersDefaultCellStyle.Font = New Font(DataGridView1.DefaultCellStyle.Font.Name, NewSize, DataGridView1.DefaultCellStyle.Font.Style)
+                    DataGridView1.RowsDefaultCellStyle.Font = New Font(DataGridView1.DefaultCellStyle.Font.Name, NewSize, DataGridView1.DefaultCellStyle.Font.Style)
                     ' DefaultCellStyle is assigned last, after the other four assignments have
                     ' copied its name and style.
-                    DataGridView1.DefaultCellStyle.Font = New Font(DataGridView1.DefaultCellStyle.Font.Name, CSng(NewSize), DataGridView1.DefaultCellStyle.Font.Style)
+                    DataGridView1.DefaultCellStyle.Font = New Font(DataGridView1.DefaultCellStyle.Font.Name, NewSize, DataGridView1.DefaultCellStyle.Font.Style)
                 End If
 
                 ' Clearing the flag stops later resizes from compounding the scale on top of fonts
