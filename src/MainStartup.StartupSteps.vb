@@ -339,9 +339,8 @@ Partial Public Class MainStartup
 
     Private Sub StartMQTTServerIfEnabled()
         Try
-            ' A ServerEnable value that CBool cannot convert throws, and the exception is
-            ' swallowed, so the MQTT server is not started.
-            If CBool(Menus.ServerEnable) Then
+            ' Any exception is swallowed, so the MQTT server is then not started.
+            If Menus.ServerEnable Then
                 mmqt_start()
             End If
         Catch ex As Exception
