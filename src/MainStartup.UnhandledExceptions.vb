@@ -303,7 +303,7 @@ Partial Public Class MainStartup
                     ' the last logged occurrence. For example, with a first log at 12:00:00, a
                     ' repeat at 12:00:20 is suppressed, and one at 12:00:40 is logged and becomes
                     ' the new reference.
-                    If timeSince.TotalSeconds < 30 Then
+                    If timeSince.TotalSeconds < ThrottleWindowSeconds Then
                         ' Recently seen, increment suppression counter
                         SyncLock _suppressedLock
                             If _suppressedCounts.ContainsKey(throttleKey) Then
