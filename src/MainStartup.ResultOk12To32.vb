@@ -105,7 +105,7 @@ Partial Public Class MainStartup
                     ' that follows reads SerialComsFinished26 only once both calls have run.
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished26)
 
-                    ' Fixed problem where Address Change was not popping
+                    ' When the cycle has finished, move to the next controller and readdress.
                     If ComPortArray26(1) > 0 AndAlso SerialComsFinished26 = -1 Then
 
                         ' Must come first. The SelectForm.Used call after it reads
@@ -152,7 +152,7 @@ Partial Public Class MainStartup
                     ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime27, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished27)
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished27)
 
-                    ' Fixed problem where Address Change was not popping
+                    ' When the cycle has finished, move to the next controller and readdress.
                     If ComPortArray27(1) > 0 AndAlso SerialComsFinished27 = -1 Then
 
                         ' Must run before the next selection, which reads LastSerialComs27.
@@ -185,7 +185,7 @@ Partial Public Class MainStartup
                     ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime28, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished28)
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished28)
 
-                    ' Fixed problem where Address Change was not popping
+                    ' When the cycle has finished, move to the next controller and readdress.
                     If ComPortArray28(1) > 0 AndAlso SerialComsFinished28 = -1 Then
 
                         ' Advances LastSerialComs28 before the selection on the next line reads
@@ -219,7 +219,7 @@ Partial Public Class MainStartup
                     ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime29, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished29)
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished29)
 
-                    ' Fixed problem where Address Change was not popping
+                    ' When the cycle has finished, move to the next controller and readdress.
                     If ComPortArray29(1) > 0 AndAlso SerialComsFinished29 = -1 Then
 
                         ' The order is advance, then select again, read the offset and change the
@@ -251,7 +251,7 @@ Partial Public Class MainStartup
                     ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime30, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished30)
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished30)
 
-                    ' Fixed problem where Address Change was not popping
+                    ' When the cycle has finished, move to the next controller and readdress.
                     If ComPortArray30(1) > 0 AndAlso SerialComsFinished30 = -1 Then
 
                         GotoNextControl(LastSerialComs30, ComPortArray30, Offset, SetupInfoTemp)
@@ -283,7 +283,7 @@ Partial Public Class MainStartup
                     ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime31, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished31)
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished31)
 
-                    ' Fixed problem where Address Change was not popping
+                    ' When the cycle has finished, move to the next controller and readdress.
                     If ComPortArray31(1) > 0 AndAlso SerialComsFinished31 = -1 Then
 
                         GotoNextControl(LastSerialComs31, ComPortArray31, Offset, SetupInfoTemp)
@@ -313,7 +313,7 @@ Partial Public Class MainStartup
                     ProfileSerialGUI.UpdateProfileStatus(ComPort, e.handle, SetupInfoTemp.WELVIMEXRowNumber, ProfileTime32, Alarm1, ControlMain, Alarm12, SetupInfoTemp, SerialComsFinished32)
                     UpdateGUI.UpdateDisplays(ComPort, e.handle, SetupInfoTemp, ControlMain, Control, Alarm12, Alarm22, Limit, Tune, SetupInfoTemp.WELVIMEXRowNumber, SetupGraph, DataLogSetup, ProfileEditor, Variables, Analog, IOpenLoop20, SerialComsFinished32)
 
-                    ' Fixed problem where Address Change was not popping
+                    ' When the cycle has finished, move to the next controller and readdress.
                     If ComPortArray32(1) > 0 AndAlso SerialComsFinished32 = -1 Then
 
                         ' Advances LastSerialComs32 so the next selection picks the following
