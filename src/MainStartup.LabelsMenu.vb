@@ -25,15 +25,15 @@ Partial Public Class MainStartup
         Dim IRow As Integer = DataGridView1.CurrentRow.Index
         ' Assigning an Integer expression to a String relies on implicit conversion, and the
         ' result is a one-based slot number in text form. For the third grid row IRow is 2 and
-        ' dim_temp becomes "3", the same number carried by SetupInfo3 and ISetupEdit3 in that
+        ' slotText becomes "3", the same number carried by SetupInfo3 and ISetupEdit3 in that
         ' row's branch.
-        Dim dim_temp As String = IRow + 1
+        Dim slotText As String = IRow + 1
         ' This call comes before every test on the row, so it runs for a graph row, a blank
         ' row or an index that matches no Case. It receives the one-based slot text together
         ' with the shared setup, alarm, logging, database and editor objects. The tests that
         ' follow read SetupInfoTemp.F4ChannelNumber, so they act on whatever that object holds
         ' once this call returns.
-        SelectForm.Used(dim_temp, ControlMain, ComPort, SetupInfoTemp, Control, Alarm12, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
+        SelectForm.Used(slotText, ControlMain, ComPort, SetupInfoTemp, Control, Alarm12, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
         ' Cells(0) holds the row's label. Its Value is an Object, so the comparison with the
         ' literal text is late-bound. A row labelled exactly "Monitor Graph" skips every
         ' editor and goes to the final Else; other labels continue into the dispatch.
