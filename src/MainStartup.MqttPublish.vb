@@ -19,10 +19,10 @@ Partial Public Class MainStartup
             Exit Sub
         End If
         rtx10 += 1
-        Dim sendarr = "{""channel"":10,""index"":0,""value"":0}"
+        Dim payload = "{""channel"":10,""index"":0,""value"":0}"
         ' AtLeastOnce may deliver duplicates, and retain False keeps later subscribers from
         ' receiving this command.
-        Await mqClient.PublishAsync("devices/3/control/power", sendarr, MqttQualityOfServiceLevel.AtLeastOnce, False)
+        Await mqClient.PublishAsync("devices/3/control/power", payload, MqttQualityOfServiceLevel.AtLeastOnce, False)
     End Sub
 
 End Class
