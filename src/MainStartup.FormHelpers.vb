@@ -567,16 +567,14 @@ Partial Public Class MainStartup
             ' The device context must be released before the Graphics object is disposed at the
             ' end of the Using block, so this comes before the division.
             g.ReleaseHdc()
-            Dim scalingFactor As Single = CSng(PhysicalScreenHeight / LogicalScreenHeight)
-            Return scalingFactor
+            Return CSng(PhysicalScreenHeight / LogicalScreenHeight)
         End Using
     End Function
 
     Private Function GetWindowsSID() As String
         Dim user As WindowsIdentity = WindowsIdentity.GetCurrent()
         ' User is the SecurityIdentifier of the current Windows account; Value is its string form.
-        Dim sid As String = user.User.Value
-        Return sid
+        Return user.User.Value
     End Function
 
     ''' <summary>
