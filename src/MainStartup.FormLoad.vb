@@ -615,15 +615,15 @@ Partial Public Class MainStartup
     ''' </summary>
     Private Sub ReadNetworkIPAddresses()
         IParray = LocalIPs()
-        Dim JJ = 0
-        For KK = 0 To IParray.Length - 1
-            If IParray(KK).Contains(":") Then
+        Dim keptCount = 0
+        For addressIndex = 0 To IParray.Length - 1
+            If IParray(addressIndex).Contains(":") Then
             Else
-                ReDim Preserve ScannedArray(JJ)
-                ScannedArray(JJ) = IParray(KK)
-                JJ += 1
+                ReDim Preserve ScannedArray(keptCount)
+                ScannedArray(keptCount) = IParray(addressIndex)
+                keptCount += 1
             End If
-        Next KK
+        Next addressIndex
     End Sub
 
     Private Sub CreateCommunicationsDataTable()
