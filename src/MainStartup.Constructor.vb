@@ -86,13 +86,13 @@ Partial Public Class MainStartup
         Try
             LogEvent("Initializing public documents path")
 
-            Dim tempPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)
+            Dim commonDocumentsPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)
             Dim fallbackPath = "C:\Users\Public\Public Documents"
             Dim myDocumentsPath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
 
-            If Directory.Exists(tempPath) Then
-                publicDocs = tempPath
-                LogEvent($"Using standard public documents path: {tempPath}")
+            If Directory.Exists(commonDocumentsPath) Then
+                publicDocs = commonDocumentsPath
+                LogEvent($"Using standard public documents path: {commonDocumentsPath}")
             ElseIf Directory.Exists(fallbackPath) Then
                 publicDocs = fallbackPath
                 LogEvent($"Using fallback public documents path: {fallbackPath}")
