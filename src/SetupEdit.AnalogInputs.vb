@@ -392,7 +392,7 @@ to SP2") Then
     ''' Leave.
     ''' </summary>
     Private Sub Units11_Leave(sender As Object, e As EventArgs) Handles Units11.Leave
-        SetupInfoTemp.Units11 = CStr(Units11.Text)
+        SetupInfoTemp.Units11 = Units11.Text
         ' The F test runs before the C test, and after it fires the C test cannot match, so only
         ' one prefix is added.
         If Units11.Text = "F" Then Units11.Text = Chr(176) & "F"
@@ -400,19 +400,19 @@ to SP2") Then
     End Sub
 
     Private Sub Units12_Leave(sender As Object, e As EventArgs) Handles Units12.Leave
-        SetupInfoTemp.Units12 = CStr(Units12.Text)
+        SetupInfoTemp.Units12 = Units12.Text
         If Units12.Text = "F" Then Units12.Text = Chr(176) & "F"
         If Units12.Text = "C" Then Units12.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units13_Leave(sender As Object, e As EventArgs) Handles Units13.Leave
-        SetupInfoTemp.Units13 = CStr(Units13.Text)
+        SetupInfoTemp.Units13 = Units13.Text
         If Units13.Text = "F" Then Units13.Text = Chr(176) & "F"
         If Units13.Text = "C" Then Units13.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units14_Leave(sender As Object, e As EventArgs) Handles Units14.Leave
-        SetupInfoTemp.Units14 = CStr(Units14.Text)
+        SetupInfoTemp.Units14 = Units14.Text
         If Units14.Text = "F" Then Units14.Text = Chr(176) & "F"
         If Units14.Text = "C" Then Units14.Text = Chr(176) & "C"
     End Sub
@@ -422,25 +422,25 @@ to SP2") Then
     ''' the record on the first Leave.
     ''' </summary>
     Private Sub Units21_Leave(sender As Object, e As EventArgs) Handles Units21.Leave
-        SetupInfoTemp.Units21 = CStr(Units21.Text)
+        SetupInfoTemp.Units21 = Units21.Text
         If Units21.Text = "F" Then Units21.Text = Chr(176) & "F"
         If Units21.Text = "C" Then Units21.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units22_Leave(sender As Object, e As EventArgs) Handles Units22.Leave
-        SetupInfoTemp.Units22 = CStr(Units22.Text)
+        SetupInfoTemp.Units22 = Units22.Text
         If Units22.Text = "F" Then Units22.Text = Chr(176) & "F"
         If Units22.Text = "C" Then Units22.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units23_Leave(sender As Object, e As EventArgs) Handles Units23.Leave
-        SetupInfoTemp.Units23 = CStr(Units23.Text)
+        SetupInfoTemp.Units23 = Units23.Text
         If Units23.Text = "F" Then Units23.Text = Chr(176) & "F"
         If Units23.Text = "C" Then Units23.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units24_Leave(sender As Object, e As EventArgs) Handles Units24.Leave
-        SetupInfoTemp.Units24 = CStr(Units24.Text)
+        SetupInfoTemp.Units24 = Units24.Text
         If Units24.Text = "F" Then Units24.Text = Chr(176) & "F"
         If Units24.Text = "C" Then Units24.Text = Chr(176) & "C"
     End Sub
@@ -449,25 +449,25 @@ to SP2") Then
     ''' Same behaviour for the 3x unit boxes.
     ''' </summary>
     Private Sub Units31_Leave(sender As Object, e As EventArgs) Handles Units31.Leave
-        SetupInfoTemp.Units31 = CStr(Units31.Text)
+        SetupInfoTemp.Units31 = Units31.Text
         If Units31.Text = "F" Then Units31.Text = Chr(176) & "F"
         If Units31.Text = "C" Then Units31.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units32_Leave(sender As Object, e As EventArgs) Handles Units32.Leave
-        SetupInfoTemp.Units32 = CStr(Units32.Text)
+        SetupInfoTemp.Units32 = Units32.Text
         If Units32.Text = "F" Then Units32.Text = Chr(176) & "F"
         If Units32.Text = "C" Then Units32.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units33_Leave(sender As Object, e As EventArgs) Handles Units33.Leave
-        SetupInfoTemp.Units33 = CStr(Units33.Text)
+        SetupInfoTemp.Units33 = Units33.Text
         If Units33.Text = "F" Then Units33.Text = Chr(176) & "F"
         If Units33.Text = "C" Then Units33.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units34_Leave(sender As Object, e As EventArgs) Handles Units34.Leave
-        SetupInfoTemp.Units34 = CStr(Units34.Text)
+        SetupInfoTemp.Units34 = Units34.Text
         If Units34.Text = "F" Then Units34.Text = Chr(176) & "F"
         If Units34.Text = "C" Then Units34.Text = Chr(176) & "C"
     End Sub
@@ -477,25 +477,25 @@ to SP2") Then
     ''' comparison is exact.
     ''' </summary>
     Private Sub Units41_Leave(sender As Object, e As EventArgs) Handles Units41.Leave
-        SetupInfoTemp.Units41 = CStr(Units41.Text)
+        SetupInfoTemp.Units41 = Units41.Text
         If Units41.Text = "F" Then Units41.Text = Chr(176) & "F"
         If Units41.Text = "C" Then Units41.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units42_Leave(sender As Object, e As EventArgs) Handles Units42.Leave
-        SetupInfoTemp.Units42 = CStr(Units42.Text)
+        SetupInfoTemp.Units42 = Units42.Text
         If Units42.Text = "F" Then Units42.Text = Chr(176) & "F"
         If Units42.Text = "C" Then Units42.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units43_Leave(sender As Object, e As EventArgs) Handles Units43.Leave
-        SetupInfoTemp.Units43 = CStr(Units43.Text)
+        SetupInfoTemp.Units43 = Units43.Text
         If Units43.Text = "F" Then Units43.Text = Chr(176) & "F"
         If Units43.Text = "C" Then Units43.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units44_Leave(sender As Object, e As EventArgs) Handles Units44.Leave
-        SetupInfoTemp.Units44 = CStr(Units44.Text)
+        SetupInfoTemp.Units44 = Units44.Text
         If Units44.Text = "F" Then Units44.Text = Chr(176) & "F"
         If Units44.Text = "C" Then Units44.Text = Chr(176) & "C"
     End Sub
@@ -504,25 +504,25 @@ to SP2") Then
     ''' Same behaviour for the 5x unit boxes.
     ''' </summary>
     Private Sub Units51_Leave(sender As Object, e As EventArgs) Handles Units51.Leave
-        SetupInfoTemp.Units51 = CStr(Units51.Text)
+        SetupInfoTemp.Units51 = Units51.Text
         If Units51.Text = "F" Then Units51.Text = Chr(176) & "F"
         If Units51.Text = "C" Then Units51.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units52_Leave(sender As Object, e As EventArgs) Handles Units52.Leave
-        SetupInfoTemp.Units52 = CStr(Units52.Text)
+        SetupInfoTemp.Units52 = Units52.Text
         If Units52.Text = "F" Then Units52.Text = Chr(176) & "F"
         If Units52.Text = "C" Then Units52.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units53_Leave(sender As Object, e As EventArgs) Handles Units53.Leave
-        SetupInfoTemp.Units53 = CStr(Units53.Text)
+        SetupInfoTemp.Units53 = Units53.Text
         If Units53.Text = "F" Then Units53.Text = Chr(176) & "F"
         If Units53.Text = "C" Then Units53.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units54_Leave(sender As Object, e As EventArgs) Handles Units54.Leave
-        SetupInfoTemp.Units54 = CStr(Units54.Text)
+        SetupInfoTemp.Units54 = Units54.Text
         If Units54.Text = "F" Then Units54.Text = Chr(176) & "F"
         If Units54.Text = "C" Then Units54.Text = Chr(176) & "C"
     End Sub
@@ -531,19 +531,19 @@ to SP2") Then
     ''' Same behaviour for the 6x unit boxes.
     ''' </summary>
     Private Sub Units61_Leave(sender As Object, e As EventArgs) Handles Units61.Leave
-        SetupInfoTemp.Units61 = CStr(Units61.Text)
+        SetupInfoTemp.Units61 = Units61.Text
         If Units61.Text = "F" Then Units61.Text = Chr(176) & "F"
         If Units61.Text = "C" Then Units61.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units62_Leave(sender As Object, e As EventArgs) Handles Units62.Leave
-        SetupInfoTemp.Units62 = CStr(Units62.Text)
+        SetupInfoTemp.Units62 = Units62.Text
         If Units62.Text = "F" Then Units62.Text = Chr(176) & "F"
         If Units62.Text = "C" Then Units62.Text = Chr(176) & "C"
     End Sub
 
     Private Sub Units63_Leave(sender As Object, e As EventArgs) Handles Units63.Leave
-        SetupInfoTemp.Units63 = CStr(Units63.Text)
+        SetupInfoTemp.Units63 = Units63.Text
         If Units63.Text = "F" Then Units63.Text = Chr(176) & "F"
         If Units63.Text = "C" Then Units63.Text = Chr(176) & "C"
     End Sub
@@ -552,7 +552,7 @@ to SP2") Then
     ''' Last units handler. Units64 follows exactly the same store-then-decorate rule.
     ''' </summary>
     Private Sub Units64_Leave(sender As Object, e As EventArgs) Handles Units64.Leave
-        SetupInfoTemp.Units64 = CStr(Units64.Text)
+        SetupInfoTemp.Units64 = Units64.Text
         If Units64.Text = "F" Then Units64.Text = Chr(176) & "F"
         If Units64.Text = "C" Then Units64.Text = Chr(176) & "C"
     End Sub
