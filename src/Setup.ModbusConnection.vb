@@ -85,7 +85,7 @@ Partial Public Class Setup
         ComPort.Parity = settings.Parity
         ComPort.StopBits = settings.StopBits
         ComPort.DataBits = settings.DataBits
-        ComPort.Connection = CType(settings.ComPortNumber, Integer)
+        ComPort.Connection = settings.ComPortNumber
 
         ' Added this so that it will wait the correct amount of time before polling again.
         ComPort.DelayBetweenPoll = MainStartup.PollDelay

@@ -29,7 +29,7 @@ Partial Public Class Setup
             If MainStartup.DataGridView1 IsNot Nothing Then
                 ' Both counters start at the grid's row count plus one. For example, 3 rows give
                 ' 4. The loop below replaces them only if it finds a free settings file number.
-                Dim WELVIMEX_Last_Entry As Int16 = CType(CType(MainStartup.DataGridView1.RowCount, Integer) + 1, Short)  ' DataGridView doesn't include a column header row in the count
+                Dim WELVIMEX_Last_Entry As Int16 = CType(MainStartup.DataGridView1.RowCount + 1, Short)  ' DataGridView doesn't include a column header row in the count
                 WELVIMEX_Next_Num = CType(MainStartup.DataGridView1.RowCount + 1, Short)
 
                 Dim Check_Settings As Boolean = False
