@@ -56,7 +56,7 @@ Partial Public Class PM_Setup
             ComFlag = True 'determines whether to write/Read or not
             ' Sets up a read of one register at 1838 + Offset. UpdateOnce(0) then starts it, and
             ' the reply is later taken from Register(0, 0).
-            ComPort.ReadHoldingRegisters(0, 1, 1838 + Offset, 1, CInt(MainStartup.UpdateRate0))
+            ComPort.ReadHoldingRegisters(0, 1, 1838 + Offset, 1, MainStartup.UpdateRate0)
 
             ComPort.UpdateOnce(0)
             Dim cnt As Integer = 0
