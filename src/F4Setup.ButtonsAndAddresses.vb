@@ -412,7 +412,7 @@ Partial Public Class F4Setup
     ''' </summary>
     Public Function LocalIPs() As String()
         Dim objWMIService =
-        CType(GetObject("winmgmts:{impersonationLevel=impersonate}!\\.\root\cimv2"), Object)
+        GetObject("winmgmts:{impersonationLevel=impersonate}!\\.\root\cimv2")
         Dim objItems = objWMIService.ExecQuery("SELECT * FROM Win32_NetworkAdapterConfiguration WHERE IPEnabled = True")
         Dim ipList As String = ""
         Dim tmpIP As String = ""
