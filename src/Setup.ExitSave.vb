@@ -17,12 +17,12 @@ Partial Public Class Setup
     ''' final check asks for confirmation when both profile-linked loops are set to NO.
     ''' </summary>
     Private Sub Button1_Click_3(sender As System.Object, e As System.EventArgs) Handles ExitButton.Click
-        Dim Test12 As String = ""
+        Dim SettingsFileName As String = ""
         Dim Test18 As Short = CShort(MainStartup.DataGridView1.RowCount)
         ' Starts as the next row position, but inside the save path it is replaced by the
         ' controller number; the other branch resets it again.
-        Dim Test17 As Short = CShort(MainStartup.DataGridView1.RowCount + 1)
-        Dim Test16 As Boolean = False
+        Dim ControllerNumber As Short = CShort(MainStartup.DataGridView1.RowCount + 1)
+        Dim OnlineMode As Boolean = False
         Dim NewTab As New TabPage
         Dim Menu11 As New MenuMgr
         Dim SetupPath As String = System.IO.Path.Combine(System.Environment.GetFolderPath(
@@ -36,12 +36,12 @@ Partial Public Class Setup
                 ' SetupInfoTemp at the first slot without a settings file, which once this save
                 ' has written one is the next, empty slot.
                 WELVIMEXScanTimer.Enabled = False
-                Test17 = CShort(SetupInfoTemp.WelvimexNumber)
+                ControllerNumber = CShort(SetupInfoTemp.WelvimexNumber)
                 MainStartup.FirstTimeFlag2 = 1
                 ' SetupInfoTemp is passed to SelectForm.Used and then reassigned from this copy,
                 ' so the code below works on the object reference held before the call.
                 SaveSetupInfo = SetupInfoTemp
-                SelectForm.Used(SetupInfoTemp.WelvimexNumber, ControlMain, ComPort, SetupInfoTemp, Control, Me.Alarm1, Me.Alarm2, Test12, Me.Tune, Me.DataLogSetup, Me.Limit, Me.ViewData, Me.SetupEdit, Me.F4SetupEdit,
+                SelectForm.Used(SetupInfoTemp.WelvimexNumber, ControlMain, ComPort, SetupInfoTemp, Control, Me.Alarm1, Me.Alarm2, SettingsFileName, Me.Tune, Me.DataLogSetup, Me.Limit, Me.ViewData, Me.SetupEdit, Me.F4SetupEdit,
                Me.SoftAlarms, Me.ProfileEditor, Me.SetupGraph, Me.PMSetupEdit, DataLogSettingsTemp, Me.Variables, Me.Analog, Me.Database, ReportSettingsTemp, Me.Tolerance, Me.PidSets)
                 SetupInfoTemp = SaveSetupInfo
                 ' Five pages marks the full setup of a controller being added; any other count
@@ -52,8 +52,8 @@ Partial Public Class Setup
                     ' Puts back the controller number captured before SelectForm.Used and starts
                     ' from channel 0, because the save and polling calls that follow key on these
                     ' values.
-                    SetupInfoTemp.WelvimexNumber = Test17
-                    SetupInfoTemp.WELVIMEXRowNumber = Test17 - 1
+                    SetupInfoTemp.WelvimexNumber = ControllerNumber
+                    SetupInfoTemp.WELVIMEXRowNumber = ControllerNumber - 1
                     SetupInfoTemp.F4ChannelNumber = 0
                     SaveSettings.SaveSetupValues(SetupInfoTemp, ControlMain, Menu11)
                     SetupExit2.Init(SetupInfoTemp, ControlMain, Me)
@@ -61,7 +61,7 @@ Partial Public Class Setup
                     ' Everything below, including the XML writes, the grid updates and the new
                     ' tab, runs only if this poll returns True; otherwise the error branch removes
                     ' the grid row.
-                    If GetProfileValues.StartPolling(ComPort, SetupInfoTemp, ControlMain, Control, Me.SetupGraph, Me.DataLogSetup, Me.ProfileEditor, Test16) = True Then
+                    If GetProfileValues.StartPolling(ComPort, SetupInfoTemp, ControlMain, Control, Me.SetupGraph, Me.DataLogSetup, Me.ProfileEditor, OnlineMode) = True Then
                         ' The four loop checkbox states are copied only after communication
                         ' succeeded, so they are written to the XML together with the values that
                         ' were read.
@@ -120,13 +120,13 @@ Partial Public Class Setup
                                         ' is in range. For example, controller 2 with four
                                         ' existing pages is inserted at index 2, and controller 6
                                         ' with four pages is appended at the end.
-                                        If Test17 < MainStartup.MainTab.TabPages.Count Then
-                                            MainStartup.MainTab.TabPages.Insert(Test17, NewTab)
+                                        If ControllerNumber < MainStartup.MainTab.TabPages.Count Then
+                                            MainStartup.MainTab.TabPages.Insert(ControllerNumber, NewTab)
                                         Else
                                             MainStartup.MainTab.TabPages.Add(NewTab)
                                         End If
                                     Catch ex As Exception
-                                        MessageBox.Show(ReadException(ex) & " " & Test17.ToString & " " & MainStartup.MainTab.TabPages.Count.ToString)
+                                        MessageBox.Show(ReadException(ex) & " " & ControllerNumber.ToString & " " & MainStartup.MainTab.TabPages.Count.ToString)
                                     End Try
                                     Try
                                         NewTab.Text = SetupInfoTemp.WelvimexName
@@ -140,126 +140,126 @@ Partial Public Class Setup
                                     End Try
                                 End If
                             Catch ex As Exception
-                                MessageBox.Show(ReadException(ex) & " " & FullPath & " " & SetupInfoTemp.IPAddress & " " & Test17.ToString)
+                                MessageBox.Show(ReadException(ex) & " " & FullPath & " " & SetupInfoTemp.IPAddress & " " & ControllerNumber.ToString)
                             End Try
                             ' The buffer holds 50 entries. Array.Copy throws if the source
                             ' ComPortArray has fewer than 50 elements, and that exception lands in
                             ' the outer handler, which skips the menu save.
-                            Dim Test14 As Integer() = New Integer(49) {}
-                            Array.Copy(SetupInfoTemp.ComPortArray, Test14, Test14.Length) 'target.length is always the smaller of the two
+                            Dim PortArrayCopy As Integer() = New Integer(49) {}
+                            Array.Copy(SetupInfoTemp.ComPortArray, PortArrayCopy, PortArrayCopy.Length) 'target.length is always the smaller of the two
                             ' Each controller number from 1 to 50 has its own MainStartup array,
                             ' and any other number copies nothing. Each copy uses the
                             ' destination's length, so a destination longer than 50 would throw.
                             Select Case SetupInfoTemp.WelvimexNumber
                                 Case 1
-                                    Array.Copy(Test14, MainStartup.ComPortArray1, MainStartup.ComPortArray1.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray1, MainStartup.ComPortArray1.Length)
                                 Case 2
-                                    Array.Copy(Test14, MainStartup.ComPortArray2, MainStartup.ComPortArray2.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray2, MainStartup.ComPortArray2.Length)
                                 Case 3
-                                    Array.Copy(Test14, MainStartup.ComPortArray3, MainStartup.ComPortArray3.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray3, MainStartup.ComPortArray3.Length)
                                 Case 4
-                                    Array.Copy(Test14, MainStartup.ComPortArray4, MainStartup.ComPortArray4.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray4, MainStartup.ComPortArray4.Length)
                                 Case 5
-                                    Array.Copy(Test14, MainStartup.ComPortArray5, MainStartup.ComPortArray5.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray5, MainStartup.ComPortArray5.Length)
                                 Case 6
-                                    Array.Copy(Test14, MainStartup.ComPortArray6, MainStartup.ComPortArray6.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray6, MainStartup.ComPortArray6.Length)
                                 Case 7
-                                    Array.Copy(Test14, MainStartup.ComPortArray7, MainStartup.ComPortArray7.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray7, MainStartup.ComPortArray7.Length)
                                 Case 8
-                                    Array.Copy(Test14, MainStartup.ComPortArray8, MainStartup.ComPortArray8.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray8, MainStartup.ComPortArray8.Length)
                                 Case 9
-                                    Array.Copy(Test14, MainStartup.ComPortArray9, MainStartup.ComPortArray9.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray9, MainStartup.ComPortArray9.Length)
                                 Case 10
-                                    Array.Copy(Test14, MainStartup.ComPortArray10, MainStartup.ComPortArray10.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray10, MainStartup.ComPortArray10.Length)
                                 Case 11
-                                    Array.Copy(Test14, MainStartup.ComPortArray11, MainStartup.ComPortArray11.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray11, MainStartup.ComPortArray11.Length)
                                 Case 12
-                                    Array.Copy(Test14, MainStartup.ComPortArray12, MainStartup.ComPortArray12.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray12, MainStartup.ComPortArray12.Length)
                                 Case 13
-                                    Array.Copy(Test14, MainStartup.ComPortArray13, MainStartup.ComPortArray13.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray13, MainStartup.ComPortArray13.Length)
                                 Case 14
-                                    Array.Copy(Test14, MainStartup.ComPortArray14, MainStartup.ComPortArray14.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray14, MainStartup.ComPortArray14.Length)
                                 Case 15
-                                    Array.Copy(Test14, MainStartup.ComPortArray15, MainStartup.ComPortArray15.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray15, MainStartup.ComPortArray15.Length)
                                 Case 16
-                                    Array.Copy(Test14, MainStartup.ComPortArray16, MainStartup.ComPortArray16.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray16, MainStartup.ComPortArray16.Length)
                                 Case 17
-                                    Array.Copy(Test14, MainStartup.ComPortArray17, MainStartup.ComPortArray17.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray17, MainStartup.ComPortArray17.Length)
                                 Case 18
-                                    Array.Copy(Test14, MainStartup.ComPortArray18, MainStartup.ComPortArray18.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray18, MainStartup.ComPortArray18.Length)
                                 Case 19
-                                    Array.Copy(Test14, MainStartup.ComPortArray19, MainStartup.ComPortArray19.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray19, MainStartup.ComPortArray19.Length)
                                 Case 20
-                                    Array.Copy(Test14, MainStartup.ComPortArray20, MainStartup.ComPortArray20.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray20, MainStartup.ComPortArray20.Length)
                                 Case 21
-                                    Array.Copy(Test14, MainStartup.ComPortArray21, MainStartup.ComPortArray21.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray21, MainStartup.ComPortArray21.Length)
                                 Case 22
-                                    Array.Copy(Test14, MainStartup.ComPortArray22, MainStartup.ComPortArray22.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray22, MainStartup.ComPortArray22.Length)
                                 Case 23
-                                    Array.Copy(Test14, MainStartup.ComPortArray23, MainStartup.ComPortArray23.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray23, MainStartup.ComPortArray23.Length)
                                 Case 24
-                                    Array.Copy(Test14, MainStartup.ComPortArray24, MainStartup.ComPortArray24.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray24, MainStartup.ComPortArray24.Length)
                                 Case 25
-                                    Array.Copy(Test14, MainStartup.ComPortArray25, MainStartup.ComPortArray25.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray25, MainStartup.ComPortArray25.Length)
                                 Case 26
-                                    Array.Copy(Test14, MainStartup.ComPortArray26, MainStartup.ComPortArray26.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray26, MainStartup.ComPortArray26.Length)
                                 Case 27
-                                    Array.Copy(Test14, MainStartup.ComPortArray27, MainStartup.ComPortArray27.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray27, MainStartup.ComPortArray27.Length)
                                 Case 28
-                                    Array.Copy(Test14, MainStartup.ComPortArray28, MainStartup.ComPortArray28.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray28, MainStartup.ComPortArray28.Length)
                                 Case 29
-                                    Array.Copy(Test14, MainStartup.ComPortArray29, MainStartup.ComPortArray29.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray29, MainStartup.ComPortArray29.Length)
                                 Case 30
-                                    Array.Copy(Test14, MainStartup.ComPortArray30, MainStartup.ComPortArray30.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray30, MainStartup.ComPortArray30.Length)
                                 Case 31
-                                    Array.Copy(Test14, MainStartup.ComPortArray31, MainStartup.ComPortArray31.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray31, MainStartup.ComPortArray31.Length)
                                 Case 32
-                                    Array.Copy(Test14, MainStartup.ComPortArray32, MainStartup.ComPortArray32.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray32, MainStartup.ComPortArray32.Length)
                                 Case 33
-                                    Array.Copy(Test14, MainStartup.ComPortArray33, MainStartup.ComPortArray33.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray33, MainStartup.ComPortArray33.Length)
                                 Case 34
-                                    Array.Copy(Test14, MainStartup.ComPortArray34, MainStartup.ComPortArray34.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray34, MainStartup.ComPortArray34.Length)
                                 Case 35
-                                    Array.Copy(Test14, MainStartup.ComPortArray35, MainStartup.ComPortArray35.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray35, MainStartup.ComPortArray35.Length)
                                 Case 36
-                                    Array.Copy(Test14, MainStartup.ComPortArray36, MainStartup.ComPortArray36.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray36, MainStartup.ComPortArray36.Length)
                                 Case 37
-                                    Array.Copy(Test14, MainStartup.ComPortArray37, MainStartup.ComPortArray37.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray37, MainStartup.ComPortArray37.Length)
                                 Case 38
-                                    Array.Copy(Test14, MainStartup.ComPortArray38, MainStartup.ComPortArray38.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray38, MainStartup.ComPortArray38.Length)
                                 Case 39
-                                    Array.Copy(Test14, MainStartup.ComPortArray39, MainStartup.ComPortArray39.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray39, MainStartup.ComPortArray39.Length)
                                 Case 40
-                                    Array.Copy(Test14, MainStartup.ComPortArray40, MainStartup.ComPortArray40.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray40, MainStartup.ComPortArray40.Length)
                                 Case 41
-                                    Array.Copy(Test14, MainStartup.ComPortArray41, MainStartup.ComPortArray41.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray41, MainStartup.ComPortArray41.Length)
                                 Case 42
-                                    Array.Copy(Test14, MainStartup.ComPortArray42, MainStartup.ComPortArray42.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray42, MainStartup.ComPortArray42.Length)
                                 Case 43
-                                    Array.Copy(Test14, MainStartup.ComPortArray43, MainStartup.ComPortArray43.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray43, MainStartup.ComPortArray43.Length)
                                 Case 44
-                                    Array.Copy(Test14, MainStartup.ComPortArray44, MainStartup.ComPortArray44.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray44, MainStartup.ComPortArray44.Length)
                                 Case 45
-                                    Array.Copy(Test14, MainStartup.ComPortArray45, MainStartup.ComPortArray45.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray45, MainStartup.ComPortArray45.Length)
                                 Case 46
-                                    Array.Copy(Test14, MainStartup.ComPortArray46, MainStartup.ComPortArray46.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray46, MainStartup.ComPortArray46.Length)
                                 Case 47
-                                    Array.Copy(Test14, MainStartup.ComPortArray47, MainStartup.ComPortArray47.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray47, MainStartup.ComPortArray47.Length)
                                 Case 48
-                                    Array.Copy(Test14, MainStartup.ComPortArray48, MainStartup.ComPortArray48.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray48, MainStartup.ComPortArray48.Length)
                                 Case 49
-                                    Array.Copy(Test14, MainStartup.ComPortArray49, MainStartup.ComPortArray49.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray49, MainStartup.ComPortArray49.Length)
                                 Case 50
-                                    Array.Copy(Test14, MainStartup.ComPortArray50, MainStartup.ComPortArray50.Length)
+                                    Array.Copy(PortArrayCopy, MainStartup.ComPortArray50, MainStartup.ComPortArray50.Length)
                             End Select
                             Try
                                 ' All controllers share this single menu file, and it is rewritten
                                 ' on every successful save.
-                                Dim Test17a As String = "SettingsF4TM" & ".XML"
+                                Dim MenuFileName As String = "SettingsF4TM" & ".XML"
                                 Try
                                     SetupPath = System.IO.Path.Combine(System.Environment.GetFolderPath(
              Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
-                                    FullPath = Path.Combine(SetupPath, Test17a)
+                                    FullPath = Path.Combine(SetupPath, MenuFileName)
                                     If Not Directory.Exists(SetupPath) Then
                                         Directory.CreateDirectory(SetupPath) 'make sure path in c drive exists
                                     End If
@@ -284,9 +284,9 @@ Partial Public Class Setup
                                 ' and communication calls further down use them.
                                 If SetupInfoTemp.WelvimexNumber <> SetupInfoTemp.ComPortNumber Then
                                     SetupInfoTemp = GetSetupInfo.ReadFile(SetupInfoTemp, "SettingsWELVIMEX" & SetupInfoTemp.ComPortNumber & ".XML") 'For security - there have been instances of cutout data after readall
-                                    Array.Copy(Test14, SetupInfoTemp.ComPortArray, SetupInfoTemp.ComPortArray.Length)
-                                    Test12 = "SettingsWELVIMEX" & SetupInfoTemp.ComPortNumber & ".XML"
-                                    FullPath = Path.Combine(SetupPath, Test12)
+                                    Array.Copy(PortArrayCopy, SetupInfoTemp.ComPortArray, SetupInfoTemp.ComPortArray.Length)
+                                    SettingsFileName = "SettingsWELVIMEX" & SetupInfoTemp.ComPortNumber & ".XML"
+                                    FullPath = Path.Combine(SetupPath, SettingsFileName)
                                     File1.SaveXML(FullPath, SetupInfoTemp, GetType(SetupInfo))
                                 End If
                             Catch ex As Exception
@@ -313,7 +313,7 @@ Partial Public Class Setup
                         End Try
                         ' RemoveArray.Item is given a zero-based position, the controller number
                         ' minus one, e.g. 2 for controller 3.
-                        RemoveArray.Item(SetupInfoTemp, (Test17 - 1), SetupInfoTemp.ComPortArray)
+                        RemoveArray.Item(SetupInfoTemp, (ControllerNumber - 1), SetupInfoTemp.ComPortArray)
                         ' If the only remaining row has no network address, login and refresh are
                         ' disabled and an empty row is appended for the next entry.
                         If MainStartup.DataGridView1.Rows.Count = 1 Then
@@ -328,7 +328,7 @@ Partial Public Class Setup
                     SaveSettings.SaveSetupValues(SetupInfoTemp, ControlMain, Menu11)
                     SetupInfoTemp.Unit1 = PV1UnitsTxBx.Text
                     SetupInfoTemp.Unit2 = PV2UnitsTxBx.Text
-                    Test17 = CShort(MainStartup.DataGridView1.RowCount + 1)
+                    ControllerNumber = CShort(MainStartup.DataGridView1.RowCount + 1)
                 End If
                 Try
                     ' A trailing row with an empty name is removed only when it is not the only
@@ -343,7 +343,7 @@ Partial Public Class Setup
                 ' left and the scan timer is stopped before addresses are saved, communications
                 ' are disabled, profile names are read and the main address is changed.
                 MainStartup.MonitorEdit = False
-                Test16 = False
+                OnlineMode = False
                 WELVIMEXScanTimer.Enabled = False
                 SetupEditExit.SaveAdresses(SetupInfoTemp, ControlMain, Control, Me.Alarm1, Me.Alarm2, Me.SetupGraph, Me.Tune, Me.DataLogSetup, Me.SoftAlarms, ComPort, Me.ProfileEditor, Me.Variables)
                 DisableComs.Address(ComPort, ControlMain, SetupInfoTemp)
