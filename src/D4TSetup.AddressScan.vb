@@ -16,13 +16,13 @@ Partial Public Class D4TSetup
     Private Sub D4TScanTimer_Tick(sender As Object, e As EventArgs) Handles D4TScanTimer.Tick
         Dim ListInit As String = "0"
         Dim DeviceAddress(6) As String
-        Dim TempSring As String
+        Dim SettingsFileName As String
         Dim TempSring2 As Short
         Dim i As Short
         Dim SlotFoundFlag As Boolean
         Try
             DeviceAddress = ListInit.Split(".")
-            TempSring = ""
+            SettingsFileName = ""
             ' Starting slot number is one past the rows already in the MainStartup grid. It is
             ' kept only if every checked settings file already exists.
             TempSring2 = CShort(MainStartup.DataGridView1.RowCount + 1)
@@ -392,8 +392,8 @@ Partial Public Class D4TSetup
 
 
             ' Passes the chosen slot number i and this form's shared references to
-            ' SelectForm.Used. TempSring is still the empty string at this point.
-            SelectForm.Used(i, ControlMain, ComPort, SetupInfoTemp, Control, Alarm1, Alarm2, TempSring, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
+            ' SelectForm.Used. SettingsFileName is still the empty string at this point.
+            SelectForm.Used(i, ControlMain, ComPort, SetupInfoTemp, Control, Alarm1, Alarm2, SettingsFileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             ' The license key is applied to the Modbus control again after SelectForm.Used and
             ' before any scan call.
             ComPort.LicenseKey("YOUR-LICENSE-KEY")
@@ -614,17 +614,17 @@ Partial Public Class D4TSetup
     Public Function CheckIPAddress(index As Integer)
         Dim x As Integer
         Dim Match As Boolean = False
-        Dim temp() As Object
-        Dim temp1() As Object
+        Dim ScannedParts() As Object
+        Dim LabelParts() As Object
 
         ' The comparison is text-based, so "010" and "10" count as different. If either address
         ' has fewer than three parts, the index in the loop goes past the end and throws, and
         ' nothing in this function catches it.
-        temp = ScannedArray(index).Split(".")
-        temp1 = IPLabel.Text.Split(".")
+        ScannedParts = ScannedArray(index).Split(".")
+        LabelParts = IPLabel.Text.Split(".")
         x = 0
         Do
-            If temp(x) = temp1(x) Then
+            If ScannedParts(x) = LabelParts(x) Then
                 Match = True
             Else
                 Match = False
@@ -731,30 +731,30 @@ Partial Public Class D4TSetup
     ''' while no item is selected.
     ''' </summary>
     Private Sub IPAddressLstBx_SelectedIndexChanged(sender As Object, e As EventArgs) Handles IPAddressLstBx.SelectedIndexChanged
-        Dim temp As String = ""
-        Dim TempIndex As Integer
+        Dim SelectedAddress As String = ""
+        Dim SpaceIndex As Integer
         Dim y As Integer
         Dim Duplicate As Boolean = False
         If (ListBoxFlag = True And IPAddressLstBx.SelectedIndex <> -1) Then
-            temp = IPAddressLstBx.SelectedItem.ToString
+            SelectedAddress = IPAddressLstBx.SelectedItem.ToString
             ' Only the text before the first space is compared. The name that follows the address
             ' in a list item is ignored.
-            TempIndex = temp.IndexOf(" ")
-            If TempIndex <> -1 Then
-                temp = temp.Substring(0, TempIndex)
+            SpaceIndex = SelectedAddress.IndexOf(" ")
+            If SpaceIndex <> -1 Then
+                SelectedAddress = SelectedAddress.Substring(0, SpaceIndex)
             End If
 
             For y = 0 To MainStartup.DataGridView1.Rows.Count - 1
                 ' The duplicate test is an exact string match against every existing row, so
                 ' differently formatted text for the same address is not caught.
-                If temp = MainStartup.DataGridView1.Rows(y).Cells("NetworkAddress").Value?.ToString Then
+                If SelectedAddress = MainStartup.DataGridView1.Rows(y).Cells("NetworkAddress").Value?.ToString Then
                     MessageBox.Show("Duplicate IP Address Selected that is already installed!  Select a different one!")
                     Duplicate = True
                     Exit For
                 End If
             Next
             If Duplicate = False Then
-                CheckWELVIMEXConnection(ComPort, temp)
+                CheckWELVIMEXConnection(ComPort, SelectedAddress)
             End If
         End If
     End Sub
@@ -846,10 +846,10 @@ Partial Public Class D4TSetup
     ''' text, while the hand-off uses its index.
     ''' </summary>
     Private Sub SetupTab_SelectedIndexChanged(sender As Object, e As EventArgs) Handles SetupTab.SelectedIndexChanged
-        Dim temp1 As TabPage
-        temp1 = SetupTab.SelectedTab
-        If temp1 IsNot Nothing Then
-            If temp1.Text = "Communications" Then
+        Dim SelectedPage As TabPage
+        SelectedPage = SetupTab.SelectedTab
+        If SelectedPage IsNot Nothing Then
+            If SelectedPage.Text = "Communications" Then
                 D4TScanTimer.Enabled = True
             Else
                 D4TScanTimer.Enabled = False
