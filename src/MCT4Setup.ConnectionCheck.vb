@@ -170,10 +170,10 @@ Partial Public Class MCT4Setup
 
         End If
         ' An empty grid gives an upper bound of -1, so the loop body never runs.
-        Dim Temp3 As Short = MainStartup.DataGridView1.Rows.Count - 1
+        Dim LastRowIndex As Short = MainStartup.DataGridView1.Rows.Count - 1
         ' Compares the typed name with the WelvimexName cell of every grid row, including any
         ' placeholder row, and stops after one message at the first match.
-        For n As Integer = 0 To Temp3
+        For n As Integer = 0 To LastRowIndex
             If NameTxtBx.Text = MainStartup.DataGridView1.Rows(n).Cells("WelvimexName").Value Then
                 MessageBox.Show("MCT4 Name Already Exists!  Please Enter a Unique Name for this MCT4")
                 Exit Sub
@@ -190,16 +190,16 @@ Partial Public Class MCT4Setup
     Private Sub IPaddressBtn_Click(sender As Object, e As EventArgs) Handles IPaddressBtn.Click
         Try
             Dim NumF4ts As Short = MainStartup.DataGridView1.RowCount
-            Dim Temp As Short = 1
+            Dim SlotNumber As Short = 1
 
             ' The new unit takes the first slot without a settings file, the one the scan tick claims and the save
             ' writes (a D4T takes a settings file but no network-view row, so the rows don't count the slots).
-            Do While File.Exists(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings\SettingsWELVIMEX" & Temp & ".XML")) : Temp += 1 : Loop
+            Do While File.Exists(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings\SettingsWELVIMEX" & SlotNumber & ".XML")) : SlotNumber += 1 : Loop
 
 
             ' Slot n maps to AxMbaxpn and, for slots 1–25, to SetupInfon as well; from slot 26 on
             ' only ComPort changes.
-            Select Case Temp
+            Select Case SlotNumber
                 Case 1
                     ComPort = MainStartup.AxMbaxp1
                     SetupInfoTemp = MainStartup.SetupInfo1
@@ -388,13 +388,13 @@ Partial Public Class MCT4Setup
         Dim NumF4ts As Short = MainStartup.DataGridView1.RowCount + 1
         Keyboard1.Display1.Text = ""
         Keyboard1.ShowDialog()
-        Dim Temp5 As Integer
+        Dim EnteredAddress As Integer
         If Keyboard1.Display1.Text <> "" Then
-            ' A non-numeric entry leaves Temp5 at 0, so input such as "abc" fails the range test
+            ' A non-numeric entry leaves EnteredAddress at 0, so input such as "abc" fails the range test
             ' below and gets the 1–247 message.
-            Integer.TryParse(Keyboard1.Display1.Text, Temp5)
+            Integer.TryParse(Keyboard1.Display1.Text, EnteredAddress)
             ' The accepted range is 1 through 247: 247 passes, while 248 and 0 are rejected.
-            If (Temp5 < 248) And (Temp5 > 0) Then
+            If (EnteredAddress < 248) And (EnteredAddress > 0) Then
                 'Check for duplicate
                 Dim IsDuplicate As Boolean = False
                 Dim CellAddr As Integer
@@ -403,7 +403,7 @@ Partial Public Class MCT4Setup
                     ' Grid cells store the address as "Slave #: " followed by the number.
                     ' Stripping that prefix turns "Slave #: 5" into "5" so it can be compared with
                     ' the typed number.
-                    If Integer.TryParse(MainStartup.DataGridView1.Item("NetworkAddress", RowIndex).Value.ToString.Replace("Slave #: ", ""), CellAddr) AndAlso CellAddr = Temp5 Then
+                    If Integer.TryParse(MainStartup.DataGridView1.Item("NetworkAddress", RowIndex).Value.ToString.Replace("Slave #: ", ""), CellAddr) AndAlso CellAddr = EnteredAddress Then
                         MessageBox.Show("Duplicate Modbus network address found!  Please enter a new and unique address for the network.")
                         IsDuplicate = True
                         Exit For ' No need to continue checking
