@@ -1102,19 +1102,19 @@ Partial Public Class PM_Setup
         ' and ComType True records the serial choice. A PortCheck result other than Nothing (for a
         ' number, 0) is stored as ComPortNumber; otherwise the bare port text is kept in ComPort.
         If ModbusRTUCkBx.Checked = True Then
-            Dim temp, temp1 As String
+            Dim SelectedPort, PortNumberText As String
             ' A port must be selected when this option is ticked. With no selection, SelectedItem
             ' is Nothing, ToString throws, and nothing below runs.
-            temp = PortCmboBx.SelectedItem.ToString
-            temp1 = temp.Replace("COM", "")
+            SelectedPort = PortCmboBx.SelectedItem.ToString
+            PortNumberText = SelectedPort.Replace("COM", "")
             SetupInfoTemp.ComType = True
-            NewPortNumber = Duplicate.PortCheck(temp1) 'inputBox is the value from the user called in function
+            NewPortNumber = Duplicate.PortCheck(PortNumberText) 'inputBox is the value from the user called in function
             ' Only one of ComPortNumber and ComPort is written here, so the other keeps its
             ' previous value in SetupInfoTemp.
             If NewPortNumber <> Nothing Then
                 SetupInfoTemp.ComPortNumber = NewPortNumber
             Else
-                SetupInfoTemp.ComPort = temp1
+                SetupInfoTemp.ComPort = PortNumberText
             End If
         End If
 
@@ -1737,18 +1737,18 @@ Partial Public Class PM_Setup
             If IPLabel.Text = "" Then
                 IPLabel.Text = "192.168.0.222"
             End If
-            Dim temp() As String
-            ' Splitting on "." must give four numeric parts. Fewer parts make temp(3) throw
+            Dim AddressParts() As String
+            ' Splitting on "." must give four numeric parts. Fewer parts make AddressParts(3) throw
             ' IndexOutOfRangeException, and non-numeric parts throw FormatException; both reach
             ' the Catch, which shows the format message and continues. Parts parsed before a
             ' failure stay on ComPort, so "10.0.5" sets three of them. Parts beyond the fourth are
             ' ignored.
-            temp = IPLabel.Text.Split(".")
+            AddressParts = IPLabel.Text.Split(".")
             Try
-                ComPort.IPAddr1 = Integer.Parse(temp(0))
-                ComPort.IPAddr2 = Integer.Parse(temp(1))
-                ComPort.IPAddr3 = Integer.Parse(temp(2))
-                ComPort.IPAddr4 = Integer.Parse(temp(3))
+                ComPort.IPAddr1 = Integer.Parse(AddressParts(0))
+                ComPort.IPAddr2 = Integer.Parse(AddressParts(1))
+                ComPort.IPAddr3 = Integer.Parse(AddressParts(2))
+                ComPort.IPAddr4 = Integer.Parse(AddressParts(3))
                 ' ConnectTimeout and Connection are set only when all four parts have parsed.
                 ' Either exception above skips these two lines.
                 ComPort.ConnectTimeout = 5000
