@@ -270,7 +270,7 @@ Partial Public Class F4Setup
                         IPLbl4.Visible = False
                         IPLbl5.Visible = False
                         IPLbl6.Visible = False
-                        IPLbl1.Text = ScannedArray(0).ToString
+                        IPLbl1.Text = ScannedArray(0)
                     Case 2
                         IPLbl1.Visible = True
                         IPlbl2.Visible = True
@@ -278,8 +278,8 @@ Partial Public Class F4Setup
                         IPLbl4.Visible = False
                         IPLbl5.Visible = False
                         IPLbl6.Visible = False
-                        IPLbl1.Text = ScannedArray(0).ToString
-                        IPlbl2.Text = ScannedArray(1).ToString
+                        IPLbl1.Text = ScannedArray(0)
+                        IPlbl2.Text = ScannedArray(1)
                     Case 3
                         IPLbl1.Visible = True
                         IPlbl2.Visible = True
@@ -287,9 +287,9 @@ Partial Public Class F4Setup
                         IPLbl4.Visible = False
                         IPLbl5.Visible = False
                         IPLbl6.Visible = False
-                        IPLbl1.Text = ScannedArray(0).ToString
-                        IPlbl2.Text = ScannedArray(1).ToString
-                        IPLbl3.Text = ScannedArray(2).ToString
+                        IPLbl1.Text = ScannedArray(0)
+                        IPlbl2.Text = ScannedArray(1)
+                        IPLbl3.Text = ScannedArray(2)
                     Case 4
                         IPLbl1.Visible = True
                         IPlbl2.Visible = True
@@ -297,10 +297,10 @@ Partial Public Class F4Setup
                         IPLbl4.Visible = True
                         IPLbl5.Visible = False
                         IPLbl6.Visible = False
-                        IPLbl1.Text = ScannedArray(0).ToString
-                        IPlbl2.Text = ScannedArray(1).ToString
-                        IPLbl3.Text = ScannedArray(2).ToString
-                        IPLbl4.Text = ScannedArray(3).ToString
+                        IPLbl1.Text = ScannedArray(0)
+                        IPlbl2.Text = ScannedArray(1)
+                        IPLbl3.Text = ScannedArray(2)
+                        IPLbl4.Text = ScannedArray(3)
                     Case 5
                         IPLbl1.Visible = True
                         IPlbl2.Visible = True
@@ -308,11 +308,11 @@ Partial Public Class F4Setup
                         IPLbl4.Visible = True
                         IPLbl5.Visible = True
                         IPLbl6.Visible = False
-                        IPLbl1.Text = ScannedArray(0).ToString
-                        IPlbl2.Text = ScannedArray(1).ToString
-                        IPLbl3.Text = ScannedArray(2).ToString
-                        IPLbl4.Text = ScannedArray(3).ToString
-                        IPLbl5.Text = ScannedArray(4).ToString
+                        IPLbl1.Text = ScannedArray(0)
+                        IPlbl2.Text = ScannedArray(1)
+                        IPLbl3.Text = ScannedArray(2)
+                        IPLbl4.Text = ScannedArray(3)
+                        IPLbl5.Text = ScannedArray(4)
                     Case 6
                         IPLbl1.Visible = True
                         IPlbl2.Visible = True
@@ -320,27 +320,27 @@ Partial Public Class F4Setup
                         IPLbl4.Visible = True
                         IPLbl5.Visible = True
                         IPLbl6.Visible = True
-                        IPLbl1.Text = ScannedArray(0).ToString
-                        IPlbl2.Text = ScannedArray(1).ToString
-                        IPLbl3.Text = ScannedArray(2).ToString
-                        IPLbl4.Text = ScannedArray(3).ToString
-                        IPLbl5.Text = ScannedArray(4).ToString
-                        IPLbl6.Text = ScannedArray(5).ToString
+                        IPLbl1.Text = ScannedArray(0)
+                        IPlbl2.Text = ScannedArray(1)
+                        IPLbl3.Text = ScannedArray(2)
+                        IPLbl4.Text = ScannedArray(3)
+                        IPLbl5.Text = ScannedArray(4)
+                        IPLbl6.Text = ScannedArray(5)
                     ' With eight addresses, for example, entries 6 and 7 are read by nothing in
                     ' this method.
                     Case Else
                         IPLbl1.Visible = True
-                        IPLbl1.Text = ScannedArray(0).ToString
+                        IPLbl1.Text = ScannedArray(0)
                         IPlbl2.Visible = True
-                        IPlbl2.Text = ScannedArray(1).ToString
+                        IPlbl2.Text = ScannedArray(1)
                         IPLbl3.Visible = True
-                        IPLbl3.Text = ScannedArray(2).ToString
+                        IPLbl3.Text = ScannedArray(2)
                         IPLbl4.Visible = True
-                        IPLbl4.Text = ScannedArray(3).ToString
+                        IPLbl4.Text = ScannedArray(3)
                         IPLbl5.Visible = True
-                        IPLbl5.Text = ScannedArray(4).ToString
+                        IPLbl5.Text = ScannedArray(4)
                         IPLbl6.Visible = True
-                        IPLbl6.Text = ScannedArray(5).ToString
+                        IPLbl6.Text = ScannedArray(5)
                 End Select
 
 
