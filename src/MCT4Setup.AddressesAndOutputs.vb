@@ -43,7 +43,7 @@ Partial Public Class MCT4Setup
                         IPLbl5F.Visible = False
                         IPLbl6F.Visible = False
 
-                        IPLbl1F.Text = ScannedArray(0).ToString
+                        IPLbl1F.Text = ScannedArray(0)
                     Case 2
                         IPLbl1F.Visible = True
                         IPLbl2F.Visible = True
@@ -52,8 +52,8 @@ Partial Public Class MCT4Setup
                         IPLbl5F.Visible = False
                         IPLbl6F.Visible = False
 
-                        IPLbl1F.Text = ScannedArray(0).ToString
-                        IPLbl2F.Text = ScannedArray(1).ToString
+                        IPLbl1F.Text = ScannedArray(0)
+                        IPLbl2F.Text = ScannedArray(1)
                     Case 3
                         IPLbl1F.Visible = True
                         IPLbl2F.Visible = True
@@ -62,9 +62,9 @@ Partial Public Class MCT4Setup
                         IPLbl5F.Visible = False
                         IPLbl6F.Visible = False
 
-                        IPLbl1F.Text = ScannedArray(0).ToString
-                        IPLbl2F.Text = ScannedArray(1).ToString
-                        IPLbl3F.Text = ScannedArray(2).ToString
+                        IPLbl1F.Text = ScannedArray(0)
+                        IPLbl2F.Text = ScannedArray(1)
+                        IPLbl3F.Text = ScannedArray(2)
                     Case 4
                         IPLbl1F.Visible = True
                         IPLbl2F.Visible = True
@@ -73,10 +73,10 @@ Partial Public Class MCT4Setup
                         IPLbl5F.Visible = False
                         IPLbl6F.Visible = False
 
-                        IPLbl1F.Text = ScannedArray(0).ToString
-                        IPLbl2F.Text = ScannedArray(1).ToString
-                        IPLbl3F.Text = ScannedArray(2).ToString
-                        IPLbl4F.Text = ScannedArray(3).ToString
+                        IPLbl1F.Text = ScannedArray(0)
+                        IPLbl2F.Text = ScannedArray(1)
+                        IPLbl3F.Text = ScannedArray(2)
+                        IPLbl4F.Text = ScannedArray(3)
                     Case 5
                         IPLbl1F.Visible = True
                         IPLbl2F.Visible = True
@@ -85,11 +85,11 @@ Partial Public Class MCT4Setup
                         IPLbl5F.Visible = True
                         IPLbl6F.Visible = False
 
-                        IPLbl1F.Text = ScannedArray(0).ToString
-                        IPLbl2F.Text = ScannedArray(1).ToString
-                        IPLbl3F.Text = ScannedArray(2).ToString
-                        IPLbl4F.Text = ScannedArray(3).ToString
-                        IPLbl5F.Text = ScannedArray(4).ToString
+                        IPLbl1F.Text = ScannedArray(0)
+                        IPLbl2F.Text = ScannedArray(1)
+                        IPLbl3F.Text = ScannedArray(2)
+                        IPLbl4F.Text = ScannedArray(3)
+                        IPLbl5F.Text = ScannedArray(4)
                     Case 6
                         IPLbl1F.Visible = True
                         IPLbl2F.Visible = True
@@ -98,27 +98,27 @@ Partial Public Class MCT4Setup
                         IPLbl5F.Visible = True
                         IPLbl6F.Visible = True
 
-                        IPLbl1F.Text = ScannedArray(0).ToString
-                        IPLbl2F.Text = ScannedArray(1).ToString
-                        IPLbl3F.Text = ScannedArray(2).ToString
-                        IPLbl4F.Text = ScannedArray(3).ToString
-                        IPLbl5F.Text = ScannedArray(4).ToString
-                        IPLbl6F.Text = ScannedArray(5).ToString
+                        IPLbl1F.Text = ScannedArray(0)
+                        IPLbl2F.Text = ScannedArray(1)
+                        IPLbl3F.Text = ScannedArray(2)
+                        IPLbl4F.Text = ScannedArray(3)
+                        IPLbl5F.Text = ScannedArray(4)
+                        IPLbl6F.Text = ScannedArray(5)
                     ' With more than six entries, only entries 0 to 5 are shown. For example,
                     ' eight addresses fill all six labels and entries 6 and 7 are not displayed.
                     Case Else
                         IPLbl1F.Visible = True
-                        IPLbl1F.Text = ScannedArray(0).ToString
+                        IPLbl1F.Text = ScannedArray(0)
                         IPLbl2F.Visible = True
-                        IPLbl2F.Text = ScannedArray(1).ToString
+                        IPLbl2F.Text = ScannedArray(1)
                         IPLbl3F.Visible = True
-                        IPLbl3F.Text = ScannedArray(2).ToString
+                        IPLbl3F.Text = ScannedArray(2)
                         IPLbl4F.Visible = True
-                        IPLbl4F.Text = ScannedArray(3).ToString
+                        IPLbl4F.Text = ScannedArray(3)
                         IPLbl5F.Visible = True
-                        IPLbl5F.Text = ScannedArray(4).ToString
+                        IPLbl5F.Text = ScannedArray(4)
                         IPLbl6F.Visible = True
-                        IPLbl6F.Text = ScannedArray(5).ToString
+                        IPLbl6F.Text = ScannedArray(5)
                 End Select
                 ' The info label appears only after the labels were filled without an exception.
                 IpInfoLbl.Visible = True
