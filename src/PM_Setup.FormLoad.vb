@@ -294,7 +294,7 @@ Partial Public Class PM_Setup
                         IPLbl4.Visible = False
                         IPLbl5.Visible = False
                         IPLbl6.Visible = False
-                        IPLbl1.Text = ScannedArray(0).ToString
+                        IPLbl1.Text = ScannedArray(0)
                     Case 2
                         IPLbl1.Visible = True
                         IPlbl2.Visible = True
@@ -302,8 +302,8 @@ Partial Public Class PM_Setup
                         IPLbl4.Visible = False
                         IPLbl5.Visible = False
                         IPLbl6.Visible = False
-                        IPLbl1.Text = ScannedArray(0).ToString
-                        IPlbl2.Text = ScannedArray(1).ToString
+                        IPLbl1.Text = ScannedArray(0)
+                        IPlbl2.Text = ScannedArray(1)
                     Case 3
                         IPLbl1.Visible = True
                         IPlbl2.Visible = True
@@ -311,9 +311,9 @@ Partial Public Class PM_Setup
                         IPLbl4.Visible = False
                         IPLbl5.Visible = False
                         IPLbl6.Visible = False
-                        IPLbl1.Text = ScannedArray(0).ToString
-                        IPlbl2.Text = ScannedArray(1).ToString
-                        IPLbl3.Text = ScannedArray(2).ToString
+                        IPLbl1.Text = ScannedArray(0)
+                        IPlbl2.Text = ScannedArray(1)
+                        IPLbl3.Text = ScannedArray(2)
                     Case 4
                         IPLbl1.Visible = True
                         IPlbl2.Visible = True
@@ -321,10 +321,10 @@ Partial Public Class PM_Setup
                         IPLbl4.Visible = True
                         IPLbl5.Visible = False
                         IPLbl6.Visible = False
-                        IPLbl1.Text = ScannedArray(0).ToString
-                        IPlbl2.Text = ScannedArray(1).ToString
-                        IPLbl3.Text = ScannedArray(2).ToString
-                        IPLbl4.Text = ScannedArray(3).ToString
+                        IPLbl1.Text = ScannedArray(0)
+                        IPlbl2.Text = ScannedArray(1)
+                        IPLbl3.Text = ScannedArray(2)
+                        IPLbl4.Text = ScannedArray(3)
                     Case 5
                         IPLbl1.Visible = True
                         IPlbl2.Visible = True
@@ -332,11 +332,11 @@ Partial Public Class PM_Setup
                         IPLbl4.Visible = True
                         IPLbl5.Visible = True
                         IPLbl6.Visible = False
-                        IPLbl1.Text = ScannedArray(0).ToString
-                        IPlbl2.Text = ScannedArray(1).ToString
-                        IPLbl3.Text = ScannedArray(2).ToString
-                        IPLbl4.Text = ScannedArray(3).ToString
-                        IPLbl5.Text = ScannedArray(4).ToString
+                        IPLbl1.Text = ScannedArray(0)
+                        IPlbl2.Text = ScannedArray(1)
+                        IPLbl3.Text = ScannedArray(2)
+                        IPLbl4.Text = ScannedArray(3)
+                        IPLbl5.Text = ScannedArray(4)
                     Case 6
                         IPLbl1.Visible = True
                         IPlbl2.Visible = True
@@ -344,25 +344,25 @@ Partial Public Class PM_Setup
                         IPLbl4.Visible = True
                         IPLbl5.Visible = True
                         IPLbl6.Visible = True
-                        IPLbl1.Text = ScannedArray(0).ToString
-                        IPlbl2.Text = ScannedArray(1).ToString
-                        IPLbl3.Text = ScannedArray(2).ToString
-                        IPLbl4.Text = ScannedArray(3).ToString
-                        IPLbl5.Text = ScannedArray(4).ToString
-                        IPLbl6.Text = ScannedArray(5).ToString
+                        IPLbl1.Text = ScannedArray(0)
+                        IPlbl2.Text = ScannedArray(1)
+                        IPLbl3.Text = ScannedArray(2)
+                        IPLbl4.Text = ScannedArray(3)
+                        IPLbl5.Text = ScannedArray(4)
+                        IPLbl6.Text = ScannedArray(5)
                     Case Else
                         IPLbl1.Visible = True
-                        IPLbl1.Text = ScannedArray(0).ToString
+                        IPLbl1.Text = ScannedArray(0)
                         IPlbl2.Visible = True
-                        IPlbl2.Text = ScannedArray(1).ToString
+                        IPlbl2.Text = ScannedArray(1)
                         IPLbl3.Visible = True
-                        IPLbl3.Text = ScannedArray(2).ToString
+                        IPLbl3.Text = ScannedArray(2)
                         IPLbl4.Visible = True
-                        IPLbl4.Text = ScannedArray(3).ToString
+                        IPLbl4.Text = ScannedArray(3)
                         IPLbl5.Visible = True
-                        IPLbl5.Text = ScannedArray(4).ToString
+                        IPLbl5.Text = ScannedArray(4)
                         IPLbl6.Visible = True
-                        IPLbl6.Text = ScannedArray(5).ToString
+                        IPLbl6.Text = ScannedArray(5)
                 End Select
 
                 ' All six labels are coloured whether they are visible or not: green when
