@@ -333,9 +333,9 @@ Partial Public Class Setup
                 Try
                     ' A trailing row with an empty name is removed only when it is not the only
                     ' row. With three rows and row 2 unnamed, two rows remain.
-                    Dim weekend As Integer = MainStartup.DataGridView1.Rows.Count - 1
-                    If weekend <> 0 Then
-                        If MainStartup.DataGridView1.Rows(weekend).Cells("WelvimexName").Value = "" Then MainStartup.DataGridView1.Rows.RemoveAt(MainStartup.DataGridView1.Rows.Count - 1)
+                    Dim LastRowIndex As Integer = MainStartup.DataGridView1.Rows.Count - 1
+                    If LastRowIndex <> 0 Then
+                        If MainStartup.DataGridView1.Rows(LastRowIndex).Cells("WelvimexName").Value = "" Then MainStartup.DataGridView1.Rows.RemoveAt(MainStartup.DataGridView1.Rows.Count - 1)
                     End If
                 Catch
                 End Try
