@@ -28,7 +28,7 @@ Partial Public Class MCT4Setup
         ' successfully; on every other path it is never attached.
         Dim NewTab As New TabPage
         ' Passed to StartPolling and cleared again before the form closes.
-        Dim IsHoldTabe As Boolean = False
+        Dim OnlineMode As Boolean = False
 
         ' Passed to MCT4SaveSetupValues on both paths; the menu XML written later serializes
         ' MainStartup.Menus instead.
@@ -78,7 +78,7 @@ Partial Public Class MCT4Setup
                     ' and adds the tab, while False reports the communication error and removes
                     ' the new entry.
                     If GetProfileValues.StartPolling(Me.ComPort, Me.SetupInfoTemp, ControlMain, Me.Control, Me.SetupGraph, DataLogSetup,
-                                                ProfileEditor, IsHoldTabe) Then
+                                                ProfileEditor, OnlineMode) Then
 
                         ' Menu items are captured before the three menu flags are set on the
                         ' record and before DisplayAllMenus runs.
@@ -412,7 +412,7 @@ Partial Public Class MCT4Setup
                 ' Both flags are cleared on every path that reaches here, and then the form
                 ' closes.
                 MainStartup.MonitorEdit = False 'set monitor edit flag to false
-                IsHoldTabe = False
+                OnlineMode = False
 
                 Me.Close()
             End If

@@ -112,11 +112,11 @@ Partial Public Class MCT4Setup
             End Try
 
             Try
-                Dim frmTrap As String = "Error compiling"
+                Dim LocalIPv4 As String = "Error compiling"
                 Dim hostAddress As IPAddress
                 For Each hostAddress In Dns.GetHostEntry(Dns.GetHostName).AddressList
                     If hostAddress.AddressFamily = AddressFamily.InterNetwork Then
-                        frmTrap = hostAddress.ToString
+                        LocalIPv4 = hostAddress.ToString
                     End If
                 Next
             Catch ex As Exception
