@@ -89,11 +89,11 @@ Partial Public Class D4TSetup
 
             Try
                 'Find the name of the Computer System and list its IP addresses
-                Dim sip As String = My.Computer.Name
+                Dim ComputerName As String = My.Computer.Name
                 PopulateIPAddresses()
                 ' The note label names the computer whose adapters are listed, using the machine
                 ' name read just above.
-                IPNoteLbl.Text = "List of Network" + vbNewLine + "IP Addresses" + vbNewLine + "From Network Adapters" + vbNewLine + " Installed on: " + sip
+                IPNoteLbl.Text = "List of Network" + vbNewLine + "IP Addresses" + vbNewLine + "From Network Adapters" + vbNewLine + " Installed on: " + ComputerName
             Catch ex As Exception
                 MessageBox.Show("Exception 3: " & ex.Message)
                 MessageBox.Show("Stack Trace 3: " + vbNewLine + ex.StackTrace)
