@@ -1155,12 +1155,12 @@ Partial Public Class PM_Setup
             ' Example: ComPortArray1 = {1, 4, 0, …} with F4channel 6 becomes {1, 4, 6, 0, …}.
             Case 1
                 LastSerialComs1 = F4channel
-                Dim Loopie As Integer = 0
+                Dim ElementIndex As Integer = 0
                 ' When every element is non-zero, the loop ends without storing F4channel. The
                 ' copy below still runs with the unchanged array.
-                For Loopie = 0 To ComPortArray1.Length - 1
-                    If ComPortArray1(Loopie) = Nothing Then
-                        ComPortArray1(Loopie) = F4channel
+                For ElementIndex = 0 To ComPortArray1.Length - 1
+                    If ComPortArray1(ElementIndex) = Nothing Then
+                        ComPortArray1(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1169,20 +1169,20 @@ Partial Public Class PM_Setup
                 Array.Copy(ComPortArray1, SetupInfoTemp.ComPortArray, SetupInfoTemp.ComPortArray.Length)
             Case 2
                 LastSerialComs2 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray2.Length - 1
-                    If ComPortArray2(Loopie) = Nothing Then
-                        ComPortArray2(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray2.Length - 1
+                    If ComPortArray2(ElementIndex) = Nothing Then
+                        ComPortArray2(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
                 Array.Copy(ComPortArray2, SetupInfoTemp.ComPortArray, SetupInfoTemp.ComPortArray.Length)
             Case 3
                 LastSerialComs3 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray3.Length - 1
-                    If ComPortArray3(Loopie) = Nothing Then
-                        ComPortArray3(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray3.Length - 1
+                    If ComPortArray3(ElementIndex) = Nothing Then
+                        ComPortArray3(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1191,20 +1191,20 @@ Partial Public Class PM_Setup
             ' variable.
             Case 4
                 LastSerialComs4 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray4.Length - 1
-                    If ComPortArray4(Loopie) = Nothing Then
-                        ComPortArray4(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray4.Length - 1
+                    If ComPortArray4(ElementIndex) = Nothing Then
+                        ComPortArray4(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
                 Array.Copy(ComPortArray4, SetupInfoTemp.ComPortArray, SetupInfoTemp.ComPortArray.Length)
             Case 5
                 LastSerialComs5 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray5.Length - 1
-                    If ComPortArray5(Loopie) = Nothing Then
-                        ComPortArray5(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray5.Length - 1
+                    If ComPortArray5(ElementIndex) = Nothing Then
+                        ComPortArray5(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1215,10 +1215,10 @@ Partial Public Class PM_Setup
             Case 6
                 ControllerExists6 = True
                 LastSerialComs6 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray6.Length - 1
-                    If ComPortArray6(Loopie) = Nothing Then
-                        ComPortArray6(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray6.Length - 1
+                    If ComPortArray6(ElementIndex) = Nothing Then
+                        ComPortArray6(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1226,10 +1226,10 @@ Partial Public Class PM_Setup
             Case 7
                 ControllerExists7 = True
                 LastSerialComs7 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray7.Length - 1
-                    If ComPortArray7(Loopie) = Nothing Then
-                        ComPortArray7(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray7.Length - 1
+                    If ComPortArray7(ElementIndex) = Nothing Then
+                        ComPortArray7(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1237,10 +1237,10 @@ Partial Public Class PM_Setup
             Case 8
                 ControllerExists8 = True
                 LastSerialComs8 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray8.Length - 1
-                    If ComPortArray8(Loopie) = Nothing Then
-                        ComPortArray8(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray8.Length - 1
+                    If ComPortArray8(ElementIndex) = Nothing Then
+                        ComPortArray8(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1248,10 +1248,10 @@ Partial Public Class PM_Setup
             Case 9
                 ControllerExists9 = True
                 LastSerialComs9 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray10.Length - 1
-                    If ComPortArray9(Loopie) = Nothing Then
-                        ComPortArray9(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray10.Length - 1
+                    If ComPortArray9(ElementIndex) = Nothing Then
+                        ComPortArray9(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1259,10 +1259,10 @@ Partial Public Class PM_Setup
             Case 10
                 ControllerExists10 = True
                 LastSerialComs10 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray10.Length - 1
-                    If ComPortArray10(Loopie) = Nothing Then
-                        ComPortArray10(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray10.Length - 1
+                    If ComPortArray10(ElementIndex) = Nothing Then
+                        ComPortArray10(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1270,10 +1270,10 @@ Partial Public Class PM_Setup
             Case 11
                 ControllerExists11 = True
                 LastSerialComs11 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray11.Length - 1
-                    If ComPortArray11(Loopie) = Nothing Then
-                        ComPortArray11(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray11.Length - 1
+                    If ComPortArray11(ElementIndex) = Nothing Then
+                        ComPortArray11(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1281,10 +1281,10 @@ Partial Public Class PM_Setup
             Case 12
                 ControllerExists12 = True
                 LastSerialComs12 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray12.Length - 1
-                    If ComPortArray12(Loopie) = Nothing Then
-                        ComPortArray12(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray12.Length - 1
+                    If ComPortArray12(ElementIndex) = Nothing Then
+                        ComPortArray12(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1292,10 +1292,10 @@ Partial Public Class PM_Setup
             Case 13
                 ControllerExists13 = True
                 LastSerialComs13 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray13.Length - 1
-                    If ComPortArray13(Loopie) = Nothing Then
-                        ComPortArray13(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray13.Length - 1
+                    If ComPortArray13(ElementIndex) = Nothing Then
+                        ComPortArray13(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1303,10 +1303,10 @@ Partial Public Class PM_Setup
             Case 14
                 ControllerExists14 = True
                 LastSerialComs14 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray14.Length - 1
-                    If ComPortArray14(Loopie) = Nothing Then
-                        ComPortArray14(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray14.Length - 1
+                    If ComPortArray14(ElementIndex) = Nothing Then
+                        ComPortArray14(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1314,10 +1314,10 @@ Partial Public Class PM_Setup
             Case 15
                 ControllerExists15 = True
                 LastSerialComs15 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray15.Length - 1
-                    If ComPortArray15(Loopie) = Nothing Then
-                        ComPortArray15(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray15.Length - 1
+                    If ComPortArray15(ElementIndex) = Nothing Then
+                        ComPortArray15(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1327,10 +1327,10 @@ Partial Public Class PM_Setup
             Case 16
                 ControllerExists16 = True
                 LastSerialComs16 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray16.Length - 1
-                    If ComPortArray16(Loopie) = Nothing Then
-                        ComPortArray16(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray16.Length - 1
+                    If ComPortArray16(ElementIndex) = Nothing Then
+                        ComPortArray16(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1338,10 +1338,10 @@ Partial Public Class PM_Setup
             Case 17
                 ControllerExists17 = True
                 LastSerialComs17 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray17.Length - 1
-                    If ComPortArray17(Loopie) = Nothing Then
-                        ComPortArray17(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray17.Length - 1
+                    If ComPortArray17(ElementIndex) = Nothing Then
+                        ComPortArray17(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1349,10 +1349,10 @@ Partial Public Class PM_Setup
             Case 18
                 ControllerExists18 = True
                 LastSerialComs18 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray18.Length - 1
-                    If ComPortArray18(Loopie) = Nothing Then
-                        ComPortArray18(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray18.Length - 1
+                    If ComPortArray18(ElementIndex) = Nothing Then
+                        ComPortArray18(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1360,10 +1360,10 @@ Partial Public Class PM_Setup
             Case 19
                 ControllerExists19 = True
                 LastSerialComs19 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray19.Length - 1
-                    If ComPortArray19(Loopie) = Nothing Then
-                        ComPortArray19(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray19.Length - 1
+                    If ComPortArray19(ElementIndex) = Nothing Then
+                        ComPortArray19(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1371,10 +1371,10 @@ Partial Public Class PM_Setup
             Case 20
                 ControllerExists20 = True
                 LastSerialComs20 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray20.Length - 1
-                    If ComPortArray20(Loopie) = Nothing Then
-                        ComPortArray20(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray20.Length - 1
+                    If ComPortArray20(ElementIndex) = Nothing Then
+                        ComPortArray20(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1382,10 +1382,10 @@ Partial Public Class PM_Setup
             Case 21
                 ControllerExists21 = True
                 LastSerialComs21 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray21.Length - 1
-                    If ComPortArray21(Loopie) = Nothing Then
-                        ComPortArray21(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray21.Length - 1
+                    If ComPortArray21(ElementIndex) = Nothing Then
+                        ComPortArray21(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1393,10 +1393,10 @@ Partial Public Class PM_Setup
             Case 22
                 ControllerExists22 = True
                 LastSerialComs22 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray22.Length - 1
-                    If ComPortArray22(Loopie) = Nothing Then
-                        ComPortArray22(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray22.Length - 1
+                    If ComPortArray22(ElementIndex) = Nothing Then
+                        ComPortArray22(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1404,10 +1404,10 @@ Partial Public Class PM_Setup
             Case 23
                 ControllerExists23 = True
                 LastSerialComs23 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray23.Length - 1
-                    If ComPortArray23(Loopie) = Nothing Then
-                        ComPortArray23(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray23.Length - 1
+                    If ComPortArray23(ElementIndex) = Nothing Then
+                        ComPortArray23(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1415,10 +1415,10 @@ Partial Public Class PM_Setup
             Case 24
                 ControllerExists24 = True
                 LastSerialComs24 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray24.Length - 1
-                    If ComPortArray24(Loopie) = Nothing Then
-                        ComPortArray24(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray24.Length - 1
+                    If ComPortArray24(ElementIndex) = Nothing Then
+                        ComPortArray24(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1426,10 +1426,10 @@ Partial Public Class PM_Setup
             Case 25
                 ControllerExists25 = True
                 LastSerialComs25 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray25.Length - 1
-                    If ComPortArray25(Loopie) = Nothing Then
-                        ComPortArray25(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray25.Length - 1
+                    If ComPortArray25(ElementIndex) = Nothing Then
+                        ComPortArray25(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1437,10 +1437,10 @@ Partial Public Class PM_Setup
             Case 26
                 ControllerExists26 = True
                 LastSerialComs26 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray26.Length - 1
-                    If ComPortArray26(Loopie) = Nothing Then
-                        ComPortArray26(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray26.Length - 1
+                    If ComPortArray26(ElementIndex) = Nothing Then
+                        ComPortArray26(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1448,10 +1448,10 @@ Partial Public Class PM_Setup
             Case 27
                 ControllerExists27 = True
                 LastSerialComs27 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray27.Length - 1
-                    If ComPortArray27(Loopie) = Nothing Then
-                        ComPortArray27(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray27.Length - 1
+                    If ComPortArray27(ElementIndex) = Nothing Then
+                        ComPortArray27(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1459,10 +1459,10 @@ Partial Public Class PM_Setup
             Case 28
                 ControllerExists28 = True
                 LastSerialComs28 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray28.Length - 1
-                    If ComPortArray28(Loopie) = Nothing Then
-                        ComPortArray28(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray28.Length - 1
+                    If ComPortArray28(ElementIndex) = Nothing Then
+                        ComPortArray28(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1470,10 +1470,10 @@ Partial Public Class PM_Setup
             Case 29
                 ControllerExists29 = True
                 LastSerialComs29 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray29.Length - 1
-                    If ComPortArray29(Loopie) = Nothing Then
-                        ComPortArray29(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray29.Length - 1
+                    If ComPortArray29(ElementIndex) = Nothing Then
+                        ComPortArray29(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1481,10 +1481,10 @@ Partial Public Class PM_Setup
             Case 30
                 ControllerExists30 = True
                 LastSerialComs30 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray30.Length - 1
-                    If ComPortArray30(Loopie) = Nothing Then
-                        ComPortArray30(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray30.Length - 1
+                    If ComPortArray30(ElementIndex) = Nothing Then
+                        ComPortArray30(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1492,10 +1492,10 @@ Partial Public Class PM_Setup
             Case 31
                 ControllerExists31 = True
                 LastSerialComs31 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray31.Length - 1
-                    If ComPortArray31(Loopie) = Nothing Then
-                        ComPortArray31(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray31.Length - 1
+                    If ComPortArray31(ElementIndex) = Nothing Then
+                        ComPortArray31(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1503,10 +1503,10 @@ Partial Public Class PM_Setup
             Case 32
                 ControllerExists32 = True
                 LastSerialComs32 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray32.Length - 1
-                    If ComPortArray32(Loopie) = Nothing Then
-                        ComPortArray32(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray32.Length - 1
+                    If ComPortArray32(ElementIndex) = Nothing Then
+                        ComPortArray32(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1514,10 +1514,10 @@ Partial Public Class PM_Setup
             Case 33
                 ControllerExists33 = True
                 LastSerialComs33 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray33.Length - 1
-                    If ComPortArray33(Loopie) = Nothing Then
-                        ComPortArray33(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray33.Length - 1
+                    If ComPortArray33(ElementIndex) = Nothing Then
+                        ComPortArray33(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1525,10 +1525,10 @@ Partial Public Class PM_Setup
             Case 34
                 ControllerExists34 = True
                 LastSerialComs34 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray34.Length - 1
-                    If ComPortArray34(Loopie) = Nothing Then
-                        ComPortArray34(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray34.Length - 1
+                    If ComPortArray34(ElementIndex) = Nothing Then
+                        ComPortArray34(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1536,10 +1536,10 @@ Partial Public Class PM_Setup
             Case 35
                 ControllerExists35 = True
                 LastSerialComs35 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray35.Length - 1
-                    If ComPortArray35(Loopie) = Nothing Then
-                        ComPortArray35(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray35.Length - 1
+                    If ComPortArray35(ElementIndex) = Nothing Then
+                        ComPortArray35(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1547,10 +1547,10 @@ Partial Public Class PM_Setup
             Case 36
                 ControllerExists36 = True
                 LastSerialComs36 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray36.Length - 1
-                    If ComPortArray36(Loopie) = Nothing Then
-                        ComPortArray36(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray36.Length - 1
+                    If ComPortArray36(ElementIndex) = Nothing Then
+                        ComPortArray36(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1558,10 +1558,10 @@ Partial Public Class PM_Setup
             Case 37
                 ControllerExists37 = True
                 LastSerialComs37 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray37.Length - 1
-                    If ComPortArray37(Loopie) = Nothing Then
-                        ComPortArray37(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray37.Length - 1
+                    If ComPortArray37(ElementIndex) = Nothing Then
+                        ComPortArray37(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1569,10 +1569,10 @@ Partial Public Class PM_Setup
             Case 38
                 ControllerExists38 = True
                 LastSerialComs38 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray38.Length - 1
-                    If ComPortArray38(Loopie) = Nothing Then
-                        ComPortArray38(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray38.Length - 1
+                    If ComPortArray38(ElementIndex) = Nothing Then
+                        ComPortArray38(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1580,10 +1580,10 @@ Partial Public Class PM_Setup
             Case 39
                 ControllerExists39 = True
                 LastSerialComs39 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray39.Length - 1
-                    If ComPortArray39(Loopie) = Nothing Then
-                        ComPortArray39(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray39.Length - 1
+                    If ComPortArray39(ElementIndex) = Nothing Then
+                        ComPortArray39(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1591,10 +1591,10 @@ Partial Public Class PM_Setup
             Case 40
                 ControllerExists40 = True
                 LastSerialComs40 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray40.Length - 1
-                    If ComPortArray40(Loopie) = Nothing Then
-                        ComPortArray40(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray40.Length - 1
+                    If ComPortArray40(ElementIndex) = Nothing Then
+                        ComPortArray40(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1602,10 +1602,10 @@ Partial Public Class PM_Setup
             Case 41
                 ControllerExists41 = True
                 LastSerialComs41 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray41.Length - 1
-                    If ComPortArray41(Loopie) = Nothing Then
-                        ComPortArray41(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray41.Length - 1
+                    If ComPortArray41(ElementIndex) = Nothing Then
+                        ComPortArray41(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1613,10 +1613,10 @@ Partial Public Class PM_Setup
             Case 42
                 ControllerExists42 = True
                 LastSerialComs42 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray42.Length - 1
-                    If ComPortArray42(Loopie) = Nothing Then
-                        ComPortArray42(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray42.Length - 1
+                    If ComPortArray42(ElementIndex) = Nothing Then
+                        ComPortArray42(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1624,10 +1624,10 @@ Partial Public Class PM_Setup
             Case 43
                 ControllerExists43 = True
                 LastSerialComs43 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray43.Length - 1
-                    If ComPortArray43(Loopie) = Nothing Then
-                        ComPortArray43(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray43.Length - 1
+                    If ComPortArray43(ElementIndex) = Nothing Then
+                        ComPortArray43(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1635,10 +1635,10 @@ Partial Public Class PM_Setup
             Case 44
                 ControllerExists44 = True
                 LastSerialComs44 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray44.Length - 1
-                    If ComPortArray44(Loopie) = Nothing Then
-                        ComPortArray44(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray44.Length - 1
+                    If ComPortArray44(ElementIndex) = Nothing Then
+                        ComPortArray44(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1646,10 +1646,10 @@ Partial Public Class PM_Setup
             Case 45
                 ControllerExists45 = True
                 LastSerialComs45 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray45.Length - 1
-                    If ComPortArray45(Loopie) = Nothing Then
-                        ComPortArray45(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray45.Length - 1
+                    If ComPortArray45(ElementIndex) = Nothing Then
+                        ComPortArray45(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1657,10 +1657,10 @@ Partial Public Class PM_Setup
             Case 46
                 ControllerExists46 = True
                 LastSerialComs46 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray46.Length - 1
-                    If ComPortArray46(Loopie) = Nothing Then
-                        ComPortArray46(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray46.Length - 1
+                    If ComPortArray46(ElementIndex) = Nothing Then
+                        ComPortArray46(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1668,10 +1668,10 @@ Partial Public Class PM_Setup
             Case 47
                 ControllerExists47 = True
                 LastSerialComs47 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray47.Length - 1
-                    If ComPortArray47(Loopie) = Nothing Then
-                        ComPortArray47(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray47.Length - 1
+                    If ComPortArray47(ElementIndex) = Nothing Then
+                        ComPortArray47(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1679,10 +1679,10 @@ Partial Public Class PM_Setup
             Case 48
                 ControllerExists48 = True
                 LastSerialComs48 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray48.Length - 1
-                    If ComPortArray48(Loopie) = Nothing Then
-                        ComPortArray48(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray48.Length - 1
+                    If ComPortArray48(ElementIndex) = Nothing Then
+                        ComPortArray48(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1690,10 +1690,10 @@ Partial Public Class PM_Setup
             Case 49
                 ControllerExists49 = True
                 LastSerialComs49 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray49.Length - 1
-                    If ComPortArray49(Loopie) = Nothing Then
-                        ComPortArray49(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray49.Length - 1
+                    If ComPortArray49(ElementIndex) = Nothing Then
+                        ComPortArray49(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
@@ -1704,10 +1704,10 @@ Partial Public Class PM_Setup
             Case 50
                 ControllerExists50 = True
                 LastSerialComs50 = F4channel
-                Dim Loopie As Integer = 0
-                For Loopie = 0 To ComPortArray50.Length - 1
-                    If ComPortArray50(Loopie) = Nothing Then
-                        ComPortArray50(Loopie) = F4channel
+                Dim ElementIndex As Integer = 0
+                For ElementIndex = 0 To ComPortArray50.Length - 1
+                    If ComPortArray50(ElementIndex) = Nothing Then
+                        ComPortArray50(ElementIndex) = F4channel
                         Exit For
                     End If
                 Next
