@@ -190,8 +190,7 @@ Partial Public Class SetupEdit
             ' The form's caption must match exactly one of "Edit Setup 1" through "Edit Setup 50".
             ' For example, "Edit Setup 7" shows ISetupEdit7. Any other caption shows no setup
             ' window, and loading continues.
-            Dim ff As String = Text
-            Select Case ff
+            Select Case Text
                 Case "Edit Setup 1"
                     ISetupEdit1.Show()
                 Case "Edit Setup 2"
