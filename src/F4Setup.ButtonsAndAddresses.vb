@@ -441,7 +441,7 @@ Partial Public Class F4Setup
     Public Function CheckIPAddress(ByVal index As Integer)
         Dim ScannedIP()  'used to break down the IP address so each portion of the IP address can be checked indivdually
         Dim ActiveIP()
-        Dim ivar As Integer = 0
+        Dim PartIndex As Integer = 0
         Dim CheckFlag As Boolean = False
 
         'break down the scanned ip address into its sections
@@ -455,13 +455,13 @@ Partial Public Class F4Setup
 
             'a do while loop is used to check the first two segments of the IP addresses to verify if IP address match.
 
-            ivar = 0
+            PartIndex = 0
 
             ' The loop runs at most twice, for parts 0 and 1. CheckFlag holds the result of the
             ' last comparison made, so it ends True only when both parts matched.
             Do
                 ' Parts are compared as text, so "010" and "10" count as different.
-                If ScannedIP(ivar) = ActiveIP(ivar) Then
+                If ScannedIP(PartIndex) = ActiveIP(PartIndex) Then
                     CheckFlag = True
                 Else
                     CheckFlag = False
@@ -470,8 +470,8 @@ Partial Public Class F4Setup
                 If CheckFlag = False Then
                     Exit Do
                 End If
-                ivar = ivar + 1
-            Loop While ivar <= 1 'stops after the second pass
+                PartIndex = PartIndex + 1
+            Loop While PartIndex <= 1 'stops after the second pass
 
             Return CheckFlag  'return stores the value of the function
 
