@@ -150,14 +150,14 @@ Partial Public Class Setup
                 MsgBox("Invalid Address, Enter IP format as XXX.XXX.XXX.XXX")
                 Exit Sub
             End If
-            Dim s1 As String() = Keyboard1.Display1.Text.Split(CChar(".")) 'Splits the IP address leaving the proceding part
+            Dim AddressParts As String() = Keyboard1.Display1.Text.Split(CChar(".")) 'Splits the IP address leaving the proceding part
             Try
                 ' Each octet is stored as a Short on the control, once the entry has four parts.
-                If s1.Length < 4 Then Throw New FormatException()
-                ComPort.IPAddr1 = CShort(s1(0))
-                ComPort.IPAddr2 = CShort(s1(1))
-                ComPort.IPAddr3 = CShort(s1(2))
-                ComPort.IPAddr4 = CShort(s1(3))
+                If AddressParts.Length < 4 Then Throw New FormatException()
+                ComPort.IPAddr1 = CShort(AddressParts(0))
+                ComPort.IPAddr2 = CShort(AddressParts(1))
+                ComPort.IPAddr3 = CShort(AddressParts(2))
+                ComPort.IPAddr4 = CShort(AddressParts(3))
                 IPLabel.Text = Keyboard1.Display1.Text
             Catch
                 MessageBox.Show("IPAddress was entered in the wrong format XXX.XXX.XXX.XXX")
@@ -333,13 +333,13 @@ Partial Public Class Setup
                     ' left untouched.
                     WELVIMEXScanTimer.Enabled = True
                 Else
-                    Dim s1 As String() = Keyboard1.Display1.Text.Split(CChar(".")) 'Splits the IP address leaving the proceding part
+                    Dim AddressParts As String() = Keyboard1.Display1.Text.Split(CChar(".")) 'Splits the IP address leaving the proceding part
                     Try
-                        If s1.Length < 4 Then Throw New FormatException()
-                        Dim o1 As Short = CShort(s1(0))
-                        Dim o2 As Short = CShort(s1(1))
-                        Dim o3 As Short = CShort(s1(2))
-                        Dim o4 As Short = CShort(s1(3))
+                        If AddressParts.Length < 4 Then Throw New FormatException()
+                        Dim o1 As Short = CShort(AddressParts(0))
+                        Dim o2 As Short = CShort(AddressParts(1))
+                        Dim o3 As Short = CShort(AddressParts(2))
+                        Dim o4 As Short = CShort(AddressParts(3))
                         ComPort.IPAddr1 = o1
                         ComPort.IPAddr2 = o2
                         ComPort.IPAddr3 = o3
