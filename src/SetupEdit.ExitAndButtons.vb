@@ -183,13 +183,13 @@ Partial Public Class SetupEdit
         ' on both paths.
         If SaveFD1.FileName <> "" Then
             Dim DataString As String
-            Dim SString As String
+            Dim OneLineData As String
             ' The layout is "ChamberButton::" followed by name:value pairs joined by colons, for
             ' example "ChamberButton::EventText1:Door:EventText2:Fan:...:OutButton8:Used".
             DataString = "ChamberButton::EventText1:" + Me.EventText1.Text + ":EventText2:" + Me.EventText2.Text + ":EventText3:" + Me.EventText3.Text + ":EventText4:" + Me.EventText4.Text + ":EventText5:" + Me.EventText5.Text + ":EventText6:" + Me.EventText6.Text + ":EventText7:" + Me.EventText7.Text + ":EventText8:" + Me.EventText8.Text + ":OutButton1:" + Me.OutButton1.Text + ":OutButton2:" + Me.OutButton2.Text + ":OutButton3:" + Me.OutButton3.Text + ":OutButton4:" + Me.OutButton4.Text + ":OutButton5:" + Me.OutButton5.Text + ":OutButton6:" + Me.OutButton6.Text + ":OutButton7:" + Me.OutButton7.Text + ":OutButton8:" + Me.OutButton8.Text
             ' Line breaks inside a label become "$", which keeps the record on one line; for
             ' example, "Door" + newline + "Open" is written as "Door$Open".
-            SString = DataString.Replace(vbNewLine, "$")
+            OneLineData = DataString.Replace(vbNewLine, "$")
 
             Try
                 ' Path.Combine returns the second path unchanged when it is rooted, so the
@@ -197,7 +197,7 @@ Partial Public Class SetupEdit
                 ' relative name.
                 Dim FilePath1 As String = System.IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, SaveFD1.FileName)
                 ' Passing False overwrites an existing file instead of appending to it.
-                My.Computer.FileSystem.WriteAllText(FilePath1, SString, False)
+                My.Computer.FileSystem.WriteAllText(FilePath1, OneLineData, False)
             Catch ex As Exception
                 ' Write failures are passed on to the caller rather than handled here.
                 Throw ex
