@@ -348,7 +348,7 @@ Partial Public Class Analog
     ''' </summary>
     Private Sub SaveGroupFontSettings(position As String, font As Font, color As Color)
         ' Converting Font Color to a string of the word in order to save it in the database
-        Dim fontColor As String = CStr(ColorToString.Convert(color))
+        Dim fontColor As String = ColorToString.Convert(color)
 
         ' Now, save the updated font and color settings to the SetupInfo class
         Select Case position
