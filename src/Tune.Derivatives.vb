@@ -65,7 +65,7 @@ Partial Public Class Tune
                     ' message is shown, CommError is set and the loop ends.
                     While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount
                         i += 1
-                        If CBool(i = MainStartup.TimeoutCount) Then
+                        If i = MainStartup.TimeoutCount Then
                             ' The number at the front of each message identifies the handler and
                             ' phase. Odd numbers (241, 243 and so on) are the write wait, and even
                             ' numbers are the read-back wait of the same button.
@@ -106,7 +106,7 @@ Partial Public Class Tune
                         Dim j As Integer = 0
                         While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount
                             j += 1
-                            If CBool(j = MainStartup.TimeoutCount) Then
+                            If j = MainStartup.TimeoutCount Then
                                 MessageBox.Show("242-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
@@ -162,7 +162,7 @@ Partial Public Class Tune
                     Dim i As Integer = 0
                     While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount
                         i += 1
-                        If CBool(i = MainStartup.TimeoutCount) Then
+                        If i = MainStartup.TimeoutCount Then
                             MessageBox.Show("243-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                             ControlMain.CommError = True
                         End If
@@ -179,7 +179,7 @@ Partial Public Class Tune
                         Dim j As Integer = 0
                         While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount
                             j += 1
-                            If CBool(j = MainStartup.TimeoutCount) Then
+                            If j = MainStartup.TimeoutCount Then
                                 MessageBox.Show("244-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
@@ -232,7 +232,7 @@ Partial Public Class Tune
                     Dim i As Integer = 0
                     While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount
                         i += 1
-                        If CBool(i = MainStartup.TimeoutCount) Then
+                        If i = MainStartup.TimeoutCount Then
                             ' Message 245 marks a write timeout on this button. 246 below marks
                             ' its read-back timeout.
                             MessageBox.Show("245-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -250,7 +250,7 @@ Partial Public Class Tune
                         Dim j As Integer = 0
                         While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount
                             j += 1
-                            If CBool(j = MainStartup.TimeoutCount) Then
+                            If j = MainStartup.TimeoutCount Then
                                 MessageBox.Show("246-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
@@ -302,7 +302,7 @@ Partial Public Class Tune
                     Dim i As Integer = 0
                     While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount
                         i += 1
-                        If CBool(i = MainStartup.TimeoutCount) Then
+                        If i = MainStartup.TimeoutCount Then
                             MessageBox.Show("247-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                             ControlMain.CommError = True
                         End If
@@ -318,7 +318,7 @@ Partial Public Class Tune
                         Dim j As Integer = 0
                         While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount
                             j += 1
-                            If CBool(j = MainStartup.TimeoutCount) Then
+                            If j = MainStartup.TimeoutCount Then
                                 MessageBox.Show("248-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
@@ -385,7 +385,7 @@ Partial Public Class Tune
                     Dim i As Integer = 0
                     While ComPort.IsBusy(0) = True And i < MainStartup.TimeoutCount
                         i += 1
-                        If CBool(i = MainStartup.TimeoutCount) Then
+                        If i = MainStartup.TimeoutCount Then
                             ' Message 249 marks a dead band write timeout, and 250 below marks its
                             ' read-back timeout.
                             MessageBox.Show("249-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -414,7 +414,7 @@ Partial Public Class Tune
                         Dim j As Integer = 0
                         While ComPort.IsBusy(0) = True And j < MainStartup.TimeoutCount
                             j += 1
-                            If CBool(j = MainStartup.TimeoutCount) Then
+                            If j = MainStartup.TimeoutCount Then
                                 MessageBox.Show("250-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
