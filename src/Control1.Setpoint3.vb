@@ -95,7 +95,7 @@ Partial Public Class Control1
                             ' carry one 32-bit float; the data is filled in next and UpdateOnce
                             ' sends it.
                             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.SetPoint3Addr,
-                                        CShort(2), CInt(MainStartup.UpdateRate0))
+                                        CShort(2), MainStartup.UpdateRate0)
 
                             'Set the 32-bit float variables
                             ComPort.Float(0, 0) = Setpoint3
@@ -125,7 +125,7 @@ Partial Public Class Control1
                                 ' Reads the same two registers, so the label shows what the
                                 ' controller holds rather than what was typed.
                                 ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.SetPoint3Addr, CShort(2),
-                                                             CInt(MainStartup.UpdateRate0)) 'READ FROM CONTROLLER
+                                                             MainStartup.UpdateRate0) 'READ FROM CONTROLLER
                                 ComPort.UpdateOnce(0) 'READ FROM CONTROLLER
 
                                 Dim ReadCounter As Integer = 0
@@ -150,7 +150,7 @@ Partial Public Class Control1
                             ' Manual path: the same write, wait and read-back sequence as above,
                             ' aimed at the manual power register pair.
                             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.ManualPwrAddr3,
-                                        CShort(2), CInt(MainStartup.UpdateRate0))
+                                        CShort(2), MainStartup.UpdateRate0)
 
                             'Set the 32-bit float variables
                             ComPort.Float(0, 0) = Setpoint3
@@ -169,7 +169,7 @@ Partial Public Class Control1
 
                             If ComPort.GetResult(0) = 0 Then
                                 ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.ManualPwrAddr3, CShort(2),
-                                                             CInt(MainStartup.UpdateRate0)) 'READ FROM CONTROLLER
+                                                             MainStartup.UpdateRate0) 'READ FROM CONTROLLER
                                 ComPort.UpdateOnce(0) 'READ FROM CONTROLLER
 
                                 Dim ReadCounter As Integer = 0
@@ -202,11 +202,11 @@ Partial Public Class Control1
                         ' 16-bit register.
                         If CMode3Label.Text = "Auto" Or Auto3Btn.Text = "Off" Then
                             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 46, CShort(1),
-                                 CInt(MainStartup.UpdateRate0))
+                                 MainStartup.UpdateRate0)
                             ComPort.Register(0, 0) = CShort(Setpoint3)
                         Else
                             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 47, CShort(1),
-                                     CInt(MainStartup.UpdateRate0))
+                                     MainStartup.UpdateRate0)
                             ComPort.Register(0, 0) = CShort(Setpoint3)
                         End If
                         ' There is no read-back on this path, so the labels are set from the value

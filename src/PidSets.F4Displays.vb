@@ -17,7 +17,7 @@ Partial Public Class PidSets
         PidSets.PidSetCmBx3.SelectedIndex = 0
 
         'Request data from PLC
-        ComPort.ReadHoldingRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.PIDUnitsAddr, CShort(2), CInt(MainStartup.UpdateRate0))
+        ComPort.ReadHoldingRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.PIDUnitsAddr, CShort(2), MainStartup.UpdateRate0)
         ' The request just above uses handle 0 for two registers starting at PIDUnitsAddr at the
         ' configured network address; UpdateOnce(0) asks for that handle once, and the same handle
         ' 0 is used when reading Register back.

@@ -27,12 +27,12 @@ Partial Public Class Tune
                 If Keyboard1.Display1.Text <> "" Then
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
                         ' The count of 2 registers holds one 32-bit float.
-                        ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.OuterDeadBandAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                        ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.OuterDeadBandAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                     ElseIf SetupInfoTemp.F4ChannelNumber > 9 Then
                         If SetupInfoTemp.ZoneLoopComboBox1 = 0 Then 'zone mode
-                            ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr2 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                            ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         Else
-                            ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                            ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         End If
                     Else
                         MessageBox.Show("Outer DB 1 Load Error")
@@ -64,12 +64,12 @@ Partial Public Class Tune
                         If SetupInfoTemp.F4ChannelNumber = 0 Then
                             ' Reads back the same address the write used, so the label shows what
                             ' the controller stored rather than what was typed.
-                            ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.OuterDeadBandAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                            ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.OuterDeadBandAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         ElseIf SetupInfoTemp.F4ChannelNumber > 9 Then
                             If SetupInfoTemp.ZoneLoopComboBox1 = 0 Then 'zone mode
-                                ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr2 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                             Else
-                                ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                             End If
                         End If
                         ' Uses the same single transaction and pass-counting wait as the write,
@@ -123,7 +123,7 @@ Partial Public Class Tune
                 ' An empty display after the keypad closes skips everything below, leaving the
                 ' label and the controller unchanged.
                 If Keyboard1.Display1.Text <> "" Then
-                    ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.OuterDeadBandAddr2 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                    ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.OuterDeadBandAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                     ComPort.Float(0, 0) = getvalue
                     ComPort.UpdateOnce(0)
                     Dim counter As Integer = 0
@@ -139,7 +139,7 @@ Partial Public Class Tune
                     If result = 0 Then
                         ' The read-back only runs when the write result was 0, and it reads the
                         ' same two registers that were just written.
-                        ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.OuterDeadBandAddr2 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                        ComPort.ReadHoldingRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.OuterDeadBandAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         counter = 0
                         Do While ComPort.IsBusy(0) And counter < MainStartup.TimeoutCount
@@ -190,7 +190,7 @@ Partial Public Class Tune
                 ' wait, result check, read-back or audit, and any exception raised by the control
                 ' is shown in a message by this inner block.
                 Try
-                    ComPort.PresetSingleRegister(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeFunctionAddr1 + SetupInfoTemp.RuiOffset, CInt(MainStartup.UpdateRate0))
+                    ComPort.PresetSingleRegister(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeFunctionAddr1 + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
                     ' The register value is set after PresetSingleRegister configures slot 0, and
                     ' UpdateOnce then sends it.
                     ComPort.Register(0, 0) = selected
@@ -220,7 +220,7 @@ Partial Public Class Tune
                     ' When no setup info is present, the write is skipped and the controller is
                     ' left unchanged.
                     If SetupInfoTemp IsNot Nothing Then
-                        ComPort.PresetSingleRegister(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeFunctionAddr2 + SetupInfoTemp.RuiOffset, CInt(MainStartup.UpdateRate0))
+                        ComPort.PresetSingleRegister(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeFunctionAddr2 + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
                         ComPort.Register(0, 0) = selected
                         ' As with the first function box, the transaction is sent without waiting
                         ' for it or checking its result.

@@ -35,13 +35,13 @@ Partial Public Class Tune
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
                         ' A count of 2 registers carries one 32-bit Single, since each Modbus
                         ' holding register is 16 bits.
-                        comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterHeatPBAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                        comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterHeatPBAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                     Else
                         If SetupInfoTemp.F4ChannelNumber > 9 Then
                             If SetupInfoTemp.ZoneLoopComboBox1 = 0 Then
-                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HeatPBAddr2 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HeatPBAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                             Else
-                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HeatPBAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HeatPBAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                             End If
                         Else
                             MessageBox.Show("Outer Heat PB 1 Load Error")
@@ -78,13 +78,13 @@ Partial Public Class Tune
                         If SetupInfoTemp.F4ChannelNumber = 0 Then
                             ' The read-back targets the same address chosen for the write, so the
                             ' label shows what the controller actually holds.
-                            comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterHeatPBAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0)) 'Value loaded by the keyboard
+                            comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterHeatPBAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0) 'Value loaded by the keyboard
                         Else
                             If SetupInfoTemp.F4ChannelNumber > 9 Then
                                 If SetupInfoTemp.ZoneLoopComboBox1 = 0 Then
-                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HeatPBAddr2 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HeatPBAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                                 Else
-                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HeatPBAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HeatPBAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                                 End If
                             End If
                         End If
@@ -153,13 +153,13 @@ Partial Public Class Tune
                     ' loop selector picks CoolPBAddr2 when it is 0 and CoolPBAddr1 otherwise, and
                     ' RuiOffset is added in both cases.
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
-                        comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterCoolPBAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                        comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterCoolPBAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                     Else
                         If SetupInfoTemp.F4ChannelNumber > 9 Then
                             If SetupInfoTemp.ZoneLoopComboBox1 = 0 Then
-                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CoolPBAddr2 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CoolPBAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                             Else
-                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CoolPBAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CoolPBAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                             End If
                         Else
                             MessageBox.Show("Outer Cool PB Load Error")
@@ -188,13 +188,13 @@ Partial Public Class Tune
                         If SetupInfoTemp.F4ChannelNumber = 0 Then
                             ' Reads the same register pair just written, so the label reflects the
                             ' controller's stored value.
-                            comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterCoolPBAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                            comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterCoolPBAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         Else
                             If SetupInfoTemp.F4ChannelNumber > 9 Then
                                 If SetupInfoTemp.ZoneLoopComboBox1 = 0 Then
-                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CoolPBAddr2 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CoolPBAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                                 Else
-                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CoolPBAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CoolPBAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                                 End If
                             End If
                         End If
@@ -249,13 +249,13 @@ Partial Public Class Tune
                 ' Nothing is written when the keypad display was left empty.
                 If Keyboard1.Display1.Text <> "" Then
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
-                        comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterIntAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                        comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterIntAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                     Else
                         If SetupInfoTemp.F4ChannelNumber > 9 Then
                             If SetupInfoTemp.ZoneLoopComboBox1 = 0 Then
-                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.IntAddr2 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.IntAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                             Else
-                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.IntAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.IntAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                             End If
                         Else
                             MessageBox.Show("Tune Outer Heat Int 1 Load Error")
@@ -283,13 +283,13 @@ Partial Public Class Tune
                     ' A failed write shows the load error and skips the read-back.
                     If Result = 0 Then
                         If SetupInfoTemp.F4ChannelNumber = 0 Then
-                            comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterIntAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                            comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterIntAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         Else
                             If SetupInfoTemp.F4ChannelNumber > 9 Then
                                 If SetupInfoTemp.ZoneLoopComboBox1 = 0 Then
-                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.IntAddr2 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.IntAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                                 Else
-                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.IntAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.IntAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                                 End If
                             End If
                         End If
@@ -349,13 +349,13 @@ Partial Public Class Tune
                 ' The empty-display check gates all communication, as in the other handlers.
                 If Keyboard1.Display1.Text <> "" Then
                     If SetupInfoTemp.F4ChannelNumber = 0 Then
-                        comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterDerAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                        comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterDerAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                     Else
                         If SetupInfoTemp.F4ChannelNumber > 9 Then
                             If SetupInfoTemp.ZoneLoopComboBox1 = 0 Then
-                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.DerAddr2 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.DerAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                             Else
-                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.DerAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                comport.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.DerAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                             End If
                         Else
                             MessageBox.Show("Outer Heat DER 1 Load Error")
@@ -384,13 +384,13 @@ Partial Public Class Tune
                     ' The read-back runs only when the write reported zero.
                     If Result = 0 Then
                         If SetupInfoTemp.F4ChannelNumber = 0 Then
-                            comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterDerAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                            comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.OuterDerAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                         Else
                             If SetupInfoTemp.F4ChannelNumber > 9 Then
                                 If SetupInfoTemp.ZoneLoopComboBox1 = 0 Then
-                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.DerAddr2 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.DerAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                                 Else
-                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.DerAddr1 + SetupInfoTemp.RuiOffset, 2, CInt(MainStartup.UpdateRate0))
+                                    comport.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.DerAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                                 End If
                             End If
                         End If
