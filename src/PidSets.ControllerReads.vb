@@ -13,7 +13,7 @@ Partial Public Class PidSets
         ' addresses and loop 2 uses base + 320.
         ControlLoopOffset = 160
         ' pid 1 details for welvimex
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.Int1Addr + ControlLoopNumber * ControlLoopOffset), 12, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Int1Addr + ControlLoopNumber * ControlLoopOffset, 12, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         ' Float indices 0, 1, 3 and 5 of the 12-register block are kept, and indices 2 and 4 are
         ' dropped. They are stored out of order so that entries 0 to 3 hold hpb1, cpb1, INT1 and
@@ -25,7 +25,7 @@ Partial Public Class PidSets
             ControlMain.WELVIMEXPidSets1(1) = ComPort.Float(0, 5)  'cpb1
         End If
         'pid 2 setup for F4
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.HPB2Addr + ControlLoopNumber * ControlLoopOffset), 32, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HPB2Addr + ControlLoopNumber * ControlLoopOffset, 32, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         ' k walks the 16 floats of the 32-register block from 0 to 15 while i fills WELVIMEXPidSets1
         ' entries 4 to 19. Float 0 lands in entry 4 and float 15 in entry 19, after the four
@@ -39,14 +39,14 @@ Partial Public Class PidSets
             Next
         End If
         'PID Crossover type
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PIDSetCrsOvrTypeAddr + ControlLoopNumber * ControlLoopOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PIDSetCrsOvrTypeAddr + ControlLoopNumber * ControlLoopOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         ' The crossover type is a single raw register, stored without conversion.
         If WaitFor.F4CommOK(ComPort) = True Then
             ControlMain.CrossOvrType1(0) = ComPort.Register(0, 0)
         End If
         'Read Crossover data
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PIDSetCrsOvrAddr + ControlLoopNumber * ControlLoopOffset), 8, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PIDSetCrsOvrAddr + ControlLoopNumber * ControlLoopOffset, 8, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         ' Eight registers give four floats, one crossover value per PIDSetCrsOverValue1 slot.
         ' InitCrossoverDisplays shows them for the PID 1 zone.
@@ -57,7 +57,7 @@ Partial Public Class PidSets
             ControlMain.PIDSetCrsOverValue1(3) = ComPort.Float(0, 3)
         End If
         'read number of pid sets for this pid
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PidSetNumAddr + ControlLoopNumber * ControlLoopOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PidSetNumAddr + ControlLoopNumber * ControlLoopOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         ' CInt turns the raw register into an integer count. This method owns slot 0, and
         ' ReadWELVIMEXData2 to ReadWELVIMEXData4 write slots 1 to 3 of the same array.
@@ -65,7 +65,7 @@ Partial Public Class PidSets
             ControlMain.PIDSetsTotal1(0) = CInt(ComPort.Register(0, 0))
         End If
         'read active pid set num for this pid
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PIDSetActiveAddr + ControlLoopNumber * ControlLoopOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PIDSetActiveAddr + ControlLoopNumber * ControlLoopOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         ' The active set number for this loop goes to slot 0 of PidSetActive1.
         If WaitFor.F4CommOK(ComPort) = True Then
@@ -82,7 +82,7 @@ Partial Public Class PidSets
 
         ControlLoopOffset = 160
         ' pid 1 details for welvimex
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.Int1Addr + ControlLoopNumber * ControlLoopOffset), 12, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Int1Addr + ControlLoopNumber * ControlLoopOffset, 12, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         ' WELVIMEXPidSets2 entries 0 to 3 take floats 3, 5, 0 and 1 of the block, the same layout as
         ' the first loop.
@@ -93,7 +93,7 @@ Partial Public Class PidSets
             ControlMain.WELVIMEXPidSets2(1) = ComPort.Float(0, 5)  'cpb1
         End If
         'pid 2 setup for F4
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.HPB2Addr + ControlLoopNumber * ControlLoopOffset), 32, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HPB2Addr + ControlLoopNumber * ControlLoopOffset, 32, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         Dim k As Integer = 0
         ' Floats 0 to 15 of the 32-register block go to WELVIMEXPidSets2 entries 4 to 19.
@@ -104,7 +104,7 @@ Partial Public Class PidSets
             Next
         End If
         'Read Crossover data
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PIDSetCrsOvrAddr + ControlLoopNumber * ControlLoopOffset), 8, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PIDSetCrsOvrAddr + ControlLoopNumber * ControlLoopOffset, 8, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         ' This stores four floats from eight registers; the Cascade and PID 1 zones never show
         ' them, only the PID 2 zone does.
@@ -115,21 +115,21 @@ Partial Public Class PidSets
             ControlMain.PIDSetCrsOverValue2(3) = ComPort.Float(0, 3)
         End If
         'PID Crossover type
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PIDSetCrsOvrTypeAddr + ControlLoopNumber * ControlLoopOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PIDSetCrsOvrTypeAddr + ControlLoopNumber * ControlLoopOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         ' CrossOvrType1 is one array shared by all four methods. Slot 1 belongs to this method.
         If WaitFor.F4CommOK(ComPort) = True Then
             ControlMain.CrossOvrType1(1) = ComPort.Register(0, 0)
         End If
         'read number of pid sets for this pid
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PidSetNumAddr + ControlLoopNumber * ControlLoopOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PidSetNumAddr + ControlLoopNumber * ControlLoopOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ' CInt converts the register into this loop's set count in PIDSetsTotal1 slot 1.
             ControlMain.PIDSetsTotal1(1) = CInt(ComPort.Register(0, 0))
         End If
         'read active pid set num for this pid
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PIDSetActiveAddr + ControlLoopNumber * ControlLoopOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PIDSetActiveAddr + ControlLoopNumber * ControlLoopOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ControlMain.PidSetActive1(1) = CInt(ComPort.Register(0, 0))
@@ -144,7 +144,7 @@ Partial Public Class PidSets
 
         ControlLoopOffset = 160
         ' pid 1 details for welvimex
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.Int1Addr + ControlLoopNumber * ControlLoopOffset), 12, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Int1Addr + ControlLoopNumber * ControlLoopOffset, 12, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ControlMain.WELVIMEXPidSets3(2) = ComPort.Float(0, 0)  'INT1
@@ -153,7 +153,7 @@ Partial Public Class PidSets
             ControlMain.WELVIMEXPidSets3(1) = ComPort.Float(0, 5)  'cpb1
         End If
         'pid 2 setup for F4
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.HPB2Addr + ControlLoopNumber * ControlLoopOffset), 32, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HPB2Addr + ControlLoopNumber * ControlLoopOffset, 32, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         Dim k As Integer = 0
         ' Floats 0 to 15 fill WELVIMEXPidSets3 entries 4 to 19.
@@ -164,7 +164,7 @@ Partial Public Class PidSets
             Next
         End If
         'Read Crossover data
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PIDSetCrsOvrAddr + ControlLoopNumber * ControlLoopOffset), 8, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PIDSetCrsOvrAddr + ControlLoopNumber * ControlLoopOffset, 8, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         ' The PID 3 zone of InitCrossoverDisplays shows these four values.
         If WaitFor.F4CommOK(ComPort) = True Then
@@ -174,20 +174,20 @@ Partial Public Class PidSets
             ControlMain.PIDSetCrsOverValue3(3) = ComPort.Float(0, 3)
         End If
         'PID Crossover type
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PIDSetCrsOvrTypeAddr + ControlLoopNumber * ControlLoopOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PIDSetCrsOvrTypeAddr + ControlLoopNumber * ControlLoopOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ' Slot 2 of CrossOvrType1 holds this method's crossover type.
             ControlMain.CrossOvrType1(2) = ComPort.Register(0, 0)
         End If
         'read number of pid sets for this pid
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PidSetNumAddr + ControlLoopNumber * ControlLoopOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PidSetNumAddr + ControlLoopNumber * ControlLoopOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ControlMain.PIDSetsTotal1(2) = ComPort.Register(0, 0)
         End If
         'read active pid set num for this pid
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PIDSetActiveAddr + ControlLoopNumber * ControlLoopOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PIDSetActiveAddr + ControlLoopNumber * ControlLoopOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ControlMain.PidSetActive1(2) = ComPort.Register(0, 0)
@@ -204,7 +204,7 @@ Partial Public Class PidSets
 
         ControlLoopOffset = 160
         ' pid 1 details for welvimex
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.Int1Addr + ControlLoopNumber * ControlLoopOffset), 12, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Int1Addr + ControlLoopNumber * ControlLoopOffset, 12, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ControlMain.WELVIMEXPidSets4(2) = ComPort.Float(0, 0)  'INT1
@@ -213,7 +213,7 @@ Partial Public Class PidSets
             ControlMain.WELVIMEXPidSets4(1) = ComPort.Float(0, 5)  'cpb1
         End If
         'pid 2 setup for F4
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.HPB2Addr + ControlLoopNumber * ControlLoopOffset), 32, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.HPB2Addr + ControlLoopNumber * ControlLoopOffset, 32, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         Dim k As Integer = 0
         ' Floats 0 to 15 fill WELVIMEXPidSets4 entries 4 to 19.
@@ -224,7 +224,7 @@ Partial Public Class PidSets
             Next
         End If
         'Read Crossover data
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PIDSetCrsOvrAddr + ControlLoopNumber * ControlLoopOffset), 8, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PIDSetCrsOvrAddr + ControlLoopNumber * ControlLoopOffset, 8, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         ' The PID 4 zone of InitCrossoverDisplays shows these four values.
         If WaitFor.F4CommOK(ComPort) = True Then
@@ -234,13 +234,13 @@ Partial Public Class PidSets
             ControlMain.PIDSetCrsOverValue4(3) = ComPort.Float(0, 3)
         End If
         'PID Crossover type
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PIDSetCrsOvrTypeAddr + ControlLoopNumber * ControlLoopOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PIDSetCrsOvrTypeAddr + ControlLoopNumber * ControlLoopOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ControlMain.CrossOvrType1(3) = ComPort.Register(0, 0)
         End If
         'read number of pid sets for this pid
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PidSetNumAddr + ControlLoopNumber * ControlLoopOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PidSetNumAddr + ControlLoopNumber * ControlLoopOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ' Slot 3 of PIDSetsTotal1 is the last slot these four methods write. Its size must
@@ -248,7 +248,7 @@ Partial Public Class PidSets
             ControlMain.PIDSetsTotal1(3) = ComPort.Register(0, 0)
         End If
         'read active pid set num for this pid
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PIDSetActiveAddr + ControlLoopNumber * ControlLoopOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PIDSetActiveAddr + ControlLoopNumber * ControlLoopOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ControlMain.PidSetActive1(3) = ComPort.Register(0, 0)
@@ -264,7 +264,7 @@ Partial Public Class PidSets
 
         ' The 40 registers give 20 floats, copied one-to-one into CasWELVIMEXPidSetsIn1 entries 0 to
         ' 19.
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.Cascade1InnerAddr + ControlLoopNumber * GobalOffset), 40, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Cascade1InnerAddr + ControlLoopNumber * GobalOffset, 40, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             For i As Integer = 0 To 19
@@ -274,7 +274,7 @@ Partial Public Class PidSets
         ' The outer block uses Cascade1OuterAddr with the same loop offset as the inner block, and
         ' reads 48 registers. They are copied as 24 floats into CasWELVIMEXPidSetsOut1, whose first
         ' four entries InitCrossoverDisplays shows for the Cascade zone.
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.Cascade1OuterAddr + ControlLoopNumber * GobalOffset), 48, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Cascade1OuterAddr + ControlLoopNumber * GobalOffset, 48, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             For i As Integer = 0 To 23
@@ -282,7 +282,7 @@ Partial Public Class PidSets
             Next
         End If
         'PID Cascade Crossover type
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.CascadeCrossOvrTypeAddr + ControlLoopNumber * GobalOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CascadeCrossOvrTypeAddr + ControlLoopNumber * GobalOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ' Only one register is read, so CasCrossOvrType1 always ends up equal to Register(0,
@@ -292,7 +292,7 @@ Partial Public Class PidSets
             Next
         End If
         'read number of pid sets for this pid
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.CascadePidSetNumAddr + ControlLoopNumber * GobalOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CascadePidSetNumAddr + ControlLoopNumber * GobalOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ' CasPIDSetsTotal1 takes the single register read, just as the crossover type above
@@ -302,7 +302,7 @@ Partial Public Class PidSets
             Next
         End If
         'read active pid set num for this pid
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.CascadeActiveAddr + ControlLoopNumber * GobalOffset), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CascadeActiveAddr + ControlLoopNumber * GobalOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ' The active cascade set is stored as the raw register value.
@@ -319,7 +319,7 @@ Partial Public Class PidSets
         PidSets.PIDCmBx2T.SelectedIndex = 0
         PidSets.PIDCmBx3T.SelectedIndex = 0
         'Read the units - c or f
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, CInt(ControlMain.PIDF4TUnitsAddr), 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.PIDF4TUnitsAddr, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ControlMain.PIDUnits = ComPort.Register(0, 0)
