@@ -27,9 +27,9 @@ Partial Public Class Control1
             End If
 
             ' VB's And/Or do not short-circuit, so Login1.DialogResult is read even when
-            ' re-authentication is off. A result of 1 is DialogResult.OK. Changes go ahead only
+            ' re-authentication is off. Changes go ahead only
             ' for an accepted login with LoginFlag set, or when re-authentication is disabled.
-            If (Login1.DialogResult = 1 And MainStartup.LoginFlag = True) Or (MainStartup.Menus.ReAuthenticationCkBx = False) Then
+            If (Login1.DialogResult = DialogResult.OK And MainStartup.LoginFlag = True) Or (MainStartup.Menus.ReAuthenticationCkBx = False) Then
                 ' The label is captured before the write so the audit entry can record the old
                 ' mode next to the new one.
                 TempControlMode = CMode3Label.Text
@@ -177,7 +177,7 @@ Partial Public Class Control1
 
             ' The same gate as the Auto handler: an OK login with LoginFlag set, or
             ' re-authentication turned off.
-            If (Login1.DialogResult = 1 And MainStartup.LoginFlag = True) Or (MainStartup.Menus.ReAuthenticationCkBx = False) Then
+            If (Login1.DialogResult = DialogResult.OK And MainStartup.LoginFlag = True) Or (MainStartup.Menus.ReAuthenticationCkBx = False) Then
                 TempControlMode = CMode3Label.Text
                 ' Manual shows the power setpoint box and hides the closed-loop one, the reverse
                 ' of Auto.

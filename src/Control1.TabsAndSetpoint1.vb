@@ -113,10 +113,10 @@ Partial Public Class Control1
                 Login1.ShowDialog()
             End If
 
-            ' VB gives And priority over Or, so this reads as (dialog result 1 and LoginFlag set)
+            ' VB gives And priority over Or, so this reads as (dialog result OK and LoginFlag set)
             ' or re-authentication off. With re-authentication off, neither Login1's result nor
             ' LoginFlag is consulted.
-            If Login1.DialogResult = 1 And MainStartup.LoginFlag = True Or MainStartup.Menus.ReAuthenticationCkBx = False Then
+            If Login1.DialogResult = DialogResult.OK And MainStartup.LoginFlag = True Or MainStartup.Menus.ReAuthenticationCkBx = False Then
 
                 ' Captured before the keypad opens, since the read-back below overwrites
                 ' ClosedLoopSP1 and the audit needs the before value.
