@@ -53,7 +53,7 @@ Partial Public Class Control1
                     'or with      ' Turns on = 10  Transfer to Auto mode, can also be written to control register to change. Also shows the controling mode.
                     '             ' Turns on = 54  Transfer to manual mode.
                     '             ' Turns on = 62  Off mode, turns everything off.
-                    ComPort.Register(0, 0) = 10                ' Auto Mode
+                    ComPort.Register(0, 0) = ControlMode.Auto                ' Auto Mode
                     ComPort.UpdateOnce(0)
                     Dim CommTimeOut As Integer = 0
                     ControlMain.CommError = False
@@ -94,15 +94,15 @@ Partial Public Class Control1
                         ' Only a readback of 10 moves the "PID 1 Setpoint" series to the right
                         ' axis. A 54 or 62 only sets the label, and any other value shows "Error".
                         Select Case ComPort.Register(0, 0)
-                            Case 10
+                            Case ControlMode.Auto
                                 Cmode1Label.Text = "Auto"
                                 ' The null-conditional call is skipped when there is no chart
                                 ' manager, but Check.RightAxis still runs.
                                 ControlMain.ChartManager?.SetSeriesYAxis("PID 1 Setpoint", AxisIDc.Right) ' Change to right axis
                                 Check.RightAxis(SetupInfoTemp, ControlMain)
-                            Case 54
+                            Case ControlMode.Manual
                                 Cmode1Label.Text = "Manual"
-                            Case 62
+                            Case ControlMode.Off
                                 Cmode1Label.Text = "Off"
 
                             Case Else
@@ -222,7 +222,7 @@ Partial Public Class Control1
                 '             ' Turns on = 54  Transfer to manual mode.
                 '             ' Turns on = 62  Off mode, turns everything off.
 
-                ComPort.Register(0, 0) = 62         ' Off Mode
+                ComPort.Register(0, 0) = ControlMode.Off         ' Off Mode
                 ComPort.UpdateOnce(0)
                 Dim CommTimeOut As Integer = 0
                 ControlMain.CommError = False
@@ -259,11 +259,11 @@ Partial Public Class Control1
                     ' label follows the read value, so a controller that kept another mode shows
                     ' that mode.
                     Select Case ComPort.Register(0, 0)
-                        Case 10
+                        Case ControlMode.Auto
                             Cmode1Label.Text = "Auto"
-                        Case 54
+                        Case ControlMode.Manual
                             Cmode1Label.Text = "Manual"
-                        Case 62
+                        Case ControlMode.Off
                             Cmode1Label.Text = "Off"
                             ControlMain.ChartManager?.SetSeriesYAxis("PID 1 Setpoint", AxisIDc.Right) ' Change to right axis
                             Check.RightAxis(SetupInfoTemp, ControlMain)

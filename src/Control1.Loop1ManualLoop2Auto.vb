@@ -30,7 +30,7 @@ Partial Public Class Control1
                     ' loaded into Register(0, 0) on the next line, and UpdateOnce sends it.
                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode1Addr + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
                     ' The read-back below maps this same value, 54, to "Manual".
-                    ComPort.Register(0, 0) = 54
+                    ComPort.Register(0, 0) = ControlMode.Manual
                     ComPort.UpdateOnce(0)
                     Dim Timeout As Integer = 0
                     ControlMain.CommError = False
@@ -68,16 +68,16 @@ Partial Public Class Control1
                         ' Only 10, 54 and 62 are recognised. Any other value shows "Error", and
                         ' that text is what the audit records.
                         Select Case ComPort.Register(0, 0)
-                            Case 10
+                            Case ControlMode.Auto
                                 Cmode1Label.Text = "Auto"
-                            Case 54
+                            Case ControlMode.Manual
                                 Cmode1Label.Text = "Manual"
                                 ' ChartManager may not exist yet, so it is checked before the
                                 ' setpoint series is moved to axis 1.
                                 If ControlMain.ChartManager IsNot Nothing Then
                                     ControlMain.ChartManager.SetSeriesYAxis("PID 1 Setpoint", 1)
                                 End If
-                            Case 62
+                            Case ControlMode.Off
                                 Cmode1Label.Text = "Off"
                             Case Else
                                 Cmode1Label.Text = "Error"
@@ -166,7 +166,7 @@ Partial Public Class Control1
                     ' Mode2ActiveAddr plus RuiOffset. The label therefore shows the value at that
                     ' second address.
                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode2Addr + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
-                    ComPort.Register(0, 0) = 10
+                    ComPort.Register(0, 0) = ControlMode.Auto
                     ComPort.UpdateOnce(0)
                     Dim Timeout As Integer = 0
                     ControlMain.CommError = False
@@ -194,7 +194,7 @@ Partial Public Class Control1
                         ' The chart series move and the right-axis check run only when the
                         ' read-back value is 10.
                         Select Case ComPort.Register(0, 0)
-                            Case 10
+                            Case ControlMode.Auto
                                 Cmode2Label.Text = "Auto"
                                 If ControlMain.ChartManager IsNot Nothing Then
                                     ControlMain.ChartManager.SetSeriesYAxis("PID 2 Setpoint", 1)
@@ -202,9 +202,9 @@ Partial Public Class Control1
                                 ' Check.RightAxis receives the setup and main objects after the
                                 ' series has been moved.
                                 Check.RightAxis(SetupInfoTemp, ControlMain)
-                            Case 54
+                            Case ControlMode.Manual
                                 Cmode2Label.Text = "Manual"
-                            Case 62
+                            Case ControlMode.Off
                                 Cmode2Label.Text = "Off"
                             Case Else
                                 Cmode2Label.Text = "Error"

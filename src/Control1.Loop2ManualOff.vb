@@ -42,7 +42,7 @@ Partial Public Class Control1
                     ' Loads channel 0 with a single-register write to the loop 2 mode address,
                     ' shifted by RuiOffset; the value goes in next and UpdateOnce sends it.
                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode2Addr + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
-                    ComPort.Register(0, 0) = 54
+                    ComPort.Register(0, 0) = ControlMode.Manual
                     ComPort.UpdateOnce(0)
                     i = 0
                     ControlMain.CommError = False
@@ -78,15 +78,15 @@ Partial Public Class Control1
                             ControlMain.CommError = False
                         End If
                         Select Case ComPort.Register(0, 0)   'Read back what we wrote, will be opposite with toggle register
-                            Case 10
+                            Case ControlMode.Auto
                                 Cmode2Label.Text = "Auto"
-                            Case 54
+                            Case ControlMode.Manual
                                 Cmode2Label.Text = "Manual"
 
                                 ' Only a readback of 54 moves the setpoint series to axis 1; other
                                 ' results leave the chart as it is.
                                 ControlMain.ChartManager?.SetSeriesYAxis("PID 2 Setpoint", 1)
-                            Case 62
+                            Case ControlMode.Off
                                 Cmode2Label.Text = "Off"
                             Case Else
                                 Cmode2Label.Text = "Error"
@@ -178,7 +178,7 @@ Partial Public Class Control1
             If (Login1.DialogResult = DialogResult.OK And MainStartup.LoginFlag = True) Or (MainStartup.Menus.ReAuthenticationCkBx = False) Then
                 TempControlMode = Cmode2Label.Text
                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode2Addr + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
-                ComPort.Register(0, 0) = 62 'next line toggles the activate register to read back
+                ComPort.Register(0, 0) = ControlMode.Off 'next line toggles the activate register to read back
                 ComPort.UpdateOnce(0)
                 i = 0
                 ControlMain.CommError = False
@@ -209,11 +209,11 @@ Partial Public Class Control1
                         ControlMain.CommError = False
                     End If
                     Select Case ComPort.Register(0, 0)   'Read back what we wrote, will be opposite with toggle register
-                        Case 10
+                        Case ControlMode.Auto
                             Cmode2Label.Text = "Auto"
-                        Case 54
+                        Case ControlMode.Manual
                             Cmode2Label.Text = "Manual"
-                        Case 62
+                        Case ControlMode.Off
                             Cmode2Label.Text = "Off"
                             ' Only an Off readback moves the setpoint series to axis 1 and calls
                             ' Check.RightAxis.

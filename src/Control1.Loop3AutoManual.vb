@@ -42,7 +42,7 @@ Partial Public Class Control1
                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode3Addr, MainStartup.UpdateRate0)
                     ' The value is placed in slot (0,0) after PresetSingleRegister sets up the
                     ' request and before UpdateOnce sends it.
-                    ComPort.Register(0, 0) = 10
+                    ComPort.Register(0, 0) = ControlMode.Auto
                     ComPort.UpdateOnce(0)
                     pid = 0
                     ControlMain.CommError = False
@@ -85,15 +85,15 @@ Partial Public Class Control1
                         ' The read value lands in the same slot the write used. 10, 54 and 62 map
                         ' to Auto, Manual and Off, and anything else shows Error.
                         Select Case ComPort.Register(0, 0)
-                            Case 10
+                            Case ControlMode.Auto
                                 CMode3Label.Text = "Auto"
                                 ' Only a confirmed Auto moves the "PID 3 Setpoint" series to axis
                                 ' 1. The ?. skips this when no chart manager exists.
                                 ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Setpoint", 1)
                                 Check.RightAxis(SetupInfoTemp, ControlMain)
-                            Case 54
+                            Case ControlMode.Manual
                                 CMode3Label.Text = "Manual"
-                            Case 62
+                            Case ControlMode.Off
                                 CMode3Label.Text = "Off"
                             Case Else
                                 CMode3Label.Text = "Error"
@@ -187,7 +187,7 @@ Partial Public Class Control1
                 If SetupInfoTemp.F4ChannelNumber <> 20 Then
 
                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode3Addr, MainStartup.UpdateRate0)
-                    ComPort.Register(0, 0) = 54
+                    ComPort.Register(0, 0) = ControlMode.Manual
                     ComPort.UpdateOnce(0)
                     pid = 0
                     ControlMain.CommError = False
@@ -227,15 +227,15 @@ Partial Public Class Control1
                         End If
 
                         Select Case ComPort.Register(0, 0)
-                            Case 10
+                            Case ControlMode.Auto
                                 CMode3Label.Text = "Auto"
-                            Case 54
+                            Case ControlMode.Manual
                                 CMode3Label.Text = "Manual"
 
                                 ' Here the chart axis change follows a confirmed Manual (54), not
                                 ' Auto.
                                 ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Setpoint", 1)
-                            Case 62
+                            Case ControlMode.Off
                                 CMode3Label.Text = "Off"
                             Case Else
                                 CMode3Label.Text = "Error"

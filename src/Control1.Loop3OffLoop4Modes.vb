@@ -24,7 +24,7 @@ Partial Public Class Control1
                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode3Addr, MainStartup.UpdateRate0)
                 ' Slot 0 is set up by the line above; this value is what gets written to
                 ' Mode3Addr. The readback Select below maps 62 to "Off".
-                ComPort.Register(0, 0) = 62 'Off Mode
+                ComPort.Register(0, 0) = ControlMode.Off 'Off Mode
                 ComPort.UpdateOnce(0)
                 Dim n As Integer = 0
                 ControlMain.CommError = False
@@ -65,11 +65,11 @@ Partial Public Class Control1
                     ' the write went through but the readback returns 54, the label shows
                     ' "Manual".
                     Select Case ComPort.Register(0, 0)
-                        Case 10 'Auto
+                        Case ControlMode.Auto 'Auto
                             CMode3Label.Text = "Auto"
-                        Case 54 'Manual
+                        Case ControlMode.Manual 'Manual
                             CMode3Label.Text = "Manual"
-                        Case 62
+                        Case ControlMode.Off
                             CMode3Label.Text = "Off"     'Off
 
                             ' For loop 3, only an Off readback moves the setpoint series to axis 1
@@ -140,7 +140,7 @@ Partial Public Class Control1
                 ClosedLoopSP4.Visible = True
                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode4Addr, MainStartup.UpdateRate0)
                 ' The Select below maps the value 10 to "Auto".
-                ComPort.Register(0, 0) = 10 'Auto Mode
+                ComPort.Register(0, 0) = ControlMode.Auto 'Auto Mode
                 ComPort.UpdateOnce(0)
                 Dim n As Integer = 0
                 ControlMain.CommError = False
@@ -176,15 +176,15 @@ Partial Public Class Control1
                     ' In this handler the chart is adjusted only on an Auto readback. For loop 4,
                     ' Auto and Manual readbacks each move the setpoint series to axis 1.
                     Select Case ComPort.Register(0, 0)
-                        Case 10 'Auto
+                        Case ControlMode.Auto 'Auto
                             CMode4Label.Text = "Auto"
                             ControlMain.ChartManager?.SetSeriesYAxis("PID 4 Setpoint", 1)
                             ' Rechecks the right axis after the series moves. The Manual handler
                             ' below moves the series without this call.
                             Check.RightAxis(SetupInfoTemp, ControlMain)
-                        Case 54 'Manual
+                        Case ControlMode.Manual 'Manual
                             CMode4Label.Text = "Manual"
-                        Case 62
+                        Case ControlMode.Off
                             CMode4Label.Text = "Off"
                         Case Else
                             CMode4Label.Text = "Error"
@@ -243,7 +243,7 @@ Partial Public Class Control1
                 ClosedLoopSP4.Visible = False
                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode4Addr, MainStartup.UpdateRate0)
                 ' The Select below maps the value 54 to "Manual".
-                ComPort.Register(0, 0) = 54 'Manual Mode
+                ComPort.Register(0, 0) = ControlMode.Manual 'Manual Mode
                 ComPort.UpdateOnce(0)
                 Dim n As Integer = 0
                 ControlMain.CommError = False
@@ -279,14 +279,14 @@ Partial Public Class Control1
                     ' A readback of 10 here means the controller stayed in Auto. The label shows
                     ' that, but the power setpoint controls stay visible.
                     Select Case ComPort.Register(0, 0)
-                        Case 10 'Auto
+                        Case ControlMode.Auto 'Auto
                             CMode4Label.Text = "Auto"
-                        Case 54 'Manual
+                        Case ControlMode.Manual 'Manual
                             CMode4Label.Text = "Manual"
                             ' Only a Manual readback moves the loop 4 setpoint series to axis 1.
                             ' No right-axis check follows, unlike the Auto case.
                             ControlMain.ChartManager?.SetSeriesYAxis("PID 4 Setpoint", 1)
-                        Case 62
+                        Case ControlMode.Off
                             CMode4Label.Text = "Off"
                         Case Else
                             CMode4Label.Text = "Error"

@@ -31,7 +31,7 @@ Partial Public Class Control1
                 TempControlMode = Me.CMode4Label.Text
                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode4Addr, MainStartup.UpdateRate0)
                 ' 62 is the value the read-back below maps to Off.
-                ComPort.Register(0, 0) = 62
+                ComPort.Register(0, 0) = ControlMode.Off
                 ComPort.UpdateOnce(0)
                 Dim temp1 As Integer = 0
                 ControlMain.CommError = False
@@ -61,11 +61,11 @@ Partial Public Class Control1
                     If tempq < MainStartup.TimeoutCount Then ControlMain.CommError = False
 
                     Select Case ComPort.Register(0, 0)
-                        Case 10
+                        Case ControlMode.Auto
                             Me.CMode4Label.Text = "Auto"
-                        Case 54
+                        Case ControlMode.Manual
                             Me.CMode4Label.Text = "Manual"
-                        Case 62
+                        Case ControlMode.Off
                             Me.CMode4Label.Text = "Off"
                             ' The null-conditional call skips the axis move when no chart manager
                             ' exists.
