@@ -12,9 +12,9 @@ Partial Public Class Control1
     ''' including one from the awaited publish, ends in the message box of the Catch block.
     ''' </summary>
     Private Async Sub Auto3Btn_Click(sender As Object, e As EventArgs) Handles Auto3Btn.Click
-        Dim pid As Integer
-        Dim slavedintstatus As Integer
-        Dim x As Short
+        Dim writeWaitCount As Integer
+        Dim readWaitCount As Integer
+        Dim writeResult As Short
 
         Try
             SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Me, Alarm11, Alarm22, FileName, Tune, DataLogSetup,
@@ -44,40 +44,40 @@ Partial Public Class Control1
                     ' request and before UpdateOnce sends it.
                     ComPort.Register(0, 0) = ControlMode.Auto
                     ComPort.UpdateOnce(0)
-                    pid = 0
+                    writeWaitCount = 0
                     ControlMain.CommError = False
-                    ' This counts passes while the port is busy. If pid reaches TimeoutCount, the
+                    ' This counts passes while the port is busy. If writeWaitCount reaches TimeoutCount, the
                     ' message is shown once and CommError becomes True, which also ends the loop.
-                    Do While ComPort.IsBusy(0) And (pid < MainStartup.TimeoutCount) And (ControlMain.CommError = False)
-                        pid += 1
-                        If pid = MainStartup.TimeoutCount Then
+                    Do While ComPort.IsBusy(0) And (writeWaitCount < MainStartup.TimeoutCount) And (ControlMain.CommError = False)
+                        writeWaitCount += 1
+                        If writeWaitCount = MainStartup.TimeoutCount Then
                             MessageBox.Show("69-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                             ControlMain.CommError = True
                         End If
                     Loop
-                    ' When pid stays below TimeoutCount, CommError is cleared again. With
-                    ' TimeoutCount 500 and 500 busy passes, pid ends at 500 and the error stays set.
-                    If pid < MainStartup.TimeoutCount Then
+                    ' When writeWaitCount stays below TimeoutCount, CommError is cleared again. With
+                    ' TimeoutCount 500 and 500 busy passes, writeWaitCount ends at 500 and the error stays set.
+                    If writeWaitCount < MainStartup.TimeoutCount Then
                         ControlMain.CommError = False
                     Else
                     End If
 
-                    x = ComPort.GetResult(0)
+                    writeResult = ComPort.GetResult(0)
                     ' The read-back runs only when the write result is 0. Otherwise the label and
                     ' audit are left as they were, and the MQTT publish below is skipped.
-                    If x = 0 Then
+                    If writeResult = 0 Then
                         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode3ActiveAddr, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
-                        slavedintstatus = 0
+                        readWaitCount = 0
                         ' The same bounded wait as above, applied to the read request.
-                        Do While ComPort.IsBusy(0) And (slavedintstatus < MainStartup.TimeoutCount) And (ControlMain.CommError = False)
-                            slavedintstatus += 1
-                            If slavedintstatus = MainStartup.TimeoutCount Then
+                        Do While ComPort.IsBusy(0) And (readWaitCount < MainStartup.TimeoutCount) And (ControlMain.CommError = False)
+                            readWaitCount += 1
+                            If readWaitCount = MainStartup.TimeoutCount Then
                                 MessageBox.Show("70-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
                         Loop
-                        If slavedintstatus < MainStartup.TimeoutCount Then
+                        If readWaitCount < MainStartup.TimeoutCount Then
                             ControlMain.CommError = False
                         Else
                         End If
@@ -141,9 +141,9 @@ Partial Public Class Control1
                 ' retained with at-least-once QoS, so the broker hands the last mode to new
                 ' subscribers. For example, WelvimexNumber 2 gives topic "WELVIMEX/C2/CMode3".
                 If (MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 AndAlso (SetupInfoTemp.F4ChannelNumber = 20 Or CMode3Label.Text = "Auto")) Then
-                    Dim v As String = "Auto"
-                    Dim v4 As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/" & "CMode3"
-                    Dim m As MqttApplicationMessage = (New MqttApplicationMessageBuilder).WithTopic(v4).WithPayload(v).WithAtLeastOnceQoS().WithRetainFlag(True).Build
+                    Dim payload As String = "Auto"
+                    Dim topic As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/" & "CMode3"
+                    Dim m As MqttApplicationMessage = (New MqttApplicationMessageBuilder).WithTopic(topic).WithPayload(payload).WithAtLeastOnceQoS().WithRetainFlag(True).Build
                     Await MainStartup.mqClient.PublishAsync(m)
                 End If
             Else
@@ -162,9 +162,9 @@ Partial Public Class Control1
     ''' of the closed-loop one. On channel 20 it picks values 4–7, and it publishes "Man".
     ''' </summary>
     Private Async Sub Manual3Btn_Click(sender As Object, e As EventArgs) Handles Manual3Btn.Click
-        Dim pid As Integer
-        Dim slavedintstatus As Integer
-        Dim x As Short
+        Dim writeWaitCount As Integer
+        Dim readWaitCount As Integer
+        Dim writeResult As Short
 
         Try
 
@@ -189,39 +189,39 @@ Partial Public Class Control1
                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode3Addr, MainStartup.UpdateRate0)
                     ComPort.Register(0, 0) = ControlMode.Manual
                     ComPort.UpdateOnce(0)
-                    pid = 0
+                    writeWaitCount = 0
                     ControlMain.CommError = False
                     ' A bounded busy wait. Reaching TimeoutCount shows error 71 and sets
                     ' CommError, which stops the loop.
-                    Do While ComPort.IsBusy(0) And (pid < MainStartup.TimeoutCount) And (ControlMain.CommError = False)
-                        pid += 1
-                        If pid = MainStartup.TimeoutCount Then
+                    Do While ComPort.IsBusy(0) And (writeWaitCount < MainStartup.TimeoutCount) And (ControlMain.CommError = False)
+                        writeWaitCount += 1
+                        If writeWaitCount = MainStartup.TimeoutCount Then
                             MessageBox.Show("71-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                             ControlMain.CommError = True
                         End If
                     Loop
-                    If pid < MainStartup.TimeoutCount Then
+                    If writeWaitCount < MainStartup.TimeoutCount Then
                         ControlMain.CommError = False
                     Else
                     End If
 
-                    x = ComPort.GetResult(0)
+                    writeResult = ComPort.GetResult(0)
                     ' A non-zero write result skips the read-back, so the label keeps its previous
                     ' text.
-                    If x = 0 Then
+                    If writeResult = 0 Then
                         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode3ActiveAddr, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
-                        slavedintstatus = 0
+                        readWaitCount = 0
                         ' The second wait covers the read of Mode3ActiveAddr and reports error 72
                         ' on timeout.
-                        Do While ComPort.IsBusy(0) And (slavedintstatus < MainStartup.TimeoutCount) And (ControlMain.CommError = False)
-                            slavedintstatus += 1
-                            If slavedintstatus = MainStartup.TimeoutCount Then
+                        Do While ComPort.IsBusy(0) And (readWaitCount < MainStartup.TimeoutCount) And (ControlMain.CommError = False)
+                            readWaitCount += 1
+                            If readWaitCount = MainStartup.TimeoutCount Then
                                 MessageBox.Show("72-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
                         Loop
-                        If slavedintstatus < MainStartup.TimeoutCount Then
+                        If readWaitCount < MainStartup.TimeoutCount Then
                             ControlMain.CommError = False
                         Else
                         End If
@@ -275,9 +275,9 @@ Partial Public Class Control1
                 If (MainStartup.mqClient IsNot Nothing AndAlso MainStartup.mqClient.IsConnected AndAlso ComPort.GetResult(0) = 0 AndAlso (SetupInfoTemp.F4ChannelNumber = 20 Or CMode3Label.Text = "Manual")) Then
                     ' "Man" is published after a successful exchange, on the channel 20 branch or
                     ' when the read-back confirmed manual mode.
-                    Dim v As String = "Man"
-                    Dim v4 As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/" & "CMode3"
-                    Dim m As MqttApplicationMessage = (New MqttApplicationMessageBuilder).WithTopic(v4).WithPayload(v).WithAtLeastOnceQoS().WithRetainFlag(True).Build
+                    Dim payload As String = "Man"
+                    Dim topic As String = "WELVIMEX/C" & SetupInfoTemp.WelvimexNumber.ToString & "/" & "CMode3"
+                    Dim m As MqttApplicationMessage = (New MqttApplicationMessageBuilder).WithTopic(topic).WithPayload(payload).WithAtLeastOnceQoS().WithRetainFlag(True).Build
                     Await MainStartup.mqClient.PublishAsync(m)
                 End If
             Else

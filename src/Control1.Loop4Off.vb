@@ -33,32 +33,32 @@ Partial Public Class Control1
                 ' 62 is the value the read-back below maps to Off.
                 ComPort.Register(0, 0) = ControlMode.Off
                 ComPort.UpdateOnce(0)
-                Dim temp1 As Integer = 0
+                Dim writeWaitCount As Integer = 0
                 ControlMain.CommError = False
                 ' Counts polling passes, not elapsed time; reaching TimeoutCount shows error 79
                 ' once and sets CommError, which ends the loop.
-                While ComPort.IsBusy(0) And temp1 < MainStartup.TimeoutCount And Not ControlMain.CommError
-                    temp1 = temp1 + 1
-                    If temp1 = MainStartup.TimeoutCount Then
+                While ComPort.IsBusy(0) And writeWaitCount < MainStartup.TimeoutCount And Not ControlMain.CommError
+                    writeWaitCount = writeWaitCount + 1
+                    If writeWaitCount = MainStartup.TimeoutCount Then
                         MessageBox.Show("79-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                         ControlMain.CommError = True
                     End If
                 End While
                 ' A wait that ended early clears any CommError left by an earlier timeout.
-                If temp1 < MainStartup.TimeoutCount Then ControlMain.CommError = False
+                If writeWaitCount < MainStartup.TimeoutCount Then ControlMain.CommError = False
                 ' Read back only when the write reported result 0.
                 If ComPort.GetResult(0) = 0 Then
                     ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Mode4ActiveAddr, 1, MainStartup.UpdateRate0)
                     ComPort.UpdateOnce(0)
-                    Dim tempq As Integer = 0
-                    While ComPort.IsBusy(0) And tempq < MainStartup.TimeoutCount And Not ControlMain.CommError
-                        tempq = tempq + 1
-                        If tempq = MainStartup.TimeoutCount Then
+                    Dim readWaitCount As Integer = 0
+                    While ComPort.IsBusy(0) And readWaitCount < MainStartup.TimeoutCount And Not ControlMain.CommError
+                        readWaitCount = readWaitCount + 1
+                        If readWaitCount = MainStartup.TimeoutCount Then
                             MessageBox.Show("80-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                             ControlMain.CommError = True
                         End If
                     End While
-                    If tempq < MainStartup.TimeoutCount Then ControlMain.CommError = False
+                    If readWaitCount < MainStartup.TimeoutCount Then ControlMain.CommError = False
 
                     Select Case ComPort.Register(0, 0)
                         Case ControlMode.Auto
