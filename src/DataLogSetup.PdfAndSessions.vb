@@ -203,8 +203,8 @@ Partial Public Class DataLogSetup
 
             opt = FolderBrowserDialog1.ShowDialog()
 
-            ' 1 is the value of DialogResult.OK, so Cancel or closing the dialog stores nothing.
-            If opt = 1 Then
+            ' Cancel or closing the dialog stores nothing.
+            If opt = DialogResult.OK Then
                 OpenDataFile = FolderBrowserDialog1.SelectedPath
                 PDFPathLbl.Text = OpenDataFile
                 DataLogSettingsTemp.GraphFolderPath = OpenDataFile
