@@ -187,281 +187,281 @@ Partial Public Class Analog
             SetupInfoTemp.WELVIMEXNameFontSize = 20
 
             ' Column 1
-            Dim subtrahend As Integer = 0
+            Dim placedSlotCount As Integer = 0
             ' Rows run down from top 70 in steps of 30. A slot's top is 70 + n × 30, where n
             ' counts the enabled slots already placed in its column.
-            Dim inaTopPos As Integer = 70
-            Dim inaDif As Integer = 30
+            Dim firstRowTop As Integer = 70
+            Dim rowSpacing As Integer = 30
             ' Within a row, the name, value and unit labels start at 20, 150 and 230. The right
             ' column's 500, 630 and 710 keep the same gaps of 130 and 80, shifted right by 480.
-            Dim inaLeftPos1 As Integer = 20
+            Dim nameLeftPos1 As Integer = 20
             Dim valLeftPos1 As Integer = 150
-            Dim vdifLeftPos1 As Integer = 230
+            Dim unitLeftPos1 As Integer = 230
 
             ' Column 2
-            Dim inaLeftPos2 As Integer = 500
+            Dim nameLeftPos2 As Integer = 500
             Dim valLeftPos2 As Integer = 630
-            Dim vdifLeftPos2 As Integer = 710
+            Dim unitLeftPos2 As Integer = 710
 
             ' Setting for column 1, Column 1, Row 1
             If SetupInfoTemp.SlotCkBx11 = True Then
                 ' A disabled slot is skipped without touching its fields, and no row is reserved
                 ' for it. With slot 11 off and slots 12 and 13 on, slot 12 gets top 70 and slot 13
                 ' gets top 100.
-                SetupInfoTemp.AInLeftPos11 = inaLeftPos1
+                SetupInfoTemp.AInLeftPos11 = nameLeftPos1
                 ' All three labels of a slot get the same top, so a channel's name, value and unit
                 ' share one line.
-                SetupInfoTemp.AInTopPos11 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInTopPos11 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos11 = valLeftPos1
-                SetupInfoTemp.AinValueTopPos11 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos11 = vdifLeftPos1
-                SetupInfoTemp.AinUnitTopPos11 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AinValueTopPos11 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos11 = unitLeftPos1
+                SetupInfoTemp.AinUnitTopPos11 = (firstRowTop + (placedSlotCount * rowSpacing))
                 ' The counter rises only for an enabled slot, which is what closes the gaps left
                 ' by disabled ones.
-                subtrahend += 1
+                placedSlotCount += 1
             End If
             ' Column 1, Row 2
             If SetupInfoTemp.SlotCkBx12 = True Then
-                SetupInfoTemp.AInLeftPos12 = inaLeftPos1
-                SetupInfoTemp.AInTopPos12 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos12 = nameLeftPos1
+                SetupInfoTemp.AInTopPos12 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos12 = valLeftPos1
-                SetupInfoTemp.AinValueTopPos12 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos12 = vdifLeftPos1
-                SetupInfoTemp.AinUnitTopPos12 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos12 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos12 = unitLeftPos1
+                SetupInfoTemp.AinUnitTopPos12 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 1, Row 3
             If SetupInfoTemp.SlotCkBx13 = True Then
-                SetupInfoTemp.AInLeftPos13 = inaLeftPos1
-                SetupInfoTemp.AInTopPos13 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos13 = nameLeftPos1
+                SetupInfoTemp.AInTopPos13 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos13 = valLeftPos1
-                SetupInfoTemp.AinValueTopPos13 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos13 = vdifLeftPos1
-                SetupInfoTemp.AinUnitTopPos13 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos13 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos13 = unitLeftPos1
+                SetupInfoTemp.AinUnitTopPos13 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 1, Row 4
             If SetupInfoTemp.SlotCkBx14 = True Then
-                SetupInfoTemp.AInLeftPos14 = inaLeftPos1
-                SetupInfoTemp.AInTopPos14 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos14 = nameLeftPos1
+                SetupInfoTemp.AInTopPos14 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos14 = valLeftPos1
-                SetupInfoTemp.AinValueTopPos14 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos14 = vdifLeftPos1
-                SetupInfoTemp.AinUnitTopPos14 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos14 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos14 = unitLeftPos1
+                SetupInfoTemp.AinUnitTopPos14 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 2, Row 1
             If SetupInfoTemp.SlotCkBx21 = True Then
                 ' Slots 21 to 34 use the same lefts as slots 11 to 14 and carry on the same count,
                 ' so slots 11 to 34 stack as one left column. With all twelve enabled, slot 34
                 ' lands at top 70 + 11 × 30 = 400.
-                SetupInfoTemp.AInLeftPos21 = inaLeftPos1
-                SetupInfoTemp.AInTopPos21 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos21 = nameLeftPos1
+                SetupInfoTemp.AInTopPos21 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos21 = valLeftPos1
-                SetupInfoTemp.AinValueTopPos21 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos21 = vdifLeftPos1
-                SetupInfoTemp.AinUnitTopPos21 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos21 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos21 = unitLeftPos1
+                SetupInfoTemp.AinUnitTopPos21 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 2, Row 2
             If SetupInfoTemp.SlotCkBx22 = True Then
-                SetupInfoTemp.AInLeftPos22 = inaLeftPos1
-                SetupInfoTemp.AInTopPos22 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos22 = nameLeftPos1
+                SetupInfoTemp.AInTopPos22 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos22 = valLeftPos1
-                SetupInfoTemp.AinValueTopPos22 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos22 = vdifLeftPos1
-                SetupInfoTemp.AinUnitTopPos22 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos22 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos22 = unitLeftPos1
+                SetupInfoTemp.AinUnitTopPos22 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 2, Row 3
             If SetupInfoTemp.SlotCkBx23 = True Then
-                SetupInfoTemp.AInLeftPos23 = inaLeftPos1
-                SetupInfoTemp.AInTopPos23 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos23 = nameLeftPos1
+                SetupInfoTemp.AInTopPos23 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos23 = valLeftPos1
-                SetupInfoTemp.AinValueTopPos23 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos23 = vdifLeftPos1
-                SetupInfoTemp.AinUnitTopPos23 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos23 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos23 = unitLeftPos1
+                SetupInfoTemp.AinUnitTopPos23 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 2, Row 4
             If SetupInfoTemp.SlotCkBx24 = True Then
-                SetupInfoTemp.AInLeftPos24 = inaLeftPos1
-                SetupInfoTemp.AInTopPos24 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos24 = nameLeftPos1
+                SetupInfoTemp.AInTopPos24 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos24 = valLeftPos1
-                SetupInfoTemp.AinValueTopPos24 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos24 = vdifLeftPos1
-                SetupInfoTemp.AinUnitTopPos24 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos24 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos24 = unitLeftPos1
+                SetupInfoTemp.AinUnitTopPos24 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 3, Row 1
             If SetupInfoTemp.SlotCkBx31 = True Then
                 ' Slot 31 follows directly under the last enabled slot among 11 to 24. With all
                 ' eight of those enabled, it gets n = 8 and top 70 + 8 × 30 = 310.
-                SetupInfoTemp.AInLeftPos31 = inaLeftPos1
-                SetupInfoTemp.AInTopPos31 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos31 = nameLeftPos1
+                SetupInfoTemp.AInTopPos31 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos31 = valLeftPos1
-                SetupInfoTemp.AinValueTopPos31 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos31 = vdifLeftPos1
-                SetupInfoTemp.AinUnitTopPos31 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos31 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos31 = unitLeftPos1
+                SetupInfoTemp.AinUnitTopPos31 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 3, Row 2
             If SetupInfoTemp.SlotCkBx32 = True Then
-                SetupInfoTemp.AInLeftPos32 = inaLeftPos1
-                SetupInfoTemp.AInTopPos32 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos32 = nameLeftPos1
+                SetupInfoTemp.AInTopPos32 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos32 = valLeftPos1
-                SetupInfoTemp.AinValueTopPos32 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos32 = vdifLeftPos1
-                SetupInfoTemp.AinUnitTopPos32 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos32 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos32 = unitLeftPos1
+                SetupInfoTemp.AinUnitTopPos32 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 3, Row 3
             If SetupInfoTemp.SlotCkBx33 = True Then
-                SetupInfoTemp.AInLeftPos33 = inaLeftPos1
-                SetupInfoTemp.AInTopPos33 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos33 = nameLeftPos1
+                SetupInfoTemp.AInTopPos33 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos33 = valLeftPos1
-                SetupInfoTemp.AinValueTopPos33 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos33 = vdifLeftPos1
-                SetupInfoTemp.AinUnitTopPos33 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos33 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos33 = unitLeftPos1
+                SetupInfoTemp.AinUnitTopPos33 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 3, Row 4
             If SetupInfoTemp.SlotCkBx34 = True Then
-                SetupInfoTemp.AInLeftPos34 = inaLeftPos1
-                SetupInfoTemp.AInTopPos34 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos34 = nameLeftPos1
+                SetupInfoTemp.AInTopPos34 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos34 = valLeftPos1
-                SetupInfoTemp.AinValueTopPos34 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos34 = vdifLeftPos1
-                SetupInfoTemp.AinUnitTopPos34 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos34 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos34 = unitLeftPos1
+                SetupInfoTemp.AinUnitTopPos34 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 4, Row 1
-            subtrahend = 0
+            placedSlotCount = 0
             ' The count is reset to 0 just above, so slots 41 to 64 start again at top 70 in the
             ' right column. This holds however many left-column slots were placed.
             If SetupInfoTemp.SlotCkBx41 = True Then
                 ' Right-column slots use the lefts 500, 630 and 710 for name, value and unit.
-                SetupInfoTemp.AInLeftPos41 = inaLeftPos2
-                SetupInfoTemp.AInTopPos41 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos41 = nameLeftPos2
+                SetupInfoTemp.AInTopPos41 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos41 = valLeftPos2
-                SetupInfoTemp.AinValueTopPos41 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos41 = vdifLeftPos2
-                SetupInfoTemp.AinUnitTopPos41 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos41 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos41 = unitLeftPos2
+                SetupInfoTemp.AinUnitTopPos41 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 4, Row 2
             If SetupInfoTemp.SlotCkBx42 = True Then
-                SetupInfoTemp.AInLeftPos42 = inaLeftPos2
-                SetupInfoTemp.AInTopPos42 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos42 = nameLeftPos2
+                SetupInfoTemp.AInTopPos42 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos42 = valLeftPos2
-                SetupInfoTemp.AinValueTopPos42 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos42 = vdifLeftPos2
-                SetupInfoTemp.AinUnitTopPos42 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos42 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos42 = unitLeftPos2
+                SetupInfoTemp.AinUnitTopPos42 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 4, Row 3
             If SetupInfoTemp.SlotCkBx43 = True Then
-                SetupInfoTemp.AInLeftPos43 = inaLeftPos2
-                SetupInfoTemp.AInTopPos43 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos43 = nameLeftPos2
+                SetupInfoTemp.AInTopPos43 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos43 = valLeftPos2
-                SetupInfoTemp.AinValueTopPos43 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos43 = vdifLeftPos2
-                SetupInfoTemp.AinUnitTopPos43 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos43 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos43 = unitLeftPos2
+                SetupInfoTemp.AinUnitTopPos43 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 4, Row 4
             If SetupInfoTemp.SlotCkBx44 = True Then
-                SetupInfoTemp.AInLeftPos44 = inaLeftPos2
-                SetupInfoTemp.AInTopPos44 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos44 = nameLeftPos2
+                SetupInfoTemp.AInTopPos44 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos44 = valLeftPos2
-                SetupInfoTemp.AinValueTopPos44 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos44 = vdifLeftPos2
-                SetupInfoTemp.AinUnitTopPos44 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos44 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos44 = unitLeftPos2
+                SetupInfoTemp.AinUnitTopPos44 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 5, Row 1
             If SetupInfoTemp.SlotCkBx51 = True Then
                 ' Slot 51 continues the right column's count. With slots 41 to 44 all enabled, it
                 ' gets n = 4 and top 70 + 4 × 30 = 190.
-                SetupInfoTemp.AInLeftPos51 = inaLeftPos2
-                SetupInfoTemp.AInTopPos51 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos51 = nameLeftPos2
+                SetupInfoTemp.AInTopPos51 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos51 = valLeftPos2
-                SetupInfoTemp.AinValueTopPos51 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos51 = vdifLeftPos2
-                SetupInfoTemp.AinUnitTopPos51 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos51 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos51 = unitLeftPos2
+                SetupInfoTemp.AinUnitTopPos51 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 5, Row 2
             If SetupInfoTemp.SlotCkBx52 = True Then
-                SetupInfoTemp.AInLeftPos52 = inaLeftPos2
-                SetupInfoTemp.AInTopPos52 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos52 = nameLeftPos2
+                SetupInfoTemp.AInTopPos52 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos52 = valLeftPos2
-                SetupInfoTemp.AinValueTopPos52 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos52 = vdifLeftPos2
-                SetupInfoTemp.AinUnitTopPos52 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos52 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos52 = unitLeftPos2
+                SetupInfoTemp.AinUnitTopPos52 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 5, Row 3
             If SetupInfoTemp.SlotCkBx53 = True Then
-                SetupInfoTemp.AInLeftPos53 = inaLeftPos2
-                SetupInfoTemp.AInTopPos53 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos53 = nameLeftPos2
+                SetupInfoTemp.AInTopPos53 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos53 = valLeftPos2
-                SetupInfoTemp.AinValueTopPos53 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos53 = vdifLeftPos2
-                SetupInfoTemp.AinUnitTopPos53 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos53 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos53 = unitLeftPos2
+                SetupInfoTemp.AinUnitTopPos53 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 5, Row 4
             If SetupInfoTemp.SlotCkBx54 = True Then
-                SetupInfoTemp.AInLeftPos54 = inaLeftPos2
-                SetupInfoTemp.AInTopPos54 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos54 = nameLeftPos2
+                SetupInfoTemp.AInTopPos54 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos54 = valLeftPos2
-                SetupInfoTemp.AinValueTopPos54 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos54 = vdifLeftPos2
-                SetupInfoTemp.AinUnitTopPos54 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos54 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos54 = unitLeftPos2
+                SetupInfoTemp.AinUnitTopPos54 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 6, Row 1
             If SetupInfoTemp.SlotCkBx61 = True Then
-                SetupInfoTemp.AInLeftPos61 = inaLeftPos2
-                SetupInfoTemp.AInTopPos61 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos61 = nameLeftPos2
+                SetupInfoTemp.AInTopPos61 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos61 = valLeftPos2
-                SetupInfoTemp.AinValueTopPos61 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos61 = vdifLeftPos2
-                SetupInfoTemp.AinUnitTopPos61 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos61 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos61 = unitLeftPos2
+                SetupInfoTemp.AinUnitTopPos61 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 6, Row 2
             If SetupInfoTemp.SlotCkBx62 = True Then
-                SetupInfoTemp.AInLeftPos62 = inaLeftPos2
-                SetupInfoTemp.AInTopPos62 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos62 = nameLeftPos2
+                SetupInfoTemp.AInTopPos62 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos62 = valLeftPos2
-                SetupInfoTemp.AinValueTopPos62 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos62 = vdifLeftPos2
-                SetupInfoTemp.AinUnitTopPos62 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos62 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos62 = unitLeftPos2
+                SetupInfoTemp.AinUnitTopPos62 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 6, Row 3
             If SetupInfoTemp.SlotCkBx63 = True Then
-                SetupInfoTemp.AInLeftPos63 = inaLeftPos2
-                SetupInfoTemp.AInTopPos63 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos63 = nameLeftPos2
+                SetupInfoTemp.AInTopPos63 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos63 = valLeftPos2
-                SetupInfoTemp.AinValueTopPos63 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos63 = vdifLeftPos2
-                SetupInfoTemp.AinUnitTopPos63 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos63 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos63 = unitLeftPos2
+                SetupInfoTemp.AinUnitTopPos63 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
             ' Column 6, Row 4
             If SetupInfoTemp.SlotCkBx64 = True Then
                 ' Last slot of the right column. With all twelve right-column slots enabled, it
                 ' sits at top 400, level with slot 34 when the left column is also full.
-                SetupInfoTemp.AInLeftPos64 = inaLeftPos2
-                SetupInfoTemp.AInTopPos64 = (inaTopPos + (subtrahend * inaDif))
+                SetupInfoTemp.AInLeftPos64 = nameLeftPos2
+                SetupInfoTemp.AInTopPos64 = (firstRowTop + (placedSlotCount * rowSpacing))
                 SetupInfoTemp.AinValueLeftPos64 = valLeftPos2
-                SetupInfoTemp.AinValueTopPos64 = (inaTopPos + (subtrahend * inaDif))
-                SetupInfoTemp.AinUnitLeftPos64 = vdifLeftPos2
-                SetupInfoTemp.AinUnitTopPos64 = (inaTopPos + (subtrahend * inaDif))
-                subtrahend += 1
+                SetupInfoTemp.AinValueTopPos64 = (firstRowTop + (placedSlotCount * rowSpacing))
+                SetupInfoTemp.AinUnitLeftPos64 = unitLeftPos2
+                SetupInfoTemp.AinUnitTopPos64 = (firstRowTop + (placedSlotCount * rowSpacing))
+                placedSlotCount += 1
             End If
         Catch ex As Exception
 
