@@ -11,7 +11,7 @@ Partial Public Class Tune
         Try
 
             If IsLoaded = True Then
-                Dim checktry As Single
+                Dim NewValue As Single
                 ' Called before any Modbus work, with the form's title, the form itself and every
                 ' shared object.
                 SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Me, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
@@ -22,7 +22,7 @@ Partial Public Class Tune
                 ' The old text is captured before the read-back overwrites the label.
                 TempValue = Me.AutoTuneLbl4.Text
                 ' Text that does not parse, such as "abc", is cleared, so nothing is sent.
-                If Not Single.TryParse(Keyboard1.Display1.Text, checktry) Then Keyboard1.Display1.Text = ""
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
 
 
                 ' An empty entry, or one cleared above, skips the write.
@@ -30,7 +30,7 @@ Partial Public Class Tune
                     ' Two registers starting at AutoSPAddr4 are requested, because the
                     ' single-precision value set just below fills both 16-bit registers.
                     ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.AutoSPAddr4, 2, MainStartup.UpdateRate0)
-                    ComPort.set_Float(0, 0, checktry)
+                    ComPort.set_Float(0, 0, NewValue)
                     ComPort.UpdateOnce(0)
                     Dim z As Integer = 0
                     ' The loop is a busy-wait counted in passes, not in time. It stops when the

@@ -16,7 +16,7 @@ Partial Public Class Tune
         ' already completed stays on the controller even if the label and audit are never updated.
         Try
             If IsLoaded Then
-                Dim Var1 As Single
+                Dim NewValue As Single
                 ' Runs at every press before anything else, with the form title, this form and
                 ' each shared field. ComPort, ControlMain, SetupInfoTemp and DataLogSettingsTemp
                 ' are used right after it returns.
@@ -34,7 +34,7 @@ Partial Public Class Tune
                 TempValue = DeadBandLbl2.Text
                 ' Text that does not parse, for example "1.2.3", is cleared, so like an empty
                 ' display it stops the write.
-                If Not Single.TryParse(Keyboard1.Display1.Text, Var1) Then Keyboard1.Display1.Text = ""
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
                 ' Ends the handler before any Modbus traffic, leaving the controller, label and
                 ' audit trail unchanged.
                 If Keyboard1.Display1.Text = "" Then Exit Sub
@@ -43,7 +43,7 @@ Partial Public Class Tune
                 ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
                 ' The value must be placed in handle 0's data after the preset is configured and
                 ' before UpdateOnce starts the transfer.
-                ComPort.Float(0, 0) = Var1
+                ComPort.Float(0, 0) = NewValue
                 ' Starts a single transfer on handle 0; the loop below waits for it to end.
                 ComPort.UpdateOnce(0)
                 Dim I As Integer = 0
@@ -106,7 +106,7 @@ Partial Public Class Tune
     Private Sub DeadBandBtn3_Click(sender As Object, e As EventArgs) Handles DeadBandBtn3.Click
         Try
             If IsLoaded Then
-                Dim Var1 As Single
+                Dim NewValue As Single
                 SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Me, DataLogSetup, Limit, ViewData,
                                 SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor,
                                 SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
@@ -115,12 +115,12 @@ Partial Public Class Tune
                 ' Read after the keypad closes but before the label changes, so it still holds the
                 ' last confirmed dead band 3 value.
                 TempValue = DeadBandLbl3.Text
-                If Not Single.TryParse(Keyboard1.Display1.Text, Var1) Then Keyboard1.Display1.Text = ""
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text = "" Then Exit Sub
                 ' The write here and the read-back below use the same address expression, so the
                 ' value checked is the one just written.
                 ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr3, 2, MainStartup.UpdateRate0)
-                ComPort.Float(0, 0) = Var1
+                ComPort.Float(0, 0) = NewValue
                 ComPort.UpdateOnce(0)
                 Dim I As Integer = 0
                 While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount
@@ -170,17 +170,17 @@ Partial Public Class Tune
     Private Sub DeadBandBtn4_Click(sender As Object, e As EventArgs) Handles DeadBandBtn4.Click
         Try
             If IsLoaded Then
-                Dim Var1 As Single
+                Dim NewValue As Single
                 SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Me, DataLogSetup, Limit, ViewData,
                             SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor,
                             SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = DeadBandLbl4.Text
-                If Not Single.TryParse(Keyboard1.Display1.Text, Var1) Then Keyboard1.Display1.Text = ""
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text = "" Then Exit Sub
                 ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.DeadBandAddr4, 2, MainStartup.UpdateRate0)
-                ComPort.Float(0, 0) = Var1
+                ComPort.Float(0, 0) = NewValue
                 ComPort.UpdateOnce(0)
                 Dim I As Integer = 0
                 While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount
@@ -231,19 +231,19 @@ Partial Public Class Tune
     Private Sub AutoSPBtn1_Click(sender As Object, e As EventArgs) Handles AutoSPBtn1.Click
         Try
             If IsLoaded Then
-                Dim Var1 As Single
+                Dim NewValue As Single
                 SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Me, DataLogSetup, Limit, ViewData,
                             SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor,
                             SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = AutoTuneLbl1.Text
-                If Not Single.TryParse(Keyboard1.Display1.Text, Var1) Then Keyboard1.Display1.Text = ""
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text = "" Then Exit Sub
                 ' The offset is added in both the write and the read-back, so both target the same
                 ' register pair. With a base of 100 and an offset of 10, both go to 110.
                 ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.AutoSPAddr1 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
-                ComPort.Float(0, 0) = Var1
+                ComPort.Float(0, 0) = NewValue
                 ComPort.UpdateOnce(0)
                 Dim I As Integer = 0
                 While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount
@@ -294,17 +294,17 @@ Partial Public Class Tune
     Private Sub AutoSPBtn2_Click(sender As Object, e As EventArgs) Handles AutoSPBtn2.Click
         Try
             If IsLoaded Then
-                Dim Var1 As Single
+                Dim NewValue As Single
                 SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Me, DataLogSetup, Limit, ViewData,
                             SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor,
                             SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = AutoTuneLbl2.Text
-                If Not Single.TryParse(Keyboard1.Display1.Text, Var1) Then Keyboard1.Display1.Text = ""
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text = "" Then Exit Sub
                 ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.AutoSPAddr2 + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
-                ComPort.Float(0, 0) = Var1
+                ComPort.Float(0, 0) = NewValue
                 ComPort.UpdateOnce(0)
                 Dim I As Integer = 0
                 While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount
@@ -358,17 +358,17 @@ Partial Public Class Tune
     Private Sub AutoSPBtn3_Click(sender As Object, e As EventArgs) Handles AutoSPBtn3.Click
         Try
             If IsLoaded Then
-                Dim Var1 As Single
+                Dim NewValue As Single
                 SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Me, DataLogSetup, Limit, ViewData,
                             SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor,
                             SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = AutoTuneLbl3.Text
-                If Not Single.TryParse(Keyboard1.Display1.Text, Var1) Then Keyboard1.Display1.Text = ""
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
                 If Keyboard1.Display1.Text = "" Then Exit Sub
                 ComPort.PresetMultipleRegisters(0, CShort(SetupInfoTemp.NetworkAddr), ControlMain.AutoSPAddr3, 2, MainStartup.UpdateRate0)
-                ComPort.Float(0, 0) = Var1
+                ComPort.Float(0, 0) = NewValue
                 ComPort.UpdateOnce(0)
                 Dim I As Integer = 0
                 While ComPort.IsBusy(0) And I < MainStartup.TimeoutCount

@@ -10,7 +10,7 @@ Partial Public Class Tune
         Try
             If IsLoaded Then
                 Dim Result As Integer
-                Dim TempInt As Single
+                Dim NewValue As Single
                 ' Called before the keypad opens, with the form's text, the form itself and every
                 ' reference the form holds.
                 SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Me, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
@@ -22,7 +22,7 @@ Partial Public Class Tune
                 Keyboard1.ShowDialog()
                 ' Captured before any write, so this is still the value shown before the change.
                 TempValue = OuterHeatPBLbl1.Text
-                If Not Single.TryParse(Keyboard1.Display1.Text, TempInt) Then Keyboard1.Display1.Text = ""
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
 
                 ' An empty keypad display skips all Modbus traffic, so the label stays as it was
                 ' and no audit entry is made.
@@ -51,7 +51,7 @@ Partial Public Class Tune
 
                     ' Must be set after the write request is configured and before UpdateOnce,
                     ' because UpdateOnce sends whatever is in slot 0's buffer.
-                    ComPort.Float(0, 0) = TempInt
+                    ComPort.Float(0, 0) = NewValue
 
                     ' Starts one transaction on slot 0. The loop below polls until it finishes.
                     ComPort.UpdateOnce(0)
@@ -140,12 +140,12 @@ Partial Public Class Tune
         Try
             If IsLoaded Then
                 Dim Result As Integer
-                Dim TempInt As Single
+                Dim NewValue As Single
                 SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Me, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = OuterCoolPBLbl1.Text
-                If Not Single.TryParse(Keyboard1.Display1.Text, TempInt) Then Keyboard1.Display1.Text = ""
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
 
                 ' Empty input sends nothing to the controller.
                 If Keyboard1.Display1.Text <> "" Then
@@ -168,7 +168,7 @@ Partial Public Class Tune
                     End If
                     ' The buffer must be loaded before UpdateOnce, or the previous contents of
                     ' slot 0 would be written.
-                    ComPort.Float(0, 0) = TempInt
+                    ComPort.Float(0, 0) = NewValue
                     ComPort.UpdateOnce(0)
                     Dim Count As Integer = 0
                     ' The wait ends on idle or on reaching TimeoutCount.
@@ -238,13 +238,13 @@ Partial Public Class Tune
         Try
             If IsLoaded Then
                 Dim Result As Integer
-                Dim TempInt As Single
+                Dim NewValue As Single
                 SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Me, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
 
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = OuterIntLbl1.Text
-                If Not Single.TryParse(Keyboard1.Display1.Text, TempInt) Then Keyboard1.Display1.Text = ""
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
 
                 ' Nothing is written when the keypad display was left empty.
                 If Keyboard1.Display1.Text <> "" Then
@@ -264,7 +264,7 @@ Partial Public Class Tune
                     End If
                     ' Loaded into slot 0 after the write request is configured and before it is
                     ' sent.
-                    ComPort.Float(0, 0) = TempInt
+                    ComPort.Float(0, 0) = NewValue
                     ComPort.UpdateOnce(0)
                     Dim Count As Integer = 0
                     ' Polls without delay, so TimeoutCount limits passes rather than time.
@@ -338,13 +338,13 @@ Partial Public Class Tune
             If IsLoaded Then
                 ' Set to 0 here, but GetResult overwrites it before it is ever checked.
                 Dim Result As Integer = 0
-                Dim TempInt As Single
+                Dim NewValue As Single
                 SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Me, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
 
                 Keyboard1.Display1.Text = ""
                 Keyboard1.ShowDialog()
                 TempValue = OuterDerLbl1.Text
-                If Not Single.TryParse(Keyboard1.Display1.Text, TempInt) Then Keyboard1.Display1.Text = ""
+                If Not Single.TryParse(Keyboard1.Display1.Text, NewValue) Then Keyboard1.Display1.Text = ""
 
                 ' The empty-display check gates all communication, as in the other handlers.
                 If Keyboard1.Display1.Text <> "" Then
@@ -364,7 +364,7 @@ Partial Public Class Tune
                     End If
                     ' Written into the request buffer between configuring the request and sending
                     ' it.
-                    ComPort.Float(0, 0) = TempInt
+                    ComPort.Float(0, 0) = NewValue
                     ComPort.UpdateOnce(0)
                     Dim Count As Integer = 0
                     ' Ends on idle or on the iteration limit. Only reaching the limit shows
