@@ -19,12 +19,11 @@ Partial Public Class PidSets
     Private Sub PidSetCmBx1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles PidSetCmBx1.SelectedIndexChanged
         ' The index is -1 when the combo box has no selection. That case, and any index above 4,
         ' matches no branch below, so the text boxes keep whatever they showed before.
-        Dim a As Integer = PidSetCmBx1.SelectedIndex
 
         ' Each Case repeats the same fourteen assignments, and only the array pair changes. A
         ' change to scaling or formatting has to be made in all five branches, or the sets will
         ' display inconsistently.
-        Select Case a
+        Select Case PidSetCmBx1.SelectedIndex
             Case 0
                 ' Element 0 is the proportional band, and the stored value is scaled down by
                 ' F4Divisor1. For example, if F4Divisor1 were 10 and DecString1 were "F1", a
