@@ -51,10 +51,10 @@ Partial Public Class DataLogSetup
 
                 ' Text that is not numeric throws before any interval is assigned. The Catch below
                 ' shows the error, so the timer keeps its old value and no audit entry is written.
-                Dim num1F2 As Single = Convert.ToSingle(Convert.ToDecimal(LogIntervalValue.Text))
+                Dim intervalValue As Single = Convert.ToSingle(Convert.ToDecimal(LogIntervalValue.Text))
                 ' The custom format keeps its leading space literally and shows one decimal place,
                 ' so "7" becomes " 7.0" and "12.34" becomes " 12.3".
-                LogIntervalValue.Text = String.Format("{0: 0.0}", num1F2)
+                LogIntervalValue.Text = String.Format("{0: 0.0}", intervalValue)
 
 
                 AddAudit.Controller(ControlMain, DataTimerOld.ToString, DataTimerNew.ToString, "Changed Data Interval (seconds) ", SetupInfoTemp, DataLogSettingsTemp)
