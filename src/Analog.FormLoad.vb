@@ -1235,13 +1235,13 @@ Partial Public Class Analog
         ' Menu wiring sits outside the main Try, so the menu is attached even when initialisation
         ' threw partway. Items are found by their Name key, so a designer rename must match these
         ' strings.
-        AddHandler ContextMenuStrip1.Items("EditMenu").Click, AddressOf EditModeBtn_Click
-        AddHandler ContextMenuStrip1.Items("SaveMenu").Click, AddressOf Button1_Click_1
+        AddHandler ContextMenuStrip1.Items("EditMenu").Click, AddressOf EditMenu_Click
+        AddHandler ContextMenuStrip1.Items("SaveMenu").Click, AddressOf SaveMenu_Click
         ' Each menu item reuses an existing click handler. Any control already using
-        ' EditModeBtn_Click, Button1_Click_1, IncreaseBtn_Click or Startup_Click_1 shares exactly
+        ' EditMenu_Click, SaveMenu_Click, FontMenu_Click or StartupMenu_Click shares exactly
         ' the behaviour of the menu entry.
-        AddHandler ContextMenuStrip1.Items("FontMenu").Click, AddressOf IncreaseBtn_Click
-        AddHandler ContextMenuStrip1.Items("StartUpMenu").Click, AddressOf Startup_Click_1
+        AddHandler ContextMenuStrip1.Items("FontMenu").Click, AddressOf FontMenu_Click
+        AddHandler ContextMenuStrip1.Items("StartUpMenu").Click, AddressOf StartupMenu_Click
 
         ' Initial load is complete - allow saves now
         isInitialLoad = False

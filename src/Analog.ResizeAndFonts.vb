@@ -244,7 +244,7 @@ Partial Public Class Analog
     ''' Restyles the selected label's group. Only an OK result from the dialog changes anything, so
     ''' Cancel leaves both the labels and SetupInfoTemp as they were.
     ''' </summary>
-    Private Sub IncreaseBtn_Click(sender As Object, e As EventArgs)
+    Private Sub FontMenu_Click(sender As Object, e As EventArgs)
         ' Check if we have a label selected
         If MouseLabel Is Nothing Then
             MessageBox.Show("Please select a label first by clicking on it in Edit Mode.")

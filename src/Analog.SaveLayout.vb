@@ -12,8 +12,8 @@ Imports System.Drawing.Design
 Partial Public Class Analog
     Inherits System.Windows.Forms.Form
 
-    ' Save Button: Persist font/location settings and the WELVIMEX name label settings to XML
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    ' Save Layout menu item: Persist font/location settings and the WELVIMEX name label settings to XML
+    Private Sub SaveMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Everything from leaving edit mode to writing the file sits in one Try, so any exception
         ' (reading a label, creating the folder, saving) is caught and shown in a message box.
         ' Fields of SetupInfoTemp already assigned before the failure keep their new values in

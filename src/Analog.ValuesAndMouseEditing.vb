@@ -340,7 +340,7 @@ Partial Public Class Analog
     ''' Each call sets isEditMode and calls EnableLabelInteraction, then flips EditMode. HideFlag is
     ''' always the inverse of EditMode. Invalidate repaints so the grid appears or disappears.
     ''' </summary>
-    Private Sub EditModeBtn_Click(sender As Object, e As EventArgs)
+    Private Sub EditMenu_Click(sender As Object, e As EventArgs)
         isEditMode = True
         EnableLabelInteraction()
         EditMode = Not EditMode
@@ -400,7 +400,7 @@ Partial Public Class Analog
     ''' Toggles SetupInfoTemp.AnalogLoad, then writes the whole settings object to FileName in a
     ''' Settings folder under the machine-wide CommonApplicationData path.
     ''' </summary>
-    Private Sub Startup_Click_1(sender As Object, e As EventArgs)
+    Private Sub StartupMenu_Click(sender As Object, e As EventArgs)
         If SetupInfoTemp.AnalogLoad = False Then
             SetupInfoTemp.AnalogLoad = True
         Else
