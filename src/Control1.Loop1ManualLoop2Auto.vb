@@ -75,7 +75,7 @@ Partial Public Class Control1
                                 ' ChartManager may not exist yet, so it is checked before the
                                 ' setpoint series is moved to axis 1.
                                 If ControlMain.ChartManager IsNot Nothing Then
-                                    ControlMain.ChartManager.SetSeriesYAxis("PID 1 Setpoint", 1)
+                                    ControlMain.ChartManager.SetSeriesYAxis("PID 1 Setpoint", AxisIDc.Right)
                                 End If
                             Case ControlMode.Off
                                 Cmode1Label.Text = "Off"
@@ -197,7 +197,7 @@ Partial Public Class Control1
                             Case ControlMode.Auto
                                 Cmode2Label.Text = "Auto"
                                 If ControlMain.ChartManager IsNot Nothing Then
-                                    ControlMain.ChartManager.SetSeriesYAxis("PID 2 Setpoint", 1)
+                                    ControlMain.ChartManager.SetSeriesYAxis("PID 2 Setpoint", AxisIDc.Right)
                                 End If
                                 ' Check.RightAxis receives the setup and main objects after the
                                 ' series has been moved.

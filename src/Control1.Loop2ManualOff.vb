@@ -85,7 +85,7 @@ Partial Public Class Control1
 
                                 ' Only a readback of 54 moves the setpoint series to axis 1; other
                                 ' results leave the chart as it is.
-                                ControlMain.ChartManager?.SetSeriesYAxis("PID 2 Setpoint", 1)
+                                ControlMain.ChartManager?.SetSeriesYAxis("PID 2 Setpoint", AxisIDc.Right)
                             Case ControlMode.Off
                                 Cmode2Label.Text = "Off"
                             Case Else
@@ -217,7 +217,7 @@ Partial Public Class Control1
                             Cmode2Label.Text = "Off"
                             ' Only an Off readback moves the setpoint series to axis 1 and calls
                             ' Check.RightAxis.
-                            ControlMain.ChartManager?.SetSeriesYAxis("PID 2 Setpoint", 1)
+                            ControlMain.ChartManager?.SetSeriesYAxis("PID 2 Setpoint", AxisIDc.Right)
                             Check.RightAxis(SetupInfoTemp, ControlMain)
                         Case Else
                             Cmode2Label.Text = "Error"

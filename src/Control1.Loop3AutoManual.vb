@@ -89,7 +89,7 @@ Partial Public Class Control1
                                 CMode3Label.Text = "Auto"
                                 ' Only a confirmed Auto moves the "PID 3 Setpoint" series to axis
                                 ' 1. The ?. skips this when no chart manager exists.
-                                ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Setpoint", 1)
+                                ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Setpoint", AxisIDc.Right)
                                 Check.RightAxis(SetupInfoTemp, ControlMain)
                             Case ControlMode.Manual
                                 CMode3Label.Text = "Manual"
@@ -234,7 +234,7 @@ Partial Public Class Control1
 
                                 ' Here the chart axis change follows a confirmed Manual (54), not
                                 ' Auto.
-                                ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Setpoint", 1)
+                                ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Setpoint", AxisIDc.Right)
                             Case ControlMode.Off
                                 CMode3Label.Text = "Off"
                             Case Else

@@ -75,7 +75,7 @@ Partial Public Class Control1
                             ' For loop 3, only an Off readback moves the setpoint series to axis 1
                             ' and rechecks the right axis. The ?. skips the move when no chart
                             ' manager exists.
-                            ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Setpoint", 1)
+                            ControlMain.ChartManager?.SetSeriesYAxis("PID 3 Setpoint", AxisIDc.Right)
                             Check.RightAxis(SetupInfoTemp, ControlMain)
                         Case Else
                             CMode3Label.Text = "Error"
@@ -178,7 +178,7 @@ Partial Public Class Control1
                     Select Case ComPort.Register(0, 0)
                         Case ControlMode.Auto 'Auto
                             CMode4Label.Text = "Auto"
-                            ControlMain.ChartManager?.SetSeriesYAxis("PID 4 Setpoint", 1)
+                            ControlMain.ChartManager?.SetSeriesYAxis("PID 4 Setpoint", AxisIDc.Right)
                             ' Rechecks the right axis after the series moves. The Manual handler
                             ' below moves the series without this call.
                             Check.RightAxis(SetupInfoTemp, ControlMain)
@@ -285,7 +285,7 @@ Partial Public Class Control1
                             CMode4Label.Text = "Manual"
                             ' Only a Manual readback moves the loop 4 setpoint series to axis 1.
                             ' No right-axis check follows, unlike the Auto case.
-                            ControlMain.ChartManager?.SetSeriesYAxis("PID 4 Setpoint", 1)
+                            ControlMain.ChartManager?.SetSeriesYAxis("PID 4 Setpoint", AxisIDc.Right)
                         Case ControlMode.Off
                             CMode4Label.Text = "Off"
                         Case Else

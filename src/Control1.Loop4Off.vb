@@ -69,7 +69,7 @@ Partial Public Class Control1
                             Me.CMode4Label.Text = "Off"
                             ' The null-conditional call skips the axis move when no chart manager
                             ' exists.
-                            ControlMain.ChartManager?.SetSeriesYAxis("PID 4 Setpoint", 1)
+                            ControlMain.ChartManager?.SetSeriesYAxis("PID 4 Setpoint", AxisIDc.Right)
                             Check.RightAxis(SetupInfoTemp, ControlMain)
 
                         Case Else
