@@ -260,11 +260,11 @@ Partial Public Class PidSets
     ''' </summary>
     Public Shared Sub ReadCasWELVIMEXData1(ControlMain As Main1, ComPort As AxMBAXPLib.AxMbaxp, SetupInfoTemp As SetupInfo, ControlLoopNumber As Integer)
         'For AFv3.5 add in global data sets - use offset to spot addresses so can allow for 5 pid sets. There are 0 global DS for welvimex
-        Dim GobalOffset% = 200
+        Dim GlobalOffset% = 200
 
         ' The 40 registers give 20 floats, copied one-to-one into CasWELVIMEXPidSetsIn1 entries 0 to
         ' 19.
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Cascade1InnerAddr + ControlLoopNumber * GobalOffset, 40, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Cascade1InnerAddr + ControlLoopNumber * GlobalOffset, 40, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             For i As Integer = 0 To 19
@@ -274,7 +274,7 @@ Partial Public Class PidSets
         ' The outer block uses Cascade1OuterAddr with the same loop offset as the inner block, and
         ' reads 48 registers. They are copied as 24 floats into CasWELVIMEXPidSetsOut1, whose first
         ' four entries InitCrossoverDisplays shows for the Cascade zone.
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Cascade1OuterAddr + ControlLoopNumber * GobalOffset, 48, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.Cascade1OuterAddr + ControlLoopNumber * GlobalOffset, 48, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             For i As Integer = 0 To 23
@@ -282,7 +282,7 @@ Partial Public Class PidSets
             Next
         End If
         'PID Cascade Crossover type
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CascadeCrossOvrTypeAddr + ControlLoopNumber * GobalOffset, 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CascadeCrossOvrTypeAddr + ControlLoopNumber * GlobalOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ' Only one register is read, so CasCrossOvrType1 always ends up equal to Register(0,
@@ -292,7 +292,7 @@ Partial Public Class PidSets
             Next
         End If
         'read number of pid sets for this pid
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CascadePidSetNumAddr + ControlLoopNumber * GobalOffset, 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CascadePidSetNumAddr + ControlLoopNumber * GlobalOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ' CasPIDSetsTotal1 takes the single register read, just as the crossover type above
@@ -302,7 +302,7 @@ Partial Public Class PidSets
             Next
         End If
         'read active pid set num for this pid
-        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CascadeActiveAddr + ControlLoopNumber * GobalOffset, 1, MainStartup.UpdateRate0)
+        ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, ControlMain.CascadeActiveAddr + ControlLoopNumber * GlobalOffset, 1, MainStartup.UpdateRate0)
         ComPort.UpdateOnce(0) 'Read the transmit buffer
         If WaitFor.F4CommOK(ComPort) = True Then
             ' The active cascade set is stored as the raw register value.
