@@ -43,13 +43,13 @@ Partial Public Class Tune
                     ' Sends the request once. The loop below polls IsBusy until the transaction
                     ' ends.
                     ComPort.UpdateOnce(CShort(0))
-                    Dim TimoutCount As Integer = 0
+                    Dim WriteWaitCount As Integer = 0
                     ' A busy-wait bounded by TimeoutCount polls. With TimeoutCount of 1000, the
                     ' 1000th busy poll shows the message once and sets CommError, and the count
                     ' then ends the loop, whatever CommError held on entry.
-                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount))
-                        TimoutCount += 1
-                        If TimoutCount = MainStartup.TimeoutCount Then
+                    While ((ComPort.IsBusy(CShort(0))) And (WriteWaitCount < MainStartup.TimeoutCount))
+                        WriteWaitCount += 1
+                        If WriteWaitCount = MainStartup.TimeoutCount Then
                             ' The count equals the limit only on the last pass, so one timeout
                             ' shows exactly one message.
                             MessageBox.Show("294-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
@@ -58,7 +58,7 @@ Partial Public Class Tune
                     End While
                     ' A count below the limit means the poll ended before the limit, or never ran,
                     ' so the shared flag is cleared.
-                    If TimoutCount < MainStartup.TimeoutCount Then
+                    If WriteWaitCount < MainStartup.TimeoutCount Then
                         ControlMain.CommError = False
                     End If
                     ' Only a result of 0 goes on to the read-back. Any other code shows the Load
@@ -68,20 +68,20 @@ Partial Public Class Tune
                         ' label then shows what the controller actually holds, not what was typed.
                         ComPort.ReadHoldingRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.SetPoint3Addr, CShort(2), MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(CShort(0))
-                        Dim TimoutCount1 As Integer = 0
+                        Dim ReadWaitCount As Integer = 0
                         ' The same bounded poll as the write, with its own counter and message
                         ' number. Each number from 294 to 305 appears once on this form, so a
                         ' reported message names the exact exchange that timed out.
-                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount))
-                            TimoutCount1 += 1
-                            If TimoutCount1 = MainStartup.TimeoutCount Then
+                        While ((ComPort.IsBusy(CShort(0))) And (ReadWaitCount < MainStartup.TimeoutCount))
+                            ReadWaitCount += 1
+                            If ReadWaitCount = MainStartup.TimeoutCount Then
                                 MessageBox.Show("295-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
                         End While
                         ' Same rule as after the write: finishing below the limit clears CommError
                         ' for the following exchanges.
-                        If TimoutCount1 < MainStartup.TimeoutCount Then
+                        If ReadWaitCount < MainStartup.TimeoutCount Then
                             ControlMain.CommError = False
                         End If
                         ' Only a successful read updates the label and writes the audit entry. A
@@ -127,15 +127,15 @@ Partial Public Class Tune
                     ComPort.PresetMultipleRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.SetPoint4Addr, CShort(2), MainStartup.UpdateRate0)
                     ComPort.Float(CShort(0), CShort(0)) = InputValue
                     ComPort.UpdateOnce(CShort(0))
-                    Dim TimoutCount As Integer = 0
-                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount))
-                        TimoutCount += 1
-                        If TimoutCount = MainStartup.TimeoutCount Then
+                    Dim WriteWaitCount As Integer = 0
+                    While ((ComPort.IsBusy(CShort(0))) And (WriteWaitCount < MainStartup.TimeoutCount))
+                        WriteWaitCount += 1
+                        If WriteWaitCount = MainStartup.TimeoutCount Then
                             MessageBox.Show("296-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                             ControlMain.CommError = True
                         End If
                     End While
-                    If TimoutCount < MainStartup.TimeoutCount Then
+                    If WriteWaitCount < MainStartup.TimeoutCount Then
                         ControlMain.CommError = False
                     End If
                     ' A failed write stops here with the Load Error, so the read-back and audit
@@ -143,15 +143,15 @@ Partial Public Class Tune
                     If ComPort.GetResult(CShort(0)) = 0 Then
                         ComPort.ReadHoldingRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.SetPoint4Addr, CShort(2), MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(CShort(0))
-                        Dim TimoutCount1 As Integer = 0
-                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount))
-                            TimoutCount1 += 1
-                            If TimoutCount1 = MainStartup.TimeoutCount Then
+                        Dim ReadWaitCount As Integer = 0
+                        While ((ComPort.IsBusy(CShort(0))) And (ReadWaitCount < MainStartup.TimeoutCount))
+                            ReadWaitCount += 1
+                            If ReadWaitCount = MainStartup.TimeoutCount Then
                                 MessageBox.Show("297-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
                         End While
-                        If TimoutCount1 < MainStartup.TimeoutCount Then
+                        If ReadWaitCount < MainStartup.TimeoutCount Then
                             ControlMain.CommError = False
                         End If
                         If ComPort.GetResult(CShort(0)) = 0 Then
@@ -209,15 +209,15 @@ Partial Public Class Tune
                     ComPort.PresetMultipleRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeRangeHighAddr1 + SetupInfoTemp.RuiOffset, CShort(2), MainStartup.UpdateRate0)
                     ComPort.Float(CShort(0), CShort(0)) = InputValue
                     ComPort.UpdateOnce(CShort(0))
-                    Dim TimoutCount As Integer = 0
-                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount))
-                        TimoutCount += 1
-                        If TimoutCount = MainStartup.TimeoutCount Then
+                    Dim WriteWaitCount As Integer = 0
+                    While ((ComPort.IsBusy(CShort(0))) And (WriteWaitCount < MainStartup.TimeoutCount))
+                        WriteWaitCount += 1
+                        If WriteWaitCount = MainStartup.TimeoutCount Then
                             MessageBox.Show("298-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                             ControlMain.CommError = True
                         End If
                     End While
-                    If TimoutCount < MainStartup.TimeoutCount Then
+                    If WriteWaitCount < MainStartup.TimeoutCount Then
                         ControlMain.CommError = False
                     End If
                     If ComPort.GetResult(CShort(0)) = 0 Then
@@ -225,15 +225,15 @@ Partial Public Class Tune
                         ' very registers just written.
                         ComPort.ReadHoldingRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeRangeHighAddr1 + SetupInfoTemp.RuiOffset, CShort(2), MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(CShort(0))
-                        Dim TimoutCount1 As Integer = 0
-                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount))
-                            TimoutCount1 += 1
-                            If TimoutCount1 = MainStartup.TimeoutCount Then
+                        Dim ReadWaitCount As Integer = 0
+                        While ((ComPort.IsBusy(CShort(0))) And (ReadWaitCount < MainStartup.TimeoutCount))
+                            ReadWaitCount += 1
+                            If ReadWaitCount = MainStartup.TimeoutCount Then
                                 MessageBox.Show("299-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
                         End While
-                        If TimoutCount1 < MainStartup.TimeoutCount Then
+                        If ReadWaitCount < MainStartup.TimeoutCount Then
                             ControlMain.CommError = False
                         End If
                         If ComPort.GetResult(CShort(0)) = 0 Then
@@ -274,15 +274,15 @@ Partial Public Class Tune
                     ComPort.PresetMultipleRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeRangeLowAddr1 + SetupInfoTemp.RuiOffset, CShort(2), MainStartup.UpdateRate0)
                     ComPort.Float(CShort(0), CShort(0)) = InputValue
                     ComPort.UpdateOnce(CShort(0))
-                    Dim TimoutCount As Integer = 0
-                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount))
-                        TimoutCount += 1
-                        If TimoutCount = MainStartup.TimeoutCount Then
+                    Dim WriteWaitCount As Integer = 0
+                    While ((ComPort.IsBusy(CShort(0))) And (WriteWaitCount < MainStartup.TimeoutCount))
+                        WriteWaitCount += 1
+                        If WriteWaitCount = MainStartup.TimeoutCount Then
                             MessageBox.Show("300-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                             ControlMain.CommError = True
                         End If
                     End While
-                    If TimoutCount < MainStartup.TimeoutCount Then
+                    If WriteWaitCount < MainStartup.TimeoutCount Then
                         ControlMain.CommError = False
                     End If
                     If ComPort.GetResult(CShort(0)) = 0 Then
@@ -290,15 +290,15 @@ Partial Public Class Tune
                         ' reflects the value just stored.
                         ComPort.ReadHoldingRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeRangeLowAddr1 + SetupInfoTemp.RuiOffset, CShort(2), MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(CShort(0))
-                        Dim TimoutCount1 As Integer = 0
-                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount))
-                            TimoutCount1 += 1
-                            If TimoutCount1 = MainStartup.TimeoutCount Then
+                        Dim ReadWaitCount As Integer = 0
+                        While ((ComPort.IsBusy(CShort(0))) And (ReadWaitCount < MainStartup.TimeoutCount))
+                            ReadWaitCount += 1
+                            If ReadWaitCount = MainStartup.TimeoutCount Then
                                 MessageBox.Show("301-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
                         End While
-                        If TimoutCount1 < MainStartup.TimeoutCount Then
+                        If ReadWaitCount < MainStartup.TimeoutCount Then
                             ControlMain.CommError = False
                         End If
                         If ComPort.GetResult(CShort(0)) = 0 Then
@@ -337,29 +337,29 @@ Partial Public Class Tune
                     ComPort.PresetMultipleRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeRangeHighAddr2 + SetupInfoTemp.RuiOffset, CShort(2), MainStartup.UpdateRate0)
                     ComPort.Float(CShort(0), CShort(0)) = InputValue
                     ComPort.UpdateOnce(CShort(0))
-                    Dim TimoutCount As Integer = 0
-                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount))
-                        TimoutCount += 1
-                        If TimoutCount = MainStartup.TimeoutCount Then
+                    Dim WriteWaitCount As Integer = 0
+                    While ((ComPort.IsBusy(CShort(0))) And (WriteWaitCount < MainStartup.TimeoutCount))
+                        WriteWaitCount += 1
+                        If WriteWaitCount = MainStartup.TimeoutCount Then
                             MessageBox.Show("302-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                             ControlMain.CommError = True
                         End If
                     End While
-                    If TimoutCount < MainStartup.TimeoutCount Then
+                    If WriteWaitCount < MainStartup.TimeoutCount Then
                         ControlMain.CommError = False
                     End If
                     If ComPort.GetResult(CShort(0)) = 0 Then
                         ComPort.ReadHoldingRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeRangeHighAddr2 + SetupInfoTemp.RuiOffset, CShort(2), MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(CShort(0))
-                        Dim TimoutCount1 As Integer = 0
-                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount))
-                            TimoutCount1 += 1
-                            If TimoutCount1 = MainStartup.TimeoutCount Then
+                        Dim ReadWaitCount As Integer = 0
+                        While ((ComPort.IsBusy(CShort(0))) And (ReadWaitCount < MainStartup.TimeoutCount))
+                            ReadWaitCount += 1
+                            If ReadWaitCount = MainStartup.TimeoutCount Then
                                 MessageBox.Show("303-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
                         End While
-                        If TimoutCount1 < MainStartup.TimeoutCount Then
+                        If ReadWaitCount < MainStartup.TimeoutCount Then
                             ControlMain.CommError = False
                         End If
                         If ComPort.GetResult(CShort(0)) = 0 Then
@@ -397,30 +397,30 @@ Partial Public Class Tune
                     ComPort.PresetMultipleRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeRangeLowAddr2 + SetupInfoTemp.RuiOffset, CShort(2), MainStartup.UpdateRate0)
                     ComPort.Float(CShort(0), CShort(0)) = InputValue
                     ComPort.UpdateOnce(CShort(0))
-                    Dim TimoutCount As Integer = 0
-                    While ((ComPort.IsBusy(CShort(0))) And (TimoutCount < MainStartup.TimeoutCount))
-                        TimoutCount += 1
-                        If TimoutCount = MainStartup.TimeoutCount Then
+                    Dim WriteWaitCount As Integer = 0
+                    While ((ComPort.IsBusy(CShort(0))) And (WriteWaitCount < MainStartup.TimeoutCount))
+                        WriteWaitCount += 1
+                        If WriteWaitCount = MainStartup.TimeoutCount Then
                             MessageBox.Show("304-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                             ControlMain.CommError = True
                         End If
                     End While
-                    If TimoutCount < MainStartup.TimeoutCount Then
+                    If WriteWaitCount < MainStartup.TimeoutCount Then
                         ControlMain.CommError = False
                     End If
                     If ComPort.GetResult(CShort(0)) = 0 Then
                         ' Reads the two registers just written, at the same offset address.
                         ComPort.ReadHoldingRegisters(CShort(0), CShort(SetupInfoTemp.NetworkAddr), ControlMain.CascadeRangeLowAddr2 + SetupInfoTemp.RuiOffset, CShort(2), MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(CShort(0))
-                        Dim TimoutCount1 As Integer = 0
-                        While ((ComPort.IsBusy(CShort(0))) And (TimoutCount1 < MainStartup.TimeoutCount))
-                            TimoutCount1 += 1
-                            If TimoutCount1 = MainStartup.TimeoutCount Then
+                        Dim ReadWaitCount As Integer = 0
+                        While ((ComPort.IsBusy(CShort(0))) And (ReadWaitCount < MainStartup.TimeoutCount))
+                            ReadWaitCount += 1
+                            If ReadWaitCount = MainStartup.TimeoutCount Then
                                 MessageBox.Show("305-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
                         End While
-                        If TimoutCount1 < MainStartup.TimeoutCount Then
+                        If ReadWaitCount < MainStartup.TimeoutCount Then
                             ControlMain.CommError = False
                         End If
                         If ComPort.GetResult(CShort(0)) = 0 Then
