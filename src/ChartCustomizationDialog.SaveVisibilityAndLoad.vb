@@ -136,7 +136,7 @@ Partial Public Class ChartCustomizationDialog
                 If toBool(setupInfo.VarButton1) AndAlso settings.SeriesVisible.ContainsKey("Variable 1") Then
                     ' Variable 1 follows the same rule as the rest: VarButtonN must read as
                     ' selected and the "Variable N" key must exist before VarCkBxN is written.
-                    setupInfo.VarCkBx1 = CType(settings.SeriesVisible("Variable 1"), Boolean)
+                    setupInfo.VarCkBx1 = settings.SeriesVisible("Variable 1")
                 End If
                 If toBool(setupInfo.VarButton2) AndAlso settings.SeriesVisible.ContainsKey("Variable 2") Then setupInfo.VarCkBx2 = settings.SeriesVisible("Variable 2")
                 If toBool(setupInfo.VarButton3) AndAlso settings.SeriesVisible.ContainsKey("Variable 3") Then setupInfo.VarCkBx3 = settings.SeriesVisible("Variable 3")
