@@ -138,7 +138,7 @@ Partial Public Class ChartCustomizationDialog
             _controlMain.GraphMode = newMode
 
             ' Apply mode-specific configuration
-            If newMode = 0 Then
+            If newMode = Main1.GraphModeEnum.Continuous Then
                 ' Switch to Continuous mode
                 _controlMain.SetupAxisScaling()
                 ' Update chart
