@@ -14,7 +14,7 @@ Partial Public Class QAReportForm
         Try
             ' ── Digital signature button visibility ──────────────────────────────────
             Try
-                DigitalSigBtn.Visible = CBool(MainStartup.Menus.DigitalSigCkBx)
+                DigitalSigBtn.Visible = MainStartup.Menus.DigitalSigCkBx
             Catch
             End Try
 
