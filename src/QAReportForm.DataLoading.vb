@@ -592,8 +592,8 @@ Partial Public Class QAReportForm
                            totalPages As Integer,
                            Optional isLandscape As Boolean = False)
         ' These are Letter-size page dimensions in points, swapped for landscape.
-        Dim pgW As Integer = If(isLandscape, 792, 612)
-        Dim pgH As Integer = If(isLandscape, 612, 792)
+        Dim pgW As Integer = If(isLandscape, LPW, PW)
+        Dim pgH As Integer = If(isLandscape, LPH, PH)
         Dim lm As Integer = If(isLandscape, LLM, LM)
         Dim rm As Integer = If(isLandscape, LRM, RM)
 

@@ -125,7 +125,7 @@ Partial Public Class QAReportForm
         '  CHART 1 — Cover Page
         '  Header, title, info layout
         ' ===========================================================
-        Dim c As New XYChart(612, 792)
+        Dim c As New XYChart(PW, PH)
         c.setBackground(ClrWhite)
         ' A zero-sized plot area placed at -1,-1 leaves the XYChart with no visible plot, so the
         ' page acts as a blank canvas for text and lines.

@@ -69,12 +69,12 @@ Partial Public Class QAReportForm
             ' right-axis series, plotW = 792 - 80 - 65 - 20 = 627; without one, 792 - 80 - 25 - 20
             ' = 667.
             Dim pgStep As Integer = If(hasRightAxisSeries, 65, 25)   ' right margin — room for right Y-axis
-            Dim plotW As Integer = 792 - plotL - pgStep - 20
+            Dim plotW As Integer = QAReportForm.LPW - plotL - pgStep - 20
 
             DebugLog("RenderStatsPage: Creating XYChart(792,612)...")
             ' The chart page is 792 wide, while stats pages are LRM (764) wide. The two page types
             ' therefore differ in width.
-            Dim page As New ChartDirector.XYChart(792, 612)
+            Dim page As New ChartDirector.XYChart(QAReportForm.LPW, QAReportForm.LPH)
             page.setBackground(QAReportForm.ClrWhite)
 
             ' Header
@@ -89,7 +89,7 @@ Partial Public Class QAReportForm
             ' Plot height is what remains of the 612-pixel page after the top offset, a bottom
             ' margin, the legend band and, when present, the right-axis title band. Example: 612 -
             ' 86 - 38 - 55 - 14 = 419 with a right axis, or 433 without.
-            Dim chartH As Integer = 612 - chartTop - 38 - legendSpace - rightAxisTitleSpace
+            Dim chartH As Integer = QAReportForm.LPH - chartTop - QAReportForm.LBotMargin - legendSpace - rightAxisTitleSpace
             page.setPlotArea(plotL, chartTop, plotW, chartH, QAReportForm.ClrWhite, -1, QAReportForm.ClrGridLine, QAReportForm.ClrGridLine, QAReportForm.ClrGridLine)
             ' Clips the line layers to the plot area, so points beyond the axis range are not
             ' drawn over the margins.
@@ -228,7 +228,7 @@ Partial Public Class QAReportForm
             ' Starts a fresh page object rather than clearing the old one. Callers must add the
             ' current statsPage to pages before invoking this, or that page is lost.
             Dim drawHdr As Action = Sub()
-                statsPage = New ChartDirector.XYChart(QAReportForm.LRM, 612)
+                statsPage = New ChartDirector.XYChart(QAReportForm.LRM, QAReportForm.LPH)
                 statsPage.setBackground(QAReportForm.ClrWhite)
                 Dim py As Integer = 28
                 statsPage.addText(QAReportForm.LLM, py, "Stats Table (cont.) — " & sessionName, QAReportForm.FontFamily, 8, QAReportForm.ClrMuted)
