@@ -577,9 +577,9 @@ Partial Public Class QAReportForm
 
         ' The header text runs left-aligned at y 14. The title and date are right-aligned to the
         ' right margin at y 14 and y 24, and a rule is drawn across at y 36.
-        page.addText(lm, 14, "ProcessView+  |  QA Report", FontBold, 7, ClrTitle)
-        page.addText(rm, 14, reportTitle, FontFamily, 7, ClrMuted, Chart.Right)
-        page.addText(rm, 24, dateStr, FontFamily, 7, ClrMuted, Chart.Right)
+        page.addText(lm, 14, "ProcessView+  |  QA Report", FontBold, SzHeaderFooter, ClrTitle)
+        page.addText(rm, 14, reportTitle, FontFamily, SzHeaderFooter, ClrMuted, Chart.Right)
+        page.addText(rm, 24, dateStr, FontFamily, SzHeaderFooter, ClrMuted, Chart.Right)
         page.addLine(lm, 36, rm, 36, ClrHeaderRule, 1)
     End Sub
 
@@ -601,15 +601,15 @@ Partial Public Class QAReportForm
         ' Example: in portrait the text is at 772 and the rule at 766.
         Dim footerY As Integer = pgH - 20
         page.addLine(lm, footerY - 6, rm, footerY - 6, ClrHeaderRule, 1)
-        page.addText(lm, footerY, ConfidentialityText, FontFamily, 7, ClrLight)
+        page.addText(lm, footerY, ConfidentialityText, FontFamily, SzHeaderFooter, ClrLight)
         page.addText(rm, footerY, "Page " & pageNumber & " of " & totalPages,
-                      FontFamily, 7, ClrMuted, Chart.Right)
+                      FontFamily, SzHeaderFooter, ClrMuted, Chart.Right)
 
         ' The data log file name is centered at half the page width, 306 in portrait or 396 in
         ' landscape. It is left out when DataLogFile is null or empty.
         Dim fileNoExt As String = IO.Path.GetFileNameWithoutExtension(If(ControlMain.DataLogFile, ""))
         If Not String.IsNullOrEmpty(fileNoExt) Then
-            page.addText(pgW \ 2, footerY, fileNoExt, FontFamily, 7, ClrLight, Chart.Center)
+            page.addText(pgW \ 2, footerY, fileNoExt, FontFamily, SzHeaderFooter, ClrLight, Chart.Center)
         End If
     End Sub
 

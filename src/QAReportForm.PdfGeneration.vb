@@ -171,7 +171,7 @@ Partial Public Class QAReportForm
         y += 14
 
         ' --- Section: General Information ---
-        c.addText(LM, y, "General Information", FontBold, 11, ClrTitle)
+        c.addText(LM, y, "General Information", FontBold, SzSectionHdr, ClrTitle)
         y += 20
 
         ' --- Two-column info grid ---
@@ -200,8 +200,8 @@ Partial Public Class QAReportForm
         Dim infoY As Integer = y
         For Each item In infoItems
             Dim xPos As Integer = If(col Mod 2 = 0, LM, 310)
-            c.addText(xPos, infoY, item(0), FontBold, 9, ClrLabelKey)
-            c.addText(xPos + 120, infoY, item(1), FontFamily, 9, ClrBody)
+            c.addText(xPos, infoY, item(0), FontBold, SzFieldLabel, ClrLabelKey)
+            c.addText(xPos + 120, infoY, item(1), FontFamily, SzFieldValue, ClrBody)
             If col Mod 2 = 1 Then infoY += 16
             col += 1
         Next
@@ -212,16 +212,16 @@ Partial Public Class QAReportForm
         If GILbl11.Visible Then
             c.addLine(LM, y, RM, y, ClrGridLine, 1)
             y += 8
-            c.addText(LM, y, GILbl11.Text, FontBold, 9, ClrLabelKey)
+            c.addText(LM, y, GILbl11.Text, FontBold, SzFieldLabel, ClrLabelKey)
             y += 14
-            c.addText(LM, y, UserNotesLbl.Text, FontFamily, 9, ClrBody)
+            c.addText(LM, y, UserNotesLbl.Text, FontFamily, SzFieldValue, ClrBody)
             y += LLM
         End If
         ' The free-text notes box is printed after a fixed "Notes:" key at x = 90, as a single
         ' addText call.
         If Not String.IsNullOrEmpty(UserNotes2TxBX.Text) Then
-            c.addText(LM, y, "Notes:", FontBold, 9, ClrLabelKey)
-            c.addText(90, y, UserNotes2TxBX.Text, FontFamily, 9, ClrBody)
+            c.addText(LM, y, "Notes:", FontBold, SzFieldLabel, ClrLabelKey)
+            c.addText(90, y, UserNotes2TxBX.Text, FontFamily, SzFieldValue, ClrBody)
             y += LLM
         End If
 
@@ -229,7 +229,7 @@ Partial Public Class QAReportForm
         If Not String.IsNullOrEmpty(DigitalSigTxBx.Text) Then
             c.addLine(LM, y, RM, y, ClrRule, 1)
             y += 8
-            c.addText(LM, y, "Digital Signatures", FontBold, 11, ClrTitle)
+            c.addText(LM, y, "Digital Signatures", FontBold, SzSectionHdr, ClrTitle)
             y += 18
 
             ' Because vbCrLf comes before vbLf in the separator list, Windows line ends split
@@ -282,7 +282,7 @@ Partial Public Class QAReportForm
 
                     ' Add right-axis footnote if present (only on first stats/chart page)
                     If pageIdx = 1 AndAlso Not String.IsNullOrEmpty(_chartRightAxisFootnote) Then
-                        statsPage.addText(28, 576, _chartRightAxisFootnote, FontFamily, 7, ClrMuted)
+                        statsPage.addText(28, 576, _chartRightAxisFootnote, FontFamily, SzFootnote, ClrMuted)
                     End If
 
                     DebugLog("  Stats page " & pageIdx & ": calling makeChart...")

@@ -79,7 +79,7 @@ Partial Public Class QAReportForm
 
             ' Header
             Dim hy As Integer = 56
-            page.addText(QAReportForm.LLM, hy, "Session Trend", QAReportForm.FontBold, 11, QAReportForm.ClrTitle)
+            page.addText(QAReportForm.LLM, hy, "Session Trend", QAReportForm.FontBold, QAReportForm.SzSectionHdr, QAReportForm.ClrTitle)
             page.addText(148, hy + 1, sessionName, QAReportForm.FontFamily, 9, QAReportForm.ClrMuted)
 
             ' Plot area — chartTop after header
