@@ -236,7 +236,7 @@ Partial Public Class QAReportForm
                 statsPage.addLine(QAReportForm.LLM, py + 11, QAReportForm.LRM, py + 11, QAReportForm.ClrHeaderRule, 1)
                 ' Column headers
                 For j As Integer = 0 To cols.Length - 1
-                    statsPage.addText(cx(j) + 2, py + 4, cols(j), QAReportForm.FontBold, 7, QAReportForm.ClrBody)
+                    statsPage.addText(cx(j) + 2, py + 4, cols(j), QAReportForm.FontBold, QAReportForm.SzTableHdr, QAReportForm.ClrBody)
                 Next j
                 ' Bottom border under header
                 statsPage.addLine(QAReportForm.LLM, py + 17, QAReportForm.LRM, py + 17, QAReportForm.ClrHeaderRule, 1)
@@ -297,11 +297,11 @@ Partial Public Class QAReportForm
                 Dim tR As Integer = 6
 
                 ' Left-aligned columns: Step, Type, Parameter
-                statsPage.addText(cx(0) + 2, ry + tR, ss.StepNumber.ToString(), QAReportForm.FontBold, 7, QAReportForm.ClrBody)
+                statsPage.addText(cx(0) + 2, ry + tR, ss.StepNumber.ToString(), QAReportForm.FontBold, QAReportForm.SzTableCell, QAReportForm.ClrBody)
                 ' Step type and parameter are drawn 7 pixels above the numeric cells' anchor and
                 ' left-aligned at the column start. An empty step type shows "--".
                 statsPage.addText(cx(1) + 2, ry + tR - 7, If(String.IsNullOrEmpty(ss.StepType), "--", ss.StepType), QAReportForm.FontFamily, 6, &H666688)
-                statsPage.addText(cx(2) + 2, ry + tR - 7, ss.ParamName, QAReportForm.FontFamily, 7, QAReportForm.ClrBody)
+                statsPage.addText(cx(2) + 2, ry + tR - 7, ss.ParamName, QAReportForm.FontFamily, QAReportForm.SzTableCell, QAReportForm.ClrBody)
 
                 ' Right-aligned numeric columns — (pv min (col 6) bold+red when below lo limit,
                 ' pv max (col 7) bold+red when above hi limit, both with warning highlight)
@@ -312,10 +312,10 @@ Partial Public Class QAReportForm
                         ' runs. Its trailing 6 aligns the text to cxRight(j) - 2.
                         If numCols.Contains(j) Then
                             ' Right-aligned column: anchor to right edge minus padding (matches stat rows)
-                            statsPage.addText(cxRight(j) - 2, ry + tR, "--", QAReportForm.FontFamily, 7, &HBBBBBB, 6)
+                            statsPage.addText(cxRight(j) - 2, ry + tR, "--", QAReportForm.FontFamily, QAReportForm.SzTableCell, &HBBBBBB, 6)
                         Else
                             ' Left-aligned column: anchor to left plus padding
-                            statsPage.addText(cx(j) + 2, ry + tR, "--", QAReportForm.FontFamily, 7, &HBBBBBB)
+                            statsPage.addText(cx(j) + 2, ry + tR, "--", QAReportForm.FontFamily, QAReportForm.SzTableCell, &HBBBBBB)
                         End If
                     Next j
                     ' A row with no samples still takes one row height and shading slot but adds
@@ -329,7 +329,7 @@ Partial Public Class QAReportForm
                     Dim tsp As String = If(Double.IsNaN(ss.TargetSP), "--", ss.TargetSP.ToString(fmt))
                     ' A missing target (NaN) shows "--", and both limits below also fall back to
                     ' "--".
-                    statsPage.addText(cxRight(3) - 2, ry + tR, tsp, QAReportForm.FontFamily, 7, QAReportForm.ClrBody, 6)
+                    statsPage.addText(cxRight(3) - 2, ry + tR, tsp, QAReportForm.FontFamily, QAReportForm.SzTableCell, QAReportForm.ClrBody, 6)
 
                     Dim hiLim As String = "--"
                     Dim loLim As String = "--"
@@ -344,8 +344,8 @@ Partial Public Class QAReportForm
                         loLim = (ss.TargetSP - ss.TolLow).ToString(fmt)
                     End If
 
-                    statsPage.addText(cxRight(4) - 2, ry + tR, hiLim, QAReportForm.FontFamily, 7, QAReportForm.ClrBody, 6)
-                    statsPage.addText(cxRight(5) - 2, ry + tR, loLim, QAReportForm.FontFamily, 7, QAReportForm.ClrBody, 6)
+                    statsPage.addText(cxRight(4) - 2, ry + tR, hiLim, QAReportForm.FontFamily, QAReportForm.SzTableCell, QAReportForm.ClrBody, 6)
+                    statsPage.addText(cxRight(5) - 2, ry + tR, loLim, QAReportForm.FontFamily, QAReportForm.SzTableCell, QAReportForm.ClrBody, 6)
 
                     ' PV Min: bold + red when below lo limit (soak-step warning threshold crossed)
                     Dim isSoak As Boolean = Not String.IsNullOrEmpty(ss.StepType) AndAlso ss.StepType.IndexOf("Soak", StringComparison.OrdinalIgnoreCase) >= 0
@@ -363,21 +363,21 @@ Partial Public Class QAReportForm
                     ' warning fill and border. Unflagged values use the body style.
                     Dim pvMinT As ChartDirector.TextBox = statsPage.addText(cxRight(6) - 2, ry + tR, ss.PVMin.ToString(fmt),
                         If(pvMinLow, QAReportForm.FontBold, QAReportForm.FontFamily),
-                        7, If(pvMinLow, QAReportForm.ClrFail, QAReportForm.ClrBody), 6)
+                        QAReportForm.SzTableCell, If(pvMinLow, QAReportForm.ClrFail, QAReportForm.ClrBody), 6)
                     If pvMinLow Then pvMinT.setBackground(QAReportForm.ClrWarnBg, QAReportForm.ClrWarnBorder)
                     Dim pvMaxT As ChartDirector.TextBox = statsPage.addText(cxRight(7) - 2, ry + tR, ss.PVMax.ToString(fmt),
                         If(pvMaxHigh, QAReportForm.FontBold, QAReportForm.FontFamily),
-                        7, If(pvMaxHigh, QAReportForm.ClrFail, QAReportForm.ClrBody), 6)
+                        QAReportForm.SzTableCell, If(pvMaxHigh, QAReportForm.ClrFail, QAReportForm.ClrBody), 6)
                     If pvMaxHigh Then pvMaxT.setBackground(QAReportForm.ClrWarnBg, QAReportForm.ClrWarnBorder)
                     ' Values are formatted without NaN checks, so a NaN statistic prints as the
                     ' runtime's NaN text.
-                    statsPage.addText(cxRight(8) - 2, ry + tR, ss.PVAvg.ToString("F2"), QAReportForm.FontFamily, 7, QAReportForm.ClrBody, 6)
-                    statsPage.addText(cxRight(9) - 2, ry + tR, ss.MaxError.ToString("F2"), QAReportForm.FontFamily, 7, QAReportForm.ClrBody, 6)
-                    statsPage.addText(cxRight(10) - 2, ry + tR, ss.AvgError.ToString("F3"), QAReportForm.FontFamily, 7, QAReportForm.ClrBody, 6)
-                    statsPage.addText(cxRight(11) - 2, ry + tR, ss.StdDev.ToString("F3"), QAReportForm.FontFamily, 7, QAReportForm.ClrBody, 6)
-                    statsPage.addText(cxRight(12) - 2, ry + tR, ss.StdDevError.ToString("F3"), QAReportForm.FontFamily, 7, QAReportForm.ClrBody, 6)
-                    statsPage.addText(cxRight(13) - 2, ry + tR, ss.Duration.ToString("F1"), QAReportForm.FontFamily, 7, QAReportForm.ClrBody, 6)
-                    statsPage.addText(cxRight(14) - 2, ry + tR, ss.SampleCount.ToString(), QAReportForm.FontFamily, 7, QAReportForm.ClrBody, 6)
+                    statsPage.addText(cxRight(8) - 2, ry + tR, ss.PVAvg.ToString("F2"), QAReportForm.FontFamily, QAReportForm.SzTableCell, QAReportForm.ClrBody, 6)
+                    statsPage.addText(cxRight(9) - 2, ry + tR, ss.MaxError.ToString("F2"), QAReportForm.FontFamily, QAReportForm.SzTableCell, QAReportForm.ClrBody, 6)
+                    statsPage.addText(cxRight(10) - 2, ry + tR, ss.AvgError.ToString("F3"), QAReportForm.FontFamily, QAReportForm.SzTableCell, QAReportForm.ClrBody, 6)
+                    statsPage.addText(cxRight(11) - 2, ry + tR, ss.StdDev.ToString("F3"), QAReportForm.FontFamily, QAReportForm.SzTableCell, QAReportForm.ClrBody, 6)
+                    statsPage.addText(cxRight(12) - 2, ry + tR, ss.StdDevError.ToString("F3"), QAReportForm.FontFamily, QAReportForm.SzTableCell, QAReportForm.ClrBody, 6)
+                    statsPage.addText(cxRight(13) - 2, ry + tR, ss.Duration.ToString("F1"), QAReportForm.FontFamily, QAReportForm.SzTableCell, QAReportForm.ClrBody, 6)
+                    statsPage.addText(cxRight(14) - 2, ry + tR, ss.SampleCount.ToString(), QAReportForm.FontFamily, QAReportForm.SzTableCell, QAReportForm.ClrBody, 6)
 
                     ' Draw horizontal + vertical grid lines for this data row
                     DrawTableRowGridLines(statsPage, ry, cx, cxRight, 15)
@@ -415,14 +415,14 @@ Partial Public Class QAReportForm
                 ' the 17-pixel grid height passed below.
                 Dim sumY As Integer = ry - 1 + 8
                 statsPage.addLine(cx(0), sumY, cxRight(cxRight.Length - 1), sumY, &HE8E8F0, 17)
-                statsPage.addText(cx(0) + 2, ry + 3, "SUMMARY", QAReportForm.FontBold, 7, QAReportForm.ClrTitle)
+                statsPage.addText(cx(0) + 2, ry + 3, "SUMMARY", QAReportForm.FontBold, QAReportForm.SzTableCell, QAReportForm.ClrTitle)
                 ' Summary right-aligns to right edges (same as data rows)
-                statsPage.addText(cxRight(9) - 2, ry + 3, totalMaxErr.ToString("F2"), QAReportForm.FontBold, 7, QAReportForm.ClrTitle, 6)
+                statsPage.addText(cxRight(9) - 2, ry + 3, totalMaxErr.ToString("F2"), QAReportForm.FontBold, QAReportForm.SzTableCell, QAReportForm.ClrTitle, 6)
                 ' This is the mean of row averages, not weighted by samples. Example: rows with
                 ' AvgError 0.2 and 0.4 show 0.300 whatever their sample counts.
-                statsPage.addText(cxRight(10) - 2, ry + 3, (totalAvgErr / statCount).ToString("F3"), QAReportForm.FontBold, 7, QAReportForm.ClrTitle, 6)
-                statsPage.addText(cxRight(13) - 2, ry + 3, totalDur.ToString("F1"), QAReportForm.FontBold, 7, QAReportForm.ClrTitle, 6)
-                statsPage.addText(cxRight(14) - 2, ry + 3, totalSamples.ToString(), QAReportForm.FontBold, 7, QAReportForm.ClrTitle, 6)
+                statsPage.addText(cxRight(10) - 2, ry + 3, (totalAvgErr / statCount).ToString("F3"), QAReportForm.FontBold, QAReportForm.SzTableCell, QAReportForm.ClrTitle, 6)
+                statsPage.addText(cxRight(13) - 2, ry + 3, totalDur.ToString("F1"), QAReportForm.FontBold, QAReportForm.SzTableCell, QAReportForm.ClrTitle, 6)
+                statsPage.addText(cxRight(14) - 2, ry + 3, totalSamples.ToString(), QAReportForm.FontBold, QAReportForm.SzTableCell, QAReportForm.ClrTitle, 6)
                 ' Summary row grid lines
                 DrawTableRowGridLines(statsPage, ry, cx, cxRight, 17)
                 ' Moves below the 17-pixel summary row plus a gap before drawing the table's
