@@ -391,9 +391,9 @@ Partial Public Class QAReportForm
             ReportDGV.Refresh()
             AutoFitTable()
 
-            ' The table is shown only if it is still wider than the LLM page margin and at least
+            ' The table is shown only if it is still wider than 28 pixels and at least
             ' one row remains after filtering.
-            If ReportDGV.Width <= LLM OrElse ReportDGV.Rows.Count = 0 Then
+            If ReportDGV.Width <= 28 OrElse ReportDGV.Rows.Count = 0 Then
                 ReportDGV.Visible = False
                 BatchGrpBx.Visible = False
             Else

@@ -153,7 +153,7 @@ Partial Class QAReportForm
         ' RDateLbl
         ' 
         RDateLbl.Font = New Font(FontFamily, 10F, FontStyle.Bold)
-        RDateLbl.ForeColor = Color.FromArgb(LM, LM, 60)
+        RDateLbl.ForeColor = Color.FromArgb(40, 40, 60)
         RDateLbl.Location = New Point(500, 26)
         RDateLbl.Name = "RDateLbl"
         RDateLbl.Size = New Size(390, 22)
@@ -544,7 +544,7 @@ Partial Class QAReportForm
         GILbl14.Location = New Point(590, 74)
         GILbl14.Name = "GILbl14"
         GILbl14.Size = New Size(115, 17)
-        GILbl14.TabIndex = LLM
+        GILbl14.TabIndex = 28
         GILbl14.Text = "Parameter 4:"
         GILbl14.TextAlign = ContentAlignment.MiddleRight
         ' 
@@ -667,7 +667,7 @@ Partial Class QAReportForm
         DigitalSigBtn.Font = New Font(FontFamily, 10F, FontStyle.Bold)
         DigitalSigBtn.Location = New Point(14, 10)
         DigitalSigBtn.Name = "DigitalSigBtn"
-        DigitalSigBtn.Size = New Size(160, LM)
+        DigitalSigBtn.Size = New Size(160, 40)
         DigitalSigBtn.TabIndex = 0
         DigitalSigBtn.Text = "Digital Signature"
         DigitalSigBtn.UseVisualStyleBackColor = False
@@ -679,7 +679,7 @@ Partial Class QAReportForm
         PrintBtn.Font = New Font(FontFamily, 10F, FontStyle.Bold)
         PrintBtn.Location = New Point(400, 10)
         PrintBtn.Name = "PrintBtn"
-        PrintBtn.Size = New Size(120, LM)
+        PrintBtn.Size = New Size(120, 40)
         PrintBtn.TabIndex = 1
         PrintBtn.Text = "Print"
         PrintBtn.UseVisualStyleBackColor = False
@@ -691,7 +691,7 @@ Partial Class QAReportForm
         ExitBtn.Font = New Font(FontFamily, 10F, FontStyle.Bold)
         ExitBtn.Location = New Point(530, 10)
         ExitBtn.Name = "ExitBtn"
-        ExitBtn.Size = New Size(120, LM)
+        ExitBtn.Size = New Size(120, 40)
         ExitBtn.TabIndex = 2
         ExitBtn.Text = "Exit"
         ExitBtn.UseVisualStyleBackColor = False
@@ -706,7 +706,7 @@ Partial Class QAReportForm
         PDFBtn.ForeColor = Color.White
         PDFBtn.Location = New Point(740, 10)
         PDFBtn.Name = "PDFBtn"
-        PDFBtn.Size = New Size(160, LM)
+        PDFBtn.Size = New Size(160, 40)
         PDFBtn.TabIndex = 3
         PDFBtn.Text = "Save As PDF"
         PDFBtn.UseVisualStyleBackColor = False

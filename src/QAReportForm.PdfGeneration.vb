@@ -215,14 +215,14 @@ Partial Public Class QAReportForm
             c.addText(LM, y, GILbl11.Text, FontBold, SzFieldLabel, ClrLabelKey)
             y += 14
             c.addText(LM, y, UserNotesLbl.Text, FontFamily, SzFieldValue, ClrBody)
-            y += LLM
+            y += 28
         End If
         ' The free-text notes box is printed after a fixed "Notes:" key at x = 90, as a single
         ' addText call.
         If Not String.IsNullOrEmpty(UserNotes2TxBX.Text) Then
             c.addText(LM, y, "Notes:", FontBold, SzFieldLabel, ClrLabelKey)
             c.addText(90, y, UserNotes2TxBX.Text, FontFamily, SzFieldValue, ClrBody)
-            y += LLM
+            y += 28
         End If
 
         ' --- Digital signatures ---
