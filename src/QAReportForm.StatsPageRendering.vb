@@ -68,8 +68,8 @@ Partial Public Class QAReportForm
             ' The right margin widens only when a second Y axis must be drawn. Example: with a
             ' right-axis series, plotW = 792 - 80 - 65 - 20 = 627; without one, 792 - 80 - 25 - 20
             ' = 667.
-            Dim pgStep As Integer = If(hasRightAxisSeries, 65, 25)   ' right margin — room for right Y-axis
-            Dim plotW As Integer = QAReportForm.LPW - plotL - pgStep - 20
+            Dim rightMargin As Integer = If(hasRightAxisSeries, 65, 25)   ' right margin — room for right Y-axis
+            Dim plotW As Integer = QAReportForm.LPW - plotL - rightMargin - 20
 
             DebugLog("RenderStatsPage: Creating XYChart(792,612)...")
             ' The chart page is 792 wide, while stats pages are LRM (764) wide. The two page types
