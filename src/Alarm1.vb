@@ -240,7 +240,7 @@ Public Class Alarm1
         tempStr = Keyboard1.Display1.Text
         ' Captured before any write so the audit entry can show the value the label held before
         ' this edit.
-        TempValue = CStr(LowAlarmLabel1.Text)
+        TempValue = LowAlarmLabel1.Text
         ' Non-numeric text such as "abc" clears the keypad display, so the abort case below is
         ' taken and nothing is written. Parsing uses the current culture's
         ' number format.
@@ -421,7 +421,7 @@ Public Class Alarm1
 
         Keyboard1.ShowDialog()
         tempStr = Keyboard1.Display1.Text
-        TempValue = CStr(LowAlarmLabel2.Text)
+        TempValue = LowAlarmLabel2.Text
         ' Non-numeric text clears the keypad display, so the abort case below is taken.
         If Not Single.TryParse(tempStr, Buffer2) Then Keyboard1.Display1.Text = ""
 
@@ -559,7 +559,7 @@ Public Class Alarm1
         Keyboard1.ShowDialog()
         ' Read after the keypad closes, which gives the same old value as reading before, since
         ' the keypad does not touch the label.
-        TempValue = CStr(LowAlarmLabel3.Text)
+        TempValue = LowAlarmLabel3.Text
         tempStr = Keyboard1.Display1.Text
         If Not Single.TryParse(tempStr, Buffer3) Then Keyboard1.Display1.Text = ""
 
@@ -634,7 +634,7 @@ Public Class Alarm1
                         Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
         Keyboard1.Display1.Text = ""
         Keyboard1.ShowDialog()
-        TempValue = CStr(LowAlarmLabel4.Text)
+        TempValue = LowAlarmLabel4.Text
         tempStr = Keyboard1.Display1.Text
         ' Non-numeric input clears the keypad display, so the abort case below is taken.
         If Not Single.TryParse(tempStr, Buffer4) Then Keyboard1.Display1.Text = ""
@@ -706,7 +706,7 @@ Public Class Alarm1
         ' Read before TempValue so the old label value and the new entry are both captured before
         ' anything is sent.
         tempStr = Keyboard1.Display1.Text
-        TempValue = CStr(HighAlarmLabel1.Text)
+        TempValue = HighAlarmLabel1.Text
         ' An unparsable entry clears the keypad display, so the abort case below is taken.
         If Not Single.TryParse(tempStr, Buffer1) Then Keyboard1.Display1.Text = ""
 
@@ -842,7 +842,7 @@ Public Class Alarm1
                         Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
         ' Captured before the keypad opens; the label is not changed by the keypad, so this
         ' matches the value read after it closes.
-        TempValue = CStr(HighAlarmLabel2.Text)
+        TempValue = HighAlarmLabel2.Text
         Keyboard1.Display1.Text = ""
         Keyboard1.ShowDialog()
 
@@ -980,7 +980,7 @@ Public Class Alarm1
                         Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
         Keyboard1.Display1.Text = ""
         Keyboard1.ShowDialog()
-        TempValue = CStr(HighAlarmLabel3.Text)
+        TempValue = HighAlarmLabel3.Text
         tempStr = Keyboard1.Display1.Text
         ' A failed parse clears the keypad display, so the abort case below is taken.
         If Not Single.TryParse(tempStr, Buffer3) Then Keyboard1.Display1.Text = ""
@@ -1053,7 +1053,7 @@ Public Class Alarm1
         Keyboard1.Display1.Text = ""
 
         Keyboard1.ShowDialog()
-        TempValue = CStr(HighAlarmLabel4.Text)
+        TempValue = HighAlarmLabel4.Text
         tempStr = Keyboard1.Display1.Text
         ' Unparsable input clears the keypad display, so the abort case below is taken.
         If Not Single.TryParse(tempStr, Buffer4) Then Keyboard1.Display1.Text = ""

@@ -180,7 +180,7 @@ Public Class Alarm2
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1734, 2, MainStartup.UpdateRate0)
             ' Loads the value into slot 0's buffer. Nothing is sent until UpdateOnce queues a
             ' single transmission.
-            ComPort.Float(0, 0) = CSng(ValueTemp)
+            ComPort.Float(0, 0) = ValueTemp
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
             ControlMain.CommError = False
@@ -261,7 +261,7 @@ Public Class Alarm2
 
         If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1736, 2, MainStartup.UpdateRate0)
-            ComPort.Float(0, 0) = CSng(ValueTemp)
+            ComPort.Float(0, 0) = ValueTemp
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
             ControlMain.CommError = False
@@ -291,7 +291,7 @@ Public Class Alarm2
         TempValue = LowAlarmLabel6.Text
         If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1836, 2, MainStartup.UpdateRate0)
-            ComPort.Float(0, 0) = CSng(ValueTemp)
+            ComPort.Float(0, 0) = ValueTemp
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
             ControlMain.CommError = False
@@ -321,7 +321,7 @@ Public Class Alarm2
         TempValue = LowAlarmLabel7.Text
         If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1936, 2, MainStartup.UpdateRate0)
-            ComPort.Float(0, 0) = CSng(ValueTemp)
+            ComPort.Float(0, 0) = ValueTemp
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
             ControlMain.CommError = False
@@ -351,7 +351,7 @@ Public Class Alarm2
         TempValue = LowAlarmLabel8.Text
         If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 2036, 2, MainStartup.UpdateRate0)
-            ComPort.Float(0, 0) = CSng(ValueTemp)
+            ComPort.Float(0, 0) = ValueTemp
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
             ControlMain.CommError = False
@@ -381,7 +381,7 @@ Public Class Alarm2
         TempValue = HighAlarmLabel6.Text
         If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1834, 2, MainStartup.UpdateRate0)
-            ComPort.Float(0, 0) = CSng(ValueTemp)
+            ComPort.Float(0, 0) = ValueTemp
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
             ControlMain.CommError = False
@@ -411,7 +411,7 @@ Public Class Alarm2
         TempValue = HighAlarmLabel7.Text
         If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 1934, 2, MainStartup.UpdateRate0)
-            ComPort.Float(0, 0) = CSng(ValueTemp)
+            ComPort.Float(0, 0) = ValueTemp
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
             ControlMain.CommError = False
@@ -441,7 +441,7 @@ Public Class Alarm2
         TempValue = HighAlarmLabel8.Text
         If Keyboard1.Display1.Text <> "" AndAlso Single.TryParse(Keyboard1.Display1.Text, ValueTemp) Then
             ComPort.PresetMultipleRegisters(0, SetupInfoTemp.NetworkAddr, 2034, 2, MainStartup.UpdateRate0)
-            ComPort.Float(0, 0) = CSng(ValueTemp)
+            ComPort.Float(0, 0) = ValueTemp
             ComPort.UpdateOnce(0)
             Dim Count0 As Integer = 0
             ControlMain.CommError = False
