@@ -34,8 +34,8 @@ Public Class AddAudit
             End If
             Dim AuditFile As String = Path.Combine(MainStartup.AuditFolderPath, MainStartup.AuditFileName)
             Dim TempFile As String = Path.Combine(Path.GetTempPath(), MainStartup.AuditFileName.Replace("_csv.encrypt", ".csv"))
-            Dim encryptKey() As Byte = Key.CreateKey(CStr(MainStartup.Menus.AuditPassword))
-            Dim encryptIV() As Byte = IVector.CreateIV(CStr(MainStartup.Menus.AuditPassword))
+            Dim encryptKey() As Byte = Key.CreateKey(MainStartup.Menus.AuditPassword)
+            Dim encryptIV() As Byte = IVector.CreateIV(MainStartup.Menus.AuditPassword)
 
             If File.Exists(AuditFile) Then
                 Security.AuditEncryptOrDecryptFile(AuditFile, TempFile, encryptKey, encryptIV, Security.CryptoAction.ActionDecrypt, MainStartup.AuditfsInput, MainStartup.AuditfsOutput)

@@ -84,10 +84,10 @@ Public Class AuditTrailHistory
                 End If
 
                 'Decrypt the Log file with the key of audit password.
-                Dim encryptKey() As Byte = Key.CreateKey(CStr(Menus.AuditPassword))
+                Dim encryptKey() As Byte = Key.CreateKey(Menus.AuditPassword)
                 ' Key and IV both come from Menus.AuditPassword, built the same way as in
                 ' ExportBtn_Click, so viewing and exporting decrypt a given file identically.
-                Dim encryptIV() As Byte = IVector.CreateIV(CStr(Menus.AuditPassword))
+                Dim encryptIV() As Byte = IVector.CreateIV(Menus.AuditPassword)
                 Try
                     Security.AuditEncryptOrDecryptFile(filename, System.IO.Path.GetFullPath(TempFileName), encryptKey, encryptIV, Security.CryptoAction.ActionDecrypt, AuditfsInput, AuditfsOutput)
 
@@ -173,8 +173,8 @@ Public Class AuditTrailHistory
             End If
 
             ' First you need to decrypt the Log file with the key of audit password. 
-            Dim encryptKey() As Byte = Key.CreateKey(CStr(Menus.AuditPassword))
-            Dim encryptIV() As Byte = IVector.CreateIV(CStr(Menus.AuditPassword))
+            Dim encryptKey() As Byte = Key.CreateKey(Menus.AuditPassword)
+            Dim encryptIV() As Byte = IVector.CreateIV(Menus.AuditPassword)
 
             Security.AuditEncryptOrDecryptFile(filename, System.IO.Path.GetFullPath(exportFilename), encryptKey, encryptIV, Security.CryptoAction.ActionDecrypt, AuditfsInput, AuditfsOutput)
 
