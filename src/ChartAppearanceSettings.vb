@@ -440,7 +440,7 @@ Public Class ChartAppearanceSettings
             ' Converted without a fallback; a value that fails conversion ends the read, and
             ' everything after keeps its defaults.
             s.LineThickness = CInt(dls.ChartLineThickness)
-            s.ShowGrid = CBool(dls.ChartShowGrid)
+            s.ShowGrid = dls.ChartShowGrid
 
             If Not String.IsNullOrEmpty(dls.ChartXAxisLabelFontName) Then s.XAxisLabelFontName = dls.ChartXAxisLabelFontName
             s.XAxisLabelFontSize = ParseSingle(dls.ChartXAxisLabelFontSize, 8.0F)
@@ -464,16 +464,16 @@ Public Class ChartAppearanceSettings
 
             ' The four auto-scale flags are converted directly. Their Min and Max bounds fall back
             ' to 0 and 100 on unreadable text.
-            s.LeftAutoScale = CBool(dls.ChartLeftAutoScale)
+            s.LeftAutoScale = dls.ChartLeftAutoScale
             s.LeftAxisMin = ParseDouble(dls.ChartLeftAxisMin, 0)
             s.LeftAxisMax = ParseDouble(dls.ChartLeftAxisMax, 100)
-            s.RightAutoScale = CBool(dls.ChartRightAutoScale)
+            s.RightAutoScale = dls.ChartRightAutoScale
             s.RightAxisMin = ParseDouble(dls.ChartRightAxisMin, 0)
             s.RightAxisMax = ParseDouble(dls.ChartRightAxisMax, 100)
-            s.Left2AutoScale = CBool(dls.ChartLeft2AutoScale)
+            s.Left2AutoScale = dls.ChartLeft2AutoScale
             s.Left2AxisMin = ParseDouble(dls.ChartLeft2AxisMin, 0)
             s.Left2AxisMax = ParseDouble(dls.ChartLeft2AxisMax, 100)
-            s.Right2AutoScale = CBool(dls.ChartRight2AutoScale)
+            s.Right2AutoScale = dls.ChartRight2AutoScale
             s.Right2AxisMin = ParseDouble(dls.ChartRight2AxisMin, 0)
             s.Right2AxisMax = ParseDouble(dls.ChartRight2AxisMax, 100)
 

@@ -165,7 +165,7 @@ Public Class ChartTimerController
             _main1.CommErrorCount = 0
 
             ' An ActiveSeries result of -1 ends the tick before any run-state or chart work.
-            Dim seriesCount As Integer = CInt(Find.ActiveSeries(_main1.SetupInfoTemp, _main1, _main1.SetupGraph))
+            Dim seriesCount As Integer = Find.ActiveSeries(_main1.SetupInfoTemp, _main1, _main1.SetupGraph)
             If seriesCount = -1 Then
                 Return
             End If
