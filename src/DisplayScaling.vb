@@ -9,7 +9,7 @@ Public Class DisplayScaling
     Private Sub DisplayScaling_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' With no stored value, the checkbox keeps its designer default of unchecked.
         If Not CObj(MainStartup.Menus.DisplayScale) Is Nothing Then
-            DisplayCkBx.Checked = CBool(MainStartup.Menus.DisplayScale)
+            DisplayCkBx.Checked = MainStartup.Menus.DisplayScale
         End If
     End Sub
 

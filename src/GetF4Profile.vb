@@ -267,7 +267,7 @@ Public Class GetF4Profile
                                 ' Rebuilds the default label from the list index: selected
                                 ' index 2 gives "3:PROFILE3". This is the same "number:name"
                                 ' form that FromF4 later splits at the colon.
-                                ProfileEditor.ProfileLstBx.Items(ProfileEditor.ProfileLstBx.SelectedIndex) = (CInt(ProfileEditor.ProfileLstBx.SelectedIndex + 1).ToString & ":" & "PROFILE" & CInt(ProfileEditor.ProfileLstBx.SelectedIndex + 1).ToString)
+                                ProfileEditor.ProfileLstBx.Items(ProfileEditor.ProfileLstBx.SelectedIndex) = ((ProfileEditor.ProfileLstBx.SelectedIndex + 1).ToString & ":" & "PROFILE" & (ProfileEditor.ProfileLstBx.SelectedIndex + 1).ToString)
                             End If
 
                             ' The pause has to be lifted here because the normal end of the
