@@ -326,7 +326,7 @@ Public Class DataCollector
 			Dim zoneIndex As Integer = 1
 			' A disabled loop uses no zone number, so later loops move down one number.
 			If loopConfig.Loop1Enabled Then
-				If CBool(_dataLogSettings.ZoneInnerCkBx1) OrElse IsChartEnabled(GetPenCkBx(zoneIndex)) Then
+				If _dataLogSettings.ZoneInnerCkBx1 OrElse IsChartEnabled(GetPenCkBx(zoneIndex)) Then
 					If _processDataStore IsNot Nothing Then
 						TryAddFromStore(data, $"Zone {zoneIndex}")
 					Else
@@ -343,7 +343,7 @@ Public Class DataCollector
 				' positions.
 				zoneIndex += 1
 				If loopConfig.Loop1IsCascade Then
-					If CBool(_dataLogSettings.ZoneOuterCkBx1) OrElse IsChartEnabled(GetPenCkBx(zoneIndex)) Then
+					If _dataLogSettings.ZoneOuterCkBx1 OrElse IsChartEnabled(GetPenCkBx(zoneIndex)) Then
 						If _processDataStore IsNot Nothing Then
 							TryAddFromStore(data, $"Zone {zoneIndex}")
 						Else
@@ -355,7 +355,7 @@ Public Class DataCollector
 			End If
 
 			If loopConfig.Loop2Enabled Then
-				If CBool(_dataLogSettings.ZoneInnerCkBx2) OrElse IsChartEnabled(GetPenCkBx(zoneIndex)) Then
+				If _dataLogSettings.ZoneInnerCkBx2 OrElse IsChartEnabled(GetPenCkBx(zoneIndex)) Then
 					If _processDataStore IsNot Nothing Then
 						TryAddFromStore(data, $"Zone {zoneIndex}")
 					Else
@@ -368,7 +368,7 @@ Public Class DataCollector
 				End If
 				zoneIndex += 1
 				If loopConfig.Loop2IsCascade Then
-					If CBool(_dataLogSettings.ZoneOuterCkBx2) OrElse IsChartEnabled(GetPenCkBx(zoneIndex)) Then
+					If _dataLogSettings.ZoneOuterCkBx2 OrElse IsChartEnabled(GetPenCkBx(zoneIndex)) Then
 						If _processDataStore IsNot Nothing Then
 							TryAddFromStore(data, $"Zone {zoneIndex}")
 						Else
@@ -380,7 +380,7 @@ Public Class DataCollector
 			End If
 
 			If loopConfig.Loop3Enabled Then
-				If CBool(_dataLogSettings.ZoneInnerCkBx3) OrElse IsChartEnabled(GetPenCkBx(zoneIndex)) Then
+				If _dataLogSettings.ZoneInnerCkBx3 OrElse IsChartEnabled(GetPenCkBx(zoneIndex)) Then
 					If _processDataStore IsNot Nothing Then
 						TryAddFromStore(data, $"Zone {zoneIndex}")
 					Else
@@ -391,7 +391,7 @@ Public Class DataCollector
 			End If
 
 			If loopConfig.Loop4Enabled Then
-				If CBool(_dataLogSettings.ZoneInnerCkBx4) OrElse IsChartEnabled(GetPenCkBx(zoneIndex)) Then
+				If _dataLogSettings.ZoneInnerCkBx4 OrElse IsChartEnabled(GetPenCkBx(zoneIndex)) Then
 					If _processDataStore IsNot Nothing Then
 						TryAddFromStore(data, $"Zone {zoneIndex}")
 					Else
@@ -428,7 +428,7 @@ Public Class DataCollector
 	''' </summary>
 	Private Sub CollectPIDData(data As Dictionary(Of String, String))
 		Try
-			If CBool(_dataLogSettings.ZoneSPCkBx1) OrElse IsChartEnabled(_setupInfo.PenCkBx20) Then
+			If _dataLogSettings.ZoneSPCkBx1 OrElse IsChartEnabled(_setupInfo.PenCkBx20) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 1 Setpoint")
 				Else
@@ -437,7 +437,7 @@ Public Class DataCollector
 			End If
 
 			' Current SP uses its own setup flag, PIDCurSPCkBxN, instead of a numbered pen flag.
-			If CBool(_dataLogSettings.CurSPCkBx1) OrElse IsChartEnabled(_setupInfo.PIDCurSPCkBx1) Then
+			If _dataLogSettings.CurSPCkBx1 OrElse IsChartEnabled(_setupInfo.PIDCurSPCkBx1) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 1 Current SP")
 				Else
@@ -445,14 +445,14 @@ Public Class DataCollector
 				End If
 			End If
 
-			If CBool(_dataLogSettings.ZoneHeatCkBx1) OrElse IsChartEnabled(_setupInfo.PenCkBx9) Then
+			If _dataLogSettings.ZoneHeatCkBx1 OrElse IsChartEnabled(_setupInfo.PenCkBx9) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 1 Heat PWR")
 				Else
 					data(GetDisplayName("PID 1 Heat PWR")) = GetLabelValue(_controlMain.PIDHeatValue1)
 				End If
 			End If
-			If CBool(_dataLogSettings.ZoneCoolCkBx1) OrElse IsChartEnabled(_setupInfo.PenCkBx10) Then
+			If _dataLogSettings.ZoneCoolCkBx1 OrElse IsChartEnabled(_setupInfo.PenCkBx10) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 1 Cool PWR")
 				Else
@@ -460,7 +460,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If CBool(_dataLogSettings.ZoneSPCkBx2) OrElse IsChartEnabled(_setupInfo.PenCkBx21) Then
+			If _dataLogSettings.ZoneSPCkBx2 OrElse IsChartEnabled(_setupInfo.PenCkBx21) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 2 Setpoint")
 				Else
@@ -468,7 +468,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If CBool(_dataLogSettings.CurSPCkBx2) OrElse IsChartEnabled(_setupInfo.PIDCurSPCkBx2) Then
+			If _dataLogSettings.CurSPCkBx2 OrElse IsChartEnabled(_setupInfo.PIDCurSPCkBx2) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 2 Current SP")
 				Else
@@ -476,14 +476,14 @@ Public Class DataCollector
 				End If
 			End If
 
-			If CBool(_dataLogSettings.ZoneHeatCkBx2) OrElse IsChartEnabled(_setupInfo.PenCkBx11) Then
+			If _dataLogSettings.ZoneHeatCkBx2 OrElse IsChartEnabled(_setupInfo.PenCkBx11) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 2 Heat PWR")
 				Else
 					data(GetDisplayName("PID 2 Heat PWR")) = GetLabelValue(_controlMain.PIDHeatValue2)
 				End If
 			End If
-			If CBool(_dataLogSettings.ZoneCoolCkBx2) OrElse IsChartEnabled(_setupInfo.PenCkBx12) Then
+			If _dataLogSettings.ZoneCoolCkBx2 OrElse IsChartEnabled(_setupInfo.PenCkBx12) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 2 Cool PWR")
 				Else
@@ -491,7 +491,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If CBool(_dataLogSettings.ZoneSPCkBx3) OrElse IsChartEnabled(_setupInfo.PenCkBx22) Then
+			If _dataLogSettings.ZoneSPCkBx3 OrElse IsChartEnabled(_setupInfo.PenCkBx22) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 3 Setpoint")
 				Else
@@ -499,7 +499,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If CBool(_dataLogSettings.CurSPCkBx3) OrElse IsChartEnabled(_setupInfo.PIDCurSPCkBx3) Then
+			If _dataLogSettings.CurSPCkBx3 OrElse IsChartEnabled(_setupInfo.PIDCurSPCkBx3) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 3 Current SP")
 				Else
@@ -507,14 +507,14 @@ Public Class DataCollector
 				End If
 			End If
 
-			If CBool(_dataLogSettings.ZoneHeatCkBx3) OrElse IsChartEnabled(_setupInfo.PenCkBx13) Then
+			If _dataLogSettings.ZoneHeatCkBx3 OrElse IsChartEnabled(_setupInfo.PenCkBx13) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 3 Heat PWR")
 				Else
 					data(GetDisplayName("PID 3 Heat PWR")) = GetLabelValue(_controlMain.PIDHeatValue3)
 				End If
 			End If
-			If CBool(_dataLogSettings.ZoneCoolCkBx3) OrElse IsChartEnabled(_setupInfo.PenCkBx14) Then
+			If _dataLogSettings.ZoneCoolCkBx3 OrElse IsChartEnabled(_setupInfo.PenCkBx14) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 3 Cool PWR")
 				Else
@@ -522,7 +522,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If CBool(_dataLogSettings.ZoneSPCkBx4) OrElse IsChartEnabled(_setupInfo.PenCkBx23) Then
+			If _dataLogSettings.ZoneSPCkBx4 OrElse IsChartEnabled(_setupInfo.PenCkBx23) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 4 Setpoint")
 				Else
@@ -530,7 +530,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If CBool(_dataLogSettings.CurSPCkBx4) OrElse IsChartEnabled(_setupInfo.PIDCurSPCkBx4) Then
+			If _dataLogSettings.CurSPCkBx4 OrElse IsChartEnabled(_setupInfo.PIDCurSPCkBx4) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 4 Current SP")
 				Else
@@ -538,14 +538,14 @@ Public Class DataCollector
 				End If
 			End If
 
-			If CBool(_dataLogSettings.ZoneHeatCkBx4) OrElse IsChartEnabled(_setupInfo.PenCkBx15) Then
+			If _dataLogSettings.ZoneHeatCkBx4 OrElse IsChartEnabled(_setupInfo.PenCkBx15) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 4 Heat PWR")
 				Else
 					data(GetDisplayName("PID 4 Heat PWR")) = GetLabelValue(_controlMain.PIDHeatValue4)
 				End If
 			End If
-			If CBool(_dataLogSettings.ZoneCoolCkBx4) OrElse IsChartEnabled(_setupInfo.PenCkBx16) Then
+			If _dataLogSettings.ZoneCoolCkBx4 OrElse IsChartEnabled(_setupInfo.PenCkBx16) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "PID 4 Cool PWR")
 				Else
@@ -553,7 +553,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If CBool(_dataLogSettings.CurrentSPCkBx) OrElse IsChartEnabled(_setupInfo.PenCkBx17) Then
+			If _dataLogSettings.CurrentSPCkBx OrElse IsChartEnabled(_setupInfo.PenCkBx17) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "Current Setpoint")
 				Else
@@ -563,7 +563,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If CBool(_dataLogSettings.CurrentSPCkBx2) OrElse IsChartEnabled(_setupInfo.PenCkBx24) Then
+			If _dataLogSettings.CurrentSPCkBx2 OrElse IsChartEnabled(_setupInfo.PenCkBx24) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "Current Setpoint 2")
 				Else
@@ -585,7 +585,7 @@ Public Class DataCollector
 			Dim sp1 As Double? = Nothing
 			If _processDataStore IsNot Nothing Then sp1 = _processDataStore.GetCurrentSetpoint(1)
 
-			If CBool(_dataLogSettings.HighTolCkBx1) OrElse IsChartEnabled(_setupInfo.BandHighCkBx) Then
+			If _dataLogSettings.HighTolCkBx1 OrElse IsChartEnabled(_setupInfo.BandHighCkBx) Then
 				Dim highBand1 As Double? = If(_processDataStore IsNot Nothing, _processDataStore.GetHighBand(1), Nothing)
 				If Not highBand1.HasValue AndAlso sp1.HasValue Then
 					' The offset is always added, so a low band below the setpoint needs a
@@ -596,7 +596,7 @@ Public Class DataCollector
 				' current culture.
 				If highBand1.HasValue Then data(GetDisplayName("High Band")) = highBand1.Value.ToString()
 			End If
-			If CBool(_dataLogSettings.LowTolCkBx1) OrElse IsChartEnabled(_setupInfo.BandLowCkBx) Then
+			If _dataLogSettings.LowTolCkBx1 OrElse IsChartEnabled(_setupInfo.BandLowCkBx) Then
 				Dim lowBand1 As Double? = If(_processDataStore IsNot Nothing, _processDataStore.GetLowBand(1), Nothing)
 				If Not lowBand1.HasValue AndAlso sp1.HasValue Then
 					lowBand1 = sp1.Value + _setupInfo.BandLow
@@ -609,14 +609,14 @@ Public Class DataCollector
 			Dim sp2 As Double? = Nothing
 			If _processDataStore IsNot Nothing Then sp2 = _processDataStore.GetCurrentSetpoint(2)
 
-			If CBool(_dataLogSettings.HighTolCkBx2) OrElse IsChartEnabled(_setupInfo.BandHighCkBx2) Then
+			If _dataLogSettings.HighTolCkBx2 OrElse IsChartEnabled(_setupInfo.BandHighCkBx2) Then
 				Dim highBand2 As Double? = If(_processDataStore IsNot Nothing, _processDataStore.GetHighBand(2), Nothing)
 				If Not highBand2.HasValue AndAlso sp2.HasValue Then
 					highBand2 = sp2.Value + _setupInfo.BandHigh2
 				End If
 				If highBand2.HasValue Then data(GetDisplayName("High Band 2")) = highBand2.Value.ToString()
 			End If
-			If CBool(_dataLogSettings.LowTolCkBx2) OrElse IsChartEnabled(_setupInfo.BandLowCkBx2) Then
+			If _dataLogSettings.LowTolCkBx2 OrElse IsChartEnabled(_setupInfo.BandLowCkBx2) Then
 				Dim lowBand2 As Double? = If(_processDataStore IsNot Nothing, _processDataStore.GetLowBand(2), Nothing)
 				If Not lowBand2.HasValue AndAlso sp2.HasValue Then
 					lowBand2 = sp2.Value + _setupInfo.BandLow2
@@ -634,7 +634,7 @@ Public Class DataCollector
 	''' </summary>
 	Private Sub CollectProfileData(data As Dictionary(Of String, String))
 		Try
-			If CBool(_dataLogSettings.ActiveProfileCkBx) Then
+			If _dataLogSettings.ActiveProfileCkBx Then
 				Dim profileName As String = ""
 				' With no profile selected, the entry is an empty string.
 				If _controlMain.ProfileCmBx.SelectedItem IsNot Nothing Then
@@ -643,7 +643,7 @@ Public Class DataCollector
 				data(GetDisplayName("Active Profile")) = profileName
 			End If
 
-			If CBool(_dataLogSettings.ProfileStatusCkBx) Then
+			If _dataLogSettings.ProfileStatusCkBx Then
 				data(GetDisplayName("Profile Status")) = GetLabelValue(_controlMain.ProfileStatusValue1)
 			End If
 
@@ -679,7 +679,7 @@ Public Class DataCollector
 			End If
 			data(GetDisplayName("Current Step Type")) = currentStepType
 
-			If CBool(_dataLogSettings.UserNameCkBx) Then
+			If _dataLogSettings.UserNameCkBx Then
 				' A missing user name is logged as an empty string.
 				data(GetDisplayName("User Name")) = If(MainStartup.UserName, "")
 			End If
@@ -693,7 +693,7 @@ Public Class DataCollector
 	''' </summary>
 	Private Sub CollectLimitData(data As Dictionary(Of String, String))
 		Try
-			If CBool(_dataLogSettings.LimitPVCkBx1) OrElse IsChartEnabled(_setupInfo.PenCkBx18) Then
+			If _dataLogSettings.LimitPVCkBx1 OrElse IsChartEnabled(_setupInfo.PenCkBx18) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "Limit 1")
 				Else
@@ -703,7 +703,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If CBool(_dataLogSettings.LimitPVCkBx2) OrElse IsChartEnabled(_setupInfo.PenCkBx19) Then
+			If _dataLogSettings.LimitPVCkBx2 OrElse IsChartEnabled(_setupInfo.PenCkBx19) Then
 				If _processDataStore IsNot Nothing Then
 					TryAddFromStore(data, "Limit 2")
 				Else
@@ -762,30 +762,30 @@ Public Class DataCollector
 		Dim fromDb As Boolean = False
 		If _dataLogSettings IsNot Nothing Then
 			Select Case key
-				Case 11 : fromDb = CBool(_dataLogSettings.AInCkBx11)
-				Case 12 : fromDb = CBool(_dataLogSettings.AInCkBx12)
-				Case 13 : fromDb = CBool(_dataLogSettings.AInCkBx13)
-				Case 14 : fromDb = CBool(_dataLogSettings.AInCkBx14)
-				Case 21 : fromDb = CBool(_dataLogSettings.AInCkBx21)
-				Case 22 : fromDb = CBool(_dataLogSettings.AInCkBx22)
-				Case 23 : fromDb = CBool(_dataLogSettings.AInCkBx23)
-				Case 24 : fromDb = CBool(_dataLogSettings.AInCkBx24)
-				Case 31 : fromDb = CBool(_dataLogSettings.AInCkBx31)
-				Case 32 : fromDb = CBool(_dataLogSettings.AInCkBx32)
-				Case 33 : fromDb = CBool(_dataLogSettings.AInCkBx33)
-				Case 34 : fromDb = CBool(_dataLogSettings.AInCkBx34)
-				Case 41 : fromDb = CBool(_dataLogSettings.AInCkBx41)
-				Case 42 : fromDb = CBool(_dataLogSettings.AInCkBx42)
-				Case 43 : fromDb = CBool(_dataLogSettings.AInCkBx43)
-				Case 44 : fromDb = CBool(_dataLogSettings.AInCkBx44)
-				Case 51 : fromDb = CBool(_dataLogSettings.AInCkBx51)
-				Case 52 : fromDb = CBool(_dataLogSettings.AInCkBx52)
-				Case 53 : fromDb = CBool(_dataLogSettings.AInCkBx53)
-				Case 54 : fromDb = CBool(_dataLogSettings.AInCkBx54)
-				Case 61 : fromDb = CBool(_dataLogSettings.AInCkBx61)
-				Case 62 : fromDb = CBool(_dataLogSettings.AInCkBx62)
-				Case 63 : fromDb = CBool(_dataLogSettings.AInCkBx63)
-				Case 64 : fromDb = CBool(_dataLogSettings.AInCkBx64)
+				Case 11 : fromDb = _dataLogSettings.AInCkBx11
+				Case 12 : fromDb = _dataLogSettings.AInCkBx12
+				Case 13 : fromDb = _dataLogSettings.AInCkBx13
+				Case 14 : fromDb = _dataLogSettings.AInCkBx14
+				Case 21 : fromDb = _dataLogSettings.AInCkBx21
+				Case 22 : fromDb = _dataLogSettings.AInCkBx22
+				Case 23 : fromDb = _dataLogSettings.AInCkBx23
+				Case 24 : fromDb = _dataLogSettings.AInCkBx24
+				Case 31 : fromDb = _dataLogSettings.AInCkBx31
+				Case 32 : fromDb = _dataLogSettings.AInCkBx32
+				Case 33 : fromDb = _dataLogSettings.AInCkBx33
+				Case 34 : fromDb = _dataLogSettings.AInCkBx34
+				Case 41 : fromDb = _dataLogSettings.AInCkBx41
+				Case 42 : fromDb = _dataLogSettings.AInCkBx42
+				Case 43 : fromDb = _dataLogSettings.AInCkBx43
+				Case 44 : fromDb = _dataLogSettings.AInCkBx44
+				Case 51 : fromDb = _dataLogSettings.AInCkBx51
+				Case 52 : fromDb = _dataLogSettings.AInCkBx52
+				Case 53 : fromDb = _dataLogSettings.AInCkBx53
+				Case 54 : fromDb = _dataLogSettings.AInCkBx54
+				Case 61 : fromDb = _dataLogSettings.AInCkBx61
+				Case 62 : fromDb = _dataLogSettings.AInCkBx62
+				Case 63 : fromDb = _dataLogSettings.AInCkBx63
+				Case 64 : fromDb = _dataLogSettings.AInCkBx64
 			End Select
 		End If
 
@@ -828,7 +828,7 @@ Public Class DataCollector
 	''' </summary>
 	Private Sub CollectEventOutputData(data As Dictionary(Of String, String))
 		Try
-			If _setupInfo.OutButton1 = "Used" AndAlso CBool(_dataLogSettings.EventOutCkBx1) Then
+			If _setupInfo.OutButton1 = "Used" AndAlso _dataLogSettings.EventOutCkBx1 Then
 				If _processDataStore IsNot Nothing Then
 					TryAddEventOutputFromStore(data, "Event Output 1")
 				Else
@@ -838,7 +838,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If _setupInfo.OutButton2 = "Used" AndAlso CBool(_dataLogSettings.EventOutCkBx2) Then
+			If _setupInfo.OutButton2 = "Used" AndAlso _dataLogSettings.EventOutCkBx2 Then
 				If _processDataStore IsNot Nothing Then
 					TryAddEventOutputFromStore(data, "Event Output 2")
 				Else
@@ -846,7 +846,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If _setupInfo.OutButton3 = "Used" AndAlso CBool(_dataLogSettings.EventOutCkBx3) Then
+			If _setupInfo.OutButton3 = "Used" AndAlso _dataLogSettings.EventOutCkBx3 Then
 				If _processDataStore IsNot Nothing Then
 					TryAddEventOutputFromStore(data, "Event Output 3")
 				Else
@@ -854,7 +854,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If _setupInfo.OutButton4 = "Used" AndAlso CBool(_dataLogSettings.EventOutCkBx4) Then
+			If _setupInfo.OutButton4 = "Used" AndAlso _dataLogSettings.EventOutCkBx4 Then
 				If _processDataStore IsNot Nothing Then
 					TryAddEventOutputFromStore(data, "Event Output 4")
 				Else
@@ -862,7 +862,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If _setupInfo.OutButton5 = "Used" AndAlso CBool(_dataLogSettings.EventOutCkBx5) Then
+			If _setupInfo.OutButton5 = "Used" AndAlso _dataLogSettings.EventOutCkBx5 Then
 				If _processDataStore IsNot Nothing Then
 					TryAddEventOutputFromStore(data, "Event Output 5")
 				Else
@@ -870,7 +870,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If _setupInfo.OutButton6 = "Used" AndAlso CBool(_dataLogSettings.EventOutCkBx6) Then
+			If _setupInfo.OutButton6 = "Used" AndAlso _dataLogSettings.EventOutCkBx6 Then
 				If _processDataStore IsNot Nothing Then
 					TryAddEventOutputFromStore(data, "Event Output 6")
 				Else
@@ -878,7 +878,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If _setupInfo.OutButton7 = "Used" AndAlso CBool(_dataLogSettings.EventOutCkBx7) Then
+			If _setupInfo.OutButton7 = "Used" AndAlso _dataLogSettings.EventOutCkBx7 Then
 				If _processDataStore IsNot Nothing Then
 					TryAddEventOutputFromStore(data, "Event Output 7")
 				Else
@@ -886,7 +886,7 @@ Public Class DataCollector
 				End If
 			End If
 
-			If _setupInfo.OutButton8 = "Used" AndAlso CBool(_dataLogSettings.EventOutCkBx8) Then
+			If _setupInfo.OutButton8 = "Used" AndAlso _dataLogSettings.EventOutCkBx8 Then
 				If _processDataStore IsNot Nothing Then
 					TryAddEventOutputFromStore(data, "Event Output 8")
 				Else
@@ -928,22 +928,22 @@ Public Class DataCollector
 	Private Sub CollectVariableData(data As Dictionary(Of String, String))
 		Try
 			If _processDataStore IsNot Nothing Then
-				If CBool(_dataLogSettings.VarCkBx1) OrElse IsChartEnabled(_setupInfo.VarCkBx1) Then TryAddFromStore(data, "Variable 1")
-				If CBool(_dataLogSettings.VarCkBx2) OrElse IsChartEnabled(_setupInfo.VarCkBx2) Then TryAddFromStore(data, "Variable 2")
-				If CBool(_dataLogSettings.VarCkBx3) OrElse IsChartEnabled(_setupInfo.VarCkBx3) Then TryAddFromStore(data, "Variable 3")
-				If CBool(_dataLogSettings.VarCkBx4) OrElse IsChartEnabled(_setupInfo.VarCkBx4) Then TryAddFromStore(data, "Variable 4")
-				If CBool(_dataLogSettings.VarCkBx5) OrElse IsChartEnabled(_setupInfo.VarCkBx5) Then TryAddFromStore(data, "Variable 5")
-				If CBool(_dataLogSettings.VarCkBx6) OrElse IsChartEnabled(_setupInfo.VarCkBx6) Then TryAddFromStore(data, "Variable 6")
-				If CBool(_dataLogSettings.VarCkBx7) OrElse IsChartEnabled(_setupInfo.VarCkBx7) Then TryAddFromStore(data, "Variable 7")
-				If CBool(_dataLogSettings.VarCkBx8) OrElse IsChartEnabled(_setupInfo.VarCkBx8) Then TryAddFromStore(data, "Variable 8")
-				If CBool(_dataLogSettings.VarCkBx9) OrElse IsChartEnabled(_setupInfo.VarCkBx9) Then TryAddFromStore(data, "Variable 9")
-				If CBool(_dataLogSettings.VarCkBx10) OrElse IsChartEnabled(_setupInfo.VarCkBx10) Then TryAddFromStore(data, "Variable 10")
-				If CBool(_dataLogSettings.VarCkBx11) OrElse IsChartEnabled(_setupInfo.VarCkBx11) Then TryAddFromStore(data, "Variable 11")
-				If CBool(_dataLogSettings.VarCkBx12) OrElse IsChartEnabled(_setupInfo.VarCkBx12) Then TryAddFromStore(data, "Variable 12")
-				If CBool(_dataLogSettings.VarCkBx13) OrElse IsChartEnabled(_setupInfo.VarCkBx13) Then TryAddFromStore(data, "Variable 13")
-				If CBool(_dataLogSettings.VarCkBx14) OrElse IsChartEnabled(_setupInfo.VarCkBx14) Then TryAddFromStore(data, "Variable 14")
-				If CBool(_dataLogSettings.VarCkBx15) OrElse IsChartEnabled(_setupInfo.VarCkBx15) Then TryAddFromStore(data, "Variable 15")
-				If CBool(_dataLogSettings.VarCkBx16) OrElse IsChartEnabled(_setupInfo.VarCkBx16) Then TryAddFromStore(data, "Variable 16")
+				If _dataLogSettings.VarCkBx1 OrElse IsChartEnabled(_setupInfo.VarCkBx1) Then TryAddFromStore(data, "Variable 1")
+				If _dataLogSettings.VarCkBx2 OrElse IsChartEnabled(_setupInfo.VarCkBx2) Then TryAddFromStore(data, "Variable 2")
+				If _dataLogSettings.VarCkBx3 OrElse IsChartEnabled(_setupInfo.VarCkBx3) Then TryAddFromStore(data, "Variable 3")
+				If _dataLogSettings.VarCkBx4 OrElse IsChartEnabled(_setupInfo.VarCkBx4) Then TryAddFromStore(data, "Variable 4")
+				If _dataLogSettings.VarCkBx5 OrElse IsChartEnabled(_setupInfo.VarCkBx5) Then TryAddFromStore(data, "Variable 5")
+				If _dataLogSettings.VarCkBx6 OrElse IsChartEnabled(_setupInfo.VarCkBx6) Then TryAddFromStore(data, "Variable 6")
+				If _dataLogSettings.VarCkBx7 OrElse IsChartEnabled(_setupInfo.VarCkBx7) Then TryAddFromStore(data, "Variable 7")
+				If _dataLogSettings.VarCkBx8 OrElse IsChartEnabled(_setupInfo.VarCkBx8) Then TryAddFromStore(data, "Variable 8")
+				If _dataLogSettings.VarCkBx9 OrElse IsChartEnabled(_setupInfo.VarCkBx9) Then TryAddFromStore(data, "Variable 9")
+				If _dataLogSettings.VarCkBx10 OrElse IsChartEnabled(_setupInfo.VarCkBx10) Then TryAddFromStore(data, "Variable 10")
+				If _dataLogSettings.VarCkBx11 OrElse IsChartEnabled(_setupInfo.VarCkBx11) Then TryAddFromStore(data, "Variable 11")
+				If _dataLogSettings.VarCkBx12 OrElse IsChartEnabled(_setupInfo.VarCkBx12) Then TryAddFromStore(data, "Variable 12")
+				If _dataLogSettings.VarCkBx13 OrElse IsChartEnabled(_setupInfo.VarCkBx13) Then TryAddFromStore(data, "Variable 13")
+				If _dataLogSettings.VarCkBx14 OrElse IsChartEnabled(_setupInfo.VarCkBx14) Then TryAddFromStore(data, "Variable 14")
+				If _dataLogSettings.VarCkBx15 OrElse IsChartEnabled(_setupInfo.VarCkBx15) Then TryAddFromStore(data, "Variable 15")
+				If _dataLogSettings.VarCkBx16 OrElse IsChartEnabled(_setupInfo.VarCkBx16) Then TryAddFromStore(data, "Variable 16")
 				Return
 			End If
 			Dim varForm As Variables = GetVariablesForm()
@@ -951,67 +951,67 @@ Public Class DataCollector
 				Return
 			End If
 			' Each variable is enabled by its log setting or by the setup flag of the same number.
-			If CBool(_dataLogSettings.VarCkBx1) OrElse IsChartEnabled(_setupInfo.VarCkBx1) Then
+			If _dataLogSettings.VarCkBx1 OrElse IsChartEnabled(_setupInfo.VarCkBx1) Then
 				data(GetDisplayName("Variable 1")) = GetControlValue(varForm, "AnalogLbl1")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx2) OrElse IsChartEnabled(_setupInfo.VarCkBx2) Then
+			If _dataLogSettings.VarCkBx2 OrElse IsChartEnabled(_setupInfo.VarCkBx2) Then
 				data(GetDisplayName("Variable 2")) = GetControlValue(varForm, "AnalogLbl2")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx3) OrElse IsChartEnabled(_setupInfo.VarCkBx3) Then
+			If _dataLogSettings.VarCkBx3 OrElse IsChartEnabled(_setupInfo.VarCkBx3) Then
 				data(GetDisplayName("Variable 3")) = GetControlValue(varForm, "AnalogLbl3")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx4) OrElse IsChartEnabled(_setupInfo.VarCkBx4) Then
+			If _dataLogSettings.VarCkBx4 OrElse IsChartEnabled(_setupInfo.VarCkBx4) Then
 				data(GetDisplayName("Variable 4")) = GetControlValue(varForm, "AnalogLbl4")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx5) OrElse IsChartEnabled(_setupInfo.VarCkBx5) Then
+			If _dataLogSettings.VarCkBx5 OrElse IsChartEnabled(_setupInfo.VarCkBx5) Then
 				data(GetDisplayName("Variable 5")) = GetControlValue(varForm, "AnalogLbl5")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx6) OrElse IsChartEnabled(_setupInfo.VarCkBx6) Then
+			If _dataLogSettings.VarCkBx6 OrElse IsChartEnabled(_setupInfo.VarCkBx6) Then
 				data(GetDisplayName("Variable 6")) = GetControlValue(varForm, "AnalogLbl6")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx7) OrElse IsChartEnabled(_setupInfo.VarCkBx7) Then
+			If _dataLogSettings.VarCkBx7 OrElse IsChartEnabled(_setupInfo.VarCkBx7) Then
 				data(GetDisplayName("Variable 7")) = GetControlValue(varForm, "AnalogLbl7")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx8) OrElse IsChartEnabled(_setupInfo.VarCkBx8) Then
+			If _dataLogSettings.VarCkBx8 OrElse IsChartEnabled(_setupInfo.VarCkBx8) Then
 				data(GetDisplayName("Variable 8")) = GetControlValue(varForm, "AnalogLbl8")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx9) OrElse IsChartEnabled(_setupInfo.VarCkBx9) Then
+			If _dataLogSettings.VarCkBx9 OrElse IsChartEnabled(_setupInfo.VarCkBx9) Then
 				data(GetDisplayName("Variable 9")) = GetControlValue(varForm, "AnalogLbl9")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx10) OrElse IsChartEnabled(_setupInfo.VarCkBx10) Then
+			If _dataLogSettings.VarCkBx10 OrElse IsChartEnabled(_setupInfo.VarCkBx10) Then
 				data(GetDisplayName("Variable 10")) = GetControlValue(varForm, "AnalogLbl10")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx11) OrElse IsChartEnabled(_setupInfo.VarCkBx11) Then
+			If _dataLogSettings.VarCkBx11 OrElse IsChartEnabled(_setupInfo.VarCkBx11) Then
 				data(GetDisplayName("Variable 11")) = GetControlValue(varForm, "AnalogLbl11")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx12) OrElse IsChartEnabled(_setupInfo.VarCkBx12) Then
+			If _dataLogSettings.VarCkBx12 OrElse IsChartEnabled(_setupInfo.VarCkBx12) Then
 				data(GetDisplayName("Variable 12")) = GetControlValue(varForm, "AnalogLbl12")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx13) OrElse IsChartEnabled(_setupInfo.VarCkBx13) Then
+			If _dataLogSettings.VarCkBx13 OrElse IsChartEnabled(_setupInfo.VarCkBx13) Then
 				data(GetDisplayName("Variable 13")) = GetControlValue(varForm, "AnalogLbl13")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx14) OrElse IsChartEnabled(_setupInfo.VarCkBx14) Then
+			If _dataLogSettings.VarCkBx14 OrElse IsChartEnabled(_setupInfo.VarCkBx14) Then
 				data(GetDisplayName("Variable 14")) = GetControlValue(varForm, "AnalogLbl14")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx15) OrElse IsChartEnabled(_setupInfo.VarCkBx15) Then
+			If _dataLogSettings.VarCkBx15 OrElse IsChartEnabled(_setupInfo.VarCkBx15) Then
 				data(GetDisplayName("Variable 15")) = GetControlValue(varForm, "AnalogLbl15")
 			End If
 
-			If CBool(_dataLogSettings.VarCkBx16) OrElse IsChartEnabled(_setupInfo.VarCkBx16) Then
+			If _dataLogSettings.VarCkBx16 OrElse IsChartEnabled(_setupInfo.VarCkBx16) Then
 				data(GetDisplayName("Variable 16")) = GetControlValue(varForm, "AnalogLbl16")
 			End If
 
@@ -1158,22 +1158,22 @@ Public Class DataCollector
 	''' </summary>
 	Private Function GetVariableCheckbox(index As Integer) As Boolean
 		Select Case index
-			Case 1 : Return CBool(_dataLogSettings.VarCkBx1)
-			Case 2 : Return CBool(_dataLogSettings.VarCkBx2)
-			Case 3 : Return CBool(_dataLogSettings.VarCkBx3)
-			Case 4 : Return CBool(_dataLogSettings.VarCkBx4)
-			Case 5 : Return CBool(_dataLogSettings.VarCkBx5)
-			Case 6 : Return CBool(_dataLogSettings.VarCkBx6)
-			Case 7 : Return CBool(_dataLogSettings.VarCkBx7)
-			Case 8 : Return CBool(_dataLogSettings.VarCkBx8)
-			Case 9 : Return CBool(_dataLogSettings.VarCkBx9)
-			Case 10 : Return CBool(_dataLogSettings.VarCkBx10)
-			Case 11 : Return CBool(_dataLogSettings.VarCkBx11)
-			Case 12 : Return CBool(_dataLogSettings.VarCkBx12)
-			Case 13 : Return CBool(_dataLogSettings.VarCkBx13)
-			Case 14 : Return CBool(_dataLogSettings.VarCkBx14)
-			Case 15 : Return CBool(_dataLogSettings.VarCkBx15)
-			Case 16 : Return CBool(_dataLogSettings.VarCkBx16)
+			Case 1 : Return _dataLogSettings.VarCkBx1
+			Case 2 : Return _dataLogSettings.VarCkBx2
+			Case 3 : Return _dataLogSettings.VarCkBx3
+			Case 4 : Return _dataLogSettings.VarCkBx4
+			Case 5 : Return _dataLogSettings.VarCkBx5
+			Case 6 : Return _dataLogSettings.VarCkBx6
+			Case 7 : Return _dataLogSettings.VarCkBx7
+			Case 8 : Return _dataLogSettings.VarCkBx8
+			Case 9 : Return _dataLogSettings.VarCkBx9
+			Case 10 : Return _dataLogSettings.VarCkBx10
+			Case 11 : Return _dataLogSettings.VarCkBx11
+			Case 12 : Return _dataLogSettings.VarCkBx12
+			Case 13 : Return _dataLogSettings.VarCkBx13
+			Case 14 : Return _dataLogSettings.VarCkBx14
+			Case 15 : Return _dataLogSettings.VarCkBx15
+			Case 16 : Return _dataLogSettings.VarCkBx16
 			Case Else : Return False
 		End Select
 	End Function
@@ -1200,11 +1200,11 @@ Public Class DataCollector
 	''' </summary>
 	Private Sub CollectCurrentSetpointData(data As Dictionary(Of String, String))
 		Try
-			If (CBool(_dataLogSettings.CurrentSPCkBx) OrElse IsChartEnabled(_setupInfo.PenCkBx17)) AndAlso _processDataStore IsNot Nothing Then
+			If (_dataLogSettings.CurrentSPCkBx OrElse IsChartEnabled(_setupInfo.PenCkBx17)) AndAlso _processDataStore IsNot Nothing Then
 				Dim sp1 As Double? = _processDataStore.GetCurrentSetpoint(1)
 				If sp1.HasValue Then data(GetDisplayName("Current Setpoint")) = sp1.Value.ToString("F1")
 			End If
-			If (CBool(_dataLogSettings.CurrentSPCkBx2) OrElse IsChartEnabled(_setupInfo.PenCkBx24)) AndAlso _processDataStore IsNot Nothing Then
+			If (_dataLogSettings.CurrentSPCkBx2 OrElse IsChartEnabled(_setupInfo.PenCkBx24)) AndAlso _processDataStore IsNot Nothing Then
 				Dim sp2 As Double? = _processDataStore.GetCurrentSetpoint(2)
 				If sp2.HasValue Then data(GetDisplayName("Current Setpoint 2")) = sp2.Value.ToString("F1")
 			End If

@@ -164,7 +164,7 @@ Partial Public Class DataLoggingConfigurationDialog
             ' The internal name is also the series lookup key. The settings name "ZoneInnerCkBx1"
             ' is what SaveParameterSelections later writes back by reflection.
             _parameterList.Add(New ParameterItem($"Zone {loopCount}", GetSeriesName($"Zone {loopCount}"),
-                "Control Loop 1", "ZoneInnerCkBx1", CBool(_settings.ZoneInnerCkBx1)))
+                "Control Loop 1", "ZoneInnerCkBx1", _settings.ZoneInnerCkBx1))
             loopCount += 1
 
             ' Cascade comes from the loop configuration when present, otherwise from CascadeUsed1;
@@ -174,20 +174,20 @@ Partial Public Class DataLoggingConfigurationDialog
                 ' The outer cascade zone takes the next zone number, shifting every later zone up
                 ' by one.
                 _parameterList.Add(New ParameterItem($"Zone {loopCount}", GetSeriesName($"Zone {loopCount}"),
-                    "Control Loop 1", "ZoneOuterCkBx1", CBool(_settings.ZoneOuterCkBx1)))
+                    "Control Loop 1", "ZoneOuterCkBx1", _settings.ZoneOuterCkBx1))
                 loopCount += 1
             End If
 
             ' Setpoint, current setpoint, heat power and cool power are listed for every active
             ' loop, whatever the cascade setting.
             _parameterList.Add(New ParameterItem("PID 1 Setpoint", GetSeriesName("PID 1 Setpoint"),
-                "Control Loop 1", "ZoneSPCkBx1", CBool(_settings.ZoneSPCkBx1)))
+                "Control Loop 1", "ZoneSPCkBx1", _settings.ZoneSPCkBx1))
             _parameterList.Add(New ParameterItem("PID 1 Current SP", GetSeriesName("PID 1 Current SP"),
-                "Control Loop 1", "CurSPCkBx1", CBool(_settings.CurSPCkBx1)))
+                "Control Loop 1", "CurSPCkBx1", _settings.CurSPCkBx1))
             _parameterList.Add(New ParameterItem("PID 1 Heat PWR", GetSeriesName("PID 1 Heat PWR"),
-                "Control Loop 1", "ZoneHeatCkBx1", CBool(_settings.ZoneHeatCkBx1)))
+                "Control Loop 1", "ZoneHeatCkBx1", _settings.ZoneHeatCkBx1))
             _parameterList.Add(New ParameterItem("PID 1 Cool PWR", GetSeriesName("PID 1 Cool PWR"),
-                "Control Loop 1", "ZoneCoolCkBx1", CBool(_settings.ZoneCoolCkBx1)))
+                "Control Loop 1", "ZoneCoolCkBx1", _settings.ZoneCoolCkBx1))
 
             ' The category is added only after a loop contributes rows, so an inactive loop leaves
             ' no empty filter entry.
@@ -211,25 +211,25 @@ Partial Public Class DataLoggingConfigurationDialog
 
         If loop2Active Then
             _parameterList.Add(New ParameterItem($"Zone {loopCount}", GetSeriesName($"Zone {loopCount}"),
-                "Control Loop 2", "ZoneInnerCkBx2", CBool(_settings.ZoneInnerCkBx2)))
+                "Control Loop 2", "ZoneInnerCkBx2", _settings.ZoneInnerCkBx2))
             loopCount += 1
 
             ' Same fallback order as loop 1, reading Loop2IsCascade or CascadeUsed2.
             Dim loop2IsCascade As Boolean = If(loopConfig IsNot Nothing, loopConfig.Loop2IsCascade, If(_setupInfo?.CascadeUsed2, False))
             If loop2IsCascade Then
                 _parameterList.Add(New ParameterItem($"Zone {loopCount}", GetSeriesName($"Zone {loopCount}"),
-                    "Control Loop 2", "ZoneOuterCkBx2", CBool(_settings.ZoneOuterCkBx2)))
+                    "Control Loop 2", "ZoneOuterCkBx2", _settings.ZoneOuterCkBx2))
                 loopCount += 1
             End If
 
             _parameterList.Add(New ParameterItem("PID 2 Setpoint", GetSeriesName("PID 2 Setpoint"),
-                "Control Loop 2", "ZoneSPCkBx2", CBool(_settings.ZoneSPCkBx2)))
+                "Control Loop 2", "ZoneSPCkBx2", _settings.ZoneSPCkBx2))
             _parameterList.Add(New ParameterItem("PID 2 Current SP", GetSeriesName("PID 2 Current SP"),
-                "Control Loop 2", "CurSPCkBx2", CBool(_settings.CurSPCkBx2)))
+                "Control Loop 2", "CurSPCkBx2", _settings.CurSPCkBx2))
             _parameterList.Add(New ParameterItem("PID 2 Heat PWR", GetSeriesName("PID 2 Heat PWR"),
-                "Control Loop 2", "ZoneHeatCkBx2", CBool(_settings.ZoneHeatCkBx2)))
+                "Control Loop 2", "ZoneHeatCkBx2", _settings.ZoneHeatCkBx2))
             _parameterList.Add(New ParameterItem("PID 2 Cool PWR", GetSeriesName("PID 2 Cool PWR"),
-                "Control Loop 2", "ZoneCoolCkBx2", CBool(_settings.ZoneCoolCkBx2)))
+                "Control Loop 2", "ZoneCoolCkBx2", _settings.ZoneCoolCkBx2))
 
             If Not _categories.Contains("Control Loop 2") Then _categories.Add("Control Loop 2")
         End If
@@ -246,17 +246,17 @@ Partial Public Class DataLoggingConfigurationDialog
             ' The zone number continues from loopCount; with loops 1 and 2 active and no cascade,
             ' this is Zone 3.
             _parameterList.Add(New ParameterItem($"Zone {loopCount}", GetSeriesName($"Zone {loopCount}"),
-                "Control Loop 3", "ZoneInnerCkBx3", CBool(_settings.ZoneInnerCkBx3)))
+                "Control Loop 3", "ZoneInnerCkBx3", _settings.ZoneInnerCkBx3))
             loopCount += 1
 
             _parameterList.Add(New ParameterItem("PID 3 Setpoint", GetSeriesName("PID 3 Setpoint"),
-                "Control Loop 3", "ZoneSPCkBx3", CBool(_settings.ZoneSPCkBx3)))
+                "Control Loop 3", "ZoneSPCkBx3", _settings.ZoneSPCkBx3))
             _parameterList.Add(New ParameterItem("PID 3 Current SP", GetSeriesName("PID 3 Current SP"),
-                "Control Loop 3", "CurSPCkBx3", CBool(_settings.CurSPCkBx3)))
+                "Control Loop 3", "CurSPCkBx3", _settings.CurSPCkBx3))
             _parameterList.Add(New ParameterItem("PID 3 Heat PWR", GetSeriesName("PID 3 Heat PWR"),
-                "Control Loop 3", "ZoneHeatCkBx3", CBool(_settings.ZoneHeatCkBx3)))
+                "Control Loop 3", "ZoneHeatCkBx3", _settings.ZoneHeatCkBx3))
             _parameterList.Add(New ParameterItem("PID 3 Cool PWR", GetSeriesName("PID 3 Cool PWR"),
-                "Control Loop 3", "ZoneCoolCkBx3", CBool(_settings.ZoneCoolCkBx3)))
+                "Control Loop 3", "ZoneCoolCkBx3", _settings.ZoneCoolCkBx3))
 
             If Not _categories.Contains("Control Loop 3") Then _categories.Add("Control Loop 3")
         End If
@@ -271,24 +271,24 @@ Partial Public Class DataLoggingConfigurationDialog
             ' With every earlier loop active and no cascade this is Zone 4; each cascade before it
             ' pushes the number up by one.
             _parameterList.Add(New ParameterItem($"Zone {loopCount}", GetSeriesName($"Zone {loopCount}"),
-                "Control Loop 4", "ZoneInnerCkBx4", CBool(_settings.ZoneInnerCkBx4)))
+                "Control Loop 4", "ZoneInnerCkBx4", _settings.ZoneInnerCkBx4))
             loopCount += 1
 
             _parameterList.Add(New ParameterItem("PID 4 Setpoint", GetSeriesName("PID 4 Setpoint"),
-                "Control Loop 4", "ZoneSPCkBx4", CBool(_settings.ZoneSPCkBx4)))
+                "Control Loop 4", "ZoneSPCkBx4", _settings.ZoneSPCkBx4))
             _parameterList.Add(New ParameterItem("PID 4 Current SP", GetSeriesName("PID 4 Current SP"),
-                "Control Loop 4", "CurSPCkBx4", CBool(_settings.CurSPCkBx4)))
+                "Control Loop 4", "CurSPCkBx4", _settings.CurSPCkBx4))
             _parameterList.Add(New ParameterItem("PID 4 Heat PWR", GetSeriesName("PID 4 Heat PWR"),
-                "Control Loop 4", "ZoneHeatCkBx4", CBool(_settings.ZoneHeatCkBx4)))
+                "Control Loop 4", "ZoneHeatCkBx4", _settings.ZoneHeatCkBx4))
             _parameterList.Add(New ParameterItem("PID 4 Cool PWR", GetSeriesName("PID 4 Cool PWR"),
-                "Control Loop 4", "ZoneCoolCkBx4", CBool(_settings.ZoneCoolCkBx4)))
+                "Control Loop 4", "ZoneCoolCkBx4", _settings.ZoneCoolCkBx4))
 
             If Not _categories.Contains("Control Loop 4") Then _categories.Add("Control Loop 4")
         End If
 
         ' Tolerance Bands
         If loop1Active Then
-            ' Unlike the CBool reads elsewhere, these settings are compared with the exact text
+            ' Unlike the reads elsewhere, these settings are compared with the exact text
             ' "True", so any other text, including Nothing, loads as unchecked.
             ' SaveParameterSelections writes "True" or "False" back when the property is a String.
             _parameterList.Add(New ParameterItem("High Band", GetSeriesName("High Band"),
@@ -315,26 +315,26 @@ Partial Public Class DataLoggingConfigurationDialog
             ' Only the limit process value goes through the series mapper; status and the two
             ' setpoints use fixed display names.
             _parameterList.Add(New ParameterItem("Limit 1", GetSeriesName("Limit 1"),
-                "Limits", "LimitPVCkBx1", CBool(_settings.LimitPVCkBx1)))
+                "Limits", "LimitPVCkBx1", _settings.LimitPVCkBx1))
             _parameterList.Add(New ParameterItem("Limit 1 Status", "Limit 1 Status",
-                "Limits", "LimitStatusCkBx1", CBool(_settings.LimitStatusCkBx1)))
+                "Limits", "LimitStatusCkBx1", _settings.LimitStatusCkBx1))
             _parameterList.Add(New ParameterItem("Limit 1 High SP", "Limit 1 High SP",
-                "Limits", "LimitHighCkBx1", CBool(_settings.LimitHighCkBx1)))
+                "Limits", "LimitHighCkBx1", _settings.LimitHighCkBx1))
             _parameterList.Add(New ParameterItem("Limit 1 Low SP", "Limit 1 Low SP",
-                "Limits", "LimitLowCkBx1", CBool(_settings.LimitLowCkBx1)))
+                "Limits", "LimitLowCkBx1", _settings.LimitLowCkBx1))
             If Not _categories.Contains("Limits") Then _categories.Add("Limits")
         End If
 
         ' Both limits share the "Limits" category, which the Contains check adds only once.
         If _setupInfo IsNot Nothing AndAlso _setupInfo.LimitButton2 = "YES" Then
             _parameterList.Add(New ParameterItem("Limit 2", GetSeriesName("Limit 2"),
-                "Limits", "LimitPVCkBx2", CBool(_settings.LimitPVCkBx2)))
+                "Limits", "LimitPVCkBx2", _settings.LimitPVCkBx2))
             _parameterList.Add(New ParameterItem("Limit 2 Status", "Limit 2 Status",
-                "Limits", "LimitStatusCkBx2", CBool(_settings.LimitStatusCkBx2)))
+                "Limits", "LimitStatusCkBx2", _settings.LimitStatusCkBx2))
             _parameterList.Add(New ParameterItem("Limit 2 High SP", "Limit 2 High SP",
-                "Limits", "LimitHighCkBx2", CBool(_settings.LimitHighCkBx2)))
+                "Limits", "LimitHighCkBx2", _settings.LimitHighCkBx2))
             _parameterList.Add(New ParameterItem("Limit 2 Low SP", "Limit 2 Low SP",
-                "Limits", "LimitLowCkBx2", CBool(_settings.LimitLowCkBx2)))
+                "Limits", "LimitLowCkBx2", _settings.LimitLowCkBx2))
             If Not _categories.Contains("Limits") Then _categories.Add("Limits")
         End If
 
@@ -363,17 +363,17 @@ Partial Public Class DataLoggingConfigurationDialog
             ' Profile rows appear only when setupInfo exists and reports ProfileUsed; of these,
             ' only Current Setpoint goes through the series mapper.
             _parameterList.Add(New ParameterItem("Active Profile", "Active Profile",
-                "Profile", "ActiveProfileCkBx", CBool(_settings.ActiveProfileCkBx)))
+                "Profile", "ActiveProfileCkBx", _settings.ActiveProfileCkBx))
             _parameterList.Add(New ParameterItem("Profile Status", "Profile Status",
-                "Profile", "ProfileStatusCkBx", CBool(_settings.ProfileStatusCkBx)))
+                "Profile", "ProfileStatusCkBx", _settings.ProfileStatusCkBx))
             _parameterList.Add(New ParameterItem("Current Step", "Current Step",
-                "Profile", "StepNumCkBx", CBool(_settings.StepNumCkBx)))
+                "Profile", "StepNumCkBx", _settings.StepNumCkBx))
             _parameterList.Add(New ParameterItem("User Name", "User Name",
-                "Profile", "UserNameCkBx", CBool(_settings.UserNameCkBx)))
+                "Profile", "UserNameCkBx", _settings.UserNameCkBx))
             _parameterList.Add(New ParameterItem("Current Setpoint", GetSeriesName("Current Setpoint"),
-                "Profile", "CurrentSPCkBx", CBool(_settings.CurrentSPCkBx)))
+                "Profile", "CurrentSPCkBx", _settings.CurrentSPCkBx))
             ' The second current setpoint follows loop 2's final active state, as computed above.
-            If loop2Active Then _parameterList.Add(New ParameterItem("Current Setpoint 2", GetSeriesName("Current Setpoint 2"), "Profile", "CurrentSPCkBx2", CBool(_settings.CurrentSPCkBx2)))
+            If loop2Active Then _parameterList.Add(New ParameterItem("Current Setpoint 2", GetSeriesName("Current Setpoint 2"), "Profile", "CurrentSPCkBx2", _settings.CurrentSPCkBx2))
 
             If Not _categories.Contains("Profile") Then _categories.Add("Profile")
         End If
@@ -462,37 +462,37 @@ Partial Public Class DataLoggingConfigurationDialog
             ' Each alarm reads its own three settings; an alarmNum outside 1 to 8 leaves all three
             ' False.
             Case 1
-                stat = CBool(_settings.AlarmStatCkBx1)
-                high = CBool(_settings.AlarmHighCkBx1)
-                low = CBool(_settings.AlarmLowCkBx1)
+                stat = _settings.AlarmStatCkBx1
+                high = _settings.AlarmHighCkBx1
+                low = _settings.AlarmLowCkBx1
             Case 2
-                stat = CBool(_settings.AlarmStatCkBx2)
-                high = CBool(_settings.AlarmHighCkBx2)
-                low = CBool(_settings.AlarmLowCkBx2)
+                stat = _settings.AlarmStatCkBx2
+                high = _settings.AlarmHighCkBx2
+                low = _settings.AlarmLowCkBx2
             Case 3
-                stat = CBool(_settings.AlarmStatCkBx3)
-                high = CBool(_settings.AlarmHighCkBx3)
-                low = CBool(_settings.AlarmLowCkBx3)
+                stat = _settings.AlarmStatCkBx3
+                high = _settings.AlarmHighCkBx3
+                low = _settings.AlarmLowCkBx3
             Case 4
-                stat = CBool(_settings.AlarmStatCkBx4)
-                high = CBool(_settings.AlarmHighCkBx4)
-                low = CBool(_settings.AlarmLowCkBx4)
+                stat = _settings.AlarmStatCkBx4
+                high = _settings.AlarmHighCkBx4
+                low = _settings.AlarmLowCkBx4
             Case 5
-                stat = CBool(_settings.AlarmStatCkBx5)
-                high = CBool(_settings.AlarmHighCkBx5)
-                low = CBool(_settings.AlarmLowCkBx5)
+                stat = _settings.AlarmStatCkBx5
+                high = _settings.AlarmHighCkBx5
+                low = _settings.AlarmLowCkBx5
             Case 6
-                stat = CBool(_settings.AlarmStatCkBx6)
-                high = CBool(_settings.AlarmHighCkBx6)
-                low = CBool(_settings.AlarmLowCkBx6)
+                stat = _settings.AlarmStatCkBx6
+                high = _settings.AlarmHighCkBx6
+                low = _settings.AlarmLowCkBx6
             Case 7
-                stat = CBool(_settings.AlarmStatCkBx7)
-                high = CBool(_settings.AlarmHighCkBx7)
-                low = CBool(_settings.AlarmLowCkBx7)
+                stat = _settings.AlarmStatCkBx7
+                high = _settings.AlarmHighCkBx7
+                low = _settings.AlarmLowCkBx7
             Case 8
-                stat = CBool(_settings.AlarmStatCkBx8)
-                high = CBool(_settings.AlarmHighCkBx8)
-                low = CBool(_settings.AlarmLowCkBx8)
+                stat = _settings.AlarmStatCkBx8
+                high = _settings.AlarmHighCkBx8
+                low = _settings.AlarmLowCkBx8
         End Select
 
         ' Add status parameter
@@ -528,35 +528,35 @@ Partial Public Class DataLoggingConfigurationDialog
 
         ' Each of the 24 SlotCkBx flags controls exactly one analog input row whose settings
         ' property has the same two-digit suffix, for example SlotCkBx23 with AInCkBx23.
-        If _setupInfo.SlotCkBx11 Then AddAnalogInput("Analog 11", GetSeriesName("Analog 11"), "AInCkBx11", CBool(_settings.AInCkBx11))
-        If _setupInfo.SlotCkBx12 Then AddAnalogInput("Analog 12", GetSeriesName("Analog 12"), "AInCkBx12", CBool(_settings.AInCkBx12))
-        If _setupInfo.SlotCkBx13 Then AddAnalogInput("Analog 13", GetSeriesName("Analog 13"), "AInCkBx13", CBool(_settings.AInCkBx13))
-        If _setupInfo.SlotCkBx14 Then AddAnalogInput("Analog 14", GetSeriesName("Analog 14"), "AInCkBx14", CBool(_settings.AInCkBx14))
+        If _setupInfo.SlotCkBx11 Then AddAnalogInput("Analog 11", GetSeriesName("Analog 11"), "AInCkBx11", _settings.AInCkBx11)
+        If _setupInfo.SlotCkBx12 Then AddAnalogInput("Analog 12", GetSeriesName("Analog 12"), "AInCkBx12", _settings.AInCkBx12)
+        If _setupInfo.SlotCkBx13 Then AddAnalogInput("Analog 13", GetSeriesName("Analog 13"), "AInCkBx13", _settings.AInCkBx13)
+        If _setupInfo.SlotCkBx14 Then AddAnalogInput("Analog 14", GetSeriesName("Analog 14"), "AInCkBx14", _settings.AInCkBx14)
 
-        If _setupInfo.SlotCkBx21 Then AddAnalogInput("Analog 21", GetSeriesName("Analog 21"), "AInCkBx21", CBool(_settings.AInCkBx21))
-        If _setupInfo.SlotCkBx22 Then AddAnalogInput("Analog 22", GetSeriesName("Analog 22"), "AInCkBx22", CBool(_settings.AInCkBx22))
-        If _setupInfo.SlotCkBx23 Then AddAnalogInput("Analog 23", GetSeriesName("Analog 23"), "AInCkBx23", CBool(_settings.AInCkBx23))
-        If _setupInfo.SlotCkBx24 Then AddAnalogInput("Analog 24", GetSeriesName("Analog 24"), "AInCkBx24", CBool(_settings.AInCkBx24))
+        If _setupInfo.SlotCkBx21 Then AddAnalogInput("Analog 21", GetSeriesName("Analog 21"), "AInCkBx21", _settings.AInCkBx21)
+        If _setupInfo.SlotCkBx22 Then AddAnalogInput("Analog 22", GetSeriesName("Analog 22"), "AInCkBx22", _settings.AInCkBx22)
+        If _setupInfo.SlotCkBx23 Then AddAnalogInput("Analog 23", GetSeriesName("Analog 23"), "AInCkBx23", _settings.AInCkBx23)
+        If _setupInfo.SlotCkBx24 Then AddAnalogInput("Analog 24", GetSeriesName("Analog 24"), "AInCkBx24", _settings.AInCkBx24)
 
-        If _setupInfo.SlotCkBx31 Then AddAnalogInput("Analog 31", GetSeriesName("Analog 31"), "AInCkBx31", CBool(_settings.AInCkBx31))
-        If _setupInfo.SlotCkBx32 Then AddAnalogInput("Analog 32", GetSeriesName("Analog 32"), "AInCkBx32", CBool(_settings.AInCkBx32))
-        If _setupInfo.SlotCkBx33 Then AddAnalogInput("Analog 33", GetSeriesName("Analog 33"), "AInCkBx33", CBool(_settings.AInCkBx33))
-        If _setupInfo.SlotCkBx34 Then AddAnalogInput("Analog 34", GetSeriesName("Analog 34"), "AInCkBx34", CBool(_settings.AInCkBx34))
+        If _setupInfo.SlotCkBx31 Then AddAnalogInput("Analog 31", GetSeriesName("Analog 31"), "AInCkBx31", _settings.AInCkBx31)
+        If _setupInfo.SlotCkBx32 Then AddAnalogInput("Analog 32", GetSeriesName("Analog 32"), "AInCkBx32", _settings.AInCkBx32)
+        If _setupInfo.SlotCkBx33 Then AddAnalogInput("Analog 33", GetSeriesName("Analog 33"), "AInCkBx33", _settings.AInCkBx33)
+        If _setupInfo.SlotCkBx34 Then AddAnalogInput("Analog 34", GetSeriesName("Analog 34"), "AInCkBx34", _settings.AInCkBx34)
 
-        If _setupInfo.SlotCkBx41 Then AddAnalogInput("Analog 41", GetSeriesName("Analog 41"), "AInCkBx41", CBool(_settings.AInCkBx41))
-        If _setupInfo.SlotCkBx42 Then AddAnalogInput("Analog 42", GetSeriesName("Analog 42"), "AInCkBx42", CBool(_settings.AInCkBx42))
-        If _setupInfo.SlotCkBx43 Then AddAnalogInput("Analog 43", GetSeriesName("Analog 43"), "AInCkBx43", CBool(_settings.AInCkBx43))
-        If _setupInfo.SlotCkBx44 Then AddAnalogInput("Analog 44", GetSeriesName("Analog 44"), "AInCkBx44", CBool(_settings.AInCkBx44))
+        If _setupInfo.SlotCkBx41 Then AddAnalogInput("Analog 41", GetSeriesName("Analog 41"), "AInCkBx41", _settings.AInCkBx41)
+        If _setupInfo.SlotCkBx42 Then AddAnalogInput("Analog 42", GetSeriesName("Analog 42"), "AInCkBx42", _settings.AInCkBx42)
+        If _setupInfo.SlotCkBx43 Then AddAnalogInput("Analog 43", GetSeriesName("Analog 43"), "AInCkBx43", _settings.AInCkBx43)
+        If _setupInfo.SlotCkBx44 Then AddAnalogInput("Analog 44", GetSeriesName("Analog 44"), "AInCkBx44", _settings.AInCkBx44)
 
-        If _setupInfo.SlotCkBx51 Then AddAnalogInput("Analog 51", GetSeriesName("Analog 51"), "AInCkBx51", CBool(_settings.AInCkBx51))
-        If _setupInfo.SlotCkBx52 Then AddAnalogInput("Analog 52", GetSeriesName("Analog 52"), "AInCkBx52", CBool(_settings.AInCkBx52))
-        If _setupInfo.SlotCkBx53 Then AddAnalogInput("Analog 53", GetSeriesName("Analog 53"), "AInCkBx53", CBool(_settings.AInCkBx53))
-        If _setupInfo.SlotCkBx54 Then AddAnalogInput("Analog 54", GetSeriesName("Analog 54"), "AInCkBx54", CBool(_settings.AInCkBx54))
+        If _setupInfo.SlotCkBx51 Then AddAnalogInput("Analog 51", GetSeriesName("Analog 51"), "AInCkBx51", _settings.AInCkBx51)
+        If _setupInfo.SlotCkBx52 Then AddAnalogInput("Analog 52", GetSeriesName("Analog 52"), "AInCkBx52", _settings.AInCkBx52)
+        If _setupInfo.SlotCkBx53 Then AddAnalogInput("Analog 53", GetSeriesName("Analog 53"), "AInCkBx53", _settings.AInCkBx53)
+        If _setupInfo.SlotCkBx54 Then AddAnalogInput("Analog 54", GetSeriesName("Analog 54"), "AInCkBx54", _settings.AInCkBx54)
 
-        If _setupInfo.SlotCkBx61 Then AddAnalogInput("Analog 61", GetSeriesName("Analog 61"), "AInCkBx61", CBool(_settings.AInCkBx61))
-        If _setupInfo.SlotCkBx62 Then AddAnalogInput("Analog 62", GetSeriesName("Analog 62"), "AInCkBx62", CBool(_settings.AInCkBx62))
-        If _setupInfo.SlotCkBx63 Then AddAnalogInput("Analog 63", GetSeriesName("Analog 63"), "AInCkBx63", CBool(_settings.AInCkBx63))
-        If _setupInfo.SlotCkBx64 Then AddAnalogInput("Analog 64", GetSeriesName("Analog 64"), "AInCkBx64", CBool(_settings.AInCkBx64))
+        If _setupInfo.SlotCkBx61 Then AddAnalogInput("Analog 61", GetSeriesName("Analog 61"), "AInCkBx61", _settings.AInCkBx61)
+        If _setupInfo.SlotCkBx62 Then AddAnalogInput("Analog 62", GetSeriesName("Analog 62"), "AInCkBx62", _settings.AInCkBx62)
+        If _setupInfo.SlotCkBx63 Then AddAnalogInput("Analog 63", GetSeriesName("Analog 63"), "AInCkBx63", _settings.AInCkBx63)
+        If _setupInfo.SlotCkBx64 Then AddAnalogInput("Analog 64", GetSeriesName("Analog 64"), "AInCkBx64", _settings.AInCkBx64)
     End Sub
 
     Private Sub AddAnalogInput(internalName As String, displayName As String,
@@ -622,18 +622,18 @@ Partial Public Class DataLoggingConfigurationDialog
 
     ''' <summary>
     ''' Maps an event output index to its EventOutCkBxN setting; an index outside 1 to 8 gives
-    ''' False, and CBool on a Nothing setting also gives False.
+    ''' False.
     ''' </summary>
     Private Function GetEventOutputEnabled(index As Integer) As Boolean
         Select Case index
-            Case 1 : Return CBool(_settings.EventOutCkBx1)
-            Case 2 : Return CBool(_settings.EventOutCkBx2)
-            Case 3 : Return CBool(_settings.EventOutCkBx3)
-            Case 4 : Return CBool(_settings.EventOutCkBx4)
-            Case 5 : Return CBool(_settings.EventOutCkBx5)
-            Case 6 : Return CBool(_settings.EventOutCkBx6)
-            Case 7 : Return CBool(_settings.EventOutCkBx7)
-            Case 8 : Return CBool(_settings.EventOutCkBx8)
+            Case 1 : Return _settings.EventOutCkBx1
+            Case 2 : Return _settings.EventOutCkBx2
+            Case 3 : Return _settings.EventOutCkBx3
+            Case 4 : Return _settings.EventOutCkBx4
+            Case 5 : Return _settings.EventOutCkBx5
+            Case 6 : Return _settings.EventOutCkBx6
+            Case 7 : Return _settings.EventOutCkBx7
+            Case 8 : Return _settings.EventOutCkBx8
             Case Else : Return False
         End Select
     End Function
@@ -643,22 +643,22 @@ Partial Public Class DataLoggingConfigurationDialog
     ''' </summary>
     Private Function GetVariableEnabled(index As Integer) As Boolean
         Select Case index
-            Case 1 : Return CBool(_settings.VarCkBx1)
-            Case 2 : Return CBool(_settings.VarCkBx2)
-            Case 3 : Return CBool(_settings.VarCkBx3)
-            Case 4 : Return CBool(_settings.VarCkBx4)
-            Case 5 : Return CBool(_settings.VarCkBx5)
-            Case 6 : Return CBool(_settings.VarCkBx6)
-            Case 7 : Return CBool(_settings.VarCkBx7)
-            Case 8 : Return CBool(_settings.VarCkBx8)
-            Case 9 : Return CBool(_settings.VarCkBx9)
-            Case 10 : Return CBool(_settings.VarCkBx10)
-            Case 11 : Return CBool(_settings.VarCkBx11)
-            Case 12 : Return CBool(_settings.VarCkBx12)
-            Case 13 : Return CBool(_settings.VarCkBx13)
-            Case 14 : Return CBool(_settings.VarCkBx14)
-            Case 15 : Return CBool(_settings.VarCkBx15)
-            Case 16 : Return CBool(_settings.VarCkBx16)
+            Case 1 : Return _settings.VarCkBx1
+            Case 2 : Return _settings.VarCkBx2
+            Case 3 : Return _settings.VarCkBx3
+            Case 4 : Return _settings.VarCkBx4
+            Case 5 : Return _settings.VarCkBx5
+            Case 6 : Return _settings.VarCkBx6
+            Case 7 : Return _settings.VarCkBx7
+            Case 8 : Return _settings.VarCkBx8
+            Case 9 : Return _settings.VarCkBx9
+            Case 10 : Return _settings.VarCkBx10
+            Case 11 : Return _settings.VarCkBx11
+            Case 12 : Return _settings.VarCkBx12
+            Case 13 : Return _settings.VarCkBx13
+            Case 14 : Return _settings.VarCkBx14
+            Case 15 : Return _settings.VarCkBx15
+            Case 16 : Return _settings.VarCkBx16
             Case Else : Return False
         End Select
     End Function
@@ -728,7 +728,7 @@ Partial Public Class DataLoggingConfigurationDialog
         cboIntervalUnits.SelectedIndex = Math.Max(0, Math.Min(2, _settings.UnitsCmboBx))
         chkEncrypt.Checked = _settings.EncryptCkBx
         chkBackup.Checked = _settings.BackUpCkBx
-        txtBackupPath.Text = If(_settings.BackUpFile IsNot Nothing, CStr(_settings.BackUpFile), "")
+        txtBackupPath.Text = If(_settings.BackUpFile IsNot Nothing, _settings.BackUpFile, "")
         chkPromptUser.Checked = _settings.PromptUserCkBx
 
         ' Session Control
@@ -739,7 +739,7 @@ Partial Public Class DataLoggingConfigurationDialog
         chkPrintAfterProfile.Checked = _settings.PrintProfCkBx
         chkFTPAfterProfile.Checked = _settings.FTPChkBx
         chkPDFAfterProfile.Checked = _settings.PDFProfCkBx
-        txtPDFPath.Text = If(_settings.GraphFolderPath IsNot Nothing, CStr(_settings.GraphFolderPath), "")
+        txtPDFPath.Text = If(_settings.GraphFolderPath IsNot Nothing, _settings.GraphFolderPath, "")
 
         ' Date format
         Select Case _settings.DateFormat

@@ -200,7 +200,7 @@ Public Class DataLoggingService
         ' The saved interval (seconds, minutes or hours) takes effect at once, for the next session
         ' and for the running one.
         Dim interval As Integer
-        If Integer.TryParse(CStr(newSettings.LogIntervalValue), interval) AndAlso interval > 0 AndAlso newSettings.UnitsCmboBx >= 0 AndAlso newSettings.UnitsCmboBx <= 2 Then
+        If Integer.TryParse(newSettings.LogIntervalValue, interval) AndAlso interval > 0 AndAlso newSettings.UnitsCmboBx >= 0 AndAlso newSettings.UnitsCmboBx <= 2 Then
             _config.DataLogFrequencySeconds = interval * {1, 60, 3600}(newSettings.UnitsCmboBx)
             _dataLogTimer.Interval = _config.DataLogFrequencySeconds * 1000
         End If
@@ -716,68 +716,67 @@ Public Class DataLoggingService
                 ' Zones 1 and 2 read ZoneInnerCkBx1 and ZoneOuterCkBx1, and zones 3 and 4 read the
                 ' index 2 pair. Zones 5 and 6 read ZoneInnerCkBx3 and ZoneInnerCkBx4.
                 Case "Zone 1"
-                    ' CBool throws on text it cannot convert, and the Catch turns that into False.
-                    result = CBool(_dataLogSettings.ZoneInnerCkBx1)
+                    result = _dataLogSettings.ZoneInnerCkBx1
                 Case "Zone 2"
-                    result = CBool(_dataLogSettings.ZoneOuterCkBx1)
+                    result = _dataLogSettings.ZoneOuterCkBx1
                 Case "Zone 3"
-                    result = CBool(_dataLogSettings.ZoneInnerCkBx2)
+                    result = _dataLogSettings.ZoneInnerCkBx2
                 Case "Zone 4"
-                    result = CBool(_dataLogSettings.ZoneOuterCkBx2)
+                    result = _dataLogSettings.ZoneOuterCkBx2
                 Case "Zone 5"
-                    result = CBool(_dataLogSettings.ZoneInnerCkBx3)
+                    result = _dataLogSettings.ZoneInnerCkBx3
                 Case "Zone 6"
-                    result = CBool(_dataLogSettings.ZoneInnerCkBx4)
+                    result = _dataLogSettings.ZoneInnerCkBx4
 
 
                 Case "PID 1 Heat PWR"
-                    result = CBool(_dataLogSettings.ZoneHeatCkBx1)
+                    result = _dataLogSettings.ZoneHeatCkBx1
                 Case "PID 1 Cool PWR"
-                    result = CBool(_dataLogSettings.ZoneCoolCkBx1)
+                    result = _dataLogSettings.ZoneCoolCkBx1
                 Case "PID 2 Heat PWR"
-                    result = CBool(_dataLogSettings.ZoneHeatCkBx2)
+                    result = _dataLogSettings.ZoneHeatCkBx2
                 Case "PID 2 Cool PWR"
-                    result = CBool(_dataLogSettings.ZoneCoolCkBx2)
+                    result = _dataLogSettings.ZoneCoolCkBx2
                 Case "PID 3 Heat PWR"
-                    result = CBool(_dataLogSettings.ZoneHeatCkBx3)
+                    result = _dataLogSettings.ZoneHeatCkBx3
                 Case "PID 3 Cool PWR"
-                    result = CBool(_dataLogSettings.ZoneCoolCkBx3)
+                    result = _dataLogSettings.ZoneCoolCkBx3
                 Case "PID 4 Heat PWR"
-                    result = CBool(_dataLogSettings.ZoneHeatCkBx4)
+                    result = _dataLogSettings.ZoneHeatCkBx4
                 Case "PID 4 Cool PWR"
-                    result = CBool(_dataLogSettings.ZoneCoolCkBx4)
+                    result = _dataLogSettings.ZoneCoolCkBx4
 
                 Case "PID 1 Setpoint"
-                    result = CBool(_dataLogSettings.ZoneSPCkBx1)
+                    result = _dataLogSettings.ZoneSPCkBx1
                 Case "PID 2 Setpoint"
-                    result = CBool(_dataLogSettings.ZoneSPCkBx2)
+                    result = _dataLogSettings.ZoneSPCkBx2
                 Case "PID 3 Setpoint"
-                    result = CBool(_dataLogSettings.ZoneSPCkBx3)
+                    result = _dataLogSettings.ZoneSPCkBx3
                 Case "PID 4 Setpoint"
-                    result = CBool(_dataLogSettings.ZoneSPCkBx4)
+                    result = _dataLogSettings.ZoneSPCkBx4
 
                 Case "Current Setpoint"
-                    result = CBool(_dataLogSettings.CurrentSPCkBx)
+                    result = _dataLogSettings.CurrentSPCkBx
                 Case "Current Setpoint 2"
-                    result = CBool(_dataLogSettings.CurrentSPCkBx2)
+                    result = _dataLogSettings.CurrentSPCkBx2
 
                 ' Current PID Setpoint (per-loop enable flags in DataLogSettings)
                 Case "PID 1 Current SP"
-                    result = CBool(_dataLogSettings.CurSPCkBx1)
+                    result = _dataLogSettings.CurSPCkBx1
                 Case "PID 2 Current SP"
-                    result = CBool(_dataLogSettings.CurSPCkBx2)
+                    result = _dataLogSettings.CurSPCkBx2
                 Case "PID 3 Current SP"
-                    result = CBool(_dataLogSettings.CurSPCkBx3)
+                    result = _dataLogSettings.CurSPCkBx3
                 Case "PID 4 Current SP"
-                    result = CBool(_dataLogSettings.CurSPCkBx4)
+                    result = _dataLogSettings.CurSPCkBx4
 
                 Case "Limit 1"
-                    result = CBool(_dataLogSettings.LimitPVCkBx1)
+                    result = _dataLogSettings.LimitPVCkBx1
                 Case "Limit 2"
-                    result = CBool(_dataLogSettings.LimitPVCkBx2)
+                    result = _dataLogSettings.LimitPVCkBx2
 
 
-                ' The band boxes go through ParseBool instead of CBool. Only "TRUE", "YES" or "1",
+                ' The band boxes go through ParseBool. Only "TRUE", "YES" or "1",
                 ' in any case, counts, and other text gives False without an exception.
                 Case "High Band"
                     result = ParseBool(_dataLogSettings.HighTolCkBx1)
@@ -790,125 +789,124 @@ Public Class DataLoggingService
 
 
                 Case "Variable 1"
-                    result = CBool(_dataLogSettings.VarCkBx1)
+                    result = _dataLogSettings.VarCkBx1
                 Case "Variable 2"
-                    result = CBool(_dataLogSettings.VarCkBx2)
+                    result = _dataLogSettings.VarCkBx2
                 Case "Variable 3"
-                    result = CBool(_dataLogSettings.VarCkBx3)
+                    result = _dataLogSettings.VarCkBx3
                 Case "Variable 4"
-                    result = CBool(_dataLogSettings.VarCkBx4)
+                    result = _dataLogSettings.VarCkBx4
                 Case "Variable 5"
-                    result = CBool(_dataLogSettings.VarCkBx5)
+                    result = _dataLogSettings.VarCkBx5
                 Case "Variable 6"
-                    result = CBool(_dataLogSettings.VarCkBx6)
+                    result = _dataLogSettings.VarCkBx6
                 Case "Variable 7"
-                    result = CBool(_dataLogSettings.VarCkBx7)
+                    result = _dataLogSettings.VarCkBx7
                 Case "Variable 8"
-                    result = CBool(_dataLogSettings.VarCkBx8)
+                    result = _dataLogSettings.VarCkBx8
                 Case "Variable 9"
-                    result = CBool(_dataLogSettings.VarCkBx9)
+                    result = _dataLogSettings.VarCkBx9
                 Case "Variable 10"
-                    result = CBool(_dataLogSettings.VarCkBx10)
+                    result = _dataLogSettings.VarCkBx10
                 Case "Variable 11"
-                    result = CBool(_dataLogSettings.VarCkBx11)
+                    result = _dataLogSettings.VarCkBx11
                 Case "Variable 12"
-                    result = CBool(_dataLogSettings.VarCkBx12)
+                    result = _dataLogSettings.VarCkBx12
                 Case "Variable 13"
-                    result = CBool(_dataLogSettings.VarCkBx13)
+                    result = _dataLogSettings.VarCkBx13
                 Case "Variable 14"
-                    result = CBool(_dataLogSettings.VarCkBx14)
+                    result = _dataLogSettings.VarCkBx14
                 Case "Variable 15"
-                    result = CBool(_dataLogSettings.VarCkBx15)
+                    result = _dataLogSettings.VarCkBx15
                 Case "Variable 16"
-                    result = CBool(_dataLogSettings.VarCkBx16)
+                    result = _dataLogSettings.VarCkBx16
 
 
                 ' Event outputs are flagged here but never for the chart, so their snapshot rows
                 ' carry the data log flag alone.
                 Case "Event Output 1"
-                    result = CBool(_dataLogSettings.EventOutCkBx1)
+                    result = _dataLogSettings.EventOutCkBx1
                 Case "Event Output 2"
-                    result = CBool(_dataLogSettings.EventOutCkBx2)
+                    result = _dataLogSettings.EventOutCkBx2
                 Case "Event Output 3"
-                    result = CBool(_dataLogSettings.EventOutCkBx3)
+                    result = _dataLogSettings.EventOutCkBx3
                 Case "Event Output 4"
-                    result = CBool(_dataLogSettings.EventOutCkBx4)
+                    result = _dataLogSettings.EventOutCkBx4
                 Case "Event Output 5"
-                    result = CBool(_dataLogSettings.EventOutCkBx5)
+                    result = _dataLogSettings.EventOutCkBx5
                 Case "Event Output 6"
-                    result = CBool(_dataLogSettings.EventOutCkBx6)
+                    result = _dataLogSettings.EventOutCkBx6
                 Case "Event Output 7"
-                    result = CBool(_dataLogSettings.EventOutCkBx7)
+                    result = _dataLogSettings.EventOutCkBx7
                 Case "Event Output 8"
-                    result = CBool(_dataLogSettings.EventOutCkBx8)
+                    result = _dataLogSettings.EventOutCkBx8
 
                 ' The profile and user fields have data log boxes, but the chart tick excludes
                 ' them through ChartExcludedParameters.
                 Case "Active Profile"
-                    result = CBool(_dataLogSettings.ActiveProfileCkBx)
+                    result = _dataLogSettings.ActiveProfileCkBx
                 Case "Profile Status"
-                    result = CBool(_dataLogSettings.ProfileStatusCkBx)
+                    result = _dataLogSettings.ProfileStatusCkBx
                 Case "Current Step"
-                    result = CBool(_dataLogSettings.StepNumCkBx)
+                    result = _dataLogSettings.StepNumCkBx
                 Case "User Name"
-                    result = CBool(_dataLogSettings.UserNameCkBx)
+                    result = _dataLogSettings.UserNameCkBx
 
                 ' Unlike the chart check, the data log check for an analog channel reads a single
                 ' box and ignores the slot box.
                 Case "Analog 11"
-                    result = CBool(_dataLogSettings.AInCkBx11)
+                    result = _dataLogSettings.AInCkBx11
                 Case "Analog 12"
-                    result = CBool(_dataLogSettings.AInCkBx12)
+                    result = _dataLogSettings.AInCkBx12
                 Case "Analog 13"
-                    result = CBool(_dataLogSettings.AInCkBx13)
+                    result = _dataLogSettings.AInCkBx13
                 Case "Analog 14"
-                    result = CBool(_dataLogSettings.AInCkBx14)
+                    result = _dataLogSettings.AInCkBx14
                 Case "Analog 21"
-                    result = CBool(_dataLogSettings.AInCkBx21)
+                    result = _dataLogSettings.AInCkBx21
                 Case "Analog 22"
-                    result = CBool(_dataLogSettings.AInCkBx22)
+                    result = _dataLogSettings.AInCkBx22
                 Case "Analog 23"
-                    result = CBool(_dataLogSettings.AInCkBx23)
+                    result = _dataLogSettings.AInCkBx23
                 Case "Analog 24"
-                    result = CBool(_dataLogSettings.AInCkBx24)
+                    result = _dataLogSettings.AInCkBx24
                 Case "Analog 31"
-                    result = CBool(_dataLogSettings.AInCkBx31)
+                    result = _dataLogSettings.AInCkBx31
                 Case "Analog 32"
-                    result = CBool(_dataLogSettings.AInCkBx32)
+                    result = _dataLogSettings.AInCkBx32
                 Case "Analog 33"
-                    result = CBool(_dataLogSettings.AInCkBx33)
+                    result = _dataLogSettings.AInCkBx33
                 Case "Analog 34"
-                    result = CBool(_dataLogSettings.AInCkBx34)
+                    result = _dataLogSettings.AInCkBx34
                 Case "Analog 41"
-                    result = CBool(_dataLogSettings.AInCkBx41)
+                    result = _dataLogSettings.AInCkBx41
                 Case "Analog 42"
-                    result = CBool(_dataLogSettings.AInCkBx42)
+                    result = _dataLogSettings.AInCkBx42
                 Case "Analog 43"
-                    result = CBool(_dataLogSettings.AInCkBx43)
+                    result = _dataLogSettings.AInCkBx43
                 Case "Analog 44"
-                    result = CBool(_dataLogSettings.AInCkBx44)
+                    result = _dataLogSettings.AInCkBx44
                 Case "Analog 51"
-                    result = CBool(_dataLogSettings.AInCkBx51)
+                    result = _dataLogSettings.AInCkBx51
                 Case "Analog 52"
-                    result = CBool(_dataLogSettings.AInCkBx52)
+                    result = _dataLogSettings.AInCkBx52
                 Case "Analog 53"
-                    result = CBool(_dataLogSettings.AInCkBx53)
+                    result = _dataLogSettings.AInCkBx53
                 Case "Analog 54"
-                    result = CBool(_dataLogSettings.AInCkBx54)
+                    result = _dataLogSettings.AInCkBx54
                 Case "Analog 61"
-                    result = CBool(_dataLogSettings.AInCkBx61)
+                    result = _dataLogSettings.AInCkBx61
                 Case "Analog 62"
-                    result = CBool(_dataLogSettings.AInCkBx62)
+                    result = _dataLogSettings.AInCkBx62
                 Case "Analog 63"
-                    result = CBool(_dataLogSettings.AInCkBx63)
+                    result = _dataLogSettings.AInCkBx63
                 Case "Analog 64"
-                    result = CBool(_dataLogSettings.AInCkBx64)
+                    result = _dataLogSettings.AInCkBx64
 
                 Case Else
                     result = False
             End Select
 
-            ' Reached only when no conversion above has thrown.
             Return result
         Catch ex As Exception
             Return False
@@ -1126,7 +1124,7 @@ Public Class DataLoggingService
         Try
 
             ' If logging is enabled (restricted by running profile status)
-            If _dataLogSettings IsNot Nothing AndAlso CBool(_dataLogSettings.DataLogProfCkBx) Then
+            If _dataLogSettings IsNot Nothing AndAlso _dataLogSettings.DataLogProfCkBx Then
                 ' Only log if a profile is currently running
                 Dim isRunning As Boolean = False
                 ' Without the form reference isRunning stays False, so a profile-gated data log
