@@ -227,7 +227,7 @@ Public Class AppendData
                 End If
                 ' The version is written before the closing marker, so "End of Datalog File" is
                 ' always the last line.
-                tmp.WriteLine(Spcr & "ProcessView Software Version: " & GlobalVariables.Version.ToString.Replace(",", " "))
+                tmp.WriteLine(Spcr & "ProcessView Software Version: " & GlobalVariables.Version.Replace(",", " "))
                 tmp.WriteLine(Spcr & " ")
                 tmp.WriteLine(Spcr & "End of Datalog File")
             End Using

@@ -92,7 +92,7 @@ Public Class BarcodeMap
             Try
                 For Profile As Integer = 0 To 39
                     If ControlMain.ProfileNameArray(Profile) <> "" Then
-                        ProfileLstBx.Items.Add(ControlMain.ProfileNameArray(Profile).ToString)
+                        ProfileLstBx.Items.Add(ControlMain.ProfileNameArray(Profile))
                     End If
                 Next
             Catch
