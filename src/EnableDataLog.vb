@@ -14,7 +14,7 @@ Public Class EnableDataLog
         ' A new Modbus control is created for this call alone, and every read below uses its slot
         ' 0 in the same order. ReadHoldingRegisters sets up the request, UpdateOnce(0) performs
         ' it, and Register is read only after WaitFor.F4CommOK reports success.
-        Dim axmbapTemp1 = New AxMBAXPLib.AxMbaxp
+        Dim modbusControl = New AxMBAXPLib.AxMbaxp
         Dim SetupInfo1 As SetupInfo = MainStartup.SetupInfo1
         Dim ISetupEdit1 As SetupEdit = My.Forms.ISetupEdit1
         Dim IControl1 As Control1 = My.Forms.IControl1
@@ -40,16 +40,16 @@ Public Class EnableDataLog
         ' SetupInfo1, IViewData1, IDataLogSetup1 and the other locals are handed to
         ' SelectForm.Used along with ControlMain. Everything after this call, including the
         ' controller number used for the settings file, reads them as they stand once it returns.
-        SelectForm.Used(ControlMain.Name, ControlMain, axmbapTemp1, SetupInfo1, IControl1, IAlarm1_1, IAlarm2_1, SensorName, Itune1, IDataLogSetup1,
+        SelectForm.Used(ControlMain.Name, ControlMain, modbusControl, SetupInfo1, IControl1, IAlarm1_1, IAlarm2_1, SensorName, Itune1, IDataLogSetup1,
                      ILimit1, IViewData1, ISetupEdit1, IF4SetupEdit1, ISoftAlarms1, IProfileEditor1, ISetupGraph1, IPMSetupEdit1, DataLogSettingsTemp,
                      Variables1, Analog, Database, ReportSettings1, Tolerance, PidSets)
 
         ' Settings are kept in one XML file per controller under the common application data
         ' folder, so WelvimexNumber 3 gives ProcessView\Settings\DataLogSettings3.XML. When the file is
         ' missing, the DataLogSettingsTemp passed in is used unchanged for the rest of the method.
-        Dim td0 As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
+        Dim settingsFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
         SensorName = "DataLogSettings" & SetupInfo1.WelvimexNumber & ".XML"
-        If File.Exists(Path.Combine(td0, SensorName)) Then
+        If File.Exists(Path.Combine(settingsFolder, SensorName)) Then
             ' The loaded settings replace DataLogSettingsTemp before being stored, so the
             ' MainStartup slot and the rest of this method receive the same value.
             DataLogSettingsTemp = GetDataLogSettings.Readfile(DataLogSettingsTemp, "DataLogSettings" & SetupInfo1.WelvimexNumber & ".XML")
@@ -209,33 +209,33 @@ Public Class EnableDataLog
         ' FolderPath is taken from the settings whether or not a file was loaded.
         ControlMain.FolderPath = DataLogSettingsTemp.DataFileFolderPath
 
-        axmbapTemp1.ReadHoldingRegisters(0, SetupInfo1.NetworkAddr, ControlMain.ProfileStatusAddr, 1, MainStartup.UpdateRate0)
-        axmbapTemp1.UpdateOnce(0)
+        modbusControl.ReadHoldingRegisters(0, SetupInfo1.NetworkAddr, ControlMain.ProfileStatusAddr, 1, MainStartup.UpdateRate0)
+        modbusControl.UpdateOnce(0)
         ' If the read fails, ProfileRunStt keeps its default of 0, which matches neither 149 nor
         ' 2, so the whole logging block below is skipped.
         Dim ProfileRunStt As Integer
-        If WaitFor.F4CommOK(axmbapTemp1) = True Then
-            ProfileRunStt = axmbapTemp1.Register(0, 0)
+        If WaitFor.F4CommOK(modbusControl) = True Then
+            ProfileRunStt = modbusControl.Register(0, 0)
         End If
         ' A running profile (149) starts logging unless it is already ON, also from the startup
         ' "Autostart" label; status 2 starts it only from OFF.
         If (ProfileRunStt = 149 And ControlMain.EnableLbl.Text <> " ON ") Or (ProfileRunStt = 2 And ControlMain.EnableLbl.Text = "OFF") Then
-            ' temp00 starts as "Active Profile" and keeps that text whenever a branch below sets
+            ' profileLabel starts as "Active Profile" and keeps that text whenever a branch below sets
             ' nothing or a character conversion throws inside its Try.
-            Dim temp00 As String = "Active Profile"
+            Dim profileLabel As String = "Active Profile"
             Dim rui As Integer = SetupInfo1.RuiOffset
             ' The register count depends on the channel number. Channel 0 reads 20 registers from
             ' CurrentProfileAddr plus RuiOffset, channels 1 to 3 read 10, and any other channel
             ' sets up no new request before UpdateOnce.
             If SetupInfo1.F4ChannelNumber = 0 Then
-                axmbapTemp1.ReadHoldingRegisters(0, SetupInfo1.NetworkAddr, ControlMain.CurrentProfileAddr + rui, 20, MainStartup.UpdateRate2)
+                modbusControl.ReadHoldingRegisters(0, SetupInfo1.NetworkAddr, ControlMain.CurrentProfileAddr + rui, 20, MainStartup.UpdateRate2)
             ElseIf SetupInfo1.F4ChannelNumber < 4 And SetupInfo1.F4ChannelNumber <> 0 Then
-                axmbapTemp1.ReadHoldingRegisters(0, SetupInfo1.NetworkAddr, ControlMain.CurrentProfileAddr + rui, 10, MainStartup.UpdateRate2)
+                modbusControl.ReadHoldingRegisters(0, SetupInfo1.NetworkAddr, ControlMain.CurrentProfileAddr + rui, 10, MainStartup.UpdateRate2)
             End If
-            axmbapTemp1.UpdateOnce(0)
+            modbusControl.UpdateOnce(0)
 
-            If WaitFor.F4CommOK(axmbapTemp1) = True Then
-                ProfileRunStt = axmbapTemp1.Register(0, 0)
+            If WaitFor.F4CommOK(modbusControl) = True Then
+                ProfileRunStt = modbusControl.Register(0, 0)
             End If
             ' For channel 0, each of the 20 registers holds one character code. Chr turns each
             ' into a character, the 20 are joined in register order and null characters are
@@ -243,29 +243,29 @@ Public Class EnableDataLog
             ' 6-character name.
             If SetupInfo1.F4ChannelNumber = 0 Then
                 Try
-                    Dim baw As String = Chr(axmbapTemp1.Register(0, 0))
-                    Dim bax As String = Chr(axmbapTemp1.Register(0, 1))
-                    Dim bay As String = Chr(axmbapTemp1.Register(0, 2))
-                    Dim bba As String = Chr(axmbapTemp1.Register(0, 3))
-                    Dim bbb As String = Chr(axmbapTemp1.Register(0, 4))
-                    Dim bbc As String = Chr(axmbapTemp1.Register(0, 5))
-                    Dim bbd As String = Chr(axmbapTemp1.Register(0, 6))
-                    Dim bbe As String = Chr(axmbapTemp1.Register(0, 7))
-                    Dim bbf As String = Chr(axmbapTemp1.Register(0, 8))
-                    Dim bbg As String = Chr(axmbapTemp1.Register(0, 9))
-                    Dim bbh As String = Chr(axmbapTemp1.Register(0, 10))
-                    Dim bbi As String = Chr(axmbapTemp1.Register(0, 11))
-                    Dim bbj As String = Chr(axmbapTemp1.Register(0, 12))
-                    Dim bbk As String = Chr(axmbapTemp1.Register(0, 13))
-                    Dim bbl As String = Chr(axmbapTemp1.Register(0, 14))
-                    Dim bbm As String = Chr(axmbapTemp1.Register(0, 15))
-                    Dim bbn As String = Chr(axmbapTemp1.Register(0, 16))
-                    Dim bbo As String = Chr(axmbapTemp1.Register(0, 17))
-                    Dim bbp As String = Chr(axmbapTemp1.Register(0, 18))
-                    Dim bbq As String = Chr(axmbapTemp1.Register(0, 19))
+                    Dim char0 As String = Chr(modbusControl.Register(0, 0))
+                    Dim char1 As String = Chr(modbusControl.Register(0, 1))
+                    Dim char2 As String = Chr(modbusControl.Register(0, 2))
+                    Dim char3 As String = Chr(modbusControl.Register(0, 3))
+                    Dim char4 As String = Chr(modbusControl.Register(0, 4))
+                    Dim char5 As String = Chr(modbusControl.Register(0, 5))
+                    Dim char6 As String = Chr(modbusControl.Register(0, 6))
+                    Dim char7 As String = Chr(modbusControl.Register(0, 7))
+                    Dim char8 As String = Chr(modbusControl.Register(0, 8))
+                    Dim char9 As String = Chr(modbusControl.Register(0, 9))
+                    Dim char10 As String = Chr(modbusControl.Register(0, 10))
+                    Dim char11 As String = Chr(modbusControl.Register(0, 11))
+                    Dim char12 As String = Chr(modbusControl.Register(0, 12))
+                    Dim char13 As String = Chr(modbusControl.Register(0, 13))
+                    Dim char14 As String = Chr(modbusControl.Register(0, 14))
+                    Dim char15 As String = Chr(modbusControl.Register(0, 15))
+                    Dim char16 As String = Chr(modbusControl.Register(0, 16))
+                    Dim char17 As String = Chr(modbusControl.Register(0, 17))
+                    Dim char18 As String = Chr(modbusControl.Register(0, 18))
+                    Dim char19 As String = Chr(modbusControl.Register(0, 19))
 
-                    temp00 = baw & bax & bay & bba & bbb & bbc & bbd & bbe & bbf & bbg & bbh & bbi & bbj & bbk & bbl & bbm & bbn & bbo & bbp & bbq
-                    temp00 = temp00.Replace(vbNullChar, "")
+                    profileLabel = char0 & char1 & char2 & char3 & char4 & char5 & char6 & char7 & char8 & char9 & char10 & char11 & char12 & char13 & char14 & char15 & char16 & char17 & char18 & char19
+                    profileLabel = profileLabel.Replace(vbNullChar, "")
                 Catch
                 End Try
             ElseIf SetupInfo1.F4ChannelNumber < 4 And SetupInfo1.F4ChannelNumber <> 0 Then
@@ -274,25 +274,25 @@ Public Class EnableDataLog
                 ' label becomes a single space instead.
                 If Not ControlMain.F4ProfileIsZero Then
                     Try
-                        Dim t4aw As String = Chr(axmbapTemp1.Register(0, 0))
-                        Dim t4ax As String = Chr(axmbapTemp1.Register(0, 1))
-                        Dim t4ay As String = Chr(axmbapTemp1.Register(0, 2))
-                        Dim rbb As String = Chr(axmbapTemp1.Register(0, 3))
-                        Dim rbi As String = Chr(axmbapTemp1.Register(0, 4))
-                        Dim sbb As String = Chr(axmbapTemp1.Register(0, 5))
-                        Dim sbd As String = Chr(axmbapTemp1.Register(0, 6))
-                        Dim sbg As String = Chr(axmbapTemp1.Register(0, 7))
-                        Dim sbr As String = Chr(axmbapTemp1.Register(0, 8))
-                        Dim tbs As String = Chr(axmbapTemp1.Register(0, 9))
+                        Dim char0 As String = Chr(modbusControl.Register(0, 0))
+                        Dim char1 As String = Chr(modbusControl.Register(0, 1))
+                        Dim char2 As String = Chr(modbusControl.Register(0, 2))
+                        Dim char3 As String = Chr(modbusControl.Register(0, 3))
+                        Dim char4 As String = Chr(modbusControl.Register(0, 4))
+                        Dim char5 As String = Chr(modbusControl.Register(0, 5))
+                        Dim char6 As String = Chr(modbusControl.Register(0, 6))
+                        Dim char7 As String = Chr(modbusControl.Register(0, 7))
+                        Dim char8 As String = Chr(modbusControl.Register(0, 8))
+                        Dim char9 As String = Chr(modbusControl.Register(0, 9))
                         If Not ControlMain.F4ProfileLoaded Then
-                            temp00 = t4aw & t4ax & t4ay & rbb & rbi & sbb & sbd & sbg & sbr & tbs
+                            profileLabel = char0 & char1 & char2 & char3 & char4 & char5 & char6 & char7 & char8 & char9
                         End If
                     Catch
 
                     End Try
                 Else
                     If SetupInfo1.F4ChannelNumber <= 9 Then
-                        temp00 = " "
+                        profileLabel = " "
                     End If
                 End If
             Else
@@ -300,17 +300,17 @@ Public Class EnableDataLog
                 ' 1 and 25, it gives for example "Current File: 7", while 0 or 26 gives "Current
                 ' File: None". Channels 4 to 9 keep "Active Profile".
                 If SetupInfo1.F4ChannelNumber > 9 Then
-                    Dim caa0 As Integer = axmbapTemp1.Register(0, 0)
-                    Dim cad0 As Integer = axmbapTemp1.Register(0, 2)
-                    If cad0 > 0 And cad0 < 26 Then
-                        temp00 = "Current File: " & axmbapTemp1.Register(0, 2).ToString()
+                    Dim firstRegister As Integer = modbusControl.Register(0, 0)
+                    Dim fileNumber As Integer = modbusControl.Register(0, 2)
+                    If fileNumber > 0 And fileNumber < 26 Then
+                        profileLabel = "Current File: " & modbusControl.Register(0, 2).ToString()
                     Else
-                        temp00 = "Current File: " & "None"
+                        profileLabel = "Current File: " & "None"
                     End If
                 End If
             End If
 
-            ControlMain.ActiveProfileName = temp00
+            ControlMain.ActiveProfileName = profileLabel
             ' The status label shows Running as soon as this block is entered, before the data
             ' file or header exists.
             ControlMain.ProfileStatusValue1.Text = "Running"
