@@ -983,9 +983,9 @@ Public Class AddComm
             SetupInfoTemp.WelvimexNumber = RowNumber
             ' A checked Modbus RTU box selects the serial branch; unchecked selects the
             ' network-address branch.
-            Dim Comtypebool As Boolean = Setup.ModbusRTUCkBx.Checked
+            Dim isSerial As Boolean = Setup.ModbusRTUCkBx.Checked
             Dim IPaddress As String = Setup.IPLabel.Text
-            If Comtypebool = True Then
+            If isSerial = True Then
                 ' "COM12" yields "12"; a missing selection throws here and the Catch ends the method.
                 SerialPort = Setup.PortCmboBx.SelectedItem.ToString().Replace("COM", "")
                 ' ComType True marks a serial channel. The network branch never assigns ComType,

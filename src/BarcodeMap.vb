@@ -164,19 +164,19 @@ Public Class BarcodeMap
     ''' Text is not checked, so empty or duplicate entries are stored as they are.
     ''' </summary>
     Private Sub AddBtn_Click(sender As Object, e As EventArgs) Handles AddBtn.Click
-        Dim zz As Integer = -1
+        Dim blankRow As Integer = -1
         For i = 0 To ProductTable.Rows.Count - 1
             If ProductTable.Rows(i)(ProfileLstBx.SelectedIndex) = "" Then
-                zz = i
+                blankRow = i
                 Exit For
             End If
         Next
-        If zz = -1 Then
+        If blankRow = -1 Then
             MessageBox.Show("All product slots for this profile are in use.")
             Exit Sub
         End If
-        ProductLstBx.Items.Insert(zz, ProductNameTxBx.Text)
-        ProductTable.Rows(zz)(ProfileLstBx.SelectedIndex) = ProductNameTxBx.Text
+        ProductLstBx.Items.Insert(blankRow, ProductNameTxBx.Text)
+        ProductTable.Rows(blankRow)(ProfileLstBx.SelectedIndex) = ProductNameTxBx.Text
         ProductNameTxBx.Text = ""
 
     End Sub

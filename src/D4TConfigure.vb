@@ -24,7 +24,7 @@ Public Class D4TConfigure
 
         ' Passed unchanged as the second argument of every ReadHoldingRegisters call here, so
         ' every read goes to the same target.
-        Dim C2 As Integer = 1
+        Dim slaveAddress As Integer = 1
 
         ComPort.IsConnected() 'check to see if connected
 
@@ -47,7 +47,7 @@ Public Class D4TConfigure
         ' Starts at register 16 and reads 15 of them, so Register(0, 0) through Register(0, 14)
         ' hold addresses 16 through 30. Every read in this method uses slot 0, so each new read
         ' replaces what the previous one left there.
-        Call ComPort.ReadHoldingRegisters(0, C2, 16, 15, MainStartup.UpdateRate0)     '16 and up is the sensor serial #
+        Call ComPort.ReadHoldingRegisters(0, slaveAddress, 16, 15, MainStartup.UpdateRate0)     '16 and up is the sensor serial #
         'REM- VBMatrix Port configuration can poll a max of 16 registers at a time.  That seems to be the limit..
         Call ComPort.UpdateOnce(0)
         ' Register values are used only when F4CommOK returns True. If it fails, all 15 entries
@@ -221,7 +221,7 @@ Public Class D4TConfigure
         ' C4*120 = 120 + 120*C4, giving 120, 240, 360, 480, 600 and 720 for C4 = 0 to 5. Each read
         ' asks for a single register.
         For C4 As Integer = 0 To 5
-            ComPort.ReadHoldingRegisters(0, C2, (4 * 30 + C4 * 120), 1, MainStartup.UpdateRate0)
+            ComPort.ReadHoldingRegisters(0, slaveAddress, (4 * 30 + C4 * 120), 1, MainStartup.UpdateRate0)
             ComPort.UpdateOnce(0)
             If WaitFor.F4CommOK(ComPort) = True Then
                 ' On a failed read the entry keeps its Integer default of 0, which matches no Case
@@ -248,7 +248,7 @@ Public Class D4TConfigure
                         ' &H6E (110) apart, so slot n uses &H6BDE + (n - 1) * &H6E; slot 1 is
                         ' 27614.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H6BDE, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H6BDE, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -286,7 +286,7 @@ Public Class D4TConfigure
                         SetupEdit.UnitsTxBx5.Visible = True
                         ' Slot 5: &H6BDE + 4 * &H6E = 27614 + 440 = 28054, which is &H6D96.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H6D96, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H6D96, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -321,7 +321,7 @@ Public Class D4TConfigure
                         SetupEdit.UnitsTxBx9.Visible = True
                         ' Slot 9: 27614 + 8 * 110 = 28494, which is &H6F4E.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H6F4E, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H6F4E, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -355,7 +355,7 @@ Public Class D4TConfigure
                         SetupEdit.UnitsTxBx13.Visible = True
                         ' Slot 13: 27614 + 12 * 110 = 28934, which is &H7106.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H7106, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H7106, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -389,7 +389,7 @@ Public Class D4TConfigure
                         SetupEdit.UnitsTxBx17.Visible = True
                         ' Slot 17: 27614 + 16 * 110 = 29374, which is &H72BE.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H72BE, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H72BE, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -423,7 +423,7 @@ Public Class D4TConfigure
                         SetupEdit.UnitsTxBx21.Visible = True
                         ' Slot 21: 27614 + 20 * 110 = 29814, which is &H7476.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H7476, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H7476, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -479,7 +479,7 @@ Public Class D4TConfigure
                         ' Same slot 1 address as in the single-sensor branch, because both
                         ' branches start at the group's first slot.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H6BDE, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H6BDE, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -508,7 +508,7 @@ Public Class D4TConfigure
 
                         ' Slot 2: 27614 + 110 = 27724, which is &H6C4C.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H6C4C, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H6C4C, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -534,7 +534,7 @@ Public Class D4TConfigure
 
                         ' Slot 3: 27614 + 2 * 110 = 27834, which is &H6CBA.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H6CBA, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H6CBA, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -561,7 +561,7 @@ Public Class D4TConfigure
                         ' Slot 4: 27614 + 3 * 110 = 27944, which is &H6D28; this is the last read
                         ' for group 0.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H6D28, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H6D28, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -614,7 +614,7 @@ Public Class D4TConfigure
                         ' Slot 5 again at &H6D96, the same register as in the single-sensor
                         ' branch.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H6D96, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H6D96, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -641,7 +641,7 @@ Public Class D4TConfigure
 
                         ' Slot 6: 27614 + 5 * 110 = 28164, which is &H6E04.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H6E04, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H6E04, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -668,7 +668,7 @@ Public Class D4TConfigure
 
                         ' Slot 7: 27614 + 6 * 110 = 28274, which is &H6E72.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H6E72, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H6E72, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -696,7 +696,7 @@ Public Class D4TConfigure
                         ' Slot 8: 27614 + 7 * 110 = 28384, which is &H6EE0; this is the last read
                         ' for group 1.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H6EE0, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H6EE0, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -748,7 +748,7 @@ Public Class D4TConfigure
                         ' Slot 9 again at &H6F4E, the same register as in the single-sensor
                         ' branch.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H6F4E, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H6F4E, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -774,7 +774,7 @@ Public Class D4TConfigure
 
                         ' Slot 10: 27614 + 9 * 110 = 28604, which is &H6FBC.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H6FBC, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H6FBC, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -800,7 +800,7 @@ Public Class D4TConfigure
 
                         ' Slot 11: 27614 + 10 * 110 = 28714, which is &H702A.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H702A, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H702A, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -827,7 +827,7 @@ Public Class D4TConfigure
                         ' Slot 12: 27614 + 11 * 110 = 28824, which is &H7098; this is the last
                         ' read for group 2.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H7098, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H7098, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -876,7 +876,7 @@ Public Class D4TConfigure
                         ' Slot 13 again at &H7106, the same register as in the single-sensor
                         ' branch.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H7106, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H7106, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -902,7 +902,7 @@ Public Class D4TConfigure
 
                         ' Slot 14: 27614 + 13 * 110 = 29044, which is &H7174.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H7174, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H7174, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -928,7 +928,7 @@ Public Class D4TConfigure
 
                         ' Slot 15: 27614 + 14 * 110 = 29154, which is &H71E2.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H71E2, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H71E2, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -955,7 +955,7 @@ Public Class D4TConfigure
                         ' Slot 16: 27614 + 15 * 110 = 29264, which is &H7250; this is the last
                         ' read for group 3.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H7250, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H7250, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -1004,7 +1004,7 @@ Public Class D4TConfigure
                         ' Slot 17 again at &H72BE, the same register as in the single-sensor
                         ' branch.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H72BE, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H72BE, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -1030,7 +1030,7 @@ Public Class D4TConfigure
 
                         ' Slot 18: 27614 + 17 * 110 = 29484, which is &H732C.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H732C, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H732C, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -1056,7 +1056,7 @@ Public Class D4TConfigure
 
                         ' Slot 19: 27614 + 18 * 110 = 29594, which is &H739A.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H739A, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H739A, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -1083,7 +1083,7 @@ Public Class D4TConfigure
                         ' Slot 20: 27614 + 19 * 110 = 29704, which is &H7408; this is the last
                         ' read for group 4.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H7408, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H7408, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -1132,7 +1132,7 @@ Public Class D4TConfigure
                         ' Slot 21 again at &H7476, the same register as in the single-sensor
                         ' branch.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H7476, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H7476, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -1159,7 +1159,7 @@ Public Class D4TConfigure
 
                         ' Slot 22: 27614 + 21 * 110 = 29924, which is &H74E4.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H74E4, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H74E4, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -1186,7 +1186,7 @@ Public Class D4TConfigure
 
                         ' Slot 23: 27614 + 22 * 110 = 30034, which is &H7552.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H7552, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H7552, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)
@@ -1213,7 +1213,7 @@ Public Class D4TConfigure
                         ' Slot 24: 27614 + 23 * 110 = 30144, which is &H75C0. This is the highest
                         ' register the method reads, so a slot 25 would need 30254.
                         D4T_Units(0) = 0
-                        ComPort.ReadHoldingRegisters(0, C2, &H75C0, 1, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, slaveAddress, &H75C0, 1, MainStartup.UpdateRate0)
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                             D4T_Units(0) = ComPort.Register(0, 0)

@@ -817,7 +817,7 @@ Public Class GetF4Profile
             ' column.
             Dim sID As New System.Text.StringBuilder
 
-            Dim lNuleHolder As Integer = 0
+            Dim stepTypeCode As Integer = 0
             Dim k As Integer = 0
 
             ' Moves an existing step selection back to the first item before the list is
@@ -1106,12 +1106,12 @@ Public Class GetF4Profile
                     ProfileEditor.TempProfile.Rows.Item(k)("ProfileName") = sID
 
                     'Get the Step Type or pricess
-                    lNuleHolder = ComPort.Register(0, 0)
+                    stepTypeCode = ComPort.Register(0, 0)
 
                     ' Type codes 0 to 5 become Autostart, Ramp Time, Ramp Rate, Soak, Jump and
                     ' End, written to both the StepType column and the list box. F4Data turns
                     ' these same codes into graph text.
-                    Select Case lNuleHolder
+                    Select Case stepTypeCode
 
                         Case 0
 
@@ -1170,7 +1170,7 @@ Public Class GetF4Profile
                     End Select
 
                     'end step
-                    If lNuleHolder = 5 Then
+                    If stepTypeCode = 5 Then
                         ' An End step reads its end option from 4060 and then leaves the loop,
                         ' so the End row is the last row added.
                         ComPort.ReadHoldingRegisters(0, lRegOffset2, 4060, 1, MainStartup.UpdateRate0)
@@ -1221,7 +1221,7 @@ Public Class GetF4Profile
 
                     End If
 
-                    If lNuleHolder = 4 Then
+                    If stepTypeCode = 4 Then
                         ' A jump reads 4050 to 4052: the first register goes to JumpProfile,
                         ' the second to JumpStep and the third to JumpCount.
                         ComPort.ReadHoldingRegisters(0, lRegOffset2, 4050, 3, MainStartup.UpdateRate0)
@@ -1241,11 +1241,11 @@ Public Class GetF4Profile
 
                     ' Types 1, 2 and 3 read setpoints, events and wait conditions. Types 0 and
                     ' 4 instead get "None" in every wait column.
-                    If (lNuleHolder = 1 Or lNuleHolder = 2 Or lNuleHolder = 3) Then
+                    If (stepTypeCode = 1 Or stepTypeCode = 2 Or stepTypeCode = 3) Then
 
                         ' Time ramps and soaks store a duration from 4009 to 4011 in Hours,
                         ' Minutes and Seconds; the rate ramp stores a rate instead.
-                        If (lNuleHolder = 1 Or lNuleHolder = 3) Then
+                        If (stepTypeCode = 1 Or stepTypeCode = 3) Then
 
                             ComPort.ReadHoldingRegisters(0, lRegOffset2, 4009, 3, MainStartup.UpdateRate0)
 
@@ -1261,7 +1261,7 @@ Public Class GetF4Profile
 
                         End If
 
-                        If (lNuleHolder = 2) Then
+                        If (stepTypeCode = 2) Then
 
                             'Get Ramp Rate
                             ComPort.ReadHoldingRegisters(0, lRegOffset2, 4043, 1, MainStartup.UpdateRate0)
@@ -1621,7 +1621,7 @@ Public Class GetF4Profile
                     End If
 
                     'Get Autostart info
-                    If lNuleHolder = 0 Then
+                    If stepTypeCode = 0 Then
 
 
                         ComPort.ReadHoldingRegisters(0, lRegOffset2, 4004, 8, MainStartup.UpdateRate0)
