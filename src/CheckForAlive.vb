@@ -62,17 +62,17 @@ Public Class CheckForAlive
             Dim receive_byte_array() As Byte
             Dim recvString = ""
             Dim IpCount = 0
-            Dim Position3 = 0
+            Dim replyIndex = 0
             ' At most 50 replies are read. A timeout ends the loop normally. Any other socket
             ' error shows a message and ends the loop.
-            For Position3 = 0 To 49
+            For replyIndex = 0 To 49
                 Try
 
                     receive_byte_array = udpClient.Receive(RemoteIpEndPoint)
                     recvString = System.Text.Encoding.ASCII.GetString(receive_byte_array)
-                    tempbuffer(IpCount, Position3) = recvString
+                    tempbuffer(IpCount, replyIndex) = recvString
                     IpCount = IpCount + 1
-                    tempbuffer(IpCount, Position3) = RemoteIpEndPoint.Address.ToString
+                    tempbuffer(IpCount, replyIndex) = RemoteIpEndPoint.Address.ToString
                     ' IpCount is reset so the next reply's text lands in row 0 again.
                     IpCount = 0
 
@@ -87,24 +87,24 @@ Public Class CheckForAlive
                 End Try
             Next
             IpCount = 0
-            Position3 = 0
+            replyIndex = 0
             udpClient.Close()
             udpClient.Dispose()
 
-            Position3 = 0
-            For Position3 = 0 To 49
+            replyIndex = 0
+            For replyIndex = 0 To 49
                 ' Replies fill the slots in order, so the first empty text marks the end of the
                 ' results.
-                If tempbuffer(0, Position3) = "" Then
+                If tempbuffer(0, replyIndex) = "" Then
                     Exit For
                 End If
                 ' Replies whose text equals the discovery message itself are ignored.
-                If tempbuffer(0, Position3) <> "Watlow" Then
+                If tempbuffer(0, replyIndex) <> "Watlow" Then
                     Dim TabCounter As Integer
                     ' Tab 0 is skipped. A tab matches only when its title contains both the reply
                     ' text and "Off-Line".
                     For IpCount = 1 To MainStartup.MainTab.TabPages.Count - 1
-                        If MainStartup.MainTab.TabPages(IpCount).Text.Contains(tempbuffer(0, Position3)) And MainStartup.MainTab.TabPages(IpCount).Text.Contains("Off-Line") Then
+                        If MainStartup.MainTab.TabPages(IpCount).Text.Contains(tempbuffer(0, replyIndex)) And MainStartup.MainTab.TabPages(IpCount).Text.Contains("Off-Line") Then
                             ' Saves the current selection, enables the tab and sets
                             ' AutoDetectFlag. It then selects tab 0 before clicking RefreshBtn, so
                             ' the refresh runs with tab 0 active, and afterwards restores the

@@ -12,7 +12,7 @@ Public Class D4TScanIP
         Dim bytes As [Byte]()
         Dim UdpClientobj As UdpClient = Nothing
         Try
-            Dim sleep As Integer = 500
+            Dim receiveTimeoutMs As Integer = 500
             Dim stringArray As String()
             stringArray = ScanAddress.Split(New Char() {"."c})
             ' Binds local port 44819, the same port the probe targets. If another socket already
@@ -26,7 +26,7 @@ Public Class D4TScanIP
             UdpClientobj.Client.EnableBroadcast = True
             ' Each Receive waits at most 500 ms, and that timeout is what normally ends the
             ' collection loop.
-            UdpClientobj.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReceiveTimeout, sleep)
+            UdpClientobj.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReceiveTimeout, receiveTimeoutMs)
 
             Dim sendbuf As [Byte]() = System.Text.Encoding.ASCII.GetBytes("Watlow")
 
