@@ -86,7 +86,7 @@ Namespace Microsoft.Office.Interop.Excel
         ' Sheets are numbered from 1, as in Excel.
         Default Public Shadows ReadOnly Property Item(index As Integer) As Object
             Get
-                Return MyBase.Item(CInt(index) - 1)
+                Return MyBase.Item(index - 1)
             End Get
         End Property
     End Class

@@ -406,7 +406,7 @@ Namespace AxMBAXPLib
                 client.NoDelay = True
                 _tcp = client
             Else
-                Dim name = If(Environment.OSVersion.Platform = PlatformID.Unix, "/dev/ttyS" & (CInt(Connection) - 1), "COM" & CInt(Connection))
+                Dim name = If(Environment.OSVersion.Platform = PlatformID.Unix, "/dev/ttyS" & (Connection - 1), "COM" & Connection)
                 Dim bauds = {300, 600, 1200, 2400, 4800, 9600, 14400, 19200, 38400, 57600, 115200}
                 Dim port As New SerialPort(name, If(BaudRate >= 0 AndAlso BaudRate < 11, bauds(BaudRate), 9600),
                                            CType(Parity, System.IO.Ports.Parity), If(DataBits = 0, 7, 8),
