@@ -863,14 +863,14 @@ Public Class AddNewRow
                 LogRow("Time Stamp") = Date.Now.ToString("M/dd/yyyy hh:mm:ss tt")
                 Dim TimeIn As Date
                 ' The newest row's time stamp is converted back to a Date so the outage length can
-                ' be computed. T is the time from that entry until now.
+                ' be computed. outage is the time from that entry until now.
                 TimeIn = MainStartup.CommsDataTable.Rows(MainStartup.CommsDataTable.Rows.Count - 1)("Time Stamp")
                 Dim Timenow As Date = Date.Now
-                Dim T = Timenow - TimeIn
+                Dim outage = Timenow - TimeIn
                 ' The tab index is the row number plus one, so row 0 re-enables tab 1. This relies
                 ' on tab pages being one position ahead of the controller rows.
                 MainStartup.MainTab.TabPages.Item(SetupInfoTemp.WELVIMEXRowNumber + 1).Enabled = True
-                LogRow("Duration") = T
+                LogRow("Duration") = outage
                 LogRow("Controller") = SetupInfoTemp.WelvimexName
                 LogRow("Status") = "On-Line"
                 ' DataOn is carried over unchanged from the entry being answered, so the on-line
@@ -893,9 +893,9 @@ Public Class AddNewRow
                         ' minutes are the remainder within the hour. An outage of 1 day, 2 hours,
                         ' 5 minutes and 30 seconds has TotalHours of about 26.09. That gives "26
                         ' Hours 5 Minutes", and the seconds are dropped.
-                        Dim n1 As Integer = Math.Floor(T.TotalHours)
-                        Dim n2 As Integer = T.Minutes
-                        Dim s As String = String.Format("{0} Hours {1} Minutes", n1, n2)
+                        Dim hours As Integer = Math.Floor(outage.TotalHours)
+                        Dim minutes As Integer = outage.Minutes
+                        Dim s As String = String.Format("{0} Hours {1} Minutes", hours, minutes)
                         CommsPopUp.ComLogDGV.Rows(index).Cells(J).Value = s
                     Else
                         CommsPopUp.ComLogDGV.Rows(index).Cells(J).Value = MainStartup.CommsDataTable.Rows(index)(J).ToString

@@ -933,7 +933,7 @@ Public Class Database
     Public Function CreateAccessDatabase(ByVal DatabaseFullPath As String) As Boolean
 
         Dim Catalog As ADOX.Catalog
-        Dim tickreturn As Boolean = False
+        Dim created As Boolean = False
 
         'Create a new ADOX Catalogue Class
         Catalog = New ADOX.Catalog
@@ -942,11 +942,11 @@ Public Class Database
         Try
             Dim TargetString As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & DatabaseFullPath
             Catalog.Create(TargetString)
-            tickreturn = True
+            created = True
 
         Catch COMExcept As COMException
             MessageBox.Show(COMExcept.Message & " , Database will not be created")
-            tickreturn = False
+            created = False
 
         Finally
             'Release the resources that were created.
@@ -954,7 +954,7 @@ Public Class Database
 
         End Try
 
-        Return tickreturn
+        Return created
 
 
     End Function
