@@ -198,8 +198,7 @@ Public Class InitConfig
             Next
             ' Joining the 15 one-character strings with no separator rebuilds the part number for
             ' display.
-            Dim f4tp = String.Join("", configData.WELVIMEXPartNumber)
-            SetupEdit.WELVIMEXPartNumLbl.Text = f4tp
+            SetupEdit.WELVIMEXPartNumLbl.Text = String.Join("", configData.WELVIMEXPartNumber)
 
             'Get WELVIMEX Configuration number
             configData.WELVIMEXConfig = configData.WELVIMEXPartNumber(11)
