@@ -336,15 +336,15 @@ Public Class EnableDataLog
                 ' 1 by 60000, and anything else by 3600000. For example, 10 seconds gives 10000, 2
                 ' minutes gives 120000 and 1 hour gives 3600000. A seconds value of 4 or less
                 ' leaves DataTimer.Interval at whatever it already held.
-                Dim Val0 As Double = DataLogSettingsTemp.LogIntervalValue  ' 0   seconds 1 minutes 2 hours
+                Dim logInterval As Double = DataLogSettingsTemp.LogIntervalValue  ' 0   seconds 1 minutes 2 hours
                 If DataLogSettingsTemp.UnitsCmboBx = 0 Then
-                    If Val0 > 4 Then
-                        ControlMain.DataTimer.Interval = Val0 * 1000
+                    If logInterval > 4 Then
+                        ControlMain.DataTimer.Interval = logInterval * 1000
                     End If
                 ElseIf DataLogSettingsTemp.UnitsCmboBx = 1 Then
-                    ControlMain.DataTimer.Interval = Val0 * 1000 * 60
+                    ControlMain.DataTimer.Interval = logInterval * 1000 * 60
                 Else
-                    ControlMain.DataTimer.Interval = Val0 * 1000 * 60 * 60
+                    ControlMain.DataTimer.Interval = logInterval * 1000 * 60 * 60
                 End If
             End If
             ' This check sits outside the HeaderRow result, so the timer starts whenever
