@@ -437,8 +437,7 @@ Public Class ChartAppearanceSettings
             s.BackgroundColor = ParseColor(dls.ChartBackgroundColor, Color.FromArgb(240, 240, 240))
             s.PlotAreaColor = ParseColor(dls.ChartPlotAreaColor, Color.White)
             s.GridLineColor = ParseColor(dls.ChartGridLineColor, Color.Silver)
-            ' Converted without a fallback; a value that fails conversion ends the read, and
-            ' everything after keeps its defaults.
+            ' Taken as stored, with no fallback.
             s.LineThickness = CInt(dls.ChartLineThickness)
             s.ShowGrid = dls.ChartShowGrid
 
@@ -462,7 +461,7 @@ Public Class ChartAppearanceSettings
             s.Right2AxisLabelFontSize = ParseSingle(dls.ChartRight2AxisLabelFontSize, 8.0F)
             s.Right2AxisLabelColor = ParseColor(dls.ChartRight2AxisLabelColor, Color.FromArgb(204, 102, 0))
 
-            ' The four auto-scale flags are converted directly. Their Min and Max bounds fall back
+            ' The four auto-scale flags are taken as stored. Their Min and Max bounds fall back
             ' to 0 and 100 on unreadable text.
             s.LeftAutoScale = dls.ChartLeftAutoScale
             s.LeftAxisMin = ParseDouble(dls.ChartLeftAxisMin, 0)
