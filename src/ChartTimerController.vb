@@ -675,7 +675,7 @@ Public Class ChartTimerController
                 End Try
 
                 Try
-                    _main1.LB1 = Convert.ToDouble(_main1.BandLow)
+                    _main1.LB1 = _main1.BandLow
                 Catch
                     ' LB1 conversion failed
                 End Try
@@ -711,7 +711,7 @@ Public Class ChartTimerController
                 End Try
 
                 Try
-                    _main1.LB2 = Convert.ToDouble(_main1.BandLow2)
+                    _main1.LB2 = _main1.BandLow2
                 Catch
                     ' LB2 conversion failed
                 End Try
