@@ -942,7 +942,7 @@ Public Class ScanInput
 
                         If BRow < BatchEntryGV.RowCount - 1 Then
 
-                            For RowCount = CInt(BRow) To BatchEntryGV.RowCount - 1
+                            For RowCount = BRow To BatchEntryGV.RowCount - 1
                                 If Not BatchEntryGV.Rows(RowCount).Cells(BCol).Visible Then
                                     RowCheckValue += 1
                                 End If
@@ -952,7 +952,7 @@ Public Class ScanInput
                                 If RowCount < BatchEntryGV.RowCount - 1 AndAlso BatchEntryGV.Rows(RowCount + 1).Cells(BCol).Style.BackColor = Color.Empty Then
 
                                     Escape = True
-                                    EscapeRow = CInt(RowCount + 1)
+                                    EscapeRow = RowCount + 1
 
                                     Exit For
                                 End If
@@ -964,7 +964,7 @@ Public Class ScanInput
                                     ' and row 3 open, RowCheckValue is 1 and EscapeRow is 3, so
                                     ' the loop runs from 0 to 3 - 3 = 0 and sends one DOWN. With
                                     ' no hidden rows between, no keys are sent.
-                                    For RowCount = CInt(BRow) To CInt(EscapeRow - (RowCheckValue + 2))
+                                    For RowCount = BRow To EscapeRow - (RowCheckValue + 2)
                                         SendKeys.Send("{DOWN}")
                                     Next
                                 End If
@@ -974,7 +974,7 @@ Public Class ScanInput
                                 ' scanned for the first visible, ungrayed cell. That is usually a
                                 ' label cell, which is read-only, so EscapeCol points one column
                                 ' further, at its input.
-                                For ColumnCount = CInt(BCol + 1) To BatchEntryGV.ColumnCount - 1
+                                For ColumnCount = BCol + 1 To BatchEntryGV.ColumnCount - 1
                                     If Not BatchEntryGV.Rows(0).Cells(ColumnCount).Visible Then
                                         ColCheckValue += 1
                                     End If
@@ -1000,16 +1000,16 @@ Public Class ScanInput
                                     ' and ColCheckValue is 2. The loop runs from 1 to 5 - 3 = 2
                                     ' and sends two RIGHTs, which skip the hidden columns and
                                     ' reach column 5.
-                                    For ColumnCount = CInt(BCol) To CInt(EscapeCol - (ColCheckValue + 1))
+                                    For ColumnCount = BCol To EscapeCol - (ColCheckValue + 1)
                                         SendKeys.Send("{RIGHT}")
                                     Next
 
                                     If BRow < EscapeRow Then
-                                        For RowCount = CInt(BRow) To CInt(EscapeRow + RowCheckValue + 1)
+                                        For RowCount = BRow To EscapeRow + RowCheckValue + 1
                                             SendKeys.Send("{DOWN}")
                                         Next
                                     Else
-                                        For RowCount = CInt(EscapeRow) To CInt(BRow - (EscapeRow + RowCheckValue))
+                                        For RowCount = EscapeRow To BRow - (EscapeRow + RowCheckValue)
                                             SendKeys.Send("{UP}")
                                         Next
 
@@ -1021,7 +1021,7 @@ Public Class ScanInput
                             ' Here EscapeRow is stored one row below the found cell, and
                             ' RowCheckValue keeps adding across columns.
                             ColCheckValue = 0
-                            For ColumnCount = CInt(BCol + 1) To BatchEntryGV.ColumnCount - 1
+                            For ColumnCount = BCol + 1 To BatchEntryGV.ColumnCount - 1
                                 If Not BatchEntryGV.Rows(0).Cells(ColumnCount).Visible Then
                                     ColCheckValue += 1
                                 End If
@@ -1041,34 +1041,34 @@ Public Class ScanInput
                                 End If
                             Next
                             If Escape Then
-                                For ColumnCount = 1 To CInt(EscapeCol - (BCol + ColCheckValue))
+                                For ColumnCount = 1 To EscapeCol - (BCol + ColCheckValue)
                                     SendKeys.Send("{RIGHT}")
                                 Next
 
                                 If BRow > EscapeRow Then
-                                    For RowCount = 0 To CInt(BRow - (EscapeRow - RowCheckValue))
+                                    For RowCount = 0 To BRow - (EscapeRow - RowCheckValue)
                                         SendKeys.Send("{UP}")
                                     Next
                                 Else
-                                    For RowCount = BRow To CInt((EscapeRow - (BRow + RowCheckValue + 1)))
+                                    For RowCount = BRow To EscapeRow - (BRow + RowCheckValue + 1)
                                         SendKeys.Send("{DOWN}")
                                     Next
                                 End If
                             End If
                         End If
                     Else
-                        For RowCount = CInt(BRow) To BatchEntryGV.RowCount - 1
+                        For RowCount = BRow To BatchEntryGV.RowCount - 1
                             If Not BatchEntryGV.Rows(RowCount).Cells(BCol).Visible Then
                                 RowCheckValue += 1
                             End If
                             If (RowCount < BatchEntryGV.RowCount - 1) AndAlso ((BatchEntryGV.Rows(RowCount + 1).Cells(BCol).Style.BackColor = Color.Empty) And (BatchEntryGV.Rows(RowCount + 1).Cells(BCol).Visible)) Then
                                 Escape = True
-                                EscapeRow = CInt(RowCount + 1)
+                                EscapeRow = RowCount + 1
                                 Exit For
                             End If
                         Next
                         If Escape Then
-                            For RowCount = CInt(BRow) To CInt(EscapeRow - (RowCheckValue + 2))
+                            For RowCount = BRow To EscapeRow - (RowCheckValue + 2)
                                 SendKeys.Send("{DOWN}")
                             Next
                         Else
