@@ -25,7 +25,7 @@ Public Class Menu1
                 Exit Sub
             End If
             ' Check HideMenuCkBx: when unchecked, disable instead of hide
-            Dim hideDisabled As Boolean = CBool(MainStartup.Menus.HideMenuCkBx)
+            Dim hideDisabled As Boolean = MainStartup.Menus.HideMenuCkBx
 
             ' Basic PM menu mappings
             Dim basic As New List(Of MenuItemMapping) From {
@@ -256,7 +256,7 @@ Public Class Menu1
         Try
             If SetupInfoTemp.WelvimexName <> "" Then
                 ' Determine if controls should be hidden or disabled based on HideMenuCkBx
-                Dim hideDisabled As Boolean = CBool(MainStartup.Menus.HideMenuCkBx)
+                Dim hideDisabled As Boolean = MainStartup.Menus.HideMenuCkBx
 
                 ' Control menu and sub-items: hide or disable until logged in
                 Dim controlMenuItems() As ToolStripMenuItem = {

@@ -10,7 +10,7 @@ Public Class WebServer
         Dim winVer As Version = Environment.OSVersion.Version
         ' And binds tighter than Or, so scaling is skipped when the OS version is 6.1 or
         ' DisplayScale is True.
-        If Not CBool(winVer.Major = 6 And winVer.Minor = 1 = True Or MainStartup.Menus.DisplayScale = True) Then
+        If Not (winVer.Major = 6 And winVer.Minor = 1 = True Or MainStartup.Menus.DisplayScale = True) Then
             FormScaler.ScaleForm(Me)
         End If
         PortTxBx.Text = My.Settings.Port
