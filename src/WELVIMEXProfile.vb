@@ -186,7 +186,7 @@ Public Class WELVIMEXProfile
                         'Update Current Step Display 
                         UpdateStepTypeDisplay(ControlMain, RowNum, StepType)
                     Else
-                        ControlMain.StepTypeValue1.Text = CType("NA", String)
+                        ControlMain.StepTypeValue1.Text = "NA"
                         MainStartup.DataGridView1.Rows(CInt(RowNum)).Cells("CurrentStep").Value = "NA"
                     End If
 
