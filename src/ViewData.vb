@@ -413,16 +413,16 @@ Public Class ViewData
                 If dr = System.Windows.Forms.DialogResult.OK Then
                     BUPathFile = My.Computer.FileSystem.CombinePath(My.Computer.FileSystem.SpecialDirectories.Temp, "DataLogTemp")
 
-                    If IO.Path.GetExtension(FileLbl.Text.ToString) = ".csv" Then
+                    If IO.Path.GetExtension(FileLbl.Text) = ".csv" Then
                         ' The signature rows are appended to the loaded file, in the folder it
                         ' was loaded from.
-                        ControlMain.FolderPath = Path.GetDirectoryName(Path.GetFullPath(FileLbl.Text.ToString))
-                        ControlMain.FullPath = ControlMain.FolderPath & "\" & Path.GetFileName(FileLbl.Text.ToString)
+                        ControlMain.FolderPath = Path.GetDirectoryName(Path.GetFullPath(FileLbl.Text))
+                        ControlMain.FullPath = ControlMain.FolderPath & "\" & Path.GetFileName(FileLbl.Text)
                     Else
                         ControlMain.FolderPath = (Path.GetFullPath(BUPathFile))
-                        ControlMain.FullPath = ControlMain.FolderPath & "\" & Path.GetFileName(FileLbl.Text.ToString.Replace("_csv.encrypt", ".csv"))
+                        ControlMain.FullPath = ControlMain.FolderPath & "\" & Path.GetFileName(FileLbl.Text.Replace("_csv.encrypt", ".csv"))
                     End If
-                    ControlMain.FileName2 = Path.GetFileName(FileLbl.Text.ToString.Replace("_csv.encrypt", ".csv"))
+                    ControlMain.FileName2 = Path.GetFileName(FileLbl.Text.Replace("_csv.encrypt", ".csv"))
                     ' Builds one leading comma per column before the notes column, so each
                     ' signature line lands in the notes field. Example: notes as the fourth column
                     ' gives ",,," and then the text.
@@ -495,7 +495,7 @@ Public Class ViewData
                     ' Both encrypted and plain suffixes map to one signed name, so "Run1.csv"
                     ' becomes "Run1_csv_signed.xml". GetName then strips any folder part of the
                     ' label.
-                    Dim SignedfileName As String = FileLbl.Text.ToString.Replace("_csv.encrypt", "_csv_signed.xml").Replace(".csv", "_csv_signed.xml")
+                    Dim SignedfileName As String = FileLbl.Text.Replace("_csv.encrypt", "_csv_signed.xml").Replace(".csv", "_csv_signed.xml")
                     ' The same folder that VerifyBtn opens by default. It is created on first use.
                     Dim SigneddirectoryPath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Signed Data Log Files")
                     If Not Directory.Exists(SigneddirectoryPath) Then
@@ -594,7 +594,7 @@ Public Class ViewData
                     ' Encrypted logs are decrypted to a plain CSV in the temp DataLogTemp folder
                     ' before graphing, named like "Run1_csv.encrypt" becoming "Run1.csv".
                     If FileLbl.Text.Contains(".encrypt") Then ' need to decrypt file before graphing
-                        Dim strFileToDecrypt As String = FileLbl.Text.ToString
+                        Dim strFileToDecrypt As String = FileLbl.Text
                         Dim OutputDirectory As String
                         OutputDirectory = My.Computer.FileSystem.CombinePath(My.Computer.FileSystem.SpecialDirectories.Temp, "DataLogTemp")
                         Dim strOutputDecryptFile As String = My.Computer.FileSystem.GetName(strFileToDecrypt)
@@ -695,8 +695,8 @@ Public Class ViewData
                     ControlMain.DataLogTable = ReadData.GetCsvData(OutputDirectory, filetaken, ControlMain.NetworkError)
                 Else
                     ' A plain CSV is read straight from where it was picked.
-                    ControlMain.DataLogTable = ReadData.GetCsvData(Path.GetDirectoryName(FileLbl.Text.ToString),
-                                                        Path.GetFileName(FileLbl.Text.ToString), ControlMain.NetworkError)
+                    ControlMain.DataLogTable = ReadData.GetCsvData(Path.GetDirectoryName(FileLbl.Text),
+                                                        Path.GetFileName(FileLbl.Text), ControlMain.NetworkError)
                 End If
 
                 ' Old rows and columns are dropped before rebinding, so columns from a previous
@@ -887,7 +887,7 @@ Public Class ViewData
     ''' "Run1_csv.encrypt" to "Run1.csv". This handler has no Try, so failures reach the caller.
     ''' </summary>
     Private Sub DecryptBtn_Click(sender As Object, e As EventArgs) Handles DecryptBtn.Click
-        Dim Directory As String = My.Computer.FileSystem.GetParentPath(FileLbl.Text.ToString)
+        Dim Directory As String = My.Computer.FileSystem.GetParentPath(FileLbl.Text)
         Dim filename2 As String = FileLbl.Text
         Dim BUName As String = My.Computer.FileSystem.GetName(filename2)
         ' Only the "_csv.encrypt" ending is replaced, so a file without it would get the source
