@@ -363,26 +363,26 @@ Public Class Populate
             ' Cancellazione riga nella grIglia
 
 
-            Dim kkk As Integer = MainStartup.DataGridView1.Rows.Count - 1
+            Dim lastRowIndex As Integer = MainStartup.DataGridView1.Rows.Count - 1
 
-            ' Trims trailing rows whose WelvimexName is empty, walking upward from the last row. kkk is
+            ' Trims trailing rows whose WelvimexName is empty, walking upward from the last row. lastRowIndex is
             ' both the index being checked and, at the start, the loop's upper bound. For fixes
-            ' that bound once, so there are at most kkk+1 passes, and because kkk drops by one per
+            ' that bound once, so there are at most lastRowIndex+1 passes, and because lastRowIndex drops by one per
             ' removal the index never goes below zero. Example: five rows with names in rows 0 to
-            ' 2 and blanks in rows 3 and 4. Row 4 is removed and kkk becomes 3, row 3 is removed
-            ' and kkk becomes 2, then row 2 has a name and the loop exits with three rows left.
-            For i As Integer = 0 To kkk
+            ' 2 and blanks in rows 3 and 4. Row 4 is removed and lastRowIndex becomes 3, row 3 is removed
+            ' and lastRowIndex becomes 2, then row 2 has a name and the loop exits with three rows left.
+            For i As Integer = 0 To lastRowIndex
 
-                ' The kkk > 0 test keeps row 0 even when its name is empty, so a grid holding only
+                ' The lastRowIndex > 0 test keeps row 0 even when its name is empty, so a grid holding only
                 ' blank rows is cut down to one row rather than emptied. A blank row between named
                 ' rows is never reached, because the walk stops at the first named row from the
                 ' bottom.
-                If MainStartup.DataGridView1.Rows(kkk).Cells("WelvimexName").Value = "" And kkk > 0 Then
+                If MainStartup.DataGridView1.Rows(lastRowIndex).Cells("WelvimexName").Value = "" And lastRowIndex > 0 Then
                     ' Removing from the end leaves the indices of all earlier rows unchanged, so
-                    ' kkk - 1 still names the next row up.
-                    MainStartup.DataGridView1.Rows.RemoveAt(kkk)
+                    ' lastRowIndex - 1 still names the next row up.
+                    MainStartup.DataGridView1.Rows.RemoveAt(lastRowIndex)
                     ' Tracks the new last index after the removal.
-                    kkk = kkk - 1
+                    lastRowIndex = lastRowIndex - 1
                 Else
                     ' The first named row from the bottom, or row 0, ends the trim.
                     Exit For
