@@ -30,13 +30,13 @@ Public Class ReadData
                         Dim dict As New Dictionary(Of String, Integer)
 
                         For Each head In headers
-                            Dim thing As String = head
+                            Dim columnName As String = head
                             ' Repeated headers get a numeric suffix: headers Temp, Temp, Time,
                             ' Temp become columns Temp, Temp_1, Time and Temp_2. A header that
                             ' already equals a generated name makes Columns.Add throw, which lands
                             ' in the catch block.
-                            If dict.ContainsKey(head) Then dict(head) += 1 : thing = $"{head}_{dict(head)}" Else dict.Add(head, 0)
-                            dt.Columns.Add(New DataColumn(thing) With {.AllowDBNull = True})
+                            If dict.ContainsKey(head) Then dict(head) += 1 : columnName = $"{head}_{dict(head)}" Else dict.Add(head, 0)
+                            dt.Columns.Add(New DataColumn(columnName) With {.AllowDBNull = True})
                         Next
                     End If
 
