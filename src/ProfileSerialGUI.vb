@@ -1312,7 +1312,7 @@ Public Class ProfileSerialGUI
                                                     Dim CH09 As System.String = Chr(CommPort.Register(13, 9))
 
                                                     If ControlMain.F4ProfileLoaded <> True Then
-                                                        Dim strx As String = CH00 & CH01 & CH02 & CH03 & CH04 & CH05 & CH06 & CH07 & CH08 & CH09
+                                                        Dim profileNameText As String = CH00 & CH01 & CH02 & CH03 & CH04 & CH05 & CH06 & CH07 & CH08 & CH09
                                                         Dim i As Integer = 0
                                                         If ControlMain.ProfileCmBx.SelectedIndex = -1 Then
                                                             For i = 0 To ControlMain.ProfileCmBx.Items.Count - 1
@@ -1322,7 +1322,7 @@ Public Class ProfileSerialGUI
                                                                 ' characters wins. Any padding characters in the
                                                                 ' decoded text must also appear in the item for it
                                                                 ' to match.
-                                                                If ControlMain.ProfileCmBx.Items(i).ToString().Contains(strx) Then
+                                                                If ControlMain.ProfileCmBx.Items(i).ToString().Contains(profileNameText) Then
                                                                     ControlMain.ProfileCmBx.SelectedIndex = i
                                                                     ControlMain.ProfileCmBx.SelectionLength = 0
                                                                     Exit For
@@ -1341,7 +1341,7 @@ Public Class ProfileSerialGUI
 
 
                                                             Else
-                                                                MainStartup.DataGridView1.Rows(RowNum).Cells("ActiveProfile").Value = strx
+                                                                MainStartup.DataGridView1.Rows(RowNum).Cells("ActiveProfile").Value = profileNameText
                                                             End If
                                                         Catch ex As Exception
 
