@@ -1036,14 +1036,14 @@ Public Class RealTimeChartManager
 
             ' Pre-process seriesData to exclude digital signal names
             ' Populate a new dictionary with filtered series data
-            Dim preprocec = New Dictionary(Of String, List(Of Double))(StringComparer.OrdinalIgnoreCase)
+            Dim filteredSeriesData = New Dictionary(Of String, List(Of Double))(StringComparer.OrdinalIgnoreCase)
 
             For Each kvp In seriesData
                 ' Skip digital signals at the preprocessing stage
                 If Not IsDigitalSignal(kvp.Key) Then
                     ' Only non-digital series are loaded. New names are registered disabled,
                     ' so loaded data stays hidden until the series is enabled.
-                    preprocec(kvp.Key) = kvp.Value
+                    filteredSeriesData(kvp.Key) = kvp.Value
 
                     ' Auto-register series if not already registered
                     If Not _seriesData.ContainsKey(kvp.Key) Then
@@ -1061,7 +1061,7 @@ Public Class RealTimeChartManager
             ' the timestamp count are ignored.
             For i As Integer = 0 To pointCount - 1
                 ' Add values for each series
-                For Each kvp As KeyValuePair(Of String, List(Of Double)) In preprocec
+                For Each kvp As KeyValuePair(Of String, List(Of Double)) In filteredSeriesData
                     Dim values As List(Of Double) = kvp.Value
                     If i < values.Count AndAlso _seriesData.ContainsKey(kvp.Key) Then
                         _seriesData(kvp.Key).Add(values(i))
