@@ -641,14 +641,14 @@ Public Class ScanInput
                         ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 16558, MainStartup.UpdateRate0)
                         ComPort.set_Register(0, 0, Profnum)
                         ComPort.UpdateOnce(0)
-                        Dim ITimeout As Integer = 0
+                        Dim busyWaitCount As Integer = 0
                         ' Busy-waits for the write to finish, counting up to
                         ' MainStartup.TimeoutCount polls. On reaching the limit, it reports and
                         ' sets CommError, which also ends every later wait loop immediately until
                         ' the flag is reset.
-                        While ComPort.IsBusy(0) = True And ITimeout < MainStartup.TimeoutCount And ControlMain.CommError = False
-                            ITimeout += 1
-                            If ITimeout = MainStartup.TimeoutCount Then
+                        While ComPort.IsBusy(0) = True And busyWaitCount < MainStartup.TimeoutCount And ControlMain.CommError = False
+                            busyWaitCount += 1
+                            If busyWaitCount = MainStartup.TimeoutCount Then
                                 MessageBox.Show("214-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
@@ -657,10 +657,10 @@ Public Class ScanInput
                         ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 4000, MainStartup.UpdateRate0)
                         ComPort.set_Register(0, 0, Profnum)
                         ComPort.UpdateOnce(0)
-                        Dim ITimeout As Integer = 0
-                        While ComPort.IsBusy(0) = True And ITimeout < MainStartup.TimeoutCount And ControlMain.CommError = False
-                            ITimeout += 1
-                            If ITimeout = MainStartup.TimeoutCount Then
+                        Dim busyWaitCount As Integer = 0
+                        While ComPort.IsBusy(0) = True And busyWaitCount < MainStartup.TimeoutCount And ControlMain.CommError = False
+                            busyWaitCount += 1
+                            If busyWaitCount = MainStartup.TimeoutCount Then
                                 MessageBox.Show("212-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
@@ -668,10 +668,10 @@ Public Class ScanInput
                         ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 4001, MainStartup.UpdateRate0)
                         ComPort.set_Register(0, 0, 1)
                         ComPort.UpdateOnce(0)
-                        ITimeout = 0
-                        While ComPort.IsBusy(0) = True And ITimeout < MainStartup.TimeoutCount And ControlMain.CommError = False
-                            ITimeout += 1
-                            If ITimeout = MainStartup.TimeoutCount Then
+                        busyWaitCount = 0
+                        While ComPort.IsBusy(0) = True And busyWaitCount < MainStartup.TimeoutCount And ControlMain.CommError = False
+                            busyWaitCount += 1
+                            If busyWaitCount = MainStartup.TimeoutCount Then
                                 MessageBox.Show("213-Communications Error, Please check serial port settings, Ethernet IP Adress and or restart PC")
                                 ControlMain.CommError = True
                             End If
