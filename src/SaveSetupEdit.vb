@@ -19,7 +19,7 @@ Public Class SaveSetupEdit
         ' CInt runs before the Try block, so a NetworkAddr value that cannot be converted raises
         ' an exception to the caller instead of being caught below, and no record field has been
         ' touched at that point.
-        Dim CDll As Integer = CInt(((SetupInfoTemp.NetworkAddr)))
+        Dim networkAddress As Integer = CInt(((SetupInfoTemp.NetworkAddr)))
         ' Assignments run in order, so if any control access throws partway, fields set before
         ' that line keep their new values and the rest keep their old ones; the Catch then passes
         ' the exception on to the caller.
