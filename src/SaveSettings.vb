@@ -763,15 +763,15 @@ Public Class SaveSettings
             ' set here.
             SetupInfoTemp.ProfileUnits4 = " "
 
-            Dim CountMe As Integer
+            Dim selectedRowIndex As Integer
             ' The grid must have a current row. When CurrentRow is Nothing, reading Index throws
             ' and nothing after ProfileUnits4 is saved. The same happens if that row's
             ' NetworkAddress cell holds Nothing, because ToString is called on it.
-            CountMe = MainStartup.DataGridView1.CurrentRow.Index
+            selectedRowIndex = MainStartup.DataGridView1.CurrentRow.Index
             ' A NetworkAddress containing "Server" (String.Contains is case-sensitive) skips the
             ' whole communication block. ComType, NetworkAddr, BaudRate, IPAddress and
             ' F4ChannelNumber then keep their previous values.
-            If Not MainStartup.DataGridView1.Rows(CountMe).Cells("NetworkAddress").Value.ToString.Contains("Server") Then
+            If Not MainStartup.DataGridView1.Rows(selectedRowIndex).Cells("NetworkAddress").Value.ToString.Contains("Server") Then
 
                 ' With Modbus RTU checked, the record gets the combo box baud rate, the typed
                 ' address, a "Slave #: " caption, ControlMain's channel count and ComType True.
@@ -1065,18 +1065,18 @@ Public Class SaveSettings
             SetupInfoTemp.WelvimexName = F4SetupEdit.F4NameTxtBx.Text
             SetupInfoTemp.SaveFlag = GlobalVariables.Version
 
-            Dim CountMe As Integer
+            Dim selectedRowIndex As Integer
             ' Same precondition as the new-connection save: there must be a current grid row whose
             ' NetworkAddress cell is not Nothing, or the method stops here after the name and
             ' version are already saved.
-            CountMe = MainStartup.DataGridView1.CurrentRow.Index
+            selectedRowIndex = MainStartup.DataGridView1.CurrentRow.Index
 
             SetupInfoTemp.ProfileUnits4 = " "
 
             ' Server rows are saved with ComType False. Any other row gets ComType True plus
             ' ControlMain's channel count. NetworkAddr, BaudRate and IPAddress are left alone
             ' either way.
-            If (MainStartup.DataGridView1.Rows(CountMe).Cells("NetworkAddress").Value.ToString.Contains("Server")) Then
+            If (MainStartup.DataGridView1.Rows(selectedRowIndex).Cells("NetworkAddress").Value.ToString.Contains("Server")) Then
                 'server speed info here but we dont really need it i dont think
                 SetupInfoTemp.ComType = False
             Else
