@@ -779,31 +779,31 @@ Public Class Report
                 End If
 
                 ' The first visible zone label, checked in order 1 to 4, names the first initial
-                ' value; ztemp records which one. The second caption then takes the next visible
+                ' value; firstZoneShown records which one. The second caption then takes the next visible
                 ' zone. For example, zones 2 and 4 visible give "Initial <zone 2 text>:" and
                 ' "Initial <zone 4 text>:". With no zone visible, both captions keep their earlier
                 ' text.
-                Dim ztemp As Integer = 0
+                Dim firstZoneShown As Integer = 0
                 If ControlMain.Zone1Lbl.Visible = True Then
-                    ztemp = 1 ' For Multizone only
+                    firstZoneShown = 1 ' For Multizone only
                     PV1Lbl.Text = "Initial " & ControlMain.Zone1Lbl.Text & ":"
                 ElseIf ControlMain.Zone2Lbl.Visible = True Then
-                    ztemp = 2
+                    firstZoneShown = 2
                     PV1Lbl.Text = "Initial " & ControlMain.Zone2Lbl.Text & ":"
                 ElseIf ControlMain.Zone3Lbl.Visible = True Then
-                    ztemp = 3
+                    firstZoneShown = 3
                     PV1Lbl.Text = "Initial " & ControlMain.Zone3Lbl.Text & ":"
                 ElseIf ControlMain.Zone4Lbl.Visible = True Then
-                    ztemp = 4
+                    firstZoneShown = 4
                     PV1Lbl.Text = "Initial " & ControlMain.Zone4Lbl.Text & ":"
                 End If
-                If ControlMain.Zone1Lbl.Visible = True And Not ztemp = 1 Then
+                If ControlMain.Zone1Lbl.Visible = True And Not firstZoneShown = 1 Then
                     IPV2Lbl.Text = "Initial " & ControlMain.Zone1Lbl.Text & ":"
-                ElseIf ControlMain.Zone2Lbl.Visible = True And Not ztemp = 2 Then
+                ElseIf ControlMain.Zone2Lbl.Visible = True And Not firstZoneShown = 2 Then
                     IPV2Lbl.Text = "Initial " & ControlMain.Zone2Lbl.Text & ":"
-                ElseIf ControlMain.Zone3Lbl.Visible = True And Not ztemp = 3 Then
+                ElseIf ControlMain.Zone3Lbl.Visible = True And Not firstZoneShown = 3 Then
                     IPV2Lbl.Text = "Initial " & ControlMain.Zone3Lbl.Text & ":"
-                ElseIf ControlMain.Zone4Lbl.Visible = True And Not ztemp = 4 Then
+                ElseIf ControlMain.Zone4Lbl.Visible = True And Not firstZoneShown = 4 Then
                     IPV2Lbl.Text = "Initial " & ControlMain.Zone4Lbl.Text & ":"
                 End If
 
