@@ -340,16 +340,16 @@ Public Class SetupEditInit
 			Setup1.LimitTxBx1.Text = SetupInfoTemp.LimitName1
 			Setup1.LimitTxBx2.Text = SetupInfoTemp.LimitName2
 
-			' Temp2 is the 1-based number of the selected row on MainStartup's grid; for
+			' selectedRowNumber is the 1-based number of the selected row on MainStartup's grid; for
 			' example, the first row gives 1. If no row is current, CurrentRow is Nothing and
 			' this line throws.
-			Dim Temp2 As Short
-			Temp2 = MainStartup.DataGridView1.CurrentRow.Index + 1
+			Dim selectedRowNumber As Short
+			selectedRowNumber = MainStartup.DataGridView1.CurrentRow.Index + 1
 			' Each row number from 1 to 50 has its own Case that loads a MainStartup.SetupInfo
 			' record into the local variable. If the name box still holds the exact
 			' placeholder "WELVIMEX Name", the Case appends the row number. A row outside 1 to 50
 			' matches no Case and falls through to the block after the Select.
-			Select Case Temp2
+			Select Case selectedRowNumber
 				Case 1
 					SetupInfoTemp = MainStartup.SetupInfo1
 					If Setup1.WELVIMEXNameTxtBx.Text = "WELVIMEX Name" Then
@@ -609,9 +609,9 @@ Public Class SetupEditInit
 			' Name 7". A name that was already numbered in the Select no longer equals the
 			' bare placeholder, so the number is never appended twice.
 			If Setup1.WELVIMEXNameTxtBx.Text = "WELVIMEX Name" Then
-				Setup1.WELVIMEXNameTxtBx.Text = "WELVIMEX Name " + Temp2.ToString
+				Setup1.WELVIMEXNameTxtBx.Text = "WELVIMEX Name " + selectedRowNumber.ToString
 			ElseIf Setup1.WELVIMEXNameTxtBx.Text = "PM Name" Then
-				Setup1.WELVIMEXNameTxtBx.Text = "PM Name " + Temp2.ToString
+				Setup1.WELVIMEXNameTxtBx.Text = "PM Name " + selectedRowNumber.ToString
 			End If
 		End If
 	End Sub
