@@ -174,7 +174,7 @@ Public Class ReportEditorForm
         ' example, i = 3 shows "Data File Label" next to GetGILabel(3). Reordering the array
         ' mislabels the stored fields, and if the array is shorter than 17, the extra rows get a
         ' blank description.
-        Dim turbidityDescriptions() As String = {
+        Dim fieldDescriptions() As String = {
             "User Parameter 1 (e.g., Batch ID)",
             "Recipe Modified Label",
             "Data File Label",
@@ -196,7 +196,7 @@ Public Class ReportEditorForm
 
         dgvGeneralInfo.Rows.Clear()
         For i = 1 To 17
-            Dim purpose As String = If(i <= turbidityDescriptions.Length, turbidityDescriptions(i - 1), "")
+            Dim purpose As String = If(i <= fieldDescriptions.Length, fieldDescriptions(i - 1), "")
             dgvGeneralInfo.Rows.Add(i.ToString(), purpose, _reportSettings.GetGILabel(i))
         Next
 
