@@ -585,7 +585,7 @@ Public Class WELVIMEXProfile
     ''' </summary>
     Private Shared Function CheckAndUpdateCounter(newStatus As Short, ByRef lastConfirmed As Short, counter As Short) As Short
         If newStatus <> lastConfirmed Then counter += 1
-        Return If(counter >= 3, 0, counter)
+        Return If(counter >= STATUS_CONFIRM_COUNT, 0, counter)
     End Function
 
     ''' <summary>
@@ -594,7 +594,7 @@ Public Class WELVIMEXProfile
     ''' </summary>
     Private Shared Function GetUpdatedCounterField(counter As Short, newStatus As Short, lastConfirmed As Short) As Short
         If newStatus <> lastConfirmed Then counter += 1
-        Return If(counter >= 3, 0, counter)
+        Return If(counter >= STATUS_CONFIRM_COUNT, 0, counter)
     End Function
 
     ''' <summary>
