@@ -23,7 +23,7 @@ Public Class ViewModule
                                   ' such column, in which case the alarm flag is False.
                                   AlarmExists = Instance.DataGridView1.Columns("AlarmState") IsNot Nothing AndAlso Instance.DataGridView1.Columns("AlarmState").Visible
                                   Dim Test1String As String = MainStartup.Test1()
-                                  Dim Test2 As DataTable = MainStartup.Test2
+                                  Dim table As DataTable = MainStartup.Test2
                                   Dim ImagePath As String = System.AppDomain.CurrentDomain.BaseDirectory
                                   Dim SplashPath As String = "~/Debug/Splash.jpg"
                                   ' Both branches build the same model and differ only in
@@ -32,12 +32,12 @@ Public Class ViewModule
                                       Dim Post As PostData = New PostData With {
                                           .AlarmColExists = True,
                                           .ImagePath = SplashPath,
-                                          .DataTable1 = Test2
+                                          .DataTable1 = table
                                       }
                                       Return Me.View("ViewData.vbhtml", Post)
                                   Else
                                       Dim Post As PostData = New PostData With {.AlarmColExists = False, .ImagePath = SplashPath,
-                                                                                .DataTable1 = Test2}
+                                                                                .DataTable1 = table}
                                       Return Me.View("ViewData", Post)
                                   End If
                               End Function
@@ -48,19 +48,19 @@ Public Class ViewModule
                                       Dim Instance = MainStartup.Instance
                                       Dim TestString As String = Instance.GetDataViewValue2(Instance.WebGridView2, 1, 1)
                                       Dim Test1String As String = MainStartup.Test1()
-                                      Dim Test2 As DataTable = MainStartup.GetProcessData
+                                      Dim table As DataTable = MainStartup.GetProcessData
                                       Dim ImagePath As String = System.AppDomain.CurrentDomain.BaseDirectory
                                       Dim SplashPath As String = "~/Debug/Splash.jpg"
                                       If AlarmExists = True Then
                                           Dim Post As PostData = New PostData With {
                                           .AlarmColExists = True,
                                           .ImagePath = SplashPath,
-                                          .DataTable2 = Test2
+                                          .DataTable2 = table
                                       }
                                           Return Me.View("ProcessData.vbhtml", Post)
                                       Else
                                           Dim Post As PostData = New PostData With {.AlarmColExists = False, .ImagePath = SplashPath,
-                                                                                    .DataTable2 = Test2}
+                                                                                    .DataTable2 = table}
                                           Return Me.View("ProcessData", Post)
                                       End If
                                   End Function
