@@ -156,7 +156,7 @@ Public Class ProfileGUI
                                 ' ControlMain.TotalTimeRaimLbl is written before this Try, so the
                                 ' label is updated even if the grid write fails.
                                 Try
-                                    MainStartup.DataGridView1.Rows.Item(RowNum).Cells("TotalTime").Value = (TotalHours & ":" & TotalMinutes & ":" & "--").ToString
+                                    MainStartup.DataGridView1.Rows.Item(RowNum).Cells("TotalTime").Value = TotalHours & ":" & TotalMinutes & ":" & "--"
                                     Dim View As DataGridViewCell = MainStartup.DataGridView1.Rows.Item(RowNum).Cells("TotalTime")
                                 Catch
 
