@@ -205,7 +205,7 @@ Public Class ReadF4Profile
             ControlMain.ProfileCmBx.Items.Clear()
             For e As Integer = 0 To 39
                 If ControlMain.ProfileNameArray(e) IsNot Nothing AndAlso ControlMain.ProfileNameArray(e) <> "" Then
-                    ControlMain.ProfileCmBx.Items.Add(ControlMain.ProfileNameArray(e).ToString)
+                    ControlMain.ProfileCmBx.Items.Add(ControlMain.ProfileNameArray(e))
                 End If
             Next
         Catch
