@@ -131,7 +131,7 @@ Public Class WELVIMEXProfile
         ' The form's control name minus "ControlMain" gives its controller number; for example,
         ' "ControlMain3" becomes "3". It must equal RowNum + 1 for the update to run, and it also
         ' selects the per-controller status counter.
-        Dim TempControlMain As String = CType(ControlMain, Control).Name
+        Dim TempControlMain As String = ControlMain.Name
         TempControlMain = TempControlMain.Replace("ControlMain", "")
 
         If TempControlMain = (RowNum + 1).ToString Then
