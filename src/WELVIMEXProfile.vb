@@ -131,10 +131,10 @@ Public Class WELVIMEXProfile
         ' The form's control name minus "ControlMain" gives its controller number; for example,
         ' "ControlMain3" becomes "3". It must equal RowNum + 1 for the update to run, and it also
         ' selects the per-controller status counter.
-        Dim TempControlMain As String = ControlMain.Name
-        TempControlMain = TempControlMain.Replace("ControlMain", "")
+        Dim controllerNumber As String = ControlMain.Name
+        controllerNumber = controllerNumber.Replace("ControlMain", "")
 
-        If TempControlMain = (RowNum + 1).ToString Then
+        If controllerNumber = (RowNum + 1).ToString Then
             ' Any exception in this block is caught without action, so a failure at one step
             ' silently skips every later step of this pass; the next call starts again from the
             ' top.
@@ -242,7 +242,7 @@ Public Class WELVIMEXProfile
                 ' Returns 0 when the status is settled or a change has just been confirmed, and a
                 ' non-zero count while a new value is still being confirmed; the display below
                 ' updates only on 0.
-                Dim Status As Short = UpdateProfileStatusCounter(TempControlMain, ProfileStatusValue)
+                Dim Status As Short = UpdateProfileStatusCounter(controllerNumber, ProfileStatusValue)
                 If ControllerOnline AndAlso Status = 0 Then 'F4 Temper EZ
                     UpdateProfileStatusDisplay(ControlMain, RowNum, SetupInfoTemp, ProfileState, ProfileStatusValue, TotalMinutes, TotalHours)
 
