@@ -287,9 +287,9 @@ Public Class ProfileSerialGUI
                                             ' the same meaning: 0 is Safe, and 1 or 3 is Alarm. In
                                             ' this layout handle 15 never touches label 2, so
                                             ' these two offsets are its only source.
-                                            Dim Step2 As Short
+                                            Dim alarm2Code As Short
 
-                                            Step2 = CommPort.Register(6, 4)
+                                            alarm2Code = CommPort.Register(6, 4)
 
                                             ' Values missing from this table, such as 2, leave
                                             ' alarm label 1 and the grid exactly as they were.
@@ -382,7 +382,7 @@ Public Class ProfileSerialGUI
                                             ' Offset 4 is decoded into alarm label 2 with the same
                                             ' 0/1/3 meaning as offset 0. This table also has no
                                             ' Case Else.
-                                            Select Case Step2
+                                            Select Case alarm2Code
 
 
                                                 Case 0 'A0 = normal all alarms are disabled and all alarms are clear 
@@ -613,7 +613,7 @@ Public Class ProfileSerialGUI
                                             ' Outputs sit at every second offset, 2, 4, 6 and 8,
                                             ' which map in order to toggles 5, 6, 7 and 8 and to
                                             ' event output numbers 5 to 8.
-                                            Dim Step2 As Short = CommPort.Register(7, 2)
+                                            Dim output5State As Short = CommPort.Register(7, 2)
                                             'enable (63)and disable (62) what the controller thinks is the actual state of physical output 5 via BOOL method.  
                                             'The intermediary value of 1557 means the user has not setup/assigned an output at that address.
                                             If (ControlMain.Toggle5.Visible = True) Then
@@ -622,7 +622,7 @@ Public Class ProfileSerialGUI
                                                 ' rule in the note above: 62 clears and 63 sets both
                                                 ' the toggle and the stored output. 1557, and any
                                                 ' value not listed, leave both unchanged.
-                                                Select Case Step2 'socket5
+                                                Select Case output5State 'socket5
                                                     Case 1557
                                                     Case 62
                                                         ControlMain.Toggle5.Checked = False
@@ -640,9 +640,9 @@ Public Class ProfileSerialGUI
                                             ' Each output is decoded on its own, so an unassigned
                                             ' output (1557) or an unexpected value does not stop
                                             ' the others from updating on the same poll.
-                                            Dim Step4 As Short = CommPort.Register(7, 4)
+                                            Dim output6State As Short = CommPort.Register(7, 4)
                                             If (ControlMain.Toggle6.Visible = True) Then
-                                                Select Case Step4 'socket6
+                                                Select Case output6State 'socket6
                                                     Case 1557
                                                     Case 62
                                                         ControlMain.Toggle6.Checked = False
@@ -653,9 +653,9 @@ Public Class ProfileSerialGUI
                                                 End Select
                                             End If
 
-                                            Dim Step6 As Short = CommPort.Register(7, 6)
+                                            Dim output7State As Short = CommPort.Register(7, 6)
                                             If (ControlMain.Toggle7.Visible = True) Then
-                                                Select Case Step6
+                                                Select Case output7State
                                                     Case 1557
                                                     Case 62
                                                         ControlMain.Toggle7.Checked = False
@@ -667,9 +667,9 @@ Public Class ProfileSerialGUI
                                             End If
 
 
-                                            Dim Step8 As Short = CommPort.Register(7, 8)
+                                            Dim output8State As Short = CommPort.Register(7, 8)
                                             If (ControlMain.Toggle8.Visible = True) Then
-                                                Select Case Step8
+                                                Select Case output8State
                                                     Case 1557
                                                     Case 62
                                                         ControlMain.Toggle8.Checked = False
@@ -740,10 +740,10 @@ Public Class ProfileSerialGUI
                                             ' reads none of the registers below, so event outputs
                                             ' 1 to 4 are not refreshed either.
                                             If SetupInfoTemp.ProfileUsed = True Then
-                                                Dim Step9 As Short = CommPort.Register(8, 2)
+                                                Dim stepTypeCode As Short = CommPort.Register(8, 2)
 
                                                 Try
-                                                    Select Case Step9
+                                                    Select Case stepTypeCode
 
 
                                                         Case 87 'W Soak
@@ -812,7 +812,7 @@ Public Class ProfileSerialGUI
                                                     ' CurrentStep cell therefore skips all four output
                                                     ' updates on this poll, and they wait for the next
                                                     ' successful read of this handle.
-                                                    Dim Step10 As Short = CommPort.Register(8, 4)
+                                                    Dim output1State As Short = CommPort.Register(8, 4)
                                                     'This code is reading "Steps related to and output reference the currently enabled socket 1 BOOL state.
                                                     'A61 means that output socket is an event selector (meaning off)
                                                     'A63 means that output socket is an event selector (meaning on)
@@ -823,7 +823,7 @@ Public Class ProfileSerialGUI
                                                         ' 7. A toggle must be visible to be updated, 62
                                                         ' clears it, 63 sets it, and 1557 or any other value
                                                         ' changes nothing.
-                                                        Select Case Step10
+                                                        Select Case output1State
                                                             Case 1557
                                                             Case 62
                                                                 ControlMain.Toggle1.Checked = False
@@ -834,9 +834,9 @@ Public Class ProfileSerialGUI
                                                         End Select
                                                     End If
 
-                                                    Dim Step11 As Short = CommPort.Register(8, 6)
+                                                    Dim output2State As Short = CommPort.Register(8, 6)
                                                     If (ControlMain.Toggle2.Visible = True) Then
-                                                        Select Case Step11
+                                                        Select Case output2State
                                                             Case 1557
                                                             Case 62
                                                                 ControlMain.Toggle2.Checked = False
@@ -848,9 +848,9 @@ Public Class ProfileSerialGUI
                                                     End If
 
 
-                                                    Dim Step12 As Short = CommPort.Register(8, 8)
+                                                    Dim output3State As Short = CommPort.Register(8, 8)
                                                     If (ControlMain.Toggle3.Visible = True) Then
-                                                        Select Case Step12
+                                                        Select Case output3State
                                                             Case 1557
                                                             Case 62
                                                                 ControlMain.Toggle3.Checked = False
@@ -862,9 +862,9 @@ Public Class ProfileSerialGUI
                                                     End If
 
 
-                                                    Dim Step13 As Short = CommPort.Register(8, 10)
+                                                    Dim output4State As Short = CommPort.Register(8, 10)
                                                     If (ControlMain.Toggle4.Visible = True) Then
-                                                        Select Case Step13
+                                                        Select Case output4State
                                                             Case 1557
                                                             Case 62
                                                                 ControlMain.Toggle4.Checked = False
@@ -893,9 +893,9 @@ Public Class ProfileSerialGUI
                                                 ' text; anything else shows Unknown. The register is
                                                 ' read only while the profile is neither Completed
                                                 ' nor Terminated, as last written by handle 14.
-                                                Dim Step2 As Short = CommPort.Register(8, 1) '8001
+                                                Dim stepTypeIndex As Short = CommPort.Register(8, 1) '8001
                                                 Try
-                                                    Select Case Step2
+                                                    Select Case stepTypeIndex
                                                         Case 0
                                                             ControlMain.StepTypeValue1.Text = "Autostart"
                                                             MainStartup.DataGridView1.Rows(RowNum).Cells("CurrentStep").Value = "Autostart"
@@ -947,7 +947,7 @@ Public Class ProfileSerialGUI
                                                 Dim offset As Short = SetupInfoTemp.RuiOffset
 
                                                 '*********************************
-                                                Dim Step14 As Short = CommPort.Register(8, 0)
+                                                Dim stepTypeCode As Short = CommPort.Register(8, 0)
                                                 Try
                                                     ' Channel 5 to 10 read the step type at offset 0
                                                     ' with their own table. Some codes match the
@@ -955,7 +955,7 @@ Public Class ProfileSerialGUI
                                                     ' while Ramp Time and the wait steps use different
                                                     ' codes. A code must be looked up in the table for
                                                     ' its own channel layout.
-                                                    Select Case Step14
+                                                    Select Case stepTypeCode
                                                         Case 50 '2
                                                             ControlMain.StepTypeValue1.Text = "Unused"
                                                             MainStartup.DataGridView1.Rows(RowNum).Cells("CurrentStep").Value = "Unused"
