@@ -7,18 +7,18 @@ Public Class Validate
     ''' present turns 7 into 0, returns True and stops at index 2.
     ''' </summary>
     Public Shared Function ComArray(ByRef SetupInfoTemp As SetupInfo) As Boolean
-        Dim FolderPath2 As String = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
-        Dim IsIn2Array As Boolean = False
+        Dim settingsFolder As String = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
+        Dim anyZeroed As Boolean = False
         For j As Integer = 0 To 49
-            If System.IO.File.Exists(FolderPath2 & "\SettingsWELVIMEX" & SetupInfoTemp.ComPortArray(j).ToString & ".XML") = False Then
+            If System.IO.File.Exists(settingsFolder & "\SettingsWELVIMEX" & SetupInfoTemp.ComPortArray(j).ToString & ".XML") = False Then
                 If SetupInfoTemp.ComPortArray(j) = 0 Then
                     Exit For
                 Else
                     SetupInfoTemp.ComPortArray(j) = 0
-                    IsIn2Array = True
+                    anyZeroed = True
                 End If
             End If
         Next
-        Return IsIn2Array
+        Return anyZeroed
     End Function
 End Class
