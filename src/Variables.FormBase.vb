@@ -1,4 +1,0 @@
-Partial Public Class Variables
-    Inherits System.Windows.Forms.Form
-
-End Class
