@@ -81,7 +81,7 @@ Partial Public Class MainStartup
     ''' The client ID is "PV" plus a random number from 10000 to 99999. The same value is stored in
     ''' ClientID1 after connecting.
     ''' </summary>
-    Public Async Sub mmqt_start()
+    Public Async Sub mqtt_start()
         Try
             Dim rng As New Random
             Dim num1 As Integer = rng.Next(10000, 100000)
@@ -159,10 +159,10 @@ Partial Public Class MainStartup
     End Sub
 
     ''' <summary>
-    ''' Performs the same publish and subscribe steps as mmqt_start on a client that must already be
+    ''' Performs the same publish and subscribe steps as mqtt_start on a client that must already be
     ''' connected. It does not connect, rebuild SavedValues or enable the publish timer.
     ''' </summary>
-    Public Async Sub mmqt_autostart()
+    Public Async Sub mqtt_autostart()
         Try
             Dim txtmsg As String = ""
             Dim ttopic As String = ""

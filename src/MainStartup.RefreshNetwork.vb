@@ -518,7 +518,7 @@ Partial Public Class MainStartup
             ' follows the settings loop, so it runs after all slots and the LastSerialComs and
             ' ControllerExists flags are updated.
             If Not ServerOffPxBx.Visible Then
-                mmqt_autostart()
+                mqtt_autostart()
             End If
 
             ' The web grid is emptied before GridView is called, so its rows are rebuilt rather

@@ -341,7 +341,7 @@ Partial Public Class MainStartup
         Try
             ' Any exception is swallowed, so the MQTT server is then not started.
             If Menus.ServerEnable Then
-                mmqt_start()
+                mqtt_start()
             End If
         Catch ex As Exception
         End Try

@@ -80,7 +80,7 @@ Public Class MqttSetup
             End If
 
             If MainStartup.ServerEnableFlag Then
-                MainStartup.mmqt_start()
+                MainStartup.mqtt_start()
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -161,7 +161,7 @@ Public Class MqttSetup
     End Sub
 
     ''' <summary>
-    ''' Calls mmqt_start, then connects if not yet connected, using a client ID of "PV" plus a
+    ''' Calls mqtt_start, then connects if not yet connected, using a client ID of "PV" plus a
     ''' number from 10000 to 99999; for example, 48213 gives "PV48213".
     ''' </summary>
     Private Async Sub Button1_Click_1(sender As Object, e As EventArgs) Handles TestBtn.Click
@@ -169,7 +169,7 @@ Public Class MqttSetup
         Try
 
 
-            MainStartup.mmqt_start()
+            MainStartup.mqtt_start()
             If MainStartup.mqClient Is Nothing Then
 
                 If RandomNumber = 0 Then
