@@ -29,7 +29,7 @@ Partial Public Class MainStartup
 
 #Region "Variables"
     ''' <summary>
-    ''' Shared so the static accessors Test1, Test2 and GetProcessData can return them without an
+    ''' Shared so the static accessors GetDataValue, GetDataTableView and GetProcessData can return them without an
     ''' instance; they stay Nothing until GetDataViewValue or GetDataViewValue2 fills them.
     ''' </summary>
     Public Shared DataValue As String
@@ -385,11 +385,11 @@ Partial Public Class MainStartup
         End Try
     End Function
 
-    Public Shared Function Test1() As Object
+    Public Shared Function GetDataValue() As Object
         Return DataValue
     End Function
 
-    Public Shared Function Test2() As Object
+    Public Shared Function GetDataTableView() As Object
         Return DataTableView
     End Function
 
@@ -441,7 +441,7 @@ Partial Public Class MainStartup
                     DataValue = System.Convert.ToString(Dgv(ColumnNum, RowNum - 1).Value) ' an empty first value (Nothing) leaves the table to be built
                     Dim table As New DataTable()
                     ' Builds the same kind of snapshot as GetDataViewValue, but from WebGridView2,
-                    ' and publishes it through GetProcessData instead of Test2.
+                    ' and publishes it through GetProcessData instead of GetDataTableView.
                     For Each column As DataGridViewColumn In WebGridView2.Columns
                         table.Columns.Add(column.Name, column.CellType)
                     Next

@@ -22,8 +22,8 @@ Public Class ViewModule
                                   ' Columns("AlarmState") gives Nothing when the grid has no
                                   ' such column, in which case the alarm flag is False.
                                   AlarmExists = Instance.DataGridView1.Columns("AlarmState") IsNot Nothing AndAlso Instance.DataGridView1.Columns("AlarmState").Visible
-                                  Dim Test1String As String = MainStartup.Test1()
-                                  Dim table As DataTable = MainStartup.Test2
+                                  Dim Test1String As String = MainStartup.GetDataValue()
+                                  Dim table As DataTable = MainStartup.GetDataTableView
                                   Dim ImagePath As String = System.AppDomain.CurrentDomain.BaseDirectory
                                   Dim SplashPath As String = "~/Debug/Splash.jpg"
                                   ' Both branches build the same model and differ only in
@@ -47,7 +47,7 @@ Public Class ViewModule
             MyBase.Get("/data") = Function(parameters As Object)
                                       Dim Instance = MainStartup.Instance
                                       Dim TestString As String = Instance.GetDataViewValue2(Instance.WebGridView2, 1, 1)
-                                      Dim Test1String As String = MainStartup.Test1()
+                                      Dim Test1String As String = MainStartup.GetDataValue()
                                       Dim table As DataTable = MainStartup.GetProcessData
                                       Dim ImagePath As String = System.AppDomain.CurrentDomain.BaseDirectory
                                       Dim SplashPath As String = "~/Debug/Splash.jpg"
