@@ -149,31 +149,31 @@ Partial Public Class EditReport
             ' PDF options.
             PDFSaveCkBx.Checked = ReportSettingsTemp.ReportCkBx
             ' this code finds first present zone
-            Dim AQZTemp As Integer = 0
+            Dim firstZone As Integer = 0
             If ControlMain.Zone1Lbl.Visible Then
-                AQZTemp = 1
+                firstZone = 1
                 G1Lbl15.Text = "Initial " & ControlMain.Zone1Lbl.Text & ":"
             ElseIf ControlMain.Zone2Lbl.Visible Then
-                AQZTemp = 2
+                firstZone = 2
                 G1Lbl15.Text = "Initial " & ControlMain.Zone2Lbl.Text & ":"
             ElseIf ControlMain.Zone3Lbl.Visible Then
-                AQZTemp = 3
+                firstZone = 3
                 G1Lbl15.Text = "Initial " & ControlMain.Zone3Lbl.Text & ":"
             ElseIf ControlMain.Zone4Lbl.Visible Then
-                AQZTemp = 4
+                firstZone = 4
                 G1Lbl15.Text = "Initial " & ControlMain.Zone4Lbl.Text & ":"
             End If
-            ' G1Lbl16 takes the first visible zone other than AQZTemp. Example: zones 2 and 4 are
-            ' visible, so AQZTemp is 2 and G1Lbl15 uses Zone2Lbl. This chain then skips zone 1
+            ' G1Lbl16 takes the first visible zone other than firstZone. Example: zones 2 and 4 are
+            ' visible, so firstZone is 2 and G1Lbl15 uses Zone2Lbl. This chain then skips zone 1
             ' (hidden), zone 2 (taken) and zone 3 (hidden), and picks Zone4Lbl. With only one
             ' visible zone, G1Lbl16 keeps its earlier text.
-            If ControlMain.Zone1Lbl.Visible And Not (AQZTemp = 1) Then
+            If ControlMain.Zone1Lbl.Visible And Not (firstZone = 1) Then
                 G1Lbl16.Text = "Initial " & ControlMain.Zone1Lbl.Text & ":"
-            ElseIf ControlMain.Zone2Lbl.Visible And Not (AQZTemp = 2) Then
+            ElseIf ControlMain.Zone2Lbl.Visible And Not (firstZone = 2) Then
                 G1Lbl16.Text = "Initial " & ControlMain.Zone2Lbl.Text & ":"
-            ElseIf ControlMain.Zone3Lbl.Visible And Not (AQZTemp = 3) Then
+            ElseIf ControlMain.Zone3Lbl.Visible And Not (firstZone = 3) Then
                 G1Lbl16.Text = "Initial " & ControlMain.Zone3Lbl.Text & ":"
-            ElseIf ControlMain.Zone4Lbl.Visible And Not (AQZTemp = 4) Then
+            ElseIf ControlMain.Zone4Lbl.Visible And Not (firstZone = 4) Then
                 G1Lbl16.Text = "Initial " & ControlMain.Zone4Lbl.Text & ":"
             End If
         Catch ex As Exception
