@@ -394,21 +394,21 @@ Partial Public Class SetupGraph
                 End If
 
             End If
-            ' Maximum trend time = MaxDataPoints × sample rate × seconds per unit (TTpw). Any
+            ' Maximum trend time = MaxDataPoints × sample rate × seconds per unit (secondsPerUnit). Any
             ' parse or conversion failure is swallowed, and the label keeps its old text.
             Try
-                Dim TTpw As Integer = 0
+                Dim secondsPerUnit As Integer = 0
                 Dim CalculatedTime As Decimal = 0
                 CalculatedTime = Decimal.Parse(SamRateValue.Text)
 
                 Select Case UnitsCmboBx.SelectedIndex
                     Case 0 'Seconds
-                        TTpw = 1
+                        secondsPerUnit = 1
                     Case 1 'Minutes
-                        TTpw = 60
+                        secondsPerUnit = 60
                     Case 2 'Hours
-                        TTpw = 3600
-                    ' An unexpected units index leaves TTpw at 0, giving a trend time of zero
+                        secondsPerUnit = 3600
+                    ' An unexpected units index leaves secondsPerUnit at 0, giving a trend time of zero
                     ' seconds.
                     Case Else
                         ' no default
@@ -418,7 +418,7 @@ Partial Public Class SetupGraph
                 ' which the Catch absorbs. Example: with 10000 points at 4.0 Sec, 40000 s gives 11
                 ' Hours 6 Minutes 40 Seconds. At 1.0 Min the same points give 600000 s, which is 6
                 ' Days 22 Hours 40 Minutes 0 Seconds.
-                Dim MaxTrendTime As TimeSpan = TimeSpan.FromSeconds(CInt((My.Forms.MainStartup.MaxDataPoints * CalculatedTime) * TTpw))
+                Dim MaxTrendTime As TimeSpan = TimeSpan.FromSeconds(CInt((My.Forms.MainStartup.MaxDataPoints * CalculatedTime) * secondsPerUnit))
                 ' The four tests are mutually exclusive. Each one drops the leading units that are
                 ' zero, so only one label text is written.
                 If (MaxTrendTime.Days <> 0) Then
