@@ -31,7 +31,7 @@ Partial Public Class Send
         ' Holds the value read from the controller's table entry for the chosen profile number in
         ' edit mode. It stays 0 outside edit mode or when that read does not report success. A
         ' value of 0 sends the code into the free-slot search instead of reusing PrfNumber.
-        Dim LogTime As Integer = 0
+        Dim ChosenProfileEntry As Integer = 0
         ' One-based number of the row being sent, set at the top of each loop pass so the error
         ' message can say where the send stopped. It is still 0 if the failure happens before the
         ' first step, for example during slot selection or the name write.
@@ -215,7 +215,7 @@ Partial Public Class Send
 
                 ProfileEditor.ProfileProgressBar1.Value = 1
                 ' Only edit mode picks a profile number before anything is written. Outside edit
-                ' mode PrfNumber and LogTime both stay 0, so the slot is always chosen by scanning
+                ' mode PrfNumber and ChosenProfileEntry both stay 0, so the slot is always chosen by scanning
                 ' the controller's profile map further down.
                 If ProfileEditor.EditProfileFlag = True Then
                     ' With no list box selection, FindAvailableProfileSlot supplies the number.
@@ -243,10 +243,10 @@ Partial Public Class Send
                     ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 48002 + (PrfNumber * 2), 1, MainStartup.UpdateRate0)
                     ComPort.UpdateOnce(0)
                     If (WaitFor.F4CommOK(ComPort) = True) Then
-                        ' Only a successful read replaces LogTime. A failed read leaves it at 0,
+                        ' Only a successful read replaces ChosenProfileEntry. A failed read leaves it at 0,
                         ' which routes the flow into the free-slot search just as an empty slot
                         ' would.
-                        LogTime = ComPort.Register(0, 0)
+                        ChosenProfileEntry = ComPort.Register(0, 0)
                     End If
 
                     ' Writes the chosen number to 18888 early in edit mode. The same register is
@@ -282,7 +282,7 @@ Partial Public Class Send
                 ' Zero means the chosen number had no table entry, or edit mode was off. The code
                 ' then reads the controller's list of used profile numbers and picks the lowest
                 ' unused one from 1 to 40.
-                If LogTime = 0 Then
+                If ChosenProfileEntry = 0 Then
 
 
                     ' Register 48000 supplies how many map entries to read, starting at 48002.
@@ -343,7 +343,7 @@ Partial Public Class Send
 
                     End If
                 Else
-                    ' A nonzero LogTime means the chosen profile number is written unchanged, so
+                    ' A nonzero ChosenProfileEntry means the chosen profile number is written unchanged, so
                     ' editing an existing profile targets the same slot it came from.
                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 18888, MainStartup.UpdateRate0)
                     ComPort.Register(0, 0) = PrfNumber
@@ -1545,7 +1545,7 @@ Partial Public Class Send
                 ' DataTable.Copy copies structure and data, so later
                 ' edits to TempProfile do not change the stored table. With no selection (index
                 ' -1), nothing is stored, even when a free slot was used.
-                Select Case If(LogTime = 0 AndAlso ProfileEditor.ProfileLstBx.SelectedIndex <> -1, RegAddor - 1, ProfileEditor.ProfileLstBx.SelectedIndex)
+                Select Case If(ChosenProfileEntry = 0 AndAlso ProfileEditor.ProfileLstBx.SelectedIndex <> -1, RegAddor - 1, ProfileEditor.ProfileLstBx.SelectedIndex)
                     Case 0
                         ControlMain.ProfileTable1 = ProfileEditor.TempProfile.Copy
                     Case 1
