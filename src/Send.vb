@@ -198,7 +198,7 @@ Partial Public Class Send
 
             ' Profile number chosen in edit mode, from either the free-slot search or the list box
             ' selection. It is copied into PrfNumber right after the choice and not used again.
-            Dim x1 As Integer = 0
+            Dim EditProfileNumber As Integer = 0
             ' Returns before the progress bar is shown or any register is touched. No profile data
             ' reaches the controller when no real step type has been chosen.
             If Not StepTypeComboBoxNot0 Then
@@ -223,14 +223,14 @@ Partial Public Class Send
                     ' name, fixes which slot is overwritten.
                     If ProfileEditor.ProfileLstBx.SelectedIndex = -1 Then
                         Dim ProfileNumberEditProfile As Integer = FindAvailableProfileSlot(ProfileEditor)
-                        x1 = ProfileNumberEditProfile
+                        EditProfileNumber = ProfileNumberEditProfile
                     Else
                         ' List box rows are zero-based while profile numbers start at 1. Selecting
                         ' the third row, index 2, gives profile 3.
                         Dim ProfileNumberEditProfile As Integer = ProfileEditor.ProfileLstBx.SelectedIndex + 1
-                        x1 = ProfileNumberEditProfile
+                        EditProfileNumber = ProfileNumberEditProfile
                     End If
-                    PrfNumber = x1
+                    PrfNumber = EditProfileNumber
                     ' Updated before any register is written, so the label shows the intended
                     ' target even if the send later fails. It is not updated when the free-slot
                     ' search below picks a different number.
