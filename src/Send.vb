@@ -222,13 +222,11 @@ Partial Public Class Send
                     ' Otherwise the selected row decides, so the list position, not the profile
                     ' name, fixes which slot is overwritten.
                     If ProfileEditor.ProfileLstBx.SelectedIndex = -1 Then
-                        Dim ProfileNumberEditProfile As Integer = FindAvailableProfileSlot(ProfileEditor)
-                        EditProfileNumber = ProfileNumberEditProfile
+                        EditProfileNumber = FindAvailableProfileSlot(ProfileEditor)
                     Else
                         ' List box rows are zero-based while profile numbers start at 1. Selecting
                         ' the third row, index 2, gives profile 3.
-                        Dim ProfileNumberEditProfile As Integer = ProfileEditor.ProfileLstBx.SelectedIndex + 1
-                        EditProfileNumber = ProfileNumberEditProfile
+                        EditProfileNumber = ProfileEditor.ProfileLstBx.SelectedIndex + 1
                     End If
                     PrfNumber = EditProfileNumber
                     ' Updated before any register is written, so the label shows the intended
