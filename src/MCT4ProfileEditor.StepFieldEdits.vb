@@ -68,7 +68,7 @@ Partial Public Class MCT4ProfileEditor
 
                 ' Writing is skipped while the label still shows its placeholder or a reading
                 ' status.
-                If FileLbl.Text <> "File Path" And Not FileLbl.Text.ToString.Contains("Reading") Then
+                If FileLbl.Text <> "File Path" And Not FileLbl.Text.Contains("Reading") Then
                     ' DataTable.WriteXml requires a table name, and this name also becomes the
                     ' element name for each row in the file.
                     TempProfile.TableName = "ProfileDataTable"

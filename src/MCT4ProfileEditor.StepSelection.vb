@@ -174,10 +174,10 @@ Partial Public Class MCT4ProfileEditor
                                 ' 25.5; SaveTextBxValues multiplies by the same factor, so it
                                 ' round-trips to 255.
                                 Dim tempsp As Double = TempProfile.Rows(RowInd)("TargetSP1")
-                                SP1TxBx.Text = FormatNumber(tempsp / (10 ^ SetupInfoTemp.InputScale), SetupInfoTemp.InputScale).ToString
+                                SP1TxBx.Text = FormatNumber(tempsp / (10 ^ SetupInfoTemp.InputScale), SetupInfoTemp.InputScale)
                             End If
                             If (TempProfile.Rows(RowInd)("TargetSP2").ToString() <> NoString) Then
-                                SP2TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(RowInd)("TargetSP2")) / (10 ^ SetupInfoTemp.InputScale), SetupInfoTemp.InputScale).ToString
+                                SP2TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(RowInd)("TargetSP2")) / (10 ^ SetupInfoTemp.InputScale), SetupInfoTemp.InputScale)
                             End If
 
                             ' Set the Ramp Units

@@ -246,7 +246,7 @@ Partial Public Class ProfileEditor
 
                 ' The file is written only when FileLbl no longer holds the "File Path" text
                 ' and does not contain "Reading".
-                If FileLbl.Text <> "File Path" And FileLbl.Text.ToString.Contains("Reading") = False Then
+                If FileLbl.Text <> "File Path" And FileLbl.Text.Contains("Reading") = False Then
 
                     ' The table is written under the name ProfileDataTable, which is the name
                     ' the import handler gives its table before ReadXml, so DataTable.ReadXml

@@ -288,16 +288,16 @@ Partial Public Class ProfileEditor
                             ' types, a set point whose text equals NoString is skipped and its
                             ' box keeps its previous text.
                             If TempProfile.Rows(P).Item("TargetSP1").ToString <> NoString Then
-                                SP1TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP1")), 2).ToString
+                                SP1TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP1")), 2)
                             End If
                             If TempProfile.Rows(P).Item("TargetSP2").ToString <> NoString Then
-                                SP2TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP2")), 2).ToString
+                                SP2TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP2")), 2)
                             End If
                             If TempProfile.Rows(P).Item("TargetSP3").ToString <> NoString Then
-                                SP3TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP3")), 2).ToString
+                                SP3TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP3")), 2)
                             End If
                             If TempProfile.Rows(P).Item("TargetSP4").ToString <> NoString Then
-                                SP4TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP4")), 2).ToString
+                                SP4TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP4")), 2)
                             End If
 
                             ' The deviation and guaranteed-soak controls are shown only after
@@ -602,16 +602,16 @@ Partial Public Class ProfileEditor
                             ' Deviations are shown with two decimals; a DBNull cell is skipped.
                             Dim row = TempProfile.Rows(P)
                             If Not row.IsNull("GuarSoakDev1") Then
-                                GSDevTxBx1.Text = FormatNumber(CDbl(row.Item("GuarSoakDev1")), 2).ToString
+                                GSDevTxBx1.Text = FormatNumber(CDbl(row.Item("GuarSoakDev1")), 2)
                             End If
                             If Not row.IsNull("GuarSoakDev2") Then
-                                GSDevTxBx2.Text = FormatNumber(CDbl(row.Item("GuarSoakDev2")), 2).ToString
+                                GSDevTxBx2.Text = FormatNumber(CDbl(row.Item("GuarSoakDev2")), 2)
                             End If
                             If Not row.IsNull("GuarSoakDev3") Then
-                                GSDevTxBx3.Text = FormatNumber(CDbl(row.Item("GuarSoakDev3")), 2).ToString
+                                GSDevTxBx3.Text = FormatNumber(CDbl(row.Item("GuarSoakDev3")), 2)
                             End If
                             If Not row.IsNull("GuarSoakDev4") Then
-                                GSDevTxBx4.Text = FormatNumber(CDbl(row.Item("GuarSoakDev4")), 2).ToString
+                                GSDevTxBx4.Text = FormatNumber(CDbl(row.Item("GuarSoakDev4")), 2)
                             End If
 
                             ' Ramp Time reads its duration from Hours, Minutes and Seconds as raw
@@ -624,16 +624,16 @@ Partial Public Class ProfileEditor
                             ' otherwise the text box keeps the value shown for the previous step.
                             ' A written value has two decimals, so 3 becomes 3.00.
                             If TempProfile.Rows(P).Item("TargetSP1").ToString <> NoString Then
-                                SP1TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP1")), 2).ToString
+                                SP1TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP1")), 2)
                             End If
                             If TempProfile.Rows(P).Item("TargetSP2").ToString <> NoString Then
-                                SP2TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP2")), 2).ToString
+                                SP2TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP2")), 2)
                             End If
                             If TempProfile.Rows(P).Item("TargetSP3").ToString <> NoString Then
-                                SP3TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP3")), 2).ToString
+                                SP3TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP3")), 2)
                             End If
                             If TempProfile.Rows(P).Item("TargetSP4").ToString <> NoString Then
-                                SP4TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP4")), 2).ToString
+                                SP4TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP4")), 2)
                             End If
 
                             ' WaitCond1 is selected here in every layout. In the F4 branch this
@@ -969,16 +969,16 @@ Partial Public Class ProfileEditor
                             ' Set points are written only when their text differs from NoString,
                             ' with two decimals.
                             If TempProfile.Rows(P).Item("TargetSP1").ToString <> NoString Then
-                                SP1TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP1")), 2).ToString
+                                SP1TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP1")), 2)
                             End If
                             If TempProfile.Rows(P).Item("TargetSP2").ToString <> NoString Then
-                                SP2TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP2")), 2).ToString
+                                SP2TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP2")), 2)
                             End If
                             If TempProfile.Rows(P).Item("TargetSP3").ToString <> NoString Then
-                                SP3TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP3")), 2).ToString
+                                SP3TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP3")), 2)
                             End If
                             If TempProfile.Rows(P).Item("TargetSP4").ToString <> NoString Then
-                                SP4TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP4")), 2).ToString
+                                SP4TxBx.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("TargetSP4")), 2)
                             End If
 
                             ' Row 1's wait condition and analog value follow the Ramp Time rules.
@@ -1310,16 +1310,16 @@ Partial Public Class ProfileEditor
                             ' A deviation is shown with two decimals, so a stored 0.5 becomes
                             ' 0.50.
                             If Not row.IsNull("GuarSoakDev1") Then
-                                GSDevTxBx1.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev1")), 2).ToString
+                                GSDevTxBx1.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev1")), 2)
                             End If
                             If Not row.IsNull("GuarSoakDev2") Then
-                                GSDevTxBx2.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev2")), 2).ToString
+                                GSDevTxBx2.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev2")), 2)
                             End If
                             If Not row.IsNull("GuarSoakDev3") Then
-                                GSDevTxBx3.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev3")), 2).ToString
+                                GSDevTxBx3.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev3")), 2)
                             End If
                             If Not row.IsNull("GuarSoakDev4") Then
-                                GSDevTxBx4.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev4")), 2).ToString
+                                GSDevTxBx4.Text = FormatNumber(CDbl(TempProfile.Rows(P).Item("GuarSoakDev4")), 2)
                             End If
 
 
