@@ -654,17 +654,17 @@ Partial Public Class ProfileEditor
                                 ' as text.
                                 If ControlMain.F4Divisor1 = 1 Then
                                     Dim f As String = "{0:0}"
-                                    WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
+                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 ElseIf ControlMain.F4Divisor1 = 10 Then
                                     Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
+                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
 
                                 ElseIf ControlMain.F4Divisor1 = 100 Then
                                     Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
+                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 Else
                                     Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
+                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 End If
 
                             Else
@@ -683,17 +683,17 @@ Partial Public Class ProfileEditor
                                 ' divisor of 10, for example, picks the one-decimal pattern.
                                 If ControlMain.F4Divisor2 = 1 Then
                                     Dim f As String = "{0:0}"
-                                    WaitValueTxBx2.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString))
+                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 ElseIf ControlMain.F4Divisor2 = 10 Then
                                     Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx2.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString))
+                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
 
                                 ElseIf ControlMain.F4Divisor2 = 100 Then
                                     Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx2.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString))
+                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 Else
                                     Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx2.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString))
+                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 End If
 
                             Else
@@ -712,17 +712,17 @@ Partial Public Class ProfileEditor
                                 WaitValueTxBx3.Visible = True
                                 If ControlMain.F4Divisor3 = 1 Then
                                     Dim f As String = "{0:0}"
-                                    WaitValueTxBx3.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString))
+                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 ElseIf ControlMain.F4Divisor3 = 10 Then
                                     Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx3.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString))
+                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
 
                                 ElseIf ControlMain.F4Divisor3 = 100 Then
                                     Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx3.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString))
+                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 Else
                                     Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx3.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString))
+                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 End If
 
                             Else
@@ -991,17 +991,17 @@ Partial Public Class ProfileEditor
                                 ' for 100, and 3 for anything else.
                                 If ControlMain.F4Divisor1 = 1 Then
                                     Dim f As String = "{0:0}"
-                                    WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
+                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 ElseIf ControlMain.F4Divisor1 = 10 Then
                                     Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
+                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
 
                                 ElseIf ControlMain.F4Divisor1 = 100 Then
                                     Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
+                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 Else
                                     Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
+                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 End If
 
                             Else
@@ -1023,17 +1023,17 @@ Partial Public Class ProfileEditor
                                 ' mapping.
                                 If ControlMain.F4Divisor2 = 1 Then
                                     Dim f As String = "{0:0}"
-                                    WaitValueTxBx2.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString))
+                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 ElseIf ControlMain.F4Divisor2 = 10 Then
                                     Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx2.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString))
+                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
 
                                 ElseIf ControlMain.F4Divisor2 = 100 Then
                                     Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx2.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString))
+                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 Else
                                     Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx2.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString))
+                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 End If
 
                             Else
@@ -1052,17 +1052,17 @@ Partial Public Class ProfileEditor
                                 ' Row 3's decimals follow ControlMain.F4Divisor3.
                                 If ControlMain.F4Divisor3 = 1 Then
                                     Dim f As String = "{0:0}"
-                                    WaitValueTxBx3.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString))
+                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 ElseIf ControlMain.F4Divisor3 = 10 Then
                                     Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx3.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString))
+                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
 
                                 ElseIf ControlMain.F4Divisor3 = 100 Then
                                     Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx3.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString))
+                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 Else
                                     Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx3.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString))
+                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 End If
 
                             Else
@@ -1334,17 +1334,17 @@ Partial Public Class ProfileEditor
                                 ' 1, 100 gives 2, and anything else gives 3.
                                 If ControlMain.F4Divisor1 = 1 Then
                                     Dim f As String = "{0:0}"
-                                    WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
+                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 ElseIf ControlMain.F4Divisor1 = 10 Then
                                     Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
+                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
 
                                 ElseIf ControlMain.F4Divisor1 = 100 Then
                                     Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
+                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 Else
                                     Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx1.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString))
+                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 End If
 
                             Else
@@ -1363,17 +1363,17 @@ Partial Public Class ProfileEditor
                                 ' Row 2 uses ControlMain.F4Divisor2 for its decimals.
                                 If ControlMain.F4Divisor2 = 1 Then
                                     Dim f As String = "{0:0}"
-                                    WaitValueTxBx2.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString))
+                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 ElseIf ControlMain.F4Divisor2 = 10 Then
                                     Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx2.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString))
+                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
 
                                 ElseIf ControlMain.F4Divisor2 = 100 Then
                                     Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx2.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString))
+                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 Else
                                     Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx2.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString))
+                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 End If
 
                             Else
@@ -1391,17 +1391,17 @@ Partial Public Class ProfileEditor
                                 ' Row 3 uses ControlMain.F4Divisor3 for its decimals.
                                 If ControlMain.F4Divisor3 = 1 Then
                                     Dim f As String = "{0:0}"
-                                    WaitValueTxBx3.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString))
+                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 ElseIf ControlMain.F4Divisor3 = 10 Then
                                     Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx3.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString))
+                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
 
                                 ElseIf ControlMain.F4Divisor3 = 100 Then
                                     Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx3.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString))
+                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 Else
                                     Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx3.Text = CStr(String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString))
+                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 End If
 
                             Else

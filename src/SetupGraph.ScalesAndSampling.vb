@@ -425,10 +425,10 @@ Partial Public Class SetupGraph
                     CalcTimeLbl.Text = "Maximum Trend Time: " & MaxTrendTime.Days.ToString & " Days " & MaxTrendTime.Hours.ToString & " Hours " & MaxTrendTime.Minutes.ToString & " Minutes " & MaxTrendTime.Seconds & " Seconds"
                 End If
                 If (MaxTrendTime.Days = 0) And (MaxTrendTime.Hours <> 0) Then
-                    CalcTimeLbl.Text = "Maximum Trend Time: " & CStr(MaxTrendTime.Hours.ToString & " Hours " & MaxTrendTime.Minutes.ToString & " Minutes " & MaxTrendTime.Seconds & " Seconds")
+                    CalcTimeLbl.Text = "Maximum Trend Time: " & MaxTrendTime.Hours.ToString & " Hours " & MaxTrendTime.Minutes.ToString & " Minutes " & MaxTrendTime.Seconds & " Seconds"
                 End If
                 If (MaxTrendTime.Days = 0) And (MaxTrendTime.Hours = 0) And (MaxTrendTime.Minutes <> 0) Then
-                    CalcTimeLbl.Text = "Maximum Trend Time: " & CStr(MaxTrendTime.Minutes.ToString & " Minutes " & MaxTrendTime.Seconds & " Seconds")
+                    CalcTimeLbl.Text = "Maximum Trend Time: " & MaxTrendTime.Minutes.ToString & " Minutes " & MaxTrendTime.Seconds & " Seconds"
                 End If
                 If (MaxTrendTime.Days = 0) And (MaxTrendTime.Hours = 0) And (MaxTrendTime.Minutes = 0) Then
                     CalcTimeLbl.Text = "Maximum Trend Time: " & MaxTrendTime.Seconds & " Seconds"
