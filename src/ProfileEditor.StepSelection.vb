@@ -653,18 +653,14 @@ Partial Public Class ProfileEditor
                                 ' zeros, up to three. The stored value is passed to String.Format
                                 ' as text.
                                 If ControlMain.F4Divisor1 = 1 Then
-                                    Dim f As String = "{0:0}"
-                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
+                                    WaitValueTxBx1.Text = String.Format("{0:0}", TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 ElseIf ControlMain.F4Divisor1 = 10 Then
-                                    Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
+                                    WaitValueTxBx1.Text = String.Format("{0:0.0}", TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
 
                                 ElseIf ControlMain.F4Divisor1 = 100 Then
-                                    Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
+                                    WaitValueTxBx1.Text = String.Format("{0:0.00}", TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 Else
-                                    Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
+                                    WaitValueTxBx1.Text = String.Format("{0:0.000}", TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 End If
 
                             Else
@@ -682,18 +678,14 @@ Partial Public Class ProfileEditor
                                 ' Same divisor rule for row 2 using ControlMain.F4Divisor2; a
                                 ' divisor of 10, for example, picks the one-decimal pattern.
                                 If ControlMain.F4Divisor2 = 1 Then
-                                    Dim f As String = "{0:0}"
-                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
+                                    WaitValueTxBx2.Text = String.Format("{0:0}", TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 ElseIf ControlMain.F4Divisor2 = 10 Then
-                                    Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
+                                    WaitValueTxBx2.Text = String.Format("{0:0.0}", TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
 
                                 ElseIf ControlMain.F4Divisor2 = 100 Then
-                                    Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
+                                    WaitValueTxBx2.Text = String.Format("{0:0.00}", TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 Else
-                                    Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
+                                    WaitValueTxBx2.Text = String.Format("{0:0.000}", TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 End If
 
                             Else
@@ -711,18 +703,14 @@ Partial Public Class ProfileEditor
                                 WaitValueLbl3.Visible = True
                                 WaitValueTxBx3.Visible = True
                                 If ControlMain.F4Divisor3 = 1 Then
-                                    Dim f As String = "{0:0}"
-                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
+                                    WaitValueTxBx3.Text = String.Format("{0:0}", TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 ElseIf ControlMain.F4Divisor3 = 10 Then
-                                    Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
+                                    WaitValueTxBx3.Text = String.Format("{0:0.0}", TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
 
                                 ElseIf ControlMain.F4Divisor3 = 100 Then
-                                    Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
+                                    WaitValueTxBx3.Text = String.Format("{0:0.00}", TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 Else
-                                    Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
+                                    WaitValueTxBx3.Text = String.Format("{0:0.000}", TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 End If
 
                             Else
@@ -990,18 +978,14 @@ Partial Public Class ProfileEditor
                                 ' The decimals follow ControlMain.F4Divisor1: 0 for 1, 1 for 10, 2
                                 ' for 100, and 3 for anything else.
                                 If ControlMain.F4Divisor1 = 1 Then
-                                    Dim f As String = "{0:0}"
-                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
+                                    WaitValueTxBx1.Text = String.Format("{0:0}", TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 ElseIf ControlMain.F4Divisor1 = 10 Then
-                                    Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
+                                    WaitValueTxBx1.Text = String.Format("{0:0.0}", TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
 
                                 ElseIf ControlMain.F4Divisor1 = 100 Then
-                                    Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
+                                    WaitValueTxBx1.Text = String.Format("{0:0.00}", TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 Else
-                                    Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
+                                    WaitValueTxBx1.Text = String.Format("{0:0.000}", TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 End If
 
                             Else
@@ -1022,18 +1006,14 @@ Partial Public Class ProfileEditor
                                 ' Row 2's decimals follow ControlMain.F4Divisor2 with the same
                                 ' mapping.
                                 If ControlMain.F4Divisor2 = 1 Then
-                                    Dim f As String = "{0:0}"
-                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
+                                    WaitValueTxBx2.Text = String.Format("{0:0}", TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 ElseIf ControlMain.F4Divisor2 = 10 Then
-                                    Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
+                                    WaitValueTxBx2.Text = String.Format("{0:0.0}", TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
 
                                 ElseIf ControlMain.F4Divisor2 = 100 Then
-                                    Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
+                                    WaitValueTxBx2.Text = String.Format("{0:0.00}", TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 Else
-                                    Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
+                                    WaitValueTxBx2.Text = String.Format("{0:0.000}", TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 End If
 
                             Else
@@ -1051,18 +1031,14 @@ Partial Public Class ProfileEditor
                                 WaitValueTxBx3.Visible = True
                                 ' Row 3's decimals follow ControlMain.F4Divisor3.
                                 If ControlMain.F4Divisor3 = 1 Then
-                                    Dim f As String = "{0:0}"
-                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
+                                    WaitValueTxBx3.Text = String.Format("{0:0}", TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 ElseIf ControlMain.F4Divisor3 = 10 Then
-                                    Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
+                                    WaitValueTxBx3.Text = String.Format("{0:0.0}", TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
 
                                 ElseIf ControlMain.F4Divisor3 = 100 Then
-                                    Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
+                                    WaitValueTxBx3.Text = String.Format("{0:0.00}", TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 Else
-                                    Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
+                                    WaitValueTxBx3.Text = String.Format("{0:0.000}", TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 End If
 
                             Else
@@ -1333,18 +1309,14 @@ Partial Public Class ProfileEditor
                                 ' The decimals follow ControlMain.F4Divisor1: 1 gives 0, 10 gives
                                 ' 1, 100 gives 2, and anything else gives 3.
                                 If ControlMain.F4Divisor1 = 1 Then
-                                    Dim f As String = "{0:0}"
-                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
+                                    WaitValueTxBx1.Text = String.Format("{0:0}", TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 ElseIf ControlMain.F4Divisor1 = 10 Then
-                                    Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
+                                    WaitValueTxBx1.Text = String.Format("{0:0.0}", TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
 
                                 ElseIf ControlMain.F4Divisor1 = 100 Then
-                                    Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
+                                    WaitValueTxBx1.Text = String.Format("{0:0.00}", TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 Else
-                                    Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx1.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
+                                    WaitValueTxBx1.Text = String.Format("{0:0.000}", TempProfile.Rows(P).Item("WaitAnlgValue1").ToString)
                                 End If
 
                             Else
@@ -1362,18 +1334,14 @@ Partial Public Class ProfileEditor
                                 WaitValueTxBx2.Visible = True
                                 ' Row 2 uses ControlMain.F4Divisor2 for its decimals.
                                 If ControlMain.F4Divisor2 = 1 Then
-                                    Dim f As String = "{0:0}"
-                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
+                                    WaitValueTxBx2.Text = String.Format("{0:0}", TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 ElseIf ControlMain.F4Divisor2 = 10 Then
-                                    Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
+                                    WaitValueTxBx2.Text = String.Format("{0:0.0}", TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
 
                                 ElseIf ControlMain.F4Divisor2 = 100 Then
-                                    Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
+                                    WaitValueTxBx2.Text = String.Format("{0:0.00}", TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 Else
-                                    Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx2.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
+                                    WaitValueTxBx2.Text = String.Format("{0:0.000}", TempProfile.Rows(P).Item("WaitAnlgValue2").ToString)
                                 End If
 
                             Else
@@ -1390,18 +1358,14 @@ Partial Public Class ProfileEditor
                                 WaitValueTxBx3.Visible = True
                                 ' Row 3 uses ControlMain.F4Divisor3 for its decimals.
                                 If ControlMain.F4Divisor3 = 1 Then
-                                    Dim f As String = "{0:0}"
-                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
+                                    WaitValueTxBx3.Text = String.Format("{0:0}", TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 ElseIf ControlMain.F4Divisor3 = 10 Then
-                                    Dim f As String = "{0:0.0}"
-                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
+                                    WaitValueTxBx3.Text = String.Format("{0:0.0}", TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
 
                                 ElseIf ControlMain.F4Divisor3 = 100 Then
-                                    Dim f As String = "{0:0.00}"
-                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
+                                    WaitValueTxBx3.Text = String.Format("{0:0.00}", TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 Else
-                                    Dim f As String = "{0:0.000}"
-                                    WaitValueTxBx3.Text = String.Format(f, TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
+                                    WaitValueTxBx3.Text = String.Format("{0:0.000}", TempProfile.Rows(P).Item("WaitAnlgValue3").ToString)
                                 End If
 
                             Else
