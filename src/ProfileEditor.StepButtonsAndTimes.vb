@@ -387,12 +387,12 @@ Partial Public Class ProfileEditor
                     Dim index As Integer
                     index = StepLstBx.SelectedIndex
 
-                    ' Text that is not a number leaves ti at 0, so the TryParse below shows
+                    ' Text that is not a number leaves enteredHours at 0, so the TryParse below shows
                     ' the message and the row keeps its old value.
                     If HourTxBx.Text <> NoString Then
                         ' Rel 3.09 - ignored rej coll on C4T
-                        Dim ti As Integer = 0
-                        Int32.TryParse(HourTxBx.Text, ti)
+                        Dim enteredHours As Integer = 0
+                        Int32.TryParse(HourTxBx.Text, enteredHours)
                         Dim hrsInt As Integer
 
                         ' The hour limit depends on F4ChannelNumber. Channel 0 gives 1000,
@@ -408,7 +408,7 @@ Partial Public Class ProfileEditor
                             MaxHr = 100
                         End If
 
-                        If ti < MaxHr Then
+                        If enteredHours < MaxHr Then
                             If (Int32.TryParse(HourTxBx.Text, hrsInt)) Then
 
                                 ' The step type is read from the list item text, so an Instant
