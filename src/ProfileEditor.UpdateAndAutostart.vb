@@ -256,7 +256,7 @@ Partial Public Class ProfileEditor
     Private Sub AutoYearTxBx_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AutoYearTxBx.TextChanged
         If IsLoaded = True Then
             Dim yearInt As Integer
-            Dim int As Integer
+            Dim storedYear As Integer
             Dim index As Integer
 
             SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, Me, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
@@ -269,8 +269,8 @@ Partial Public Class ProfileEditor
                             ' and nothing is stored.
                             Integer.TryParse(AutoYearTxBx.Text, yearInt)
                             If yearInt < 2036 And yearInt > 1997 Then
-                                If Integer.TryParse(AutoYearTxBx.Text, int) Then
-                                    TempProfile.Rows(index).Item("AutoStartYEAR") = int
+                                If Integer.TryParse(AutoYearTxBx.Text, storedYear) Then
+                                    TempProfile.Rows(index).Item("AutoStartYEAR") = storedYear
                                 Else
                                     MessageBox.Show("Not a valid number")
                                 End If
@@ -293,7 +293,7 @@ Partial Public Class ProfileEditor
     Private Sub AutoHourTxBx_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AutoHourTxBx.TextChanged
         If IsLoaded = True Then
             Dim hourInt As Integer
-            Dim int As Integer
+            Dim storedHour As Integer
             Dim index As Integer
             SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, Me, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             Try
@@ -304,13 +304,13 @@ Partial Public Class ProfileEditor
                         ' which shows the message, with nothing stored.
                         Integer.TryParse(AutoHourTxBx.Text, hourInt)
                         If hourInt < 24 And hourInt >= 0 Then
-                            If Integer.TryParse(AutoHourTxBx.Text, int) Then
+                            If Integer.TryParse(AutoHourTxBx.Text, storedHour) Then
                                 ' Only channels 1 to 3 keep an auto-start time per step; for the
                                 ' others the profile-wide value lives on the first row.
                                 If SetupInfoTemp.F4ChannelNumber < 4 And SetupInfoTemp.F4ChannelNumber <> 0 Then
-                                    TempProfile.Rows(index).Item("AutoStartHR") = int
+                                    TempProfile.Rows(index).Item("AutoStartHR") = storedHour
                                 Else
-                                    TempProfile.Rows(0).Item("AutoStartHR") = int
+                                    TempProfile.Rows(0).Item("AutoStartHR") = storedHour
                                 End If
                             Else
                                 MessageBox.Show("Not a valid number")
@@ -337,7 +337,7 @@ Partial Public Class ProfileEditor
     Private Sub AutoMinuteTxBx_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AutoMinuteTxBx.TextChanged
         If IsLoaded = True Then
             Dim minuteInt As Integer
-            Dim int As Integer
+            Dim storedMinute As Integer
             Dim index As Integer
             SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, Me, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             Try
@@ -348,11 +348,11 @@ Partial Public Class ProfileEditor
                         ' which shows the message, with the stored minute unchanged.
                         Integer.TryParse(AutoMinuteTxBx.Text, minuteInt)
                         If minuteInt < 60 And minuteInt >= 0 Then
-                            If Integer.TryParse(AutoMinuteTxBx.Text, int) Then
+                            If Integer.TryParse(AutoMinuteTxBx.Text, storedMinute) Then
                                 If SetupInfoTemp.F4ChannelNumber < 4 And SetupInfoTemp.F4ChannelNumber <> 0 Then
-                                    TempProfile.Rows(index).Item("AutoStartMIN") = int
+                                    TempProfile.Rows(index).Item("AutoStartMIN") = storedMinute
                                 Else
-                                    TempProfile.Rows(0).Item("AutoStartMIN") = int
+                                    TempProfile.Rows(0).Item("AutoStartMIN") = storedMinute
                                 End If
 
                             Else
