@@ -114,27 +114,27 @@ Partial Public Class SetupGraph
             ' text, is caught and ignored. The trend-time label and the timer are then left as
             ' they were.
             Try
-                Dim temp As Integer = 0
-                Dim test As Decimal = 0
+                Dim secondsPerUnit As Integer = 0
+                Dim sampleRate As Decimal = 0
                 ' Normalises the rate text to one decimal place, so "2" becomes "2.0".
                 SamRateValue.Text = Decimal.Parse(SamRateValue.Text).ToString("0.0")
-                test = Decimal.Parse(SamRateValue.Text)
+                sampleRate = Decimal.Parse(SamRateValue.Text)
                 ' An index other than 0, 1 or 2 leaves the multiplier at 0, which gives a zero
                 ' span.
                 Select Case UnitsCmboBx.SelectedIndex
                     Case 0
-                        temp = 1
+                        secondsPerUnit = 1
                     Case 1
-                        temp = 60
+                        secondsPerUnit = 60
                     Case 2
-                        temp = 3600
+                        secondsPerUnit = 3600
                 End Select
                 ' The longest span in seconds is points × rate × unit multiplier. For example,
                 ' 10000 points at 2.5 minutes gives 10000 × 2.5 × 60 = 1,500,000 s, shown as 17
                 ' Days 8 Hours 40 Minutes 0 Seconds. Convert.ToInt32 rounds to the nearest whole
                 ' second and throws OverflowException above Int32.MaxValue, which the inner Catch
                 ' absorbs.
-                Dim TimeSpan1 As TimeSpan = TimeSpan.FromSeconds((Convert.ToInt32((MainStartup.MaxDataPoints * test) * temp)))
+                Dim TimeSpan1 As TimeSpan = TimeSpan.FromSeconds((Convert.ToInt32((MainStartup.MaxDataPoints * sampleRate) * secondsPerUnit)))
                 ' The four tests cannot overlap, so exactly one text is written, starting from the
                 ' largest non-zero unit.
                 If TimeSpan1.Days <> 0 Then
@@ -151,7 +151,7 @@ Partial Public Class SetupGraph
                         TimeSpan1.Minutes = 0 Then
                     CalcTimeLbl.Text = "Maximum Trend Time: " & TimeSpan1.Seconds & " Seconds"
                 End If
-                test = Convert.ToDouble(SetupInfoTemp.SampleRateValue)
+                sampleRate = Convert.ToDouble(SetupInfoTemp.SampleRateValue)
                 ' The interval is the rate times the milliseconds per unit: 0.5 seconds gives 500
                 ' ms and 2 minutes gives 120000 ms. A GraphSampleRate other than 0, 1 or 2 leaves
                 ' the interval unchanged.
