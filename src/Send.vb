@@ -19,7 +19,7 @@ Partial Public Class Send
         ' Filled from ControlMain.Name by the Select Case below and compared with open form
         ' captions further down. It stays empty when the name matches none of ControlMain1 to
         ' ControlMain50.
-        Dim ProfileWinowName As String = ""
+        Dim ViewerCaption As String = ""
 
         ' Serves two purposes on the new-slot path. It first holds the entry count read from
         ' register 48000, then the lowest profile number from 1 to 40 not found in the
@@ -46,153 +46,153 @@ Partial Public Class Send
 
             ' Maps the ControlMain instance's name to its viewer window caption, so "ControlMain7"
             ' gives "Profile Viewer 7", for names 1 through 50. Any other name leaves
-            ' ProfileWinowName empty, and the rest of the send runs the same way.
+            ' ViewerCaption empty, and the rest of the send runs the same way.
             Select Case ControlMain.Name
                 Case "ControlMain1"
-                    ProfileWinowName = "Profile Viewer 1"
+                    ViewerCaption = "Profile Viewer 1"
 
                 Case "ControlMain2"
-                    ProfileWinowName = "Profile Viewer 2"
+                    ViewerCaption = "Profile Viewer 2"
 
                 Case "ControlMain3"
-                    ProfileWinowName = "Profile Viewer 3"
+                    ViewerCaption = "Profile Viewer 3"
 
                 Case "ControlMain4"
-                    ProfileWinowName = "Profile Viewer 4"
+                    ViewerCaption = "Profile Viewer 4"
 
                 Case "ControlMain5"
-                    ProfileWinowName = "Profile Viewer 5"
+                    ViewerCaption = "Profile Viewer 5"
 
                 Case "ControlMain6"
-                    ProfileWinowName = "Profile Viewer 6"
+                    ViewerCaption = "Profile Viewer 6"
 
                 Case "ControlMain7"
-                    ProfileWinowName = "Profile Viewer 7"
+                    ViewerCaption = "Profile Viewer 7"
 
                 Case "ControlMain8"
-                    ProfileWinowName = "Profile Viewer 8"
+                    ViewerCaption = "Profile Viewer 8"
 
                 Case "ControlMain9"
-                    ProfileWinowName = "Profile Viewer 9"
+                    ViewerCaption = "Profile Viewer 9"
 
                 Case "ControlMain10"
-                    ProfileWinowName = "Profile Viewer 10"
+                    ViewerCaption = "Profile Viewer 10"
                 Case "ControlMain11"
-                    ProfileWinowName = "Profile Viewer 11"
+                    ViewerCaption = "Profile Viewer 11"
 
                 Case "ControlMain12"
-                    ProfileWinowName = "Profile Viewer 12"
+                    ViewerCaption = "Profile Viewer 12"
 
                 Case "ControlMain13"
-                    ProfileWinowName = "Profile Viewer 13"
+                    ViewerCaption = "Profile Viewer 13"
 
                 Case "ControlMain14"
-                    ProfileWinowName = "Profile Viewer 14"
+                    ViewerCaption = "Profile Viewer 14"
 
                 Case "ControlMain15"
-                    ProfileWinowName = "Profile Viewer 15"
+                    ViewerCaption = "Profile Viewer 15"
 
                 Case "ControlMain16"
-                    ProfileWinowName = "Profile Viewer 16"
+                    ViewerCaption = "Profile Viewer 16"
 
                 Case "ControlMain17"
-                    ProfileWinowName = "Profile Viewer 17"
+                    ViewerCaption = "Profile Viewer 17"
 
                 Case "ControlMain18"
-                    ProfileWinowName = "Profile Viewer 18"
+                    ViewerCaption = "Profile Viewer 18"
 
                 Case "ControlMain19"
-                    ProfileWinowName = "Profile Viewer 19"
+                    ViewerCaption = "Profile Viewer 19"
 
                 Case "ControlMain20"
-                    ProfileWinowName = "Profile Viewer 20"
+                    ViewerCaption = "Profile Viewer 20"
                 Case "ControlMain21"
-                    ProfileWinowName = "Profile Viewer 21"
+                    ViewerCaption = "Profile Viewer 21"
 
                 Case "ControlMain22"
-                    ProfileWinowName = "Profile Viewer 22"
+                    ViewerCaption = "Profile Viewer 22"
 
                 Case "ControlMain23"
-                    ProfileWinowName = "Profile Viewer 23"
+                    ViewerCaption = "Profile Viewer 23"
 
                 Case "ControlMain24"
-                    ProfileWinowName = "Profile Viewer 24"
+                    ViewerCaption = "Profile Viewer 24"
 
                 Case "ControlMain25"
-                    ProfileWinowName = "Profile Viewer 25"
+                    ViewerCaption = "Profile Viewer 25"
 
                 Case "ControlMain26"
-                    ProfileWinowName = "Profile Viewer 26"
+                    ViewerCaption = "Profile Viewer 26"
 
                 Case "ControlMain27"
-                    ProfileWinowName = "Profile Viewer 27"
+                    ViewerCaption = "Profile Viewer 27"
 
                 Case "ControlMain28"
-                    ProfileWinowName = "Profile Viewer 28"
+                    ViewerCaption = "Profile Viewer 28"
 
                 Case "ControlMain29"
-                    ProfileWinowName = "Profile Viewer 29"
+                    ViewerCaption = "Profile Viewer 29"
 
                 Case "ControlMain30"
-                    ProfileWinowName = "Profile Viewer 30"
+                    ViewerCaption = "Profile Viewer 30"
                 Case "ControlMain31"
-                    ProfileWinowName = "Profile Viewer 31"
+                    ViewerCaption = "Profile Viewer 31"
 
                 Case "ControlMain32"
-                    ProfileWinowName = "Profile Viewer 32"
+                    ViewerCaption = "Profile Viewer 32"
 
                 Case "ControlMain33"
-                    ProfileWinowName = "Profile Viewer 33"
+                    ViewerCaption = "Profile Viewer 33"
 
                 Case "ControlMain34"
-                    ProfileWinowName = "Profile Viewer 34"
+                    ViewerCaption = "Profile Viewer 34"
 
                 Case "ControlMain35"
-                    ProfileWinowName = "Profile Viewer 35"
+                    ViewerCaption = "Profile Viewer 35"
 
                 Case "ControlMain36"
-                    ProfileWinowName = "Profile Viewer 36"
+                    ViewerCaption = "Profile Viewer 36"
 
                 Case "ControlMain37"
-                    ProfileWinowName = "Profile Viewer 37"
+                    ViewerCaption = "Profile Viewer 37"
 
                 Case "ControlMain38"
-                    ProfileWinowName = "Profile Viewer 38"
+                    ViewerCaption = "Profile Viewer 38"
 
                 Case "ControlMain39"
-                    ProfileWinowName = "Profile Viewer 39"
+                    ViewerCaption = "Profile Viewer 39"
 
                 Case "ControlMain40"
-                    ProfileWinowName = "Profile Viewer 40"
+                    ViewerCaption = "Profile Viewer 40"
                 Case "ControlMain41"
-                    ProfileWinowName = "Profile Viewer 41"
+                    ViewerCaption = "Profile Viewer 41"
 
                 Case "ControlMain42"
-                    ProfileWinowName = "Profile Viewer 42"
+                    ViewerCaption = "Profile Viewer 42"
 
                 Case "ControlMain43"
-                    ProfileWinowName = "Profile Viewer 43"
+                    ViewerCaption = "Profile Viewer 43"
 
                 Case "ControlMain44"
-                    ProfileWinowName = "Profile Viewer 44"
+                    ViewerCaption = "Profile Viewer 44"
 
                 Case "ControlMain45"
-                    ProfileWinowName = "Profile Viewer 45"
+                    ViewerCaption = "Profile Viewer 45"
 
                 Case "ControlMain46"
-                    ProfileWinowName = "Profile Viewer 46"
+                    ViewerCaption = "Profile Viewer 46"
 
                 Case "ControlMain47"
-                    ProfileWinowName = "Profile Viewer 47"
+                    ViewerCaption = "Profile Viewer 47"
 
                 Case "ControlMain48"
-                    ProfileWinowName = "Profile Viewer 48"
+                    ViewerCaption = "Profile Viewer 48"
 
                 Case "ControlMain49"
-                    ProfileWinowName = "Profile Viewer 49"
+                    ViewerCaption = "Profile Viewer 49"
 
                 Case "ControlMain50"
-                    ProfileWinowName = "Profile Viewer 50"
+                    ViewerCaption = "Profile Viewer 50"
 
             End Select
 
@@ -1644,7 +1644,7 @@ Partial Public Class Send
                 End If
 
                 For Each frm As Form In Application.OpenForms
-                    If frm.Text = ProfileWinowName Then
+                    If frm.Text = ViewerCaption Then
                     Else
 
                     End If
