@@ -7,7 +7,7 @@ Imports AxMBAXPLib
 ''' <remarks></remarks>
 Partial Public Class Send
 
-#Region "Multi Profile Review 6-1Docdeliv"
+#Region "Multi Profile"
 
     ''' <summary>
     ''' Writes the profile in ProfileEditor.TempProfile into the controller at
