@@ -661,8 +661,8 @@ Partial Public Class ProfileEditor
                                 ' Both register values start at 0 and only change when a read
                                 ' succeeds. A failed read therefore falls through to the "/HR"
                                 ' text below.
-                                Dim Reg50 As Integer = 0
-                                Dim Reg100 As Integer = 0
+                                Dim Loop3RampUnits As Integer = 0
+                                Dim Loop4RampUnits As Integer = 0
 
                                 ' For channel 0, View is called once more before the labels are
                                 ' filled. Labels 1 and 2 take ControlMain.RampTimeUnits1 and
@@ -708,14 +708,14 @@ Partial Public Class ProfileEditor
 
                                         If WaitFor.F4CommOK(ComPort) = True Then
 
-                                            Reg50 = ComPort.Register(0, 0)
+                                            Loop3RampUnits = ComPort.Register(0, 0)
                                         End If
 
 
                                         ' Worked case with SetupInfoTemp.Unit3 set to "C": a
                                         ' register value of 57 gives "C/MIN". Any other value,
                                         ' including the 0 kept after a failed read, gives "C/HR".
-                                        If Reg50 = 57 Then
+                                        If Loop3RampUnits = 57 Then
                                             RampScaleLbl3.Text = SetupInfoTemp.Unit3 & "/MIN"
 
                                         Else
@@ -731,17 +731,17 @@ Partial Public Class ProfileEditor
 
                                         ' Group 4 reuses request slot 0, this time for register
                                         ' 3276. This is safe to order this way because the first
-                                        ' value has already been copied into Reg50. The same 57
+                                        ' value has already been copied into Loop3RampUnits. The same 57
                                         ' test decides between "/MIN" and "/HR" for Unit4.
                                         ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 3276, 1, MainStartup.UpdateRate1)
                                         ComPort.UpdateOnce(0)
 
                                         If WaitFor.F4CommOK(ComPort) = True Then
 
-                                            Reg100 = ComPort.Register(0, 0)
+                                            Loop4RampUnits = ComPort.Register(0, 0)
                                         End If
 
-                                        If Reg100 = 57 Then
+                                        If Loop4RampUnits = 57 Then
                                             RampScaleLbl4.Text = SetupInfoTemp.Unit4 & "/MIN"
 
                                         Else
