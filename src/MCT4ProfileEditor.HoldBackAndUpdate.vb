@@ -135,12 +135,12 @@ Partial Public Class MCT4ProfileEditor
                     ' start typing a negative number without getting the invalid-number message.
                     If HoldBackLimTxBx1.Text <> NoString And HoldBackLimTxBx1.Text <> "-" Then
 
-                        Dim TempSP1 As Double
+                        Dim HoldBackLimit As Double
                         ' VB's And evaluates both sides, so TryParse always runs. If it fails, the
                         ' message box appears and the table keeps its previous value.
-                        If Double.TryParse(HoldBackLimTxBx1.Text, TempSP1) And HoldBackLimTxBx1.Text <> NoString Then
+                        If Double.TryParse(HoldBackLimTxBx1.Text, HoldBackLimit) And HoldBackLimTxBx1.Text <> NoString Then
 
-                            TempProfile.Rows(0).Item("HoldBackLimit1") = TempSP1
+                            TempProfile.Rows(0).Item("HoldBackLimit1") = HoldBackLimit
                         Else
                             MessageBox.Show("Not a valid number")
                         End If
@@ -160,10 +160,10 @@ Partial Public Class MCT4ProfileEditor
 
                     If HoldBackLimTxBx2.Text <> NoString And HoldBackLimTxBx2.Text <> "-" Then
 
-                        Dim TempSP1 As Double
-                        If Double.TryParse(HoldBackLimTxBx2.Text, TempSP1) And HoldBackLimTxBx2.Text <> NoString Then
+                        Dim HoldBackLimit As Double
+                        If Double.TryParse(HoldBackLimTxBx2.Text, HoldBackLimit) And HoldBackLimTxBx2.Text <> NoString Then
 
-                            TempProfile.Rows(0).Item("HoldBackLimit2") = TempSP1
+                            TempProfile.Rows(0).Item("HoldBackLimit2") = HoldBackLimit
                         Else
                             MessageBox.Show("Not a valid number")
                         End If
@@ -183,10 +183,10 @@ Partial Public Class MCT4ProfileEditor
 
                     If HoldBackLimTxBx3.Text <> NoString And HoldBackLimTxBx3.Text <> "-" Then
 
-                        Dim TempSP3 As Double
-                        If Double.TryParse(HoldBackLimTxBx3.Text, TempSP3) And HoldBackLimTxBx3.Text <> NoString Then
+                        Dim HoldBackLimit As Double
+                        If Double.TryParse(HoldBackLimTxBx3.Text, HoldBackLimit) And HoldBackLimTxBx3.Text <> NoString Then
 
-                            TempProfile.Rows(0).Item("HoldBackLimit3") = TempSP3
+                            TempProfile.Rows(0).Item("HoldBackLimit3") = HoldBackLimit
                         Else
                             MessageBox.Show("Not a valid number")
                         End If
