@@ -589,9 +589,9 @@ Partial Public Class MCT4ProfileEditor
         Try
             ' Queues a one-register read in request slot 0 for the controller at
             ' SetupInfoTemp.NetworkAddr.
-            ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, registerAddress, 1, MainStartup.UpdateRate1)
+            ComPort.ReadHoldingRegisters(MbaxProcessIDCode, SetupInfoTemp.NetworkAddr, registerAddress, 1, MainStartup.UpdateRate1)
             ' UpdateOnce sends the queued request once instead of polling it again and again.
-            ComPort.UpdateOnce(0)
+            ComPort.UpdateOnce(MbaxProcessIDCode)
             ' The value is read only after WaitFor.F4CommOK accepts the exchange, and it is taken
             ' from the first register of the request slot named by MbaxProcessIDCode.
             If WaitFor.F4CommOK(ComPort) Then Return ComPort.Register(MbaxProcessIDCode, 0)
