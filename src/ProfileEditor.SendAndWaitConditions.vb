@@ -684,22 +684,22 @@ Partial Public Class ProfileEditor
 
                         If SetupInfoTemp.F4ChannelNumber = 0 Then
 
-                            Dim n As Integer
+                            Dim profileNumber As Integer
                             ' The number before the colon in the list entry, minus one, picks the
-                            ' register pair. For example, "3:Soak" gives m = 2 and j = 48002 + 4 =
+                            ' register pair. For example, "3:Soak" gives profileIndex = 2 and mapRegister = 48002 + 4 =
                             ' 48006.
-                            Dim m As Integer = (Integer.Parse(ProfileLstBx.SelectedItem.ToString.Split(":")(0)) - 1)
-                            Dim j As Integer = 48002 + (m * 2)
+                            Dim profileIndex As Integer = (Integer.Parse(ProfileLstBx.SelectedItem.ToString.Split(":")(0)) - 1)
+                            Dim mapRegister As Integer = 48002 + (profileIndex * 2)
 
-                            ' One holding register at j is read from the controller's network
-                            ' address with a single update. If WaitFor.F4CommOK returns False, n
+                            ' One holding register at mapRegister is read from the controller's network
+                            ' address with a single update. If WaitFor.F4CommOK returns False, profileNumber
                             ' keeps its default of 0 and the label shows "Profile Number: 0".
-                            ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, j, 1, MainStartup.UpdateRate1)
+                            ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, mapRegister, 1, MainStartup.UpdateRate1)
                             ComPort.UpdateOnce(0)
                             If WaitFor.F4CommOK(ComPort) = True Then
-                                n = ComPort.Register(0, 0)
+                                profileNumber = ComPort.Register(0, 0)
                             End If
-                            ProfileNumberLbl.Text = "Profile Number: " + n.ToString
+                            ProfileNumberLbl.Text = "Profile Number: " + profileNumber.ToString
                         Else
                             ' For channels other than 0, the profile number shown is the list
                             ' position plus one, and the controller is not queried.
