@@ -363,8 +363,7 @@ Partial Public Class SetupGraph
                 ' Codes "2", "3" and "4" recolour ZoneValue2, and codes "7" to "9" and "A" to "C"
                 ' recolour the cascade inner label. Any other code changes neither a label nor the
                 ' series, only the button and Color2.
-                Dim TempVar = SetupInfoTemp.WELVIMEXConfig
-                Select Case TempVar
+                Select Case SetupInfoTemp.WELVIMEXConfig
                     Case "2"
                         ControlMain.ZoneValue2.ForeColor = ColorDialog1.Color
                         ControlMain.ChartManager?.SetSeriesColor("Zone 2", ColorToChartDirectorInt(ColorDialog1.Color))
