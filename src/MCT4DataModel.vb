@@ -3,7 +3,7 @@ Imports System.Runtime.CompilerServices
 
 ''' <summary>
 ''' The decoded state of an MCT4 controller that Main1 binds its labels, toggles and grid cells to
-''' (Main1.44 and Main1.45). MCT4ModbusProcessor sets the values from each poll of block 180; a
+''' (Main1.DataBinding and Main1.DataModelChanged). MCT4ModbusProcessor sets the values from each poll of block 180; a
 ''' property raises PropertyChanged only when its value changes. ProgramName is set by the profile
 ''' editor after a download.
 ''' </summary>

@@ -421,7 +421,7 @@ Partial Public Class Main1
             AnalogStoreUpdater.Update(AnalogDataTable, _processDataStore)
             VariableStoreUpdater.Update(VariableDataTable, _processDataStore)
             ProfileStoreUpdater.Update(ProfileDataTable, _processDataStore)
-            ' The web page's process value, as the MCT4 handler writes it (Main1.45.vb); the setpoint
+            ' The web page's process value, as the MCT4 handler writes it (Main1.DataModelChanged.vb); the setpoint
             ' cells that UpdateUI writes follow a filled PV1 cell.
             Try
                 MainStartup.WebGridView2.Rows(SetupInfoTemp.WELVIMEXRowNumber).Cells("PV1").Value = Zone1Lbl.Text & "=" & ZoneValue1.Text

@@ -1775,7 +1775,7 @@ Partial Public Class MainStartup
                 End Select
                 ' A start, pause, resume or stop request goes on to controller n's panel as its
                 ' RunState (1, 3, 4, 5), which the panel's chart timer acts on. StopNumber stays set:
-                ' the stop reads it and clears it (Main1.10).
+                ' the stop reads it and clears it (Main1.ProfileStop).
                 For Each request In {({StartNumber, 1}), ({PauseNumber, 3}), ({ResumeNumber, 4}), ({If(e.ApplicationMessage.Topic.EndsWith("/Stop"), StopNumber, 0), 5})}
                     If request(0) <> 0 Then CType(GetType(MainStartup).GetField("ControlMain" & request(0)).GetValue(Nothing), Main1).RunState = request(1)
                 Next

@@ -3,7 +3,7 @@ Imports AxMBAXPLib
 
 ''' <summary>
 ''' Shared ResultError handling for the Ethernet controls AxMbaxp1 to AxMbaxp50, after the inline
-''' serial handler (MainStartup.16): errors on block 0 and code 4 are left to the caller's own
+''' serial handler (MainStartup.GridCellChanged): errors on block 0 and code 4 are left to the caller's own
 ''' wait; any other error turns the control's status label red, and the first error after a good
 ''' state is written to the control's communication error log. The returned value is the new
 ''' ComError state; CommOK.Values reopens the connection and turns the label green again once a
