@@ -132,7 +132,7 @@ Public Class Alarm1
     ''' Closes the dialog without sending anything to the controller; every write has already been
     ''' sent by the button that made it.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReturnBtn.Click
+    Private Sub ReturnBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReturnBtn.Click
         Me.Close()
     End Sub
     ''' <summary>
@@ -222,7 +222,7 @@ Public Class Alarm1
     ''' register for the active map, and on a zero result read it back into LowAlarmLabel1. Leaving
     ''' the keypad empty ends the handler with nothing sent.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LowAlarm1.Click
+    Private Sub LowAlarm1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LowAlarm1.Click
         Dim Buffer1 As Single
         Dim tempStr As String
         SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Me, Alarm22, FileName, Tune, DataLogSetup, Limit, _
@@ -409,7 +409,7 @@ Public Class Alarm1
     ''' Alarm 2 low setpoint; the same sequence as alarm 1 low, with registers 1436 on the float
     ''' map, 321 on the integer map scaled by F4AlarmDivisor2, and 1942 on the second float map.
     ''' </summary>
-    Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LowAlarm2.Click
+    Private Sub LowAlarm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LowAlarm2.Click
         Dim Buffer2 As Single
         Dim tempStr As String
         SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Me, Alarm22, FileName, Tune, DataLogSetup, Limit, _
@@ -694,7 +694,7 @@ Public Class Alarm1
     ''' Alarm 1 high setpoint; mirrors the low handler on registers 1334, 303 and 1880 plus
     ''' RuiOffset, and differs in recording the audit entry after whichever branch ran.
     ''' </summary>
-    Private Sub Button2_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HighAlarm1.Click
+    Private Sub HighAlarm1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HighAlarm1.Click
         Dim Buffer1 As Single
         Dim tempStr As String
         SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Me, Alarm22, FileName, Tune, DataLogSetup, Limit, _
@@ -834,7 +834,7 @@ Public Class Alarm1
     ''' Alarm 2 high setpoint; registers 1434, 322 scaled by F4AlarmDivisor2, or 1940 plus
     ''' RuiOffset.
     ''' </summary>
-    Private Sub Button2_Click_3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HighAlarm2.Click
+    Private Sub HighAlarm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HighAlarm2.Click
         Dim Buffer2 As Single
         Dim tempStr As String
         SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Me, Alarm22, FileName, Tune, DataLogSetup, Limit, _
@@ -1114,7 +1114,7 @@ Public Class Alarm1
     ''' Resets alarm 4: optional re-login, an audit entry, then a single-register write of a fixed
     ''' value, with no read-back afterwards.
     ''' </summary>
-    Private Sub Button2_Click_4(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResetAlarm4.Click
+    Private Sub ResetAlarm4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResetAlarm4.Click
         SelectForm.Used(Me.Text, ControlMain, ComPort, SetupInfoTemp, Control, Me, Alarm22, FileName, Tune, DataLogSetup, Limit, _
                                           ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, _
                                           Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)

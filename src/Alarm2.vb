@@ -91,7 +91,7 @@ Public Class Alarm2
     ''' The only way back from this screen. It closes the form without writing anything to the
     ''' controller.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles ReturnBtn.Click
+    Private Sub ReturnBtn_Click(sender As Object, e As EventArgs) Handles ReturnBtn.Click
         Me.Close()
     End Sub
 

@@ -201,7 +201,7 @@ Public Class BarcodeMap
     ''' Blanks the cell of the non-blank row that matches the selected list position in the current
     ''' profile's column, then removes that item. Nothing happens when no product is selected.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles DeleteBtn.Click
+    Private Sub DeleteBtn_Click(sender As Object, e As EventArgs) Handles DeleteBtn.Click
         If ProductLstBx.SelectedIndex <> -1 Then
             Dim n As Integer = -1
             For i = 0 To ProductTable.Rows.Count - 1

@@ -10,7 +10,7 @@ Imports MQTTnet.Client
 Partial Public Class Control1
     Inherits Form
 
-    Private Async Sub Button2_Click(sender As Object, e As EventArgs) Handles Manual1Btn.Click
+    Private Async Sub Manual1Btn_Click(sender As Object, e As EventArgs) Handles Manual1Btn.Click
         Try
             SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Me, Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
             If MainStartup.Menus.ReAuthenticationCkBx = True Then Login1.ShowDialog()

@@ -196,7 +196,7 @@ Partial Public Class Control1
     ''' number from the on-screen keyboard, writes it as a float, and audits it against the label's
     ''' previous text.
     ''' </summary>
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RampRateBtn1.Click
+    Private Sub RampRateBtn1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RampRateBtn1.Click
         Try
             ' SelectForm.Used receives this form's title, the form itself and all of its shared
             ' objects before any login or input happens.

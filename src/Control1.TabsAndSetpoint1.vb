@@ -89,7 +89,7 @@ Partial Public Class Control1
     ''' Hides rather than closes, so the form instance and its fields stay alive for the next time
     ''' it is shown.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReturnBtn.Click
+    Private Sub ReturnBtn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReturnBtn.Click
 
         Me.Hide()
 

@@ -169,7 +169,7 @@ Partial Public Class DataLogSetup
     ''' This handler sets the backup folder, not the data folder. The starting path is replaced when
     ''' the dialog returns OK, and on cancel nothing changes.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles chgfilelocationbtn.Click
+    Private Sub chgfilelocationbtn_Click(sender As Object, e As EventArgs) Handles chgfilelocationbtn.Click
         Dim textT As String
         textT = Text
         SelectForm.Used(textT, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Tune, Me, Limit1, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)

@@ -117,7 +117,7 @@ Partial Public Class DataLogSetup
     ''' PDFProfCkBx, always clears ReportCkBx, then writes both settings files. It has no IsLoaded
     ''' check, so setting Checked from code also triggers the saves.
     ''' </summary>
-    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles PDFProfCkBx.CheckedChanged
+    Private Sub PDFProfCkBx_CheckedChanged(sender As Object, e As EventArgs) Handles PDFProfCkBx.CheckedChanged
         ' Auto Save to date stamped file pdf
 
         If PDFProfCkBx.Checked = True Then
@@ -160,7 +160,7 @@ Partial Public Class DataLogSetup
     ''' under CommonApplicationData and creates that folder if needed; otherwise it starts from the
     ''' stored folder. Only an OK result stores the choice.
     ''' </summary>
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles PDFSaveBtn.Click
+    Private Sub PDFSaveBtn_Click(sender As Object, e As EventArgs) Handles PDFSaveBtn.Click
         If IsLoaded = True Then
             Dim pdfDefaultFolder As String = System.IO.Path.Combine(System.Environment.GetFolderPath(System.
                                             Environment.SpecialFolder.CommonApplicationData), "ProcessView\Graphs")

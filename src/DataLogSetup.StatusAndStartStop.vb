@@ -90,7 +90,7 @@ Partial Public Class DataLogSetup
         End If
     End Sub
 
-    Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Logbtn.Click
+    Private Sub Logbtn_Click(sender As Object, e As EventArgs) Handles Logbtn.Click
 
     End Sub
 

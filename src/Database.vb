@@ -144,7 +144,7 @@ Public Class Database
     ''' connection string names master as the catalog, and for formats 2 and 3 no catalog is set.
     ''' The named database is created or selected later by the upload handler.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles LoginBtn.Click
+    Private Sub LoginBtn_Click(sender As Object, e As EventArgs) Handles LoginBtn.Click
 
         Try
 
@@ -846,7 +846,7 @@ Public Class Database
     ''' than closed, so conn and the entered values remain for the next time it is shown. Hide runs
     ''' even if saving throws.
     ''' </summary>
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles ReturnBtn.Click
+    Private Sub ReturnBtn_Click(sender As Object, e As EventArgs) Handles ReturnBtn.Click
 
         Try
 

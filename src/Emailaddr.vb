@@ -54,7 +54,7 @@ Public Class Emailaddr
     ''' Puts the form into entry mode: the four data fields become editable, and only Save stays
     ''' enabled.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles CreateServerBtn.Click
+    Private Sub CreateServerBtn_Click(sender As Object, e As EventArgs) Handles CreateServerBtn.Click
         Try
             btn_save.Enabled = True
             Btn_edit.Enabled = False

@@ -83,7 +83,7 @@ Partial Public Class F4Setup
     ''' <summary>
     ''' The Handles clause ties this handler to AlarmButton1, whatever the method name says.
     ''' </summary>
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles AlarmButton1.Click
+    Private Sub AlarmButton1_Click(sender As Object, e As EventArgs) Handles AlarmButton1.Click
         If AlarmButton1.Text = "Used" Then
             AlarmButton1.Text = "Not Used"
         Else

@@ -110,7 +110,7 @@ Public Class GroupControl
     ''' controller being added more than once. With no selection, SelectedIndex is -1 and only a
     ''' prompt appears.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles AddBtn.Click
+    Private Sub AddBtn_Click(sender As Object, e As EventArgs) Handles AddBtn.Click
         If ControllerLstBx.SelectedIndex <> -1 Then
             GroupLstBx.Items.Add(ControllerLstBx.SelectedItem)
         Else
@@ -123,7 +123,7 @@ Public Class GroupControl
     ''' saved slots are rebuilt from the final list order when the exit button runs ClearGroup and
     ''' SaveGroupList.
     ''' </summary>
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles RemoveBtn.Click
+    Private Sub RemoveBtn_Click(sender As Object, e As EventArgs) Handles RemoveBtn.Click
         If GroupLstBx.SelectedIndex <> -1 Then
             GroupLstBx.Items.RemoveAt(GroupLstBx.SelectedIndex)
             Select Case GroupLstBx.SelectedIndex

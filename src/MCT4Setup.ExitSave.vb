@@ -11,7 +11,7 @@ Partial Public Class MCT4Setup
     ''' Each step has its own Try block, so a failure shows a message box and the later steps still
     ''' run; an exception outside those blocks is caught at the end and shown in a message box.
     ''' </summary>
-    Protected Overridable Sub Button1_Click_3(sender As Object, e As EventArgs) Handles ExitButton.Click
+    Protected Overridable Sub ExitButton_Click(sender As Object, e As EventArgs) Handles ExitButton.Click
         Dim SetupName As String = ""
         ' The name was checked when its box was left, and the form closes at the end of this
         ' handler. Closing checks it no more (Mono's Close validates every box, Windows only the

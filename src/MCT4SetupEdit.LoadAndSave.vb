@@ -55,7 +55,7 @@ Partial Public Class MCT4SetupEdit
     ''' Applies the edited layout, restarts polling and writes the settings file; an off-line row
     ''' only gets its file written.
     ''' </summary>
-    Protected Overrides Sub Button1_Click_3(sender As Object, e As EventArgs)
+    Protected Overrides Sub ExitButton_Click(sender As Object, e As EventArgs)
         UseSharedForms()
         Dim RowNumber As Integer = CInt(SetupInfoTemp.WELVIMEXRowNumber)
         Dim OffLine As Boolean = MainStartup.DataGridView1.Rows(RowNumber).Cells("NetworkAddress").Value = "Off Line"

@@ -137,7 +137,7 @@ Partial Public Class Main1
     ''' Counts annotations before asking, so the number shown in the confirmation and in the result
     ''' message is the count at click time.
     ''' </summary>
-    Private Sub Button3_Click(sender As Object, e As EventArgs) _
+    Private Sub ClearAnnotationsButton_Click(sender As Object, e As EventArgs) _
         Handles ClearAnnotationsButton.Click
         Try
             Dim count As Integer = _ChartManager.GetAnnotationIds().Count

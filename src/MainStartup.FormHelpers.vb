@@ -614,7 +614,7 @@ Partial Public Class MainStartup
         CSVRepairUtility.RepairCSVFile()
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles btnToggleTheme.Click
+    Private Sub btnToggleTheme_Click(sender As Object, e As EventArgs) Handles btnToggleTheme.Click
         ' Flips the theme first, then sets the button caption to the mode the next click will
         ' switch to.
         Call ThemeManager.ToggleTheme()

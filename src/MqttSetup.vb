@@ -57,7 +57,7 @@ Public Class MqttSetup
     ''' Ensures the settings folder exists, copies every field into Menus, writes Menus as MenuMgr
     ''' to the XML file, and starts the MQTT client when auto-start is checked.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles ReturnBtn.Click
+    Private Sub ReturnBtn_Click(sender As Object, e As EventArgs) Handles ReturnBtn.Click
         Try
             folderPath = Path.Combine(GetFolderPath(SpecialFolder.CommonApplicationData), "ProcessView\Settings")
             fullPath = Path.Combine(folderPath, Filename2)
@@ -127,7 +127,7 @@ Public Class MqttSetup
     ''' PublishTimer and resets this form's labels and the main window's server indicators; No or
     ''' Cancel changes nothing.
     ''' </summary>
-    Private Sub Button1_Click_2(sender As Object, e As EventArgs) Handles DisconnectBtn.Click
+    Private Sub DisconnectBtn_Click(sender As Object, e As EventArgs) Handles DisconnectBtn.Click
         Try
 
 
@@ -164,7 +164,7 @@ Public Class MqttSetup
     ''' Calls mqtt_start, then connects if not yet connected, using a client ID of "PV" plus a
     ''' number from 10000 to 99999; for example, 48213 gives "PV48213".
     ''' </summary>
-    Private Async Sub Button1_Click_1(sender As Object, e As EventArgs) Handles TestBtn.Click
+    Private Async Sub TestBtn_Click(sender As Object, e As EventArgs) Handles TestBtn.Click
 
         Try
 

@@ -167,7 +167,7 @@ Partial Public Class ProfileEditor
     ''' one more register is written at an address computed from that number. Each write uses the
     ''' same three steps: PresetSingleRegister, set_Register and UpdateOnce.
     ''' </summary>
-    Private Sub Button1_Click_3(sender As System.Object, e As System.EventArgs) Handles CalendarStartBtn.Click
+    Private Sub CalendarStartBtn_Click(sender As System.Object, e As System.EventArgs) Handles CalendarStartBtn.Click
 
         If IsLoaded = True Then
             Try

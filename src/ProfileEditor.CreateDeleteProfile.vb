@@ -31,7 +31,7 @@ Partial Public Class ProfileEditor
     ''' restores the create caption, re-enables the update button and hides the send and PM
     ''' controls. Any exception is swallowed by the empty Catch.
     ''' </summary>
-    Private Sub Button1_Click_2(sender As Object, e As EventArgs) Handles CreateProfileBtn.Click
+    Private Sub CreateProfileBtn_Click(sender As Object, e As EventArgs) Handles CreateProfileBtn.Click
 #Enable Warning IDE1006 ' Naming Styles
 
         ' The handler does nothing while IsLoaded is false, so events raised before the form is

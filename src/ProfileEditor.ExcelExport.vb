@@ -15,7 +15,7 @@ Partial Public Class ProfileEditor
     ''' drops event-output and channel columns that are not in use. Any exception ends the export
     ''' with a message.
     ''' </summary>
-    Private Sub Button1_Click_5(sender As Object, e As EventArgs) Handles ExcelExportBtn.Click
+    Private Sub ExcelExportBtn_Click(sender As Object, e As EventArgs) Handles ExcelExportBtn.Click
         Dim excelApp As Excel.Application = Nothing
         Dim workbook As Excel.Workbook = Nothing
         Dim worksheet As Excel.Worksheet = Nothing

@@ -130,7 +130,7 @@ Partial Public Class ProfileEditor
     ''' Appends the selected program to both chained lists and saves SetupInfoTemp to the settings
     ''' file.
     ''' </summary>
-    Private Sub Button1_Click_4(sender As Object, e As EventArgs) Handles AddProfileBtn.Click
+    Private Sub AddProfileBtn_Click(sender As Object, e As EventArgs) Handles AddProfileBtn.Click
         Try
             If Not IsLoaded Then Return
             If Not ProfileLstBx.SelectedIndex = -1 Then

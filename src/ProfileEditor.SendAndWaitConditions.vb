@@ -8,7 +8,7 @@ Partial Public Class ProfileEditor
     ''' sends the profile through the sender that matches the channel type, and finally stamps the
     ''' send time into the date slot of the selected profile.
     ''' </summary>
-    Private Sub Button2_Click_1(sender As Object, e As System.EventArgs) Handles SendF4Btn.Click
+    Private Sub SendF4Btn_Click(sender As Object, e As System.EventArgs) Handles SendF4Btn.Click
         If IsLoaded = True Then
             Try
 

@@ -375,7 +375,7 @@ Partial Public Class ProfileEditor
     ''' Writes the hours box into the selected step's row on every keystroke. Instant Change
     ''' steps use the InstHR column, and all other steps use Hours.
     ''' </summary>
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HourTxBx.TextChanged
+    Private Sub HourTxBx_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HourTxBx.TextChanged
 
         If IsLoaded = True Then
             Call SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, Me, SetupGraph, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)

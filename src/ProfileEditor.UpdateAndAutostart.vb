@@ -31,7 +31,7 @@ Partial Public Class ProfileEditor
         End If
     End Sub
 
-    Private Sub Button2_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewProfileBtn.Click
+    Private Sub ViewProfileBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewProfileBtn.Click
         Try
             If IsLoaded = True Then
             End If
@@ -45,7 +45,7 @@ Partial Public Class ProfileEditor
     ''' including an empty TempProfile where index becomes -1, ends in the Catch, which shows the
     ''' exception's message.
     ''' </summary>
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateProfileBtn.Click
+    Private Sub UpdateProfileBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateProfileBtn.Click
         If IsLoaded = True Then
             Try
                 Dim index As Integer

@@ -899,7 +899,7 @@ Public Class Report
     ''' writes ReportSettings&lt;WelvimexNumber&gt;.XML to the settings folder, shows success or failure,
     ''' and closes. The label texts are saved whether or not the labels were shown.
     ''' </summary>
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles ExitBtn.Click
+    Private Sub ExitBtn_Click(sender As Object, e As EventArgs) Handles ExitBtn.Click
 
         'Saving all the data and closing the settings from to exit
         ReportSettingsTemp.GIBLbl1 = RUserLbl1.Text
@@ -1579,7 +1579,7 @@ Public Class Report
     ''' a landscape print preview of PrintDocument1. Errors from these steps are shown in a message
     ''' box.
     ''' </summary>
-    Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles PrintBtn.Click
+    Private Sub PrintBtn_Click(sender As Object, e As EventArgs) Handles PrintBtn.Click
 
         Try
 

@@ -364,7 +364,7 @@ Public Class ScanSetup
     ''' Ticks every Enable column, at indexes 1, 4, 7, 10 and 13, in every row. The Required columns
     ''' are left untouched.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles EnableBtn.Click
+    Private Sub EnableBtn_Click(sender As Object, e As EventArgs) Handles EnableBtn.Click
         For k As Integer = 1 To BatchGV1.Columns.Count - 1 Step 3
             For i As Integer = 0 To BatchGV1.Rows.Count - 1
                 BatchGV1.Rows(i).Cells(k).Value = True

@@ -218,7 +218,7 @@ Public Class Security1
         MainStartup.Menus.AuditPassword = Decrypt.EncryptText(MainStartup.Menus.AuditPassword)
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles ReturnBtn.Click
+    Private Sub ReturnBtn_Click(sender As Object, e As EventArgs) Handles ReturnBtn.Click
         MainStartup.Menus.UserPINCkBx = PinEnableCkBx.Checked 'User ID and Pin Number
         MainStartup.Menus.UserTimeCkBx = PWExpireCxBx.Checked 'Password Expiration Time
         MainStartup.Menus.UserDays = ExpDaysTxBx.Text

@@ -16,7 +16,7 @@ Partial Public Class Setup
     ''' only saves the edited values. Both paths then stop scanning, save addresses and close, and a
     ''' final check asks for confirmation when both profile-linked loops are set to NO.
     ''' </summary>
-    Private Sub Button1_Click_3(sender As System.Object, e As System.EventArgs) Handles ExitButton.Click
+    Private Sub ExitButton_Click(sender As System.Object, e As System.EventArgs) Handles ExitButton.Click
         Dim SettingsFileName As String = ""
         Dim Test18 As Short = CShort(MainStartup.DataGridView1.RowCount)
         ' Starts as the next row position, but inside the save path it is replaced by the

@@ -10,7 +10,7 @@ Partial Public Class SetupEdit
     ''' one Try with an empty Catch, so an exception at any step skips all later steps without a
     ''' message.
     ''' </summary>
-    Private Sub Button1_Click_3(sender As Object, e As EventArgs) Handles ExitButton.Click
+    Private Sub ExitButton_Click(sender As Object, e As EventArgs) Handles ExitButton.Click
 
         Try
             Dim CurRow As Integer
@@ -303,7 +303,7 @@ Partial Public Class SetupEdit
     ''' Cancel closes without calling SelectForm.Used, saving anything or restarting polling, then
     ''' disposes both file dialogs.
     ''' </summary>
-    Private Sub Button1_Click_2(sender As Object, e As EventArgs) Handles CancelBut.Click
+    Private Sub CancelBut_Click(sender As Object, e As EventArgs) Handles CancelBut.Click
         Me.Close()
         SaveFD.Dispose()
         OpenFD.Dispose()

@@ -208,7 +208,7 @@ Partial Public Class SetupGraph
     ''' Turns the Zone 1 pen on or off. Unlike the axis handlers it has no Try block, so an
     ''' exception raised here is not caught by this handler.
     ''' </summary>
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PenChkBx1.CheckedChanged
+    Private Sub PenChkBx1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PenChkBx1.CheckedChanged
         If IsLoaded = False Then Return
 
         ' Work happens only when the title is neither the literal "Setup Graph" nor empty. With

@@ -209,7 +209,7 @@ Partial Public Class SetupGraph
     ''' and disables the viewer without saving. Both paths then reset the chart timer and close the
     ''' window.
     ''' </summary>
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles ReturnBtn.Click
+    Private Sub ReturnBtn_Click(sender As Object, e As EventArgs) Handles ReturnBtn.Click
         Try
             If IsLoaded = True Then
 
@@ -318,7 +318,7 @@ Partial Public Class SetupGraph
     ''' the main window's zone label and the saved Color1 string, which Return writes to the
     ''' settings file.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles PenColorBtn1.Click
+    Private Sub PenColorBtn1_Click(sender As Object, e As EventArgs) Handles PenColorBtn1.Click
 
         SelectForm.Used(Text, ControlMain, ComPort, SetupInfoTemp, Control, Alarm11, Alarm22, FileName, Tune, DataLogSetup, Limit, ViewData, SetupEdit, F4SetupEdit, SoftAlarms, ProfileEditor, Me, PMSetupEdit, DataLogSettingsTemp, Variables, Analog, Database, ReportSettingsTemp, Tolerance, PidSets)
         If ColorDialog1.ShowDialog() = 1 Then

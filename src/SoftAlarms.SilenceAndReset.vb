@@ -20,7 +20,7 @@ Partial Public Class SoftAlarms
     ''' to the shared settings file and reports the result in a message box. The form stays open
     ''' afterwards; ReturnBtn_Click_1 closes it.
     ''' </summary>
-    Private Sub ReturnBtn_Click(sender As Object, e As EventArgs) Handles AlarmSettingsBtn.Click
+    Private Sub AlarmSettingsBtn_Click(sender As Object, e As EventArgs) Handles AlarmSettingsBtn.Click
         ' Folder and file name are rebuilt on every click rather than cached, so a change to
         ' FileName between clicks takes effect on the next save.
         Dim SettingsFolder As String

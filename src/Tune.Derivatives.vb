@@ -11,7 +11,7 @@ Partial Public Class Tune
     ''' same pair back, shows the read-back rounded to a whole number and audits old against new.
     ''' The register pair is chosen from the channel settings: DerAddr1 or DerAddr2, plus RuiOffset.
     ''' </summary>
-    Private Sub DirBtn1_Click(sender As System.Object, e As System.EventArgs) Handles DerBtn1.Click
+    Private Sub DerBtn1_Click(sender As System.Object, e As System.EventArgs) Handles DerBtn1.Click
         'Change the direct tune value from the display and compare it to the real value
 
         Try
@@ -139,7 +139,7 @@ Partial Public Class Tune
     ''' Same write, wait, read-back and audit sequence as the first derivative button. The register
     ''' here is always DerAddr2 plus RuiOffset, with no channel or zone check.
     ''' </summary>
-    Private Sub DirBtn2_Click(sender As System.Object, e As System.EventArgs) Handles DerBtn2.Click
+    Private Sub DerBtn2_Click(sender As System.Object, e As System.EventArgs) Handles DerBtn2.Click
         'Change the direct tune value from the display and compare it to the real value
 
         Try

@@ -333,7 +333,7 @@ Partial Public Class Tune
     ''' OuterDerAddr1, or to DerAddr2 or DerAddr1 on channels above 9, then reads back and audits.
     ''' Its timeout messages are 280 and 281.
     ''' </summary>
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles OuterDerBtn1.Click
+    Private Sub OuterDerBtn1_Click(sender As Object, e As EventArgs) Handles OuterDerBtn1.Click
         Try
             If IsLoaded Then
                 ' Set to 0 here, but GetResult overwrites it before it is ever checked.

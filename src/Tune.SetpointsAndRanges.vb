@@ -184,7 +184,7 @@ Partial Public Class Tune
     ''' <summary>
     ''' Despite its name, this handles ReturnBtn. Closing the form raises FormClosing above.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles ReturnBtn.Click
+    Private Sub ReturnBtn_Click(sender As Object, e As EventArgs) Handles ReturnBtn.Click
         Me.Close()
     End Sub
 

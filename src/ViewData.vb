@@ -233,7 +233,7 @@ Public Class ViewData
     ''' Signing needs a .csv label, and a last row whose note is either the end-of-log or
     ''' end-of-signature marker.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles SignBtn.Click
+    Private Sub SignBtn_Click(sender As Object, e As EventArgs) Handles SignBtn.Click
         Dim HeaderText As String = ""
         ' Index of the last log row (before the grid's new-row line, when it shows one), used to
         ' read its notes cell. This method has no Try, so a missing "Data_Log_Notes" column or
@@ -914,7 +914,7 @@ Public Class ViewData
     ''' Lets the operator choose a signed XML file and checks its XML digital signature, reporting
     ''' the result in a message box.
     ''' </summary>
-    Private Sub Button1_Click_2(sender As Object, e As EventArgs) Handles VerifyBtn.Click
+    Private Sub VerifyBtn_Click(sender As Object, e As EventArgs) Handles VerifyBtn.Click
         OpenDataLogFileDialog.Dispose()
         OpenDataLogFileDialog.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\ProcessView\Signed Data Log Files"
 
