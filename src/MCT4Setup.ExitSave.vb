@@ -70,7 +70,7 @@ Partial Public Class MCT4Setup
                     SetupInfoTemp.F4ChannelNumber = 20
                     ' Initializes the controller from the record, ControlMain and this form before
                     ' the values are saved and polling starts.
-                    SetupExit2.MC4TInit(SetupInfoTemp, ControlMain, Me, Control, DataLogSetup, DataLogSettingsTemp)
+                    SetupExit2.MCT4Init(SetupInfoTemp, ControlMain, Me, Control, DataLogSetup, DataLogSettingsTemp)
 
                     ' Runs before polling, so it happens whether or not the poll succeeds.
                     SaveSettings.MCT4SaveSetupValues(SetupInfoTemp, ControlMain, SaveMenus)

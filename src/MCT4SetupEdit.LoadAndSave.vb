@@ -59,7 +59,7 @@ Partial Public Class MCT4SetupEdit
         UseSharedForms()
         Dim RowNumber As Integer = CInt(SetupInfoTemp.WELVIMEXRowNumber)
         Dim OffLine As Boolean = MainStartup.DataGridView1.Rows(RowNumber).Cells("NetworkAddress").Value = "Off Line"
-        SetupExit2.MC4TInitEdit(SetupInfoTemp, ControlMain, Me, Control, DataLogSetup, DataLogSettingsTemp)
+        SetupExit2.MCT4InitEdit(SetupInfoTemp, ControlMain, Me, Control, DataLogSetup, DataLogSettingsTemp)
         SaveSettings.MCT4SaveSetupEditValues(SetupInfoTemp, ControlMain, MainStartup.Menus, Me)
         If OffLine OrElse GetProfileValues.StartPolling(ComPort, SetupInfoTemp, ControlMain, Control, SetupGraph, DataLogSetup, ProfileEditor, True) Then
             Dim folderPath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")

@@ -16,7 +16,7 @@ Partial Public Class SetupExit2
     ''' The second pass is the last to write the data-log checkbox captions and the event panel
     ''' state, so its values are what the screens end up with.
     ''' </summary>
-    Public Shared Sub MC4TInit(SetupInfoTemp As SetupInfo, ControlMain As Main1, SetupEdit As MCT4Setup, ControlForm As Control1, DataLogSetup As DataLogSetup, DataLogSettingsTemp As DataLogSettings)
+    Public Shared Sub MCT4Init(SetupInfoTemp As SetupInfo, ControlMain As Main1, SetupEdit As MCT4Setup, ControlForm As Control1, DataLogSetup As DataLogSetup, DataLogSettingsTemp As DataLogSettings)
         ' SelectedIndex picks the layout used by the Select Case on MCT4Config further down. An
         ' index of -1 (nothing selected) or any value above 4 matches no case there, so the zone
         ' and PV names keep the values SetupInfoTemp already held.

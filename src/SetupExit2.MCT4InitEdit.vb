@@ -8,7 +8,7 @@ Partial Public Class SetupExit2
     ''' is shared through SetupInfoTemp, the Setup cascade flags and default form instances such as
     ''' MainStartup and Tune. It sets control properties directly, so it must run on the UI thread.
     ''' </summary>
-    Public Shared Sub MC4TInitEdit(SetupInfoTemp As SetupInfo, ControlMain As Main1, SetupEdit As MCT4SetupEdit, ControlForm As Control1, DataLogSetup As DataLogSetup, DataLogSettingsTemp As DataLogSettings)
+    Public Shared Sub MCT4InitEdit(SetupInfoTemp As SetupInfo, ControlMain As Main1, SetupEdit As MCT4SetupEdit, ControlForm As Control1, DataLogSetup As DataLogSetup, DataLogSettingsTemp As DataLogSettings)
         ' A SelectedIndex of -1 (nothing chosen) or any value above 4 matches no case in either
         ' configuration switch below. ZoneButton1 to 3 then keep their incoming values, and no
         ' loop controls are shown again after the reset.
