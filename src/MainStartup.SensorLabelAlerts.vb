@@ -388,8 +388,6 @@ Partial Public Class MainStartup
                     IF4SetupEdit40.Show()
                 End If
             Case 40
-
-            Case 41
                 If SetupInfo41.F4ChannelNumber = 0 Then
                     ISetupEdit41.Text = "Edit Setup 41"
                     ISetupEdit41.Show()
@@ -399,7 +397,7 @@ Partial Public Class MainStartup
                 End If
             ' SetupInfo42 picks between ISetupEdit42 and IF4SetupEdit42 with the same zero test as
             ' every other slot.
-            Case 42
+            Case 41
                 ' A zero channel number here opens the standard editor titled "Edit Setup 42"; any
                 ' other value opens the F4 editor.
                 If SetupInfo42.F4ChannelNumber = 0 Then
@@ -410,7 +408,7 @@ Partial Public Class MainStartup
                     IF4SetupEdit42.Show()
                 End If
 
-            Case 43
+            Case 42
                 If SetupInfo43.F4ChannelNumber = 0 Then
                     ISetupEdit43.Text = "Edit Setup 43"
                     ISetupEdit43.Show()
@@ -419,7 +417,7 @@ Partial Public Class MainStartup
                     IF4SetupEdit43.Show()
                 End If
 
-            Case 44
+            Case 43
                 If SetupInfo44.F4ChannelNumber = 0 Then
                     ISetupEdit44.Text = "Edit Setup 44"
                     ISetupEdit44.Show()
@@ -427,7 +425,7 @@ Partial Public Class MainStartup
                     IF4SetupEdit44.Text = "F4 Edit Setup 44"
                     IF4SetupEdit44.Show()
                 End If
-            Case 45
+            Case 44
                 If SetupInfo45.F4ChannelNumber = 0 Then
                     ISetupEdit45.Text = "Edit Setup 45"
                     ISetupEdit45.Show()
@@ -436,7 +434,7 @@ Partial Public Class MainStartup
                     IF4SetupEdit45.Show()
                 End If
             ' SetupInfo46 decides this branch, using the same equality test against zero.
-            Case 46
+            Case 45
                 If SetupInfo46.F4ChannelNumber = 0 Then
                     ISetupEdit46.Text = "Edit Setup 46"
                     ISetupEdit46.Show()
@@ -444,7 +442,7 @@ Partial Public Class MainStartup
                     IF4SetupEdit46.Text = "F4 Edit Setup 46"
                     IF4SetupEdit46.Show()
                 End If
-            Case 47
+            Case 46
                 If SetupInfo47.F4ChannelNumber = 0 Then
                     ISetupEdit47.Text = "Edit Setup 47"
                     ISetupEdit47.Show()
@@ -452,7 +450,7 @@ Partial Public Class MainStartup
                     IF4SetupEdit47.Text = "F4 Edit Setup 47"
                     IF4SetupEdit47.Show()
                 End If
-            Case 48
+            Case 47
                 If SetupInfo48.F4ChannelNumber = 0 Then
                     ISetupEdit48.Text = "Edit Setup 48"
                     ISetupEdit48.Show()
@@ -461,7 +459,7 @@ Partial Public Class MainStartup
                     IF4SetupEdit48.Show()
                 End If
             ' SetupInfo49 is tested here, and the captions name 49 to match the members used.
-            Case 49
+            Case 48
                 If SetupInfo49.F4ChannelNumber = 0 Then
                     ISetupEdit49.Text = "Edit Setup 49"
                     ISetupEdit49.Show()
@@ -469,9 +467,9 @@ Partial Public Class MainStartup
                     IF4SetupEdit49.Text = "F4 Edit Setup 49"
                     IF4SetupEdit49.Show()
                 End If
-            ' Position 50 is the highest position matched; a row at position 51 or beyond falls
+            ' Position 49 is the highest position matched; a row at position 50 or beyond falls
             ' through the Select, so the click returns without showing any editor.
-            Case 50
+            Case 49
                 ' SetupInfo50's channel number chooses between ISetupEdit50 and IF4SetupEdit50, in
                 ' the same way as all the earlier cases.
                 If SetupInfo50.F4ChannelNumber = 0 Then
