@@ -410,7 +410,7 @@ Partial Public Class PM_Setup
             Case 2
                 ComPort = MainStartup.AxMbaxp2
             Case 3
-                ComPort = MainStartup.AxMbaxp2
+                ComPort = MainStartup.AxMbaxp3
             Case 4
                 ComPort = MainStartup.AxMbaxp4
             Case 5
