@@ -411,60 +411,108 @@ Partial Public Class Setup
                 ComPort = My.Forms.MainStartup.AxMbaxp25
                 SetupInfoTemp = MainStartup.SetupInfo25
                 ControlMain = MainStartup.ControlMain25
-            ' From 26 rows up to 50, only ComPort is replaced; the caller's SetupInfoTemp and
-            ' ControlMain keep whatever they already held.
             Case 26
                 ComPort = My.Forms.MainStartup.AxMbaxp26
+                SetupInfoTemp = MainStartup.SetupInfo26
+                ControlMain = MainStartup.ControlMain26
             Case 27
                 ComPort = My.Forms.MainStartup.AxMbaxp27
+                SetupInfoTemp = MainStartup.SetupInfo27
+                ControlMain = MainStartup.ControlMain27
             Case 28
                 ComPort = My.Forms.MainStartup.AxMbaxp28
+                SetupInfoTemp = MainStartup.SetupInfo28
+                ControlMain = MainStartup.ControlMain28
             Case 29
                 ComPort = My.Forms.MainStartup.AxMbaxp29
+                SetupInfoTemp = MainStartup.SetupInfo29
+                ControlMain = MainStartup.ControlMain29
             Case 30
                 ComPort = My.Forms.MainStartup.AxMbaxp30
+                SetupInfoTemp = MainStartup.SetupInfo30
+                ControlMain = MainStartup.ControlMain30
             Case 31
                 ComPort = My.Forms.MainStartup.AxMbaxp31
+                SetupInfoTemp = MainStartup.SetupInfo31
+                ControlMain = MainStartup.ControlMain31
             Case 32
                 ComPort = My.Forms.MainStartup.AxMbaxp32
+                SetupInfoTemp = MainStartup.SetupInfo32
+                ControlMain = MainStartup.ControlMain32
             Case 33
                 ComPort = My.Forms.MainStartup.AxMbaxp33
+                SetupInfoTemp = MainStartup.SetupInfo33
+                ControlMain = MainStartup.ControlMain33
             Case 34
                 ComPort = My.Forms.MainStartup.AxMbaxp34
+                SetupInfoTemp = MainStartup.SetupInfo34
+                ControlMain = MainStartup.ControlMain34
             Case 35
                 ComPort = My.Forms.MainStartup.AxMbaxp35
+                SetupInfoTemp = MainStartup.SetupInfo35
+                ControlMain = MainStartup.ControlMain35
             Case 36
                 ComPort = My.Forms.MainStartup.AxMbaxp36
+                SetupInfoTemp = MainStartup.SetupInfo36
+                ControlMain = MainStartup.ControlMain36
             Case 37
                 ComPort = My.Forms.MainStartup.AxMbaxp37
+                SetupInfoTemp = MainStartup.SetupInfo37
+                ControlMain = MainStartup.ControlMain37
             Case 38
                 ComPort = My.Forms.MainStartup.AxMbaxp38
+                SetupInfoTemp = MainStartup.SetupInfo38
+                ControlMain = MainStartup.ControlMain38
             Case 39
                 ComPort = My.Forms.MainStartup.AxMbaxp39
+                SetupInfoTemp = MainStartup.SetupInfo39
+                ControlMain = MainStartup.ControlMain39
             Case 40
                 ComPort = My.Forms.MainStartup.AxMbaxp40
+                SetupInfoTemp = MainStartup.SetupInfo40
+                ControlMain = MainStartup.ControlMain40
             Case 41
                 ComPort = My.Forms.MainStartup.AxMbaxp41
+                SetupInfoTemp = MainStartup.SetupInfo41
+                ControlMain = MainStartup.ControlMain41
             Case 42
                 ComPort = My.Forms.MainStartup.AxMbaxp42
+                SetupInfoTemp = MainStartup.SetupInfo42
+                ControlMain = MainStartup.ControlMain42
             Case 43
                 ComPort = My.Forms.MainStartup.AxMbaxp43
+                SetupInfoTemp = MainStartup.SetupInfo43
+                ControlMain = MainStartup.ControlMain43
             Case 44
                 ComPort = My.Forms.MainStartup.AxMbaxp44
+                SetupInfoTemp = MainStartup.SetupInfo44
+                ControlMain = MainStartup.ControlMain44
             Case 45
                 ComPort = My.Forms.MainStartup.AxMbaxp45
+                SetupInfoTemp = MainStartup.SetupInfo45
+                ControlMain = MainStartup.ControlMain45
             Case 46
                 ComPort = My.Forms.MainStartup.AxMbaxp46
+                SetupInfoTemp = MainStartup.SetupInfo46
+                ControlMain = MainStartup.ControlMain46
             Case 47
                 ComPort = My.Forms.MainStartup.AxMbaxp47
+                SetupInfoTemp = MainStartup.SetupInfo47
+                ControlMain = MainStartup.ControlMain47
             Case 48
                 ComPort = My.Forms.MainStartup.AxMbaxp48
+                SetupInfoTemp = MainStartup.SetupInfo48
+                ControlMain = MainStartup.ControlMain48
             Case 49
                 ComPort = My.Forms.MainStartup.AxMbaxp49
+                SetupInfoTemp = MainStartup.SetupInfo49
+                ControlMain = MainStartup.ControlMain49
             Case 50
                 ' With 0 rows, or more than 50, no case matches and none of the three ByRef
                 ' arguments is changed.
                 ComPort = My.Forms.MainStartup.AxMbaxp50
+                SetupInfoTemp = MainStartup.SetupInfo50
+                ControlMain = MainStartup.ControlMain50
         End Select
     End Sub
 
