@@ -439,12 +439,12 @@ Public Class SetupEditInit
 						Setup1.WELVIMEXNameTxtBx.Text = "WELVIMEX Name 17"
 					End If
 				Case 18
-					SetupInfoTemp = MainStartup.SetupInfo1
+					SetupInfoTemp = MainStartup.SetupInfo18
 					If Setup1.WELVIMEXNameTxtBx.Text = "WELVIMEX Name" Then
 						Setup1.WELVIMEXNameTxtBx.Text = "WELVIMEX Name 18"
 					End If
 				Case 19
-					SetupInfoTemp = MainStartup.SetupInfo1
+					SetupInfoTemp = MainStartup.SetupInfo19
 					If Setup1.WELVIMEXNameTxtBx.Text = "WELVIMEX Name" Then
 						Setup1.WELVIMEXNameTxtBx.Text = "WELVIMEX Name 19"
 					End If
@@ -544,7 +544,7 @@ Public Class SetupEditInit
 						Setup1.WELVIMEXNameTxtBx.Text = "WELVIMEX Name 38"
 					End If
 				Case 39
-					SetupInfoTemp = MainStartup.SetupInfo3
+					SetupInfoTemp = MainStartup.SetupInfo39
 					If Setup1.WELVIMEXNameTxtBx.Text = "WELVIMEX Name" Then
 						Setup1.WELVIMEXNameTxtBx.Text = "WELVIMEX Name 39"
 					End If
