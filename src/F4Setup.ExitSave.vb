@@ -1070,7 +1070,7 @@ Partial Public Class F4Setup
                 NewTab = MainStartup.WELVIMEX9
                 MainStartup.ControllerExists9 = True
                 MainStartup.LastSerialComs9 = ComPort1
-                For i As Integer = 0 To MainStartup.ComPortArray10.Length - 1
+                For i As Integer = 0 To MainStartup.ComPortArray9.Length - 1
                     If MainStartup.ComPortArray9(i) = 0 Then
                         MainStartup.ComPortArray9(i) = ComPort1
                         Exit For
