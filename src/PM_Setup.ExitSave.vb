@@ -1249,7 +1249,7 @@ Partial Public Class PM_Setup
                 ControllerExists9 = True
                 LastSerialComs9 = F4channel
                 Dim ElementIndex As Integer = 0
-                For ElementIndex = 0 To ComPortArray10.Length - 1
+                For ElementIndex = 0 To ComPortArray9.Length - 1
                     If ComPortArray9(ElementIndex) = Nothing Then
                         ComPortArray9(ElementIndex) = F4channel
                         Exit For
