@@ -365,12 +365,63 @@ Partial Public Class Main1
                 I = IScanInput24
             Case 25
                 I = IScanInput25
+            Case 26
+                I = IScanInput26
+            Case 27
+                I = IScanInput27
+            Case 28
+                I = IScanInput28
+            Case 29
+                I = IScanInput29
+            Case 30
+                I = IScanInput30
+            Case 31
+                I = IScanInput31
+            Case 32
+                I = IScanInput32
+            Case 33
+                I = IScanInput33
+            Case 34
+                I = IScanInput34
+            Case 35
+                I = IScanInput35
+            Case 36
+                I = IScanInput36
+            Case 37
+                I = IScanInput37
+            Case 38
+                I = IScanInput38
+            Case 39
+                I = IScanInput39
+            Case 40
+                I = IScanInput40
+            Case 41
+                I = IScanInput41
+            Case 42
+                I = IScanInput42
+            Case 43
+                I = IScanInput43
+            Case 44
+                I = IScanInput44
+            Case 45
+                I = IScanInput45
+            Case 46
+                I = IScanInput46
+            Case 47
+                I = IScanInput47
+            Case 48
+                I = IScanInput48
+            Case 49
+                I = IScanInput49
+            Case 50
+                I = IScanInput50
 
         End Select
 
-        If FormIsOpen(GetType(ScanInput)) Then
+        ' Close disposes the window, so it opens again the way the panel's menu opens it, as a new one.
+        If FormIsOpen(I.GetType) Then
             I.Close()
-            I.Show()
+            ScannerInputMenuItem_Click(Me, EventArgs.Empty)
 
         End If
     End Sub
