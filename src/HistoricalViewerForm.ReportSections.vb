@@ -250,22 +250,22 @@ Partial Public Class HistoricalViewerForm
                         hasSPData = True
                     End If
 
-                    ' PV MIN/MAX - For ramp use actual start/end values, for soak use average ± range/2
+                    ' PV MIN/MAX - For ramp use actual start/end values, for soak use the lowest and highest readings
                     ' This ensures ramp steps show the true temperature range being traversed
                     Dim pvMinVal As Double
                     Dim pvMaxVal As Double
                     ' Ramp steps take PV MIN/MAX from the start and end values in either order, so
-                    ' a ramp from 400 down to 300 shows 300 and 400; other steps center the range
-                    ' on the average, so an average of 351 with a range of 12 gives 345 and 357.
+                    ' a ramp from 400 down to 300 shows 300 and 400; other steps take the lowest
+                    ' and highest readings in the step, so readings of 345 to 357 give 345 and 357.
                     If stepReport.StepType = ProfileStepType.RampTime Then
                         ' For ramps, use actual start and end values from the ramp
                         ' Note: StartValue could be > or < EndValue depending on ramp direction
                         pvMinVal = Math.Min(zr.StartValue, zr.EndValue)
                         pvMaxVal = Math.Max(zr.StartValue, zr.EndValue)
                     Else
-                        ' For soaks, calculate: average ± (range/2)
-                        pvMinVal = zr.PVAvg - (zr.PVRange / 2)
-                        pvMaxVal = zr.PVAvg + (zr.PVRange / 2)
+                        ' For soaks, use the lowest and highest readings in the step
+                        pvMinVal = zr.PVMin
+                        pvMaxVal = zr.PVMax
                     End If
                     Dim pvMinStr As String = pvMinVal.ToString("F2")
                     Dim pvMaxStr As String = pvMaxVal.ToString("F2")
