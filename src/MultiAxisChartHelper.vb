@@ -111,10 +111,10 @@ Public Class MultiAxisChartHelper
                     axis = c.yAxis2()
                 Else
                     ' Additional right axes - use addAxis with increasing offset
-                    Dim offset As Integer = CInt(leftAxisSpace + plotAreaWidth + rightAxisUsed * 55)
-                    ' Extra right axes get an offset of the plot's right edge plus 55 for each
+                    Dim offset As Integer = CInt(rightAxisUsed * 55)
+                    ' Extra right axes get an offset from the plot's right edge of 55 for each
                     ' right axis already placed: 4 units on 800 pixels give a plot width of
-                    ' 495, so the second right axis gets 115 + 495 + 55 = 665.
+                    ' 495, so the second right axis gets 55 and sits at 115 + 495 + 55 = 665.
                     axis = c.addAxis(Chart.Right, offset)
                 End If
                 rightAxisUsed += 1
