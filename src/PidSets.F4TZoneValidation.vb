@@ -332,24 +332,6 @@ Partial Public Class PidSets
                             End Select
                     End Select
 
-
-                    Select Case PIDCmBx1T.SelectedIndex
-                        Case 0
-                            OldValue = ControlMain.WELVIMEXPidSets1(0)
-                            ControlMain.WELVIMEXPidSets1(0) = HValue
-                        Case 1
-                            OldValue = ControlMain.WELVIMEXPidSets1(4)
-                            ControlMain.WELVIMEXPidSets1(4) = HValue
-                        Case 2
-                            OldValue = ControlMain.WELVIMEXPidSets1(8)
-                            ControlMain.WELVIMEXPidSets1(8) = HValue
-                        Case 3
-                            OldValue = ControlMain.WELVIMEXPidSets1(12)
-                            ControlMain.WELVIMEXPidSets1(12) = HValue
-                        Case 4
-                            OldValue = ControlMain.WELVIMEXPidSets1(16)
-                            ControlMain.WELVIMEXPidSets1(16) = HValue
-                    End Select
                     ' The register address is Int1Addr + 6 plus 160 registers per loop; for Loop1
                     ' = 2 that is Int1Addr + 326. The address depends only on the loop, not on the
                     ' selected set. Two registers are requested because the value goes out as one
@@ -516,24 +498,6 @@ Partial Public Class PidSets
                             End Select
                     End Select
 
-                    Select Case PIDCmBx1T.SelectedIndex
-                        Case 0
-                            OldValue = ControlMain.WELVIMEXPidSets1(1)
-                            ControlMain.WELVIMEXPidSets1(1) = SetPtValue
-                        Case 1
-                            OldValue = ControlMain.WELVIMEXPidSets1(5)
-                            ControlMain.WELVIMEXPidSets1(5) = SetPtValue
-                        Case 2
-                            OldValue = ControlMain.WELVIMEXPidSets1(9)
-                            ControlMain.WELVIMEXPidSets1(9) = SetPtValue
-                        Case 3
-                            OldValue = ControlMain.WELVIMEXPidSets1(13)
-                            ControlMain.WELVIMEXPidSets1(13) = SetPtValue
-                        Case 4
-                            OldValue = ControlMain.WELVIMEXPidSets1(17)
-                            ControlMain.WELVIMEXPidSets1(17) = SetPtValue
-                    End Select
-
                     ' The cool band goes to Int1Addr + 10 + 160 * Loop1; for loop 4 (Loop1 = 3)
                     ' that is Int1Addr + 490. Like the heat band it spans two registers holding
                     ' one single.
@@ -691,24 +655,6 @@ Partial Public Class PidSets
                             End Select
                     End Select
 
-                    Select Case PIDCmBx1T.SelectedIndex
-                        Case 0
-                            OldValue = ControlMain.WELVIMEXPidSets1(2)
-                            ControlMain.WELVIMEXPidSets1(2) = SetPtValue
-                        Case 1
-                            OldValue = ControlMain.WELVIMEXPidSets1(6)
-                            ControlMain.WELVIMEXPidSets1(6) = SetPtValue
-                        Case 2
-                            OldValue = ControlMain.WELVIMEXPidSets1(10)
-                            ControlMain.WELVIMEXPidSets1(10) = SetPtValue
-                        Case 3
-                            OldValue = ControlMain.WELVIMEXPidSets1(14)
-                            ControlMain.WELVIMEXPidSets1(14) = SetPtValue
-                        Case 4
-                            OldValue = ControlMain.WELVIMEXPidSets1(18)
-                            ControlMain.WELVIMEXPidSets1(18) = SetPtValue
-                    End Select
-
                     ' The integral uses no extra offset, so loop 1 writes at Int1Addr itself and
                     ' loop 3 at Int1Addr + 320. Across these handlers the offsets within a loop's
                     ' 160-register block are 0 for integral, 2 for derivative, 6 for heat band and
@@ -862,24 +808,6 @@ Partial Public Class PidSets
                                     OldValue = ControlMain.WELVIMEXPidSets4(19)
                                     ControlMain.WELVIMEXPidSets4(19) = SetPtValue
                             End Select
-                    End Select
-
-                    Select Case PIDCmBx1T.SelectedIndex
-                        Case 0
-                            OldValue = ControlMain.WELVIMEXPidSets1(3)
-                            ControlMain.WELVIMEXPidSets1(3) = SetPtValue
-                        Case 1
-                            OldValue = ControlMain.WELVIMEXPidSets1(7)
-                            ControlMain.WELVIMEXPidSets1(7) = SetPtValue
-                        Case 2
-                            OldValue = ControlMain.WELVIMEXPidSets1(11)
-                            ControlMain.WELVIMEXPidSets1(11) = SetPtValue
-                        Case 3
-                            OldValue = ControlMain.WELVIMEXPidSets1(15)
-                            ControlMain.WELVIMEXPidSets1(15) = SetPtValue
-                        Case 4
-                            OldValue = ControlMain.WELVIMEXPidSets1(19)
-                            ControlMain.WELVIMEXPidSets1(19) = SetPtValue
                     End Select
 
 
