@@ -170,7 +170,7 @@ Public Class MqttSetup
 
 
             MainStartup.mqtt_start()
-            If MainStartup.mqClient Is Nothing Then
+            If MainStartup.mqClient IsNot Nothing Then
 
                 If RandomNumber = 0 Then
                     RandomNumber = rnd.Next(10000, 100000)
