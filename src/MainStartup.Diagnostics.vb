@@ -532,7 +532,7 @@ Partial Public Class MainStartup
                 Return $"Failed to enumerate file locks: Error {result}"
             End If
 
-            Dim lockingProcesses As New List(Of Integer)
+            Dim lockingProcesses As New List(Of String)
             ' The unmanaged buffer is a contiguous array of FILE_INFO_3 records, so entry i starts
             ' at bufferPtr plus i times the marshalled record size.
             Dim fileInfoSize As Integer = Marshal.SizeOf(GetType(FILE_INFO_3))
@@ -545,26 +545,20 @@ Partial Public Class MainStartup
                 ' "C:\Logs\a.txt" matches "c:\logs\A.TXT" but a relative path or a different drive
                 ' form will not.
                 If fileName IsNot Nothing AndAlso String.Equals(fileName, filePath, StringComparison.OrdinalIgnoreCase) Then
-                    ' The fi3_id of each matching entry is collected and later passed to
-                    ' Process.GetProcessById.
-                    lockingProcesses.Add(fileInfo.fi3_id)
+                    ' NetFileEnum lists only files opened over a network share, and fi3_id is the
+                    ' id of that open file, not a process id. The share user and the file id are
+                    ' read here, before the buffer is freed.
+                    lockingProcesses.Add($"{Marshal.PtrToStringUni(fileInfo.fi3_username)} (File ID: {fileInfo.fi3_id})")
                 End If
             Next
 
             ' Free the buffer
             NetApiBufferFree(bufferPtr)
 
-            ' Get process details for locking PIDs
+            ' List the share users holding the file
             Dim processDetails As String = ""
-            For Each pid In lockingProcesses
-                Try
-                    ' GetProcessById throws when no process has that id, and the Catch below
-                    ' records the id as Unknown instead.
-                    Dim proc = Process.GetProcessById(pid)
-                    processDetails &= $"{proc.ProcessName} (PID: {pid}), "
-                Catch
-                    processDetails &= $"Unknown (PID: {pid}), "
-                End Try
+            For Each holder In lockingProcesses
+                processDetails &= $"{holder}, "
             Next
 
             ' Returns "None" when no entry matched; otherwise the collected names and ids joined
