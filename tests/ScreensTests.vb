@@ -14,6 +14,7 @@ Public Class PanelsTests
         Public ReadOnly Pm As New ControllerStandIn.ModbusController("127.0.0.22")
         Public ReadOnly Chamber As New ControllerStandIn.ModbusController("127.0.0.23")
         Public ReadOnly Twin As ControllerStandIn.ModbusController = Person.StandIn("127.0.0.24", "F4T1D1AAAAAAAAA") ' two cascade loops
+        Public ReadOnly Pair As ControllerStandIn.ModbusController = Person.StandIn("127.0.0.25", "F4T1D1AAAAA2AAA") ' two plain loops
         Public ReadOnly Main As MainStartup
 
         Public Sub New()
@@ -44,7 +45,7 @@ Public Class PanelsTests
         ' The controllers stop answering and the files the class made go, so the next class starts with none.
         Public Sub Dispose() Implements IDisposable.Dispose
             KillComs.Now()
-            For Each controller In {Oven, Pm, Chamber, Twin}
+            For Each controller In {Oven, Pm, Chamber, Twin, Pair}
                 controller.Dispose()
             Next
             For Each file In IO.Directory.GetFiles(Person.SettingsFolder)
@@ -259,6 +260,28 @@ Public Class PanelsTests
         ' The cool bands read 0.000 from a controller without cooling: Return still closes.
         Click(pid, "ReturnBtn")
         Assert.True(pid.IsDisposed)
+    End Sub
+
+    ' A controller with two plain loops: loop 2's heat band goes to loop 2, and loop 1's stays as it was.
+    <Fact>
+    Public Sub PidSetsWriteLoopTwosHeatBandToLoopTwoOnly()
+        Person.AddWelvimex("127.0.0.25", "Oven E")
+        Dim tabs = Person.C(Of TabControl)(Plant.Main, "MainTab")
+        tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text = "Oven E")
+        Person.Pump(1)
+        Person.LogIn("sue", "Oven#2026")
+        tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text = "Oven E")
+        Person.Pump(1)
+        Person.Choose(tabs.SelectedTab.Controls(0), "PIDSetsMenuItem")
+        Dim pid = Person.Open(Of PidSets)()
+        Person.Pick(Person.C(Of ComboBox)(pid, "ZoneCmBx"), 1) ' PID 2
+        Enter(pid, "HPB1TxBx", "7", "ZoneCmBx")
+        Assert.Equal(7.0F, Float(Plant.Pair, 2902)) ' loop 2's heat band, PID set 1
+        Person.Pick(Person.C(Of ComboBox)(pid, "ZoneCmBx"), 0) ' PID 1, its set 1 shown again
+        Person.Pick(Person.C(Of ComboBox)(pid, "PIDCmBx1T"), 1)
+        Person.Pick(Person.C(Of ComboBox)(pid, "PIDCmBx1T"), 0)
+        Assert.Equal("0.000", Person.C(Of Control)(pid, "HPB1TxBx").Text)
+        Click(pid, "ReturnBtn")
     End Sub
 
     <Fact>
