@@ -7,6 +7,10 @@ Public Class SaveEncrypted
             Dim config As Configuration = ConfigurationManager.OpenExeConfiguration(ConfigFilePath)
             Dim section As ConnectionStringsSection = DirectCast(config.GetSection("connectionStrings"), ConnectionStringsSection)
 
+            ' Puts the passed string in the entry that Database reads back, in place of any earlier one.
+            section.ConnectionStrings.Remove("DefaultCloudConnection")
+            section.ConnectionStrings.Add(New ConnectionStringSettings("DefaultCloudConnection", ConnectionString))
+
             ' Skips sections already protected, so an encrypted section is not encrypted again.
             If Not section.SectionInformation.IsProtected Then
 
