@@ -849,9 +849,9 @@ Public Class SaveSettings
             SetupInfoTemp.ZoneButton2 = F4Setup.SensorPresentBtn2.Text
             SetupInfoTemp.ZoneButton3 = F4Setup.SensorPresentBtn3.Text
 
-            SetupInfoTemp.Loop1 = F4SetupEdit.SensorPresentBtn1.Text
-            SetupInfoTemp.Loop2 = F4SetupEdit.SensorPresentBtn2.Text
-            SetupInfoTemp.Loop3 = F4SetupEdit.SensorPresentBtn3.Text
+            SetupInfoTemp.Loop1 = F4Setup.SensorPresentBtn1.Text
+            SetupInfoTemp.Loop2 = F4Setup.SensorPresentBtn2.Text
+            SetupInfoTemp.Loop3 = F4Setup.SensorPresentBtn3.Text
 
             ' Loop assignments are list positions, -1 when a combo box has no selection.
             SetupInfoTemp.ZoneLoopComboBox1 = F4Setup.LoopCmboBx1.SelectedIndex
