@@ -930,16 +930,17 @@ Public Class RealTimeChartManager
             RegisterSeries(seriesName)
         End If
 
-        ' The value lands in the series buffer at once, even while paused or frozen. Values
+        ' While paused the value only goes to _bufferedPoints, which resume replays with its
+        ' timestamp. Otherwise it lands in the series buffer at once, even while frozen. Values
         ' line up with _dataPointTimes only if the caller adds one value per series for each
         ' IncrementDataPointIndex call.
-        _seriesData(seriesName).Add(value)
-
         If _isPaused AndAlso _bufferedPoints.Count < _maxDataPoints Then
             Dim ts = If(timestamp.HasValue, timestamp.Value, DateTime.Now)
             _bufferedPoints.Add(New BufferedPoint(seriesName, value, ts))
             Return
         End If
+
+        _seriesData(seriesName).Add(value)
     End Sub
 
     ''' <summary>
@@ -948,7 +949,7 @@ Public Class RealTimeChartManager
     ''' </summary>
     Public Sub IncrementDataPointIndex()
         ' While frozen or paused, neither the index nor the timestamp list advances, so values
-        ' added in that time have no timestamp of their own.
+        ' added while frozen have no timestamp of their own; paused values get theirs on resume.
         If Not _isFrozen AndAlso Not _isPaused Then
             _dataPointIndex += 1
             ' Add current timestamp when incrementing
@@ -967,6 +968,12 @@ Public Class RealTimeChartManager
         For Each point In _bufferedPoints
             If _seriesData.ContainsKey(point.SeriesName) Then
                 _seriesData(point.SeriesName).Add(point.Value)
+            End If
+            ' No timestamp was added while paused, so each new buffered time becomes the
+            ' timestamp of its tick, as a historical load adds them.
+            If _dataPointTimes.Count = 0 OrElse _dataPointTimes(_dataPointTimes.Count - 1) <> point.Timestamp Then
+                _dataPointTimes.Add(point.Timestamp)
+                _dataPointIndex += 1
             End If
         Next
         _bufferedPoints.Clear()
