@@ -1171,12 +1171,12 @@ Public Class SaveSettings
             'Input Scale is read. Because Input Scale is GLOBAL to all Trial Application (WELVIMEX and PM300)
             'We set it in the Menus structure to be used in all trial processes (not in Global.Glbls)
             'We need to do it here because the last Trial we click on is the one by which we start it.
-            SetupInfoTemp.InputScale = F4Setup.InputScaleCmBx.SelectedIndex
+            SetupInfoTemp.InputScale = F4SetupEdit.InputScaleCmBx.SelectedIndex
 
-            MainStartup.Menus.InputScale = F4Setup.InputScaleCmBx.SelectedIndex
+            MainStartup.Menus.InputScale = F4SetupEdit.InputScaleCmBx.SelectedIndex
             ' InputScale and AnalogScale (analogScale, names ignoring case) hold the same index
             ' after this save.
-            SetupInfoTemp.analogScale = F4Setup.InputScaleCmBx.SelectedIndex
+            SetupInfoTemp.analogScale = F4SetupEdit.InputScaleCmBx.SelectedIndex
 
             ' Single-line If forms of the "Used" caption test; only the exact caption sets True.
             If F4SetupEdit.DigitalInBtn1.Text = "Used" Then SetupInfoTemp.DigitalInUsed1 = True Else SetupInfoTemp.DigitalInUsed1 = False
