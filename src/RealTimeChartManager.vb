@@ -2289,9 +2289,12 @@ Public Class RealTimeChartManager
                 ' Min-max decimation for ViewPort using dedicated sync buffer
                 Dim decimatedDataViewport() As Double = _renderSnapshotVP
                 ' Reduces the whole buffer to at most 500 midpoint values in the shared
-                ' overview buffer. The k-th value is paired with the k-th sampled timestamp,
-                ' since both spread evenly across their lists.
+                ' overview buffer. When the buffer spans every timestamp, the k-th value is
+                ' paired with the k-th sampled timestamp, since both spread evenly across their
+                ' lists. A shorter buffer is right-aligned to the newest timestamps, as in the
+                ' main chart, and each value takes the timestamp where its bucket starts.
                 Dim decimatedCount As Integer = DownsampleMinMax(_renderSnapshot, snapshotCount, _renderSnapshotVP, VIEWPORT_MAX_POINTS)
+                Dim timestampOffset As Integer = Math.Max(0, _dataPointTimes.Count - snapshotCount)
 
                 If decimatedCount = 0 Then Continue For
 
@@ -2303,7 +2306,8 @@ Public Class RealTimeChartManager
                 Dim displayDataY(sampleCount - 1) As Double
 
                 For sampleIdx As Integer = 0 To sampleCount - 1
-                    Dim dataPointIdx As Integer = vpIndices(sampleIdx)
+                    Dim dataPointIdx As Integer = If(timestampOffset = 0, vpIndices(sampleIdx),
+                        timestampOffset + CInt(Math.Floor(sampleIdx * CDbl(snapshotCount) / decimatedCount)))
 
                     ' Get time value for this sampled index
                     If dataPointIdx >= 0 AndAlso dataPointIdx < _dataPointTimes.Count Then

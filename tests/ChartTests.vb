@@ -155,6 +155,10 @@ Public Class ChartTests
         SetFloat(4182, 160.0F)
         Assert.True(Person.WaitFor(Function() Plotted(panel, "PV 1 Inner").Last() = 160.0, 15), "160")
         Assert.Equal(151.0, Plotted(panel, "PV 1 Outer").Last())
+        ' The overview draws each line, begun after the trend's first ticks, up to the newest tick as the chart does.
+        Dim newest = ChartDirector.Chart.CTime(panel.ChartManager.GetTimestampAtIndex(panel.ChartManager.DataPointIndex - 1))
+        Dim overview = CType(panel.ChartManager.ViewPortControl.Chart, ChartDirector.XYChart)
+        Assert.All(Enumerable.Range(0, overview.getLayerCount()), Sub(i) Assert.True(overview.getLayerByZ(i).getXIndexOf(newest) >= 0, "overview line " & i))
         SetFloat(4182, 151.0F)
 
         C(Of Button)(panel, "ZoomInButton").PerformClick()
