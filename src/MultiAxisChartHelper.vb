@@ -259,11 +259,10 @@ Public Class MultiAxisChartHelper
         yAxis.setLabelFormat("{value|2}")
 
         ' Set axis color to match the primary series
-        Dim axisColor As Integer = seriesColors(axisIndex Mod seriesColors.Length)
-        ' The axis line and the labels both take palette entry axisIndex Mod 10, with the -1
-        ' leaving the tick colour unchanged. A unit's first palette-coloured series uses entry
-        ' axisIndex * 3 (see AddDataSeries), so the two agree only for the first axis: for
-        ' axisIndex 1 the axis uses entry 1 and the series uses entry 3.
+        Dim axisColor As Integer = seriesColors((axisIndex * 3) Mod seriesColors.Length)
+        ' The axis line and the labels both take palette entry (axisIndex * 3) Mod 10, with the
+        ' -1 leaving the tick colour unchanged. That is the entry of the unit's first
+        ' palette-coloured series (see AddDataSeries): for axisIndex 1 both use entry 3.
         yAxis.setColors(axisColor, -1, axisColor)
 
         ' Increase tick density for more gridlines
