@@ -253,6 +253,7 @@ Public Class CommsTests
             Sue.AddMCT4("127.0.0.83", "MCT4 1")
             Assert.Equal(20, CInt(Saved("127.0.0.83").F4ChannelNumber))
             Sue.AddF4("127.0.0.84", "F4 1")
+            Assert.Equal("NO", Saved("127.0.0.84").Loop2) ' as its sensor 2 button shows
             Assert.False(MainStartup.ComError4, "MCT4 1 was polled on the serial link")
             Sue.AddD4T("127.0.0.82")
             Sue.AddWelvimex("127.0.0.86", "Oven 10")
