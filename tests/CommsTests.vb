@@ -261,6 +261,13 @@ Public Class CommsTests
             Assert.Equal({1, 1, 1}, {listed("127.0.0.9"), listed("127.0.0.83"), listed("Server #:127.0.0.84 .ID:1")})
             Assert.Equal(0, listed("127.0.0.82"))
             Assert.DoesNotContain(Sue.Said, Function(s) s.Contains("Already Exists") OrElse s.Contains("Communication Error"))
+            ' Edit Setup of the F4, left as it is: its input scale is saved as its edit form shows it.
+            grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("WelvimexName").Value) = "F4 1").Cells(0)
+            Person.Choose(main, "LabelsMenuItem")
+            Dim edit = Application.OpenForms.OfType(Of F4SetupEdit).Single(Function(f) f.Visible)
+            Dim scale = Person.C(Of ComboBox)(edit, "InputScaleCmBx").SelectedIndex
+            Person.C(Of Button)(edit, "ExitButton").PerformClick()
+            Assert.Equal(scale, CInt(Saved("127.0.0.84").InputScale))
         End Using
     End Sub
 
