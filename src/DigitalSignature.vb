@@ -77,7 +77,7 @@ Public Class DigitalSignature
         Dim xmlDoc As New XmlDocument()
         xmlDoc.PreserveWhitespace = True
         ' Load an XML file into the XmlDocument object.
-        xmlDoc.Load(folder & "\April 24 140613 Chamber 1_csv_signed.Xml")
+        xmlDoc.Load("C:\April 13 114318 Chamber 1_csv_signed.xml")
         ' Create a new SignedXml object and pass it
         ' the XML document class.
         Dim xmlSigner As SignedXml = New SignedXml(xmlDoc)
@@ -93,7 +93,7 @@ Public Class DigitalSignature
         ' Check the signature and return the result.
 
         If xmlSigner.CheckSignature() Then
-            Dim xDoc As XDocument = XDocument.Load(folder & "\April 24 140613 Chamber 1_csv_signed.Xml")
+            Dim xDoc As XDocument = XDocument.Load("C:\April 13 114318 Chamber 1_csv_signed.xml")
             Dim customers = From element In xDoc.Descendants()
                             Where Not element.HasElements
 
