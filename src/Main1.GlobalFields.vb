@@ -1080,8 +1080,8 @@ Partial Public Class Main1
     Friend Mode4Addr As Integer = 3210
     Friend Integral31 As Integer = 2850    '20:2850 of integrator....must be before second or third pass of pid auto tune
     Friend Integral32 As Integer = 3010    '20:3010 or integrator....must be before second or third pass of pid auto tune
-    Dim Integral33 As Integer = 3170    '20:3170 or integrator....must be before second or third pass of pid auto tune
-    Dim Integral34 As Integer = 3330    '20:3330 or integrator....must be before second or third pass of pid auto tune
+    Friend Integral33 As Integer = 3170    '20:3170 or integrator....must be before second or third pass of pid auto tune
+    Friend Integral34 As Integer = 3330    '20:3330 or integrator....must be before second or third pass of pid auto tune
 
     Friend Mode1ActiveAddr As Integer = 2814  ' Active Control  Mode  1 21:3420 3418. 3484...21:3628. 100xx is rndr address. b actual modbus address
     Friend Mode2ActiveAddr As Integer = 2974

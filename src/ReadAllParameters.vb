@@ -157,9 +157,9 @@ Public Class ReadAllParameters
         ComPort.ReadHoldingRegisters(246, SlaveAddress, ControlMain.Mode2Addr + Offset, 125, MiddleRate)
         ComPort.ReadHoldingRegisters(247, SlaveAddress, ControlMain.Integral32 + Offset, 32, MiddleRate) '249 
         ComPort.ReadHoldingRegisters(248, SlaveAddress, ControlMain.Mode3Addr + Offset, 125, MiddleRate)
-        ComPort.ReadHoldingRegisters(249, SlaveAddress, ControlMain.Integral31 + Offset, 32, MiddleRate)
+        ComPort.ReadHoldingRegisters(249, SlaveAddress, ControlMain.Integral33 + Offset, 32, MiddleRate)
         ComPort.ReadHoldingRegisters(250, SlaveAddress, ControlMain.Mode4Addr + Offset, 125, MiddleRate)
-        ComPort.ReadHoldingRegisters(251, SlaveAddress, ControlMain.Integral32 + Offset, 32, MiddleRate) '249
+        ComPort.ReadHoldingRegisters(251, SlaveAddress, ControlMain.Integral34 + Offset, 32, MiddleRate) '249
 
         ' Connecting comes after the block definitions and before ReadAndSetUnits. The units read
         ' needs an open connection, because it uses UpdateOnce and then waits on IsBusy.

@@ -109,4 +109,24 @@ Public Class MiscTests
             Assert.False(collector.CollectAll().ContainsKey("Zone 1"))
         End Using
     End Sub
+
+    ' Job: polling starts on a four-loop WELVIMEX: each loop's second tuning block (2850, 3010, 3170 and 3330, one per
+    ' loop) is read for its own loop.
+    <Fact>
+    Public Sub FourLoopPollingReadsEachLoopsOwnTuningBlock()
+        Using user As New Person(), controller As New ModbusController("127.0.0.65"), comPort = ControlFor("127.0.0.65"), panel As New Main1()
+            controller.Start()
+            controller.Register(1, 1328) = 30US
+            For Each address In {2850, 3010, 3170, 3330}
+                controller.Register(1, address) = CUShort(address \ 10)
+            Next
+            Dim setup As New SetupInfo With {.F4ChannelNumber = 0, .NetworkAddr = 1, .WELVIMEXConfig = "4", .Loop1 = "YES", .Loop2 = "YES", .Loop3 = "YES", .Loop4 = "YES"}
+            ReadAllParameters.StartPolling(comPort, setup, panel)
+            Dim blocks = {245, 247, 249, 251}
+            Assert.Equal({285, 301, 317, 333}, blocks.Select(Function(b)
+                                                                 comPort.UpdateOnce(b)
+                                                                 Return comPort.Register(b, 0)
+                                                             End Function))
+        End Using
+    End Sub
 End Class
