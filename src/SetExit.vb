@@ -658,7 +658,7 @@ Public Class SetExit
                 If cfg.IsCascade AndAlso a.PVInner > 0 Then cm.ZoneTempAddr4 = a.PVInner
 
             Case 3
-                cm.ZoneTempAddr4 = a.PV
+                cm.ZoneTempAddr5 = a.PV
                 cm.SetPoint3Addr = a.Setpoint
                 cm.CurrentSP3Addr = a.CurrentSP
                 cm.HeatPower3Addr = a.HeatPower
@@ -683,7 +683,7 @@ Public Class SetExit
             Case 4
                 ' Loop 4 copies the same twenty plain fields as loop 3, without ManualPower,
                 ' profile setpoint or inner PV.
-                cm.ZoneTempAddr5 = a.PV
+                cm.ZoneTempAddr6 = a.PV
                 cm.SetPoint4Addr = a.Setpoint
                 cm.CurrentSP4Addr = a.CurrentSP
                 cm.HeatPower4Addr = a.HeatPower

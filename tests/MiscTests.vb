@@ -129,4 +129,17 @@ Public Class MiscTests
                                                              End Function))
         End Using
     End Sub
+
+    ' Job: polling starts on a WELVIMEX with two cascade loops and a standard one, all three on: loop 2's inner process
+    ' value keeps its register (4382) and loop 3's (2820) has one of its own.
+    <Fact>
+    Public Sub TwoCascadesAndAStandardLoopKeepTheirOwnProcessValueRegisters()
+        Using user As New Person(), controller As New ModbusController("127.0.0.66"), comPort = ControlFor("127.0.0.66"), panel As New Main1()
+            controller.Start()
+            controller.Register(1, 1328) = 30US
+            Dim setup As New SetupInfo With {.F4ChannelNumber = 0, .NetworkAddr = 1, .WELVIMEXConfig = "B", .Loop1 = "YES", .Loop2 = "YES", .Loop3 = "YES"}
+            ReadAllParameters.StartPolling(comPort, setup, panel)
+            Assert.Equal({4380, 4382, 2820}, {panel.ZoneTempAddr3, panel.ZoneTempAddr4, panel.ZoneTempAddr5})
+        End Using
+    End Sub
 End Class
