@@ -803,11 +803,11 @@ Public Class GetF4Profile
             'Type Binary table in F4H manual
             'Ramp time, Ramp rate constant, Soak time, Jump, Instant change
 
-            Const WaitforDin1 As Integer = 22
-            ' Used as register indexes into the three-register read from 4021 in the analog
-            ' wait section.
-            Const WaitforDin2 As Integer = 24
-            Const WaitforDin3 As Integer = 26
+            Const WaitforDin1 As Integer = 1
+            ' Used as register indexes into the six-register read from 4021 in the analog
+            ' wait section: the wait values 4022, 4024 and 4026.
+            Const WaitforDin2 As Integer = 3
+            Const WaitforDin3 As Integer = 5
 
             ' Set when an unknown step type appears without DeleteProfileFlag. It stops the
             ' result from being copied back to the cache and is reset afterwards.
@@ -1546,9 +1546,9 @@ Public Class GetF4Profile
 
 
                         'get the wait analog values
-                        ComPort.ReadHoldingRegisters(0, lRegOffset2, 4021, 3, MainStartup.UpdateRate0)
+                        ComPort.ReadHoldingRegisters(0, lRegOffset2, 4021, 6, MainStartup.UpdateRate0)
 
-                        ' Three registers from 4021 flag analog waits. A value of 1 overwrites
+                        ' Registers 4021, 4023 and 4025 flag analog waits. A value of 1 overwrites
                         ' WaitCond1 to 3 with "Wait Analog", so an analog wait wins over a
                         ' digital one on the same channel, and stores a value scaled by that
                         ' channel's divisor. Any other value sets both value columns to 0.
@@ -1574,7 +1574,7 @@ Public Class GetF4Profile
                         End If
 
                         'Wait Analog 2
-                        If ComPort.Register(0, 1) = 1 Then
+                        If ComPort.Register(0, 2) = 1 Then
 
                             ProfileEditor.TempProfile.Rows.Item(k)("WaitCond2") = "Wait Analog"
                             ProfileEditor.TempProfile.Rows.Item(k)("WaitAnlgValue2") = (ComPort.Register(0, WaitforDin2) / ControlMain.F4Divisor2)
@@ -1588,7 +1588,7 @@ Public Class GetF4Profile
                         End If
 
                         'Wait Analog 3
-                        If ComPort.Register(0, 2) = 1 Then
+                        If ComPort.Register(0, 4) = 1 Then
 
                             ProfileEditor.TempProfile.Rows.Item(k)("WaitCond3") = "Wait Analog"
                             ProfileEditor.TempProfile.Rows.Item(k)("WaitAnlgValue3") = (ComPort.Register(0, WaitforDin3) / ControlMain.F4Divisor3)
