@@ -225,12 +225,15 @@ Public Class EnableDataLog
             Dim profileLabel As String = "Active Profile"
             Dim rui As Integer = SetupInfo1.RuiOffset
             ' The register count depends on the channel number. Channel 0 reads 20 registers from
-            ' CurrentProfileAddr plus RuiOffset, channels 1 to 3 read 10, and any other channel
-            ' sets up no new request before UpdateOnce.
+            ' CurrentProfileAddr plus RuiOffset, channels 1 to 3 read 10, channels above 9 read 3
+            ' (register 2 holds the file number), and channels 4 to 9 set up no new request
+            ' before UpdateOnce.
             If SetupInfo1.F4ChannelNumber = 0 Then
                 modbusControl.ReadHoldingRegisters(0, SetupInfo1.NetworkAddr, ControlMain.CurrentProfileAddr + rui, 20, MainStartup.UpdateRate2)
             ElseIf SetupInfo1.F4ChannelNumber < 4 And SetupInfo1.F4ChannelNumber <> 0 Then
                 modbusControl.ReadHoldingRegisters(0, SetupInfo1.NetworkAddr, ControlMain.CurrentProfileAddr + rui, 10, MainStartup.UpdateRate2)
+            ElseIf SetupInfo1.F4ChannelNumber > 9 Then
+                modbusControl.ReadHoldingRegisters(0, SetupInfo1.NetworkAddr, ControlMain.CurrentProfileAddr + rui, 3, MainStartup.UpdateRate2)
             End If
             modbusControl.UpdateOnce(0)
 
