@@ -110,11 +110,12 @@ Public Class MiscTests
         End Using
     End Sub
 
-    ' Job: polling starts on a four-loop WELVIMEX: each loop's second tuning block (2850, 3010, 3170 and 3330, one per
-    ' loop) is read for its own loop.
+    ' Job: polling starts: on a four-loop WELVIMEX each loop's second tuning block (2850, 3010, 3170 and 3330) is read
+    ' for its own loop; with two cascade loops and a standard one, loop 2's inner process value keeps its register
+    ' (4382) and loop 3's (2820) has one of its own.
     <Fact>
-    Public Sub FourLoopPollingReadsEachLoopsOwnTuningBlock()
-        Using user As New Person(), controller As New ModbusController("127.0.0.65"), comPort = ControlFor("127.0.0.65"), panel As New Main1()
+    Public Sub PollingStartReadsEachLoopsOwnRegisters()
+        Using user As New Person(), controller As New ModbusController("127.0.0.65"), comPort = ControlFor("127.0.0.65"), panel As New Main1(), cascades As New Main1()
             controller.Start()
             controller.Register(1, 1328) = 30US
             For Each address In {2850, 3010, 3170, 3330}
@@ -127,19 +128,9 @@ Public Class MiscTests
                                                                  comPort.UpdateOnce(b)
                                                                  Return comPort.Register(b, 0)
                                                              End Function))
-        End Using
-    End Sub
-
-    ' Job: polling starts on a WELVIMEX with two cascade loops and a standard one, all three on: loop 2's inner process
-    ' value keeps its register (4382) and loop 3's (2820) has one of its own.
-    <Fact>
-    Public Sub TwoCascadesAndAStandardLoopKeepTheirOwnProcessValueRegisters()
-        Using user As New Person(), controller As New ModbusController("127.0.0.66"), comPort = ControlFor("127.0.0.66"), panel As New Main1()
-            controller.Start()
-            controller.Register(1, 1328) = 30US
-            Dim setup As New SetupInfo With {.F4ChannelNumber = 0, .NetworkAddr = 1, .WELVIMEXConfig = "B", .Loop1 = "YES", .Loop2 = "YES", .Loop3 = "YES"}
-            ReadAllParameters.StartPolling(comPort, setup, panel)
-            Assert.Equal({4380, 4382, 2820}, {panel.ZoneTempAddr3, panel.ZoneTempAddr4, panel.ZoneTempAddr5})
+            setup = New SetupInfo With {.F4ChannelNumber = 0, .NetworkAddr = 1, .WELVIMEXConfig = "B", .Loop1 = "YES", .Loop2 = "YES", .Loop3 = "YES"}
+            ReadAllParameters.StartPolling(comPort, setup, cascades)
+            Assert.Equal({4380, 4382, 2820}, {cascades.ZoneTempAddr3, cascades.ZoneTempAddr4, cascades.ZoneTempAddr5})
         End Using
     End Sub
 End Class
