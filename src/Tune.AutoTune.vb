@@ -89,8 +89,8 @@ Partial Public Class Tune
     End Sub
     ''' <summary>
     ''' Toggles autotuning on loop 1 and uses the button's own caption as the only record of state.
-    ''' A caption containing "Start" becomes "Cancel Autotune", 106 is written and "Cancel Autotune
-    ''' 1" is audited. Any other caption becomes "Start Autotune", 59 is written and "Start Autotune
+    ''' A caption containing "Start" becomes "Cancel Autotune", 106 is written and "Start Autotune
+    ''' 1" is audited. Any other caption becomes "Start Autotune", 59 is written and "Cancel Autotune
     ''' 1" is audited.
     ''' </summary>
     Private Sub StartBtn1_Click_1(sender As System.Object, e As System.EventArgs) Handles StartBtn1.Click
@@ -107,11 +107,11 @@ Partial Public Class Tune
                     ' The caption and the audit entry are both updated before the request is sent,
                     ' so they change even when the write later fails.
                     ComPort.set_Register(0, 0, 106)
-                    AddAudit.Controller(ControlMain, "NA", "NA", "Cancel Autotune 1", SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, "NA", "NA", "Start Autotune 1", SetupInfoTemp, DataLogSettingsTemp)
                 Else
                     StartBtn1.Text = "Start Autotune"
                     ComPort.set_Register(0, 0, 59)
-                    AddAudit.Controller(ControlMain, "NA", "NA", "Start Autotune 1", SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, "NA", "NA", "Cancel Autotune 1", SetupInfoTemp, DataLogSettingsTemp)
                 End If
 
                 ' The request is sent only after the register value has been set.
@@ -151,11 +151,11 @@ Partial Public Class Tune
                 If (StartBtn2.Text.Contains("Start")) Then
                     StartBtn2.Text = "Cancel Autotune"
                     ComPort.set_Register(0, 0, 106)
-                    AddAudit.Controller(ControlMain, "NA", "NA", "Cancel Autotune 2", SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, "NA", "NA", "Start Autotune 2", SetupInfoTemp, DataLogSettingsTemp)
                 Else
                     StartBtn2.Text = "Start Autotune"
                     ComPort.set_Register(0, 0, 59)
-                    AddAudit.Controller(ControlMain, "NA", "NA", "Start Autotune 2", SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, "NA", "NA", "Cancel Autotune 2", SetupInfoTemp, DataLogSettingsTemp)
                 End If
 
                 ComPort.UpdateOnce(0)
@@ -191,11 +191,11 @@ Partial Public Class Tune
                 If (StartBtn3.Text.Contains("Start")) Then
                     StartBtn3.Text = "Cancel Autotune"
                     ComPort.set_Register(0, 0, 106)
-                    AddAudit.Controller(ControlMain, "NA", "NA", "Cancel Autotune 3", SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, "NA", "NA", "Start Autotune 3", SetupInfoTemp, DataLogSettingsTemp)
                 Else
                     StartBtn3.Text = "Start Autotune"
                     ComPort.set_Register(0, 0, 59)
-                    AddAudit.Controller(ControlMain, "NA", "NA", "Start Autotune 3", SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, "NA", "NA", "Cancel Autotune 3", SetupInfoTemp, DataLogSettingsTemp)
                 End If
 
                 ComPort.UpdateOnce(0)
@@ -231,11 +231,11 @@ Partial Public Class Tune
                 If (StartBtn4.Text.Contains("Start")) Then
                     StartBtn4.Text = "Cancel Autotune"
                     ComPort.set_Register(0, 0, 106)
-                    AddAudit.Controller(ControlMain, "NA", "NA", "Cancel Autotune 4", SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, "NA", "NA", "Start Autotune 4", SetupInfoTemp, DataLogSettingsTemp)
                 Else
                     StartBtn4.Text = "Start Autotune"
                     ComPort.set_Register(0, 0, 59)
-                    AddAudit.Controller(ControlMain, "NA", "NA", "Start Autotune 4", SetupInfoTemp, DataLogSettingsTemp)
+                    AddAudit.Controller(ControlMain, "NA", "NA", "Cancel Autotune 4", SetupInfoTemp, DataLogSettingsTemp)
                 End If
 
                 ComPort.UpdateOnce(0)

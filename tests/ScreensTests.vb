@@ -286,6 +286,10 @@ Public Class PanelsTests
 
     <Fact>
     Public Sub TuningWritesTheGainAndStartsThenCancelsAutotune()
+        Person.Choose(Plant.Main, "SecurityMenuItem") ' the audit trail on
+        Dim security = Person.Forms(Of Security1)("Security1")
+        Person.C(Of CheckBox)(security, "AuditEnableCkBx").Checked = True
+        Click(security, "ReturnBtn")
         Dim oven = Panel(1)
         Person.Choose(oven, "TuningMenuItem")
         Dim tune = Person.Open(Of Tune)()
@@ -300,6 +304,12 @@ Public Class PanelsTests
         Click(tune, "StartBtn1")
         Assert.Equal({59US, "Start Autotune"}, {Plant.Oven.Register(1, 4020), Person.C(Of Button)(tune, "StartBtn1").Text})
         Click(tune, "ReturnBtn")
+        ' The audit trail says what each click did: started, then cancelled.
+        Person.Choose(Plant.Main, "ViewAuditTrailMenuItem")
+        Dim audit = Person.Forms(Of AuditTrail)("AuditTrail")
+        Dim said = Person.C(Of DataGridView)(audit, "AuditGridView").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)).Where(Function(d) d IsNot Nothing AndAlso d.EndsWith("Autotune 1")).ToArray()
+        Assert.Equal({"Start Autotune 1", "Cancel Autotune 1"}, said.Skip(said.Length - 2))
+        Click(audit, "ReturnBtn")
     End Sub
 
     ' A controller with two cascade loops, loop 2 turned on in Edit Units/Labels and the audit trail on (Security):
