@@ -173,8 +173,8 @@ Partial Public Class ProfileEditor
     ''' </summary>
     Private Sub ProfileEditor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        ' An exception from any step skips every step after it and is caught here, so the form
-        ' still opens with only the steps that finished before it.
+        ' An exception from any step skips every step after it and is caught here, where its
+        ' message is shown; the form still opens with only the steps that finished before it.
         Try
             ' Apply the theme to the form
             ThemeManager.ApplyTheme(Me)
@@ -208,7 +208,7 @@ Partial Public Class ProfileEditor
 
         Catch ex As Exception
 
-            ' Handle exceptions gracefully
+            MessageBox.Show("The Profile Editor could not finish loading: " & ex.Message)
 
         End Try
 
