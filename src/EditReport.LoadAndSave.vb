@@ -6,7 +6,7 @@ Partial Public Class EditReport
     ''' Runs once when the form opens. It scales the form if needed, loads the saved settings for
     ''' the current WelvimexNumber and resolves the PDF report folder. It then fills the batch values
     ''' from ControlMain.BatchInfo and labels the two initial-zone fields. Everything sits in one
-    ''' Try with an empty Catch, so any failure silently stops loading at that point and leaves the
+    ''' Try, so any failure stops loading at that point, shows its message and leaves the
     ''' remaining steps undone. One such failure is a BatchInfo table with too few rows.
     ''' </summary>
     Private Sub EditReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -177,6 +177,7 @@ Partial Public Class EditReport
                 G1Lbl16.Text = "Initial " & ControlMain.Zone4Lbl.Text & ":"
             End If
         Catch ex As Exception
+            MessageBox.Show(ReadException(ex) & "Report Settings Load Error")
         End Try
 
     End Sub
