@@ -4,8 +4,10 @@ Partial Public Class ProfileEditor
 
     ''' <summary>
     ''' Copies each box's text into the selected step's row in a fixed order, converting it to
-    ''' Int32, Double or Decimal to match the column. A blank box leaves the row's existing value
-    ''' unchanged and only refills the box. If a conversion fails, for example "abc" or "2.5" in an
+    ''' Int32, Double or Decimal to match the column. A blank box is refilled with its default, and
+    ''' the row gets the same value from the box's change handler or from the second call a step
+    ''' type change makes; the end setpoints, whose Validated handlers skip a blank box, store their
+    ''' 0 here. If a conversion fails, for example "abc" or "2.5" in an
     ''' integer field, the catch shows the error message and ends the method. Every column before the failing box
     ''' has already been written, and every column after it is left untouched.
     ''' </summary>
@@ -138,7 +140,7 @@ Partial Public Class ProfileEditor
                 If PID1TxBx.Text <> NoString Then
                     TempProfile.Rows(StepIndex).Item("Ch1PIDSet") = Convert.ToInt32(PID1TxBx.Text) - 1
                 Else
-                    PID1TxBx.Text = "0"
+                    PID1TxBx.Text = "1"
                 End If
 
                 If PID2TxBx.Text <> NoString Then
@@ -147,7 +149,7 @@ Partial Public Class ProfileEditor
                     ' check.
                     TempProfile.Rows(StepIndex).Item("Ch2PIDSet") = Convert.ToInt32(PID2TxBx.Text) - 6
                 Else
-                    PID2TxBx.Text = "0"
+                    PID2TxBx.Text = "6"
                 End If
 
                 ' The end setpoints go through Convert.ToDecimal, so they keep exactly the decimal
@@ -156,11 +158,13 @@ Partial Public Class ProfileEditor
                     TempProfile.Rows(StepIndex).Item("EndF4SP1") = Convert.ToDecimal(EndSP1TxBx.Text)
                 Else
                     EndSP1TxBx.Text = "0"
+                    TempProfile.Rows(StepIndex).Item("EndF4SP1") = 0
                 End If
                 If EndSP2TxBx.Text <> NoString Then
                     TempProfile.Rows(StepIndex).Item("EndF4SP2") = Convert.ToDecimal(EndSP2TxBx.Text)
                 Else
                     EndSP2TxBx.Text = "0"
+                    TempProfile.Rows(StepIndex).Item("EndF4SP2") = 0
                 End If
 
                 ' Wait values 1 to 4 are stored as Double, one box per column.

@@ -326,4 +326,29 @@ Public Class ProfileTests
         Assert.True(Person.C(Of TextBox)(editor, "SP1TxBx").Visible)
         Click(editor, "ReturnBtn")
     End Sub
+
+    ' The off-line F4 editor: a step's PID set box set to 3, then cleared, and the step's type chosen again: the box
+    ' shows set 1, with no range message, and the step holds set 1 (stored as 0).
+    <Fact>
+    Public Sub OffLineF4StepWithItsPidSetClearedHoldsSetOne()
+        InDialog(Of ProfileEditSelection)(Function(f)
+                                               Person.C(Of CheckBox)(f, "F4ChkBx").Checked = True
+                                               Click(f, "ReturnBtn")
+                                               Return True
+                                           End Function)
+        Person.Choose(Plant.Main, "ProfileEditorMenuItem")
+        Person.Pump(1)
+        Dim editor = Person.Open(Of ProfileEditor)()
+        Click(editor, "CreateProfileBtn")
+        Person.C(Of ListBox)(editor, "StepLstBx").SelectedIndex = 0
+        Dim type = Person.C(Of ComboBox)(editor, "StepTypeCmboBx")
+        type.SelectedItem = "Soak"
+        Enter(editor, "PID1TxBx", "3", "HourTxBx")
+        Enter(editor, "PID1TxBx", "", "HourTxBx")
+        type.SelectedItem = "Ramp Time"
+        Assert.Equal("1", Person.C(Of TextBox)(editor, "PID1TxBx").Text)
+        Assert.DoesNotContain(Person.Said, Function(s) s.Contains("Enter A PID Set Number"))
+        Assert.Equal(0, CInt(CType(editor, IProfileEditor).TempProfile.Rows(0)("Ch1PIDSet")))
+        Click(editor, "ReturnBtn")
+    End Sub
 End Class
