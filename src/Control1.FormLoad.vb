@@ -93,9 +93,9 @@ Partial Public Class Control1
                     RampRateLbl1.Visible = False
                     RampRateBtn2.Visible = False
                     RampRateLbl2.Visible = False
-                    ' Every zone test in this path is nested inside this one, including the
-                    ' ZoneButton2 and ZoneButton3 tests. With ZoneButton1 anything other than
-                    ' "YES", no loop is shown here.
+                    ' Only the loop-1 layouts depend on ZoneButton1 being "YES". The ZoneButton2
+                    ' and ZoneButton3 tests stand after that block, as in the other channel paths,
+                    ' so with ZoneButton1 "NO" zone 3 can still take loop 1.
                     If SetupInfoTemp.ZoneButton1 = "YES" Then
                         ' ZoneLoopComboBox1 picks the loop-1 layout. 0 gives a plain loop titled
                         ' with ZoneName1, 1 gives a cascade title built from CascadePriInput1, and
@@ -125,44 +125,44 @@ Partial Public Class Control1
                             ControlGrpBx1.Visible = False
                             ClosedLoopSP1.Visible = True
                         End If
-                        ' Loop 2 as a plain loop needs ZoneButton2 "YES" and ZoneLoopComboBox2 at
-                        ' 0. Its title pairs ZoneName2 with the fixed loop-2 suffix.
-                        If SetupInfoTemp.ZoneButton2 = "YES" Then
-                            If SetupInfoTemp.ZoneLoopComboBox2 = 0 Then
-                                Loop2Temp.Text = SetupInfoTemp.ZoneName2
-                                ControlGrpBx2.TitleText = SetupInfoTemp.ZoneName2 & " Control Loop 2"
-                                ClosedLoopSP2.Visible = True
-                                ControlGrpBx2.Visible = True
-                            End If
-                        End If
-                        ' ZoneButton3 drives loop 2's cascade layout. With ZoneLoopComboBox3 at 1,
-                        ' group box 2 shows a fixed cascade title, the single-setpoint box, and
-                        ' the cascade secondary input as monitor text.
-                        If SetupInfoTemp.ZoneButton3 = "YES" Then
-                            If SetupInfoTemp.ZoneLoopComboBox3 = 1 Then
-                                Loop2Temp.Text = SetupInfoTemp.ZoneName2
-                                ControlGrpBx2.TitleText = "Cascade Loop 2"
-                                SingleSPCkBx2.Visible = True
-                                ControlGrpBx2.Visible = True
-                                ClosedLoopSP2.Visible = True
-                                MonitorLbl2.Text = ControlMain.CascadeSecInput1
-                            End If
-                            If SetupInfoTemp.ZoneLoopComboBox3 = 0 And SetupInfoTemp.ZoneButton1 = "NO" Then
-                                Loop1Temp.Text = SetupInfoTemp.ZoneName3
-                                ControlGrpBx1.TitleText = "Control Loop 1"
-                                ControlGrpBx1.Visible = True
-                                ClosedLoopSP1.Visible = True
-                            End If
-                        End If
-                        ' This test runs after the ZoneButton2 and ZoneButton3 blocks, so a
-                        ' ZoneLoopComboBox2 of 1 always ends with group box 2 hidden. For example,
-                        ' ZoneButton3 "YES" with ZoneLoopComboBox3 at 1 and ZoneLoopComboBox2 at 1
-                        ' leaves only loop 2's name and setpoint set.
-                        If SetupInfoTemp.ZoneLoopComboBox2 = 1 Then
+                    End If
+                    ' Loop 2 as a plain loop needs ZoneButton2 "YES" and ZoneLoopComboBox2 at
+                    ' 0. Its title pairs ZoneName2 with the fixed loop-2 suffix.
+                    If SetupInfoTemp.ZoneButton2 = "YES" Then
+                        If SetupInfoTemp.ZoneLoopComboBox2 = 0 Then
                             Loop2Temp.Text = SetupInfoTemp.ZoneName2
-                            ControlGrpBx2.Visible = False
+                            ControlGrpBx2.TitleText = SetupInfoTemp.ZoneName2 & " Control Loop 2"
                             ClosedLoopSP2.Visible = True
+                            ControlGrpBx2.Visible = True
                         End If
+                    End If
+                    ' ZoneButton3 drives loop 2's cascade layout. With ZoneLoopComboBox3 at 1,
+                    ' group box 2 shows a fixed cascade title, the single-setpoint box, and
+                    ' the cascade secondary input as monitor text.
+                    If SetupInfoTemp.ZoneButton3 = "YES" Then
+                        If SetupInfoTemp.ZoneLoopComboBox3 = 1 Then
+                            Loop2Temp.Text = SetupInfoTemp.ZoneName2
+                            ControlGrpBx2.TitleText = "Cascade Loop 2"
+                            SingleSPCkBx2.Visible = True
+                            ControlGrpBx2.Visible = True
+                            ClosedLoopSP2.Visible = True
+                            MonitorLbl2.Text = ControlMain.CascadeSecInput1
+                        End If
+                        If SetupInfoTemp.ZoneLoopComboBox3 = 0 And SetupInfoTemp.ZoneButton1 = "NO" Then
+                            Loop1Temp.Text = SetupInfoTemp.ZoneName3
+                            ControlGrpBx1.TitleText = "Control Loop 1"
+                            ControlGrpBx1.Visible = True
+                            ClosedLoopSP1.Visible = True
+                        End If
+                    End If
+                    ' This test runs after the ZoneButton2 and ZoneButton3 blocks, so a
+                    ' ZoneLoopComboBox2 of 1 always ends with group box 2 hidden. For example,
+                    ' ZoneButton3 "YES" with ZoneLoopComboBox3 at 1 and ZoneLoopComboBox2 at 1
+                    ' leaves only loop 2's name and setpoint set.
+                    If SetupInfoTemp.ZoneLoopComboBox2 = 1 Then
+                        Loop2Temp.Text = SetupInfoTemp.ZoneName2
+                        ControlGrpBx2.Visible = False
+                        ClosedLoopSP2.Visible = True
                     End If
                 End If 'If SetupInfoTemp.F4ChannelNumber < 4 Then
 

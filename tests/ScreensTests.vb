@@ -15,6 +15,7 @@ Public Class PanelsTests
         Public ReadOnly Chamber As New ControllerStandIn.ModbusController("127.0.0.23")
         Public ReadOnly Twin As ControllerStandIn.ModbusController = Person.StandIn("127.0.0.24", "F4T1D1AAAAAAAAA") ' two cascade loops
         Public ReadOnly Pair As ControllerStandIn.ModbusController = Person.StandIn("127.0.0.25", "F4T1D1AAAAA2AAA") ' two plain loops
+        Public ReadOnly Legacy As ControllerStandIn.ModbusController = Person.StandIn("127.0.0.26") ' a legacy F4's serial server
         Public ReadOnly Main As MainStartup
 
         Public Sub New()
@@ -45,7 +46,7 @@ Public Class PanelsTests
         ' The controllers stop answering and the files the class made go, so the next class starts with none.
         Public Sub Dispose() Implements IDisposable.Dispose
             KillComs.Now()
-            For Each controller In {Oven, Pm, Chamber, Twin, Pair}
+            For Each controller In {Oven, Pm, Chamber, Twin, Pair, Legacy}
                 controller.Dispose()
             Next
             For Each file In IO.Directory.GetFiles(Person.SettingsFolder)
@@ -521,5 +522,32 @@ Public Class PanelsTests
         Assert.Equal("2:Bake", Person.C(Of ComboBox)(oven, "ProfileCmBx").SelectedItem)
         Assert.Equal(2US, Plant.Oven.Register(1, 16558))
         Click(input, "ReturnBtn")
+    End Sub
+
+    ' A legacy F4 whose only input is its third, the cascade 1 primary: its Control window shows loop 1 under that input.
+    <Fact>
+    Public Sub ControlWindowShowsLoopOneOfAnF4FromItsThirdInput()
+        Person.Choose(Plant.Main, "AddNewF4MenuItem")
+        Dim setup = Person.Forms(Of F4Setup)("F4Setup")
+        Person.C(Of CheckBox)(setup, "ModbusRTUCkBx").Checked = False
+        Person.Typed.Enqueue("127.0.0.26")
+        Click(setup, "IPaddressBtn")
+        Person.C(Of TextBox)(setup, "F4NameTxtBx").Text = "F4 Z"
+        Person.C(Of TabControl)(setup, "SetupTab").SelectedTab = Person.C(Of TabPage)(setup, "SensorPage")
+        Click(setup, "SensorPresentBtn1") ' input 1 absent
+        Click(setup, "SensorPresentBtn3") ' input 3 present
+        Person.C(Of ComboBox)(setup, "LoopCmboBx3").SelectedIndex = 0 ' Cascade 1 Primary
+        Click(setup, "ExitButton")
+        Dim tabs = Person.C(Of TabControl)(Plant.Main, "MainTab")
+        tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text = "F4 Z")
+        Person.Pump(1)
+        Person.LogIn("sue", "Oven#2026")
+        tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text = "F4 Z")
+        Person.Pump(1)
+        Person.Choose(tabs.SelectedTab.Controls(0), "ControlMenuItem")
+        Dim control = Application.OpenForms.OfType(Of Control1).Single(Function(f) f.Visible)
+        Assert.True(Person.C(Of Control)(control, "ControlGrpBx1").Visible)
+        Assert.Equal("Input 3", Person.C(Of Control)(control, "Loop1Temp").Text)
+        Click(control, "ReturnBtn")
     End Sub
 End Class
