@@ -10,9 +10,9 @@ Partial Public Class Control1
 
     Private Sub Control1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
-        ' Everything below sits in one Try whose Catch is empty. An exception anywhere ends the
-        ' handler with no message and skips the remaining steps, including SyncTabVisibility and
-        ' setting IsLoaded.
+        ' Everything below sits in one Try. An exception anywhere ends the handler with its
+        ' message shown and skips the remaining steps, including SyncTabVisibility and setting
+        ' IsLoaded.
         Try
             ' Theming runs first, before any scaling or visibility change, so the scaler and the
             ' later Visible toggles act on controls that already carry the theme's settings.
@@ -696,8 +696,8 @@ Partial Public Class Control1
                     End Select
 
                     ' NetworkAddr is converted with CInt, so a value such as "3" gives node 3. A
-                    ' non-numeric value throws into the empty Catch, ending the handler before any
-                    ' read.
+                    ' non-numeric value throws into the Catch, which shows its message and ends the
+                    ' handler before any read.
                     Dim Addr As Integer = CInt(SetupInfoTemp.NetworkAddr)
                     ' Each visible loop gets one read of its mode register, and hidden loops are
                     ' skipped. A group box hidden above therefore never triggers controller
@@ -915,7 +915,7 @@ Partial Public Class Control1
                     ControlGrpBx3.Visible = False
                     ControlGrpBx4.Visible = False
                     ' NetworkAddr gets the same CInt conversion as in the channel-0 path, so a
-                    ' non-numeric value ends the handler through the empty Catch.
+                    ' non-numeric value ends the handler through the Catch, with its message.
                     Dim Addr As Integer = CInt(SetupInfoTemp.NetworkAddr)
                     SingleSPCkBx2.Visible = False
                     MonitorLbl2.Visible = False
@@ -1317,12 +1317,12 @@ Partial Public Class Control1
             ' above.
             SyncTabVisibility()
             ' IsLoaded becomes True only when the handler reaches this point without an exception;
-            ' the empty Catch leaves it unchanged otherwise.
+            ' the Catch leaves it unchanged otherwise.
             IsLoaded = True
 
 
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
