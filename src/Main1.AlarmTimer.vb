@@ -178,8 +178,8 @@ Partial Public Class Main1
         ' previous tick has finished), this will fail and we will skip this tick. 
         ' locObj4 must be a shared object for this lock to be effective.
         If Monitor.TryEnter(locObj4) Then
-            ' The empty Catch drops any exception from posting or running the tick, so a failed
-            ' tick gives no sign and the next tick simply tries again.
+            ' SafeAlarmTimerTick shows its own failures, so the empty Catch only drops one from
+            ' posting the tick; the next tick simply tries again.
             Try
                 If Me.InvokeRequired Then
                     ' BeginInvoke only queues SafeAlarmTimerTick on the UI thread and returns at
@@ -201,7 +201,8 @@ Partial Public Class Main1
 
     ''' <summary>
     ''' Runs one full alarm pass: setup through SelectForm.Used, then input or zone alarms, then
-    ''' open-loop alarms. Any exception is swallowed by the empty Catch, which ends that pass.
+    ''' open-loop alarms. Any exception ends that pass with its message; the timer waits while the
+    ''' message is open, so one box at a time is shown, and the next pass follows it.
     ''' </summary>
     Private Sub SafeAlarmTimerTick()
         Try
@@ -220,7 +221,10 @@ Partial Public Class Main1
             ' them. It is skipped only when SelectForm.Used or the read of SetupInfoTemp throws.
             ProcessOpenLoopAlarms()
 
-        Catch
+        Catch ex As Exception
+            AlarmTimer.Stop()
+            MessageBox.Show("Alarm check failed: " & ex.Message)
+            AlarmTimer.Start()
         End Try
     End Sub
 
