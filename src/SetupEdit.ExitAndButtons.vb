@@ -7,8 +7,7 @@ Partial Public Class SetupEdit
     ''' <summary>
     ''' Exit sequence: save the edited values, restart polling, rename the tab and grid row, save
     ''' the XML, close the child forms, then close unless the loop check cancels. Everything sits in
-    ''' one Try with an empty Catch, so an exception at any step skips all later steps without a
-    ''' message.
+    ''' one Try, so an exception at any step skips all later steps and shows its message.
     ''' </summary>
     Private Sub ExitButton_Click(sender As Object, e As EventArgs) Handles ExitButton.Click
 
@@ -164,7 +163,7 @@ Partial Public Class SetupEdit
             End If
             CancelExit = False
         Catch ex As System.Exception
-
+            MessageBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
