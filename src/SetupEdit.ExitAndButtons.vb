@@ -32,7 +32,8 @@ Partial Public Class SetupEdit
             ' Comparisons bind tighter than Or, so this reads ReturnValue Or (cell = "Off Line").
             ' An offline row goes on even when polling failed, and an online row whose polling
             ' failed gets the communication error message.
-            If ReturnValue Or MainStartup.DataGridView1.Rows(CurRow).Cells("NetworkAddress").Value = "Off Line" = True Then
+            Dim Activated As Boolean = ReturnValue Or MainStartup.DataGridView1.Rows(CurRow).Cells("NetworkAddress").Value = "Off Line" = True
+            If Activated Then
                 ' Addresses are saved only for rows that are online; offline rows skip straight to
                 ' renaming the tab.
                 If Not (MainStartup.DataGridView1.Rows(CurRow).Cells("NetworkAddress").Value = "Off Line") Then
@@ -135,9 +136,9 @@ Partial Public Class SetupEdit
             If OneTimeFlag = False Then
                 OneTimeFlag = True
             End If
-            ' Enabled is set True for every row that reaches this line, including offline rows and
-            ' rows whose polling failed.
-            MainStartup.DataGridView1.Rows(SetupInfoTemp.WELVIMEXRowNumber).Cells("Enabled").Value = True
+            ' Enabled is set True for offline rows and rows whose polling started; a row that got
+            ' the communication error message is not activated, so its Enabled cell stays as it was.
+            If Activated Then MainStartup.DataGridView1.Rows(SetupInfoTemp.WELVIMEXRowNumber).Cells("Enabled").Value = True
             Dim CancelExit As Boolean = False
             ' The loop check applies only when SPLbl3 and SPLbl4 report connection to SP1 and SP2.
             ' The question is asked only when both LPBtn3 and LPBtn4 are NO; a Yes answer, or

@@ -268,6 +268,15 @@ Public Class CommsTests
             Dim scale = Person.C(Of ComboBox)(edit, "InputScaleCmBx").SelectedIndex
             Person.C(Of Button)(edit, "ExitButton").PerformClick()
             Assert.Equal(scale, CInt(Saved("127.0.0.84").InputScale))
+            ' Oven 10 stops answering and its Edit Setup is saved: its row is not ticked on, as the message says.
+            oven.Stop()
+            Dim row = Function() grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("WelvimexName").Value) = "Oven 10")
+            grid.CurrentCell = row().Cells(0)
+            Person.Choose(main, "LabelsMenuItem")
+            Person.C(Of Button)(Person.Open(Of SetupEdit)(), "ExitButton").PerformClick()
+            Assert.Contains(Sue.Said, Function(s) s.Contains("Communication Error, it will not be activated"))
+            Assert.NotEqual(Of Object)(True, row().Cells("Enabled").Value)
+            Sue.LogIn("sue", "Oven#2026") ' the failed exit left Oven 9's menus greyed; logged in, they are back
         End Using
     End Sub
 
