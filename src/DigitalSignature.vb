@@ -72,7 +72,6 @@ Public Class DigitalSignature
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
 
-        Dim folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ProcessView\Settings")
         ' Create a new XmlDocument object.
         Dim xmlDoc As New XmlDocument()
         xmlDoc.PreserveWhitespace = True
