@@ -425,8 +425,9 @@ Partial Public Class MCT4ProfileEditor
     ''' row. Setpoints are multiplied by 10 ^ InputScale before storing.
     ''' </summary>
     Private Sub SaveTextBxValues(TempProfile As DataTable)
-        ' Any conversion failure, such as non-numeric text in a box, jumps to the Catch and ends
-        ' the method. Fields after the failing one are then left unsaved for this step.
+        ' Any conversion failure, such as non-numeric text in a box, jumps to the Catch, which shows
+        ' its message and ends the method. Fields after the failing one are then left unsaved for
+        ' this step.
         Try
             If (StepLstBx.Items.Count > 0) And (StepLstBx.SelectedIndex <> -1) Then
                 Dim step_no As Integer = StepLstBx.SelectedIndex
@@ -504,7 +505,7 @@ Partial Public Class MCT4ProfileEditor
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
