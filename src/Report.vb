@@ -1260,10 +1260,11 @@ Public Class Report
                         ypos = ypos + yIncrement2
                     Next
 
-                    ' The filename footer is fixed at y 550 whatever the row count. Rows sit at
-                    ' 325 + 25 × I, so the ninth row (I = 8) is at 525, just above it.
+                    ' The filename footer is at y 550, or on the line below the last row when
+                    ' the rows reach it. Rows sit at 325 + 25 × I, so the ninth row (I = 8) is at
+                    ' 525 and the footer stays at 550; with twelve rows it moves to 625.
                     xpos = 25
-                    ypos = 550
+                    ypos = Math.Max(550, ypos)
                     e.Graphics.DrawString("Data Log Filename: " & Path.GetFileNameWithoutExtension(ControlMain.DataLogFile), printFont2, Brushes.Black, xpos, ypos)
 
                     ' A page for the second value is requested in three cases: the second zone
@@ -1539,7 +1540,7 @@ Public Class Report
                     Next
 
                     xpos = 25
-                    ypos = 550
+                    ypos = Math.Max(550, ypos)
                     e.Graphics.DrawString("Data Log Filename: " & Path.GetFileNameWithoutExtension(ControlMain.DataLogFile), printFont2, Brushes.Black, xpos, ypos)
 
                     ' Same zone test as on page 2.
