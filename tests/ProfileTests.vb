@@ -168,7 +168,8 @@ Public Class ProfileTests
         Click(editor, "ReturnBtn")
     End Sub
 
-    ' A jump to its own step fails the program's validation: nothing is written. The jump target is kept as typed.
+    ' A jump to its own step fails the program's validation: nothing is written. The jump target is kept as typed; a
+    ' jump count of 3.5 draws the message of the save before the download.
     <Fact>
     Public Sub Mct4ProgramThatJumpsForwardIsNotDownloaded()
         Plant.Chamber.Register(1, 3000) = 77US
@@ -187,9 +188,12 @@ Public Class ProfileTests
         steps.SelectedIndex = 0
         steps.SelectedIndex = 1
         Assert.Equal("2", Person.C(Of TextBox)(editor, "JumpStepTxBx").Text)
+        ' A jump count of 3.5 is not a whole number: the save before the download says so.
+        Enter(editor, "JumpCntTxBx", "3.5", "JumpStepTxBx")
 
         Person.C(Of Button)(editor, "Button1").PerformClick()
         Assert.True(Person.WaitFor(Function() Person.Said.Any(Function(s) s.Contains("Failed to download program"))), String.Join("|", Person.Said))
+        Assert.Contains(Person.Said, Function(s) s.Contains("not in a correct format"))
         Assert.Equal(77US, Plant.Chamber.Register(1, 3000))
         Click(editor, "ReturnBtn")
     End Sub
