@@ -381,6 +381,7 @@ Partial Public Class Setup
                 OpenFD.Dispose()
             End If
         Catch ex As Exception
+            MessageBox.Show(ReadException(ex))
         End Try
     End Sub
 End Class
