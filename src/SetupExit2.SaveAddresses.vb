@@ -181,9 +181,9 @@ Partial Public Class SetupExit2
 
             End Select
 
-            ' This inner Try also has an empty Catch. An exception inside it skips the rest of the
-            ' zone, visibility and loop-name steps, and also the SaveValues and CheckSingleSP
-            ' calls. The band, chart-viewer and units steps after it still run.
+            ' An exception inside this inner Try skips the rest of the zone, visibility and
+            ' loop-name steps, and also the SaveValues and CheckSingleSP calls; its Catch shows
+            ' the message. The band, chart-viewer and units steps after it still run.
             Try
 
                 If SetupEdit.LPBtn1.Text = "YES" Then
@@ -880,7 +880,8 @@ Partial Public Class SetupExit2
                 CheckSingleSP.Status1(SetupInfoTemp, ControlMain, SetupInfoTemp.NetworkAddr, Control1, ComPort, Tolerance)
                 CheckSingleSP.Status2(SetupInfoTemp, ControlMain, SetupInfoTemp.NetworkAddr, Control1, ComPort, Tolerance)
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
             ' A band series is enabled only when its band flag and its pen flag are both set: pen
