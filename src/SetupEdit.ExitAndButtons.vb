@@ -67,14 +67,13 @@ Partial Public Class SetupEdit
                             MainStartup.MainTab.SelectTab(0)
                             MainStartup.MainTab.SelectTab(CurRow)
                         End If
-                        ' The name is copied into the record only when tabs were renamed; with a
-                        ' single tab the record keeps its earlier WelvimexName.
-                        SetupInfoTemp.WelvimexName = WELVIMEXNameTxtBx.Text
                     End If
 
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
+                ' The name is copied into the record whether or not the tab could be renamed.
+                SetupInfoTemp.WelvimexName = WELVIMEXNameTxtBx.Text
 
                 ' The settings folder is created when missing so that SaveXML always writes into
                 ' an existing directory.
