@@ -26,9 +26,8 @@ Public Class SaveSettings
     ''' </summary>
     Public Shared Sub SaveSetupValues(ByVal SetupInfoTemp As SetupInfo, ByVal ControlMain As Main1, ByVal MenuMgrTemp As MenuMgr)
         ' Every assignment below runs in order inside this Try. An exception at any step leaves
-        ' the fields assigned before it updated and all later ones untouched. The Catch block is
-        ' empty, so the method returns normally either way. The same holds for every Save method
-        ' in this class.
+        ' the fields assigned before it updated and all later ones untouched. The Catch shows the
+        ' message and the method returns normally either way.
         Try
             ' WelvimexName holds the display name for every controller type handled here; each Save
             ' method fills it from its own form's name box.
@@ -739,7 +738,7 @@ Public Class SaveSettings
             SetupInfoTemp.DigitalInTxBx4 = Setup.DigitalInTxBx4.Text
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -2080,7 +2079,7 @@ Public Class SaveSettings
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     ''' <summary>

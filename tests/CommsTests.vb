@@ -233,7 +233,7 @@ Public Class CommsTests
     ' is saved but not listed), an F4 row naming its serial server and unit.
     <Fact>
     Public Sub ControllersOfEachFamilyAreAddedThroughTheirSetupForms()
-        Using pm = Person.StandIn("127.0.0.9", ""), mct4 = Person.StandIn("127.0.0.83", ""), d4t = Person.StandIn("127.0.0.82", "D4T1-1234-5678A"), f4 = Person.StandIn("127.0.0.84", ""), oven = Person.StandIn("127.0.0.86")
+        Using pm = Person.StandIn("127.0.0.9", ""), mct4 = Person.StandIn("127.0.0.83", ""), d4t = Person.StandIn("127.0.0.82", "D4T1-1234-5678A"), f4 = Person.StandIn("127.0.0.84", ""), oven = Person.StandIn("127.0.0.86"), oven11 = Person.StandIn("127.0.0.87")
             pm.Register(1, 1838) = 30US
             Dim main = Started()
             ' The WELVIMEX add polls its own slot alone: the next one, still the serial link every slot starts as, has
@@ -277,6 +277,18 @@ Public Class CommsTests
             Assert.Contains(Sue.Said, Function(s) s.Contains("Communication Error, it will not be activated"))
             Assert.NotEqual(Of Object)(True, row().Cells("Enabled").Value)
             Sue.LogIn("sue", "Oven#2026") ' the failed exit left Oven 9's menus greyed; logged in, they are back
+            ' Oven 11 is reached over Ethernet, then the serial box is ticked with no address typed and the setup saved:
+            ' the save says why it stopped short (the slot inputs and names after the address went unsaved without a word).
+            Person.Choose(main, "AddWELVIMEXMenuItem")
+            Dim setup = Person.Forms(Of Setup)("Setup")
+            Person.C(Of CheckBox)(setup, "ModbusRTUCkBx").Checked = False
+            Sue.Typed.Enqueue("127.0.0.87")
+            Person.C(Of Button)(setup, "IPaddressBtn").PerformClick()
+            Person.C(Of TextBox)(setup, "NameTxtBx").Text = "Oven 11"
+            Person.C(Of CheckBox)(setup, "ModbusRTUCkBx").Checked = True
+            Person.C(Of Button)(setup, "ExitButton").PerformClick()
+            Person.Pump(1)
+            Assert.Contains(Sue.Said, Function(s) s.Contains("Input string was not in a correct format"))
         End Using
     End Sub
 
