@@ -566,15 +566,18 @@ Partial Public Class SetupExit2
 
 
                     'Remove Profile data from Main 1 screen
-                    MainStartup.DataGridView1.Rows(SetupInfoTemp.WelvimexNumber - 1).Cells("ProfileStatus").Value = "NA"
-                    ' The grid row index is WelvimexNumber minus 1, so controller 1 writes row 0. An
-                    ' WelvimexNumber of 0, or one past the last row, throws, and the inner Catch then
-                    ' skips the rest of the inner block.
-                    MainStartup.DataGridView1.Rows(SetupInfoTemp.WelvimexNumber - 1).Cells("CurrentStep").Value = "NA"
-                    MainStartup.DataGridView1.Rows(SetupInfoTemp.WelvimexNumber - 1).Cells("StepTime").Value = "NA"
-                    MainStartup.DataGridView1.Rows(SetupInfoTemp.WelvimexNumber - 1).Cells("ActiveProfile").Value = "NA"
-                    MainStartup.DataGridView1.Rows(SetupInfoTemp.WelvimexNumber - 1).Cells("TotalTime").Value = "NA"
-                    MainStartup.DataGridView1.Rows(SetupInfoTemp.WelvimexNumber - 1).Cells("StepNumber").Value = "NA"
+                    ' The grid row index is WelvimexNumber minus 1, so controller 1 writes row 0. A
+                    ' controller added after the first has no row yet here (its row is made when its
+                    ' polling starts), so the texts are written only to a row that exists and the
+                    ' rest of the inner block still runs.
+                    If SetupInfoTemp.WelvimexNumber <= MainStartup.DataGridView1.Rows.Count Then
+                        MainStartup.DataGridView1.Rows(SetupInfoTemp.WelvimexNumber - 1).Cells("ProfileStatus").Value = "NA"
+                        MainStartup.DataGridView1.Rows(SetupInfoTemp.WelvimexNumber - 1).Cells("CurrentStep").Value = "NA"
+                        MainStartup.DataGridView1.Rows(SetupInfoTemp.WelvimexNumber - 1).Cells("StepTime").Value = "NA"
+                        MainStartup.DataGridView1.Rows(SetupInfoTemp.WelvimexNumber - 1).Cells("ActiveProfile").Value = "NA"
+                        MainStartup.DataGridView1.Rows(SetupInfoTemp.WelvimexNumber - 1).Cells("TotalTime").Value = "NA"
+                        MainStartup.DataGridView1.Rows(SetupInfoTemp.WelvimexNumber - 1).Cells("StepNumber").Value = "NA"
+                    End If
                     ' The graph status label moves to one of two fixed positions, y 75 or y 140,
                     ' depending on MainStartup.Win10Flag.
                     If MainStartup.Win10Flag = True Then

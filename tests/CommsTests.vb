@@ -233,7 +233,7 @@ Public Class CommsTests
     ' is saved but not listed), an F4 row naming its serial server and unit.
     <Fact>
     Public Sub ControllersOfEachFamilyAreAddedThroughTheirSetupForms()
-        Using pm = Person.StandIn("127.0.0.9", ""), mct4 = Person.StandIn("127.0.0.83", ""), d4t = Person.StandIn("127.0.0.82", "D4T1-1234-5678A"), f4 = Person.StandIn("127.0.0.84", ""), oven = Person.StandIn("127.0.0.86"), oven11 = Person.StandIn("127.0.0.87")
+        Using pm = Person.StandIn("127.0.0.9", ""), mct4 = Person.StandIn("127.0.0.83", ""), d4t = Person.StandIn("127.0.0.82", "D4T1-1234-5678A"), f4 = Person.StandIn("127.0.0.84", ""), oven = Person.StandIn("127.0.0.86"), oven11 = Person.StandIn("127.0.0.87"), oven12 = Person.StandIn("127.0.0.88")
             pm.Register(1, 1838) = 30US
             Dim main = Started()
             ' The WELVIMEX add polls its own slot alone: the next one, still the serial link every slot starts as, has
@@ -289,6 +289,20 @@ Public Class CommsTests
             Person.C(Of Button)(setup, "ExitButton").PerformClick()
             Person.Pump(1)
             Assert.Contains(Sue.Said, Function(s) s.Contains("Input string was not in a correct format"))
+            ' Oven 12 is added with its Profile box unticked: its loop name is saved as Oven 10's is (its zone setup
+            ' stopped at its network-view row, not made yet, and the rest of it was skipped).
+            Person.Choose(main, "AddWELVIMEXMenuItem")
+            setup = Person.Forms(Of Setup)("Setup")
+            Person.C(Of CheckBox)(setup, "ModbusRTUCkBx").Checked = False
+            Sue.Typed.Enqueue("127.0.0.88")
+            Person.C(Of Button)(setup, "IPaddressBtn").PerformClick()
+            Person.C(Of TextBox)(setup, "NameTxtBx").Text = "Oven 12"
+            Person.C(Of CheckBox)(setup, "ProfileCkBx").Checked = False
+            Person.C(Of Button)(setup, "ExitButton").PerformClick()
+            Person.Pump(1)
+            Assert.False(Saved("127.0.0.88").ProfileUsed)
+            Assert.Equal("PV 1 Outer", Saved("127.0.0.86").PV1Name)
+            Assert.Equal("PV 1 Outer", Saved("127.0.0.88").PV1Name)
         End Using
     End Sub
 
