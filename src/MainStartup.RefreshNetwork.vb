@@ -5,8 +5,7 @@ Partial Public Class MainStartup
 
     ''' <summary>
     ''' Set True at the start of a refresh and back to False as its last step, so it is True while
-    ''' the reload runs. An exception thrown earlier in the Try body skips the reset and leaves it
-    ''' True.
+    ''' the reload runs. A refresh that fails sets it back to False in its Catch.
     ''' </summary>
     Public RefreshFlag As Boolean
     ''' <summary>
@@ -39,13 +38,13 @@ Partial Public Class MainStartup
     ''' </summary>
     Private Sub RefreshBtn_Click(sender As Object, e As EventArgs) Handles RefreshBtn.Click
 
-        ' Any exception in the body is caught and discarded with no message. A failure in one step
-        ' stops every later step: later slots go unread, the web grid is not rebuilt, the progress
-        ' bar stays visible and RefreshFlag stays True.
+        ' Any exception in the body is caught and its message shown. A failure in one step stops
+        ' every later step: later slots go unread and the web grid is not rebuilt; the Catch hides
+        ' the progress bar and its label and clears RefreshFlag, as the success path does.
         Try
             RefreshFlag = True
-            ' The progress bar and its label are shown here, and this method never hides them
-            ' again.
+            ' The progress bar and its label are shown here; Populate.GridView hides them when it
+            ' ends, and the Catch below on a failure.
             DataViewProgressBar1.Visible = True
             ProgressBarLabel1.Visible = True
             DataViewProgressBar1.Value = 10
@@ -535,12 +534,16 @@ Partial Public Class MainStartup
                 AutoDetectFlag = False
             End If
 
-            ' Reached only when no exception occurred. RefreshFlag, the progress bar and the label
-            ' are not reset on the failure path.
+            ' Reached only when no exception occurred. The Catch resets RefreshFlag, the progress
+            ' bar and the label on the failure path.
             RefreshFlag = False
 
 
         Catch ex As Exception
+            DataViewProgressBar1.Visible = False
+            ProgressBarLabel1.Visible = False
+            MessageBox.Show(ex.Message)
+            RefreshFlag = False
         End Try
 
     End Sub
