@@ -518,9 +518,10 @@ Partial Public Class PM_Setup
         ' failure endings below.
         Dim FOUND_ONE_FLAG As Boolean = False
 
-        ' The list is hidden at the start, but its items are not cleared here, so a second click
-        ' adds new results after those of the earlier scan.
+        ' The list is hidden and emptied at the start, so a second click lists only the hosts
+        ' this scan finds.
         IPAddressLstBx.Visible = False
+        IPAddressLstBx.Items.Clear()
         If IPLbl1.Visible = True Then
             IPAddress1Split = IPLbl1.Text.Split(".")
             ComPort.IPAddr1 = (IPAddress1Split(0))
