@@ -522,6 +522,9 @@ Partial Public Class PM_Setup
         ' this scan finds.
         IPAddressLstBx.Visible = False
         IPAddressLstBx.Items.Clear()
+        ' Cleared as before the first scan, so the selections the success path makes below run no
+        ' connection test; the success path sets it again for the operator's choice.
+        ListBoxFlag = False
         If IPLbl1.Visible = True Then
             IPAddress1Split = IPLbl1.Text.Split(".")
             ComPort.IPAddr1 = (IPAddress1Split(0))
