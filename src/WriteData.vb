@@ -34,8 +34,7 @@ Public Class WriteData
         Dim summaryWritten As Boolean = False
 
         ' One Try covers everything. An exception in the main-file or DataTable step, such as
-        ' a date parse failure, also skips the backup write, and the error is silently
-        ' dropped.
+        ' a date parse failure, also skips the backup write; its message is shown.
         Try
             ' MAIN FILE
             If mainFolder <> "" Then
@@ -227,6 +226,7 @@ Public Class WriteData
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message & " WriteData Error")
         Finally
             If summaryWritten Then summaryData.Rows.Clear()
         End Try
