@@ -161,6 +161,21 @@ Public Class ShellTests
             Assert.DoesNotContain(C(Of TabControl)(Main, "MainTab").TabPages.Cast(Of TabPage), Function(p) p.Text = "Oven B")
             Assert.NotNull(Row("Oven A"))
             Assert.DoesNotContain(Sue.Said, Function(s) s.Contains("Web Grid Error"))
+            ' A settings file that cannot be read (a save cut short left it empty): Refresh says why it stopped and puts
+            ' its progress bar away; with the file gone it lists Oven A again.
+            Dim unreadable = Path.Combine(SettingsFolder, "SettingsWELVIMEX2.XML")
+            File.WriteAllText(unreadable, "")
+            C(Of TabControl)(Main, "MainTab").SelectedIndex = 0
+            Dim said = Sue.Said.Count
+            C(Of Button)(Main, "RefreshBtn").PerformClick()
+            Dim told = String.Join("|", Sue.Said.Skip(said))
+            Dim barShown = C(Of ToolStripProgressBar)(Main, "DataViewProgressBar1").Available
+            File.Delete(unreadable)
+            C(Of Button)(Main, "RefreshBtn").PerformClick()
+            Assert.NotEqual("", told)
+            Assert.DoesNotContain("Refresh Completed!", told)
+            Assert.False(barShown)
+            Assert.NotNull(Row("Oven A"))
             Choose(Main, "LogoutMenuItem")
         End Using
         ovens.ForEach(Sub(o) o.Dispose())
