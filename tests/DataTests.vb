@@ -111,6 +111,15 @@ Public Class DataTests
         Assert.Equal(Path.GetDirectoryName(encrypted.Replace("\", "/")), Path.GetDirectoryName(reopened.Replace("\", "/")))
         Assert.DoesNotContain("Date,Time", File.ReadAllText(reopened))
         LogEverything(panel, False)
+        ' The data log folder gone while a plain log runs (its drive or share removed): the rows it loses are reported.
+        Dim folder = Path.Combine(Data, "Data Log Files")
+        C(Of Button)(Forms(Of ViewData)("IViewData1"), "StartDataLogBtn").PerformClick()
+        Pump(4)
+        Directory.Move(folder, folder & " gone")
+        Pump(8)
+        Directory.Move(folder & " gone", folder)
+        C(Of Button)(Forms(Of ViewData)("IViewData1"), "EndDataLogBtn").PerformClick()
+        Assert.Contains(Sue.Said, Function(s) s.Contains("WriteData Error"))
         Controller.Register(1, 16568) = 251
 
         Dim lines = File.ReadAllLines(plain)
