@@ -418,9 +418,10 @@ Partial Public Class Main1
 
     Private Sub ConfigureWELVIMEXCurrentProfile()
         Try
-            ' This works like the PM read, except that the value is used directly as the combo
-            ' index, and a value of 0 or an empty combo selects index 0 instead of clearing the
-            ' selection.
+            ' This works like the PM read, except that the 1-based profile number selects the
+            ' item numbered "n:" (the list skips unnamed profiles, so n - 1 is not always its
+            ' index; none matching clears the selection), and a value of 0 or an empty combo
+            ' selects index 0 instead of clearing the selection.
             ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, &H40CC, 1, MainStartup.UpdateRate0)
             ComPort.UpdateOnce(0)
             If WaitFor.F4CommOK(ComPort) Then
@@ -429,7 +430,7 @@ Partial Public Class Main1
                     addr1 = 1
                     ProfileCmBx.SelectedIndex = 0
                 ElseIf ProfileCmBx.Items.Count > 0 Then
-                    ProfileCmBx.SelectedIndex = addr1
+                    ProfileCmBx.SelectedIndex = ProfileCmBx.FindString(addr1 & ":")
                 Else
                     ProfileCmBx.SelectedIndex = 0
                 End If

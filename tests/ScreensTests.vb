@@ -17,6 +17,7 @@ Public Class PanelsTests
         Public ReadOnly Pair As ControllerStandIn.ModbusController = Person.StandIn("127.0.0.25", "F4T1D1AAAAA2AAA") ' two plain loops
         Public ReadOnly Legacy As ControllerStandIn.ModbusController = Person.StandIn("127.0.0.26") ' a legacy F4's serial server
         Public ReadOnly Main As MainStartup
+        Public ReadOnly LoadedProfile As Object ' the oven panel's profile once it first loaded
 
         Public Sub New()
             ' Profiles 1 and 2 of the WELVIMEX are named "Cure" and "Bake", one character a register.
@@ -25,6 +26,7 @@ Public Class PanelsTests
                 Oven.Register(1, 16926 + i) = CUShort(AscW("Bake"(i)))
             Next
             Oven.Register(1, 240) = &H3330US ' slot 2 holds a limit module
+            Oven.Register(1, 16588) = 2US ' its current profile is profile 2
             Pm.Register(1, 1838) = 30US ' a PM answers its identity register with 30
             Pm.Start()
             Chamber.Start()
@@ -40,6 +42,7 @@ Public Class PanelsTests
                 Person.C(Of TabControl)(Main, "MainTab").SelectedTab = CType(shown.Parent, TabPage)
                 Person.Pump(2)
             Next
+            LoadedProfile = Person.C(Of ComboBox)(MainStartup.ControlMain1, "ProfileCmBx").SelectedItem
             Person.LogIn("sue", "Oven#2026")
         End Sub
 
@@ -223,6 +226,7 @@ Public Class PanelsTests
         Plant.Oven.Register(1, 16568) = 251US ' idle
         Assert.True(Person.WaitFor(Function() status.Text = "Idle"), status.Text)
         Dim profiles = Person.C(Of ComboBox)(oven, "ProfileCmBx")
+        Assert.Equal("2:Bake", Plant.LoadedProfile) ' the panel loaded with the controller's current profile selected
         Assert.Equal("1:Cure", profiles.Items(0))
         Person.Pick(profiles, 0)
         Assert.Equal(1US, Plant.Oven.Register(1, 16558))
