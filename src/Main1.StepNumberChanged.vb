@@ -38,8 +38,8 @@ Partial Public Class Main1
             Catch Ex As Exception
             End Try
         End If
-        ' Any exception in the block below ends the handler with no message, leaving whatever
-        ' indicators and timer settings were already applied.
+        ' Any exception in the block below ends the handler with its message, as the aborted
+        ' logging below does, leaving whatever indicators and timer settings were already applied.
         Try
             If AutoStartStep = True And StepNumber.Text = "2" Then
                 ' Cleared first, so later changes back to "2" do nothing until AutoStartStep is
@@ -111,7 +111,7 @@ Partial Public Class Main1
                     ' holds exactly " ON ".
                     If DataTimer.Enabled = False And DataLogFile <> String.Empty And EnableLbl.Text = " ON " Then
 
-                        ' CDbl throws on a non-numeric interval, and the surrounding Catch absorbs
+                        ' CDbl throws on a non-numeric interval, and the surrounding Catch shows
                         ' it, so the timer stays off.
                         Dim Time As Double = CDbl(DataLogSettingsTemp.LogIntervalValue)
                         ' The interval is converted to milliseconds: index 0 multiplies by 1000,
@@ -136,7 +136,7 @@ Partial Public Class Main1
                         SummaryStepData.Clear()
                         ' DataRow must hold more than two characters for the timer to start;
                         ' otherwise the user is told logging was aborted. A Nothing DataRow throws
-                        ' instead, and the Catch absorbs it.
+                        ' instead, and the Catch shows it.
                         If DataRow.Length > 2 Then
                             DataTimer.Enabled = True
                         Else
@@ -146,7 +146,8 @@ Partial Public Class Main1
 
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Data Loading Error, Data Logging Aborted! " & ex.Message)
         End Try
     End Sub
 
