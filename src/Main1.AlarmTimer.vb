@@ -305,9 +305,8 @@ Partial Public Class Main1
     Private Sub ProcessZoneAlarms()
         Try
 
-            ' The Try wraps the whole loop, so an exception in one zone stops the pass for every
-            ' higher-numbered zone on that tick. For example, a failure in zone 3 leaves zones 4
-            ' to 8 unchecked until the next tick.
+            ' IsZoneEnabled and ProcessZoneAlarm each catch their own exceptions, so a failure in
+            ' one zone, say zone 3, never reaches this Try and zones 4 to 8 are still checked.
             For ResIn As Integer = 1 To 8
                 ' A zone that is not enabled is skipped without calling ProcessZoneAlarm.
                 If IsZoneEnabled(ResIn) Then
