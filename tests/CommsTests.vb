@@ -279,27 +279,11 @@ Public Class CommsTests
             Sue.LogIn("sue", "Oven#2026") ' the failed exit left Oven 9's menus greyed; logged in, they are back
             ' Oven 11 is reached over Ethernet, then the serial box is ticked with no address typed and the setup saved:
             ' the save says why it stopped short (the slot inputs and names after the address went unsaved without a word).
-            Person.Choose(main, "AddWELVIMEXMenuItem")
-            Dim setup = Person.Forms(Of Setup)("Setup")
-            Person.C(Of CheckBox)(setup, "ModbusRTUCkBx").Checked = False
-            Sue.Typed.Enqueue("127.0.0.87")
-            Person.C(Of Button)(setup, "IPaddressBtn").PerformClick()
-            Person.C(Of TextBox)(setup, "NameTxtBx").Text = "Oven 11"
-            Person.C(Of CheckBox)(setup, "ModbusRTUCkBx").Checked = True
-            Person.C(Of Button)(setup, "ExitButton").PerformClick()
-            Person.Pump(1)
+            Sue.AddWelvimex("127.0.0.87", "Oven 11", Sub(setup) Person.C(Of CheckBox)(setup, "ModbusRTUCkBx").Checked = True)
             Assert.Contains(Sue.Said, Function(s) s.Contains("Input string was not in a correct format"))
             ' Oven 12 is added with its Profile box unticked: its loop name is saved as Oven 10's is (its zone setup
             ' stopped at its network-view row, not made yet, and the rest of it was skipped).
-            Person.Choose(main, "AddWELVIMEXMenuItem")
-            setup = Person.Forms(Of Setup)("Setup")
-            Person.C(Of CheckBox)(setup, "ModbusRTUCkBx").Checked = False
-            Sue.Typed.Enqueue("127.0.0.88")
-            Person.C(Of Button)(setup, "IPaddressBtn").PerformClick()
-            Person.C(Of TextBox)(setup, "NameTxtBx").Text = "Oven 12"
-            Person.C(Of CheckBox)(setup, "ProfileCkBx").Checked = False
-            Person.C(Of Button)(setup, "ExitButton").PerformClick()
-            Person.Pump(1)
+            Sue.AddWelvimex("127.0.0.88", "Oven 12", Sub(setup) Person.C(Of CheckBox)(setup, "ProfileCkBx").Checked = False)
             Assert.False(Saved("127.0.0.88").ProfileUsed)
             Assert.Equal("PV 1 Outer", Saved("127.0.0.86").PV1Name)
             Assert.Equal("PV 1 Outer", Saved("127.0.0.88").PV1Name)

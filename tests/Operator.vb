@@ -131,9 +131,10 @@ Public Class Person
         Return controller
     End Function
 
-    ' Add Controller > Add New WELVIMEX Online: the address typed on the keypad, the name given, Save And Exit.
-    Public Sub AddWelvimex(address As String, name As String)
-        Add(Of Setup)("AddWELVIMEXMenuItem", address, "NameTxtBx", name)
+    ' Add Controller > Add New WELVIMEX Online: the address typed on the keypad, the name given, what else the person
+    ' sets on the form, Save And Exit.
+    Public Sub AddWelvimex(address As String, name As String, Optional alsoSet As Action(Of Setup) = Nothing)
+        Add(Of Setup)("AddWELVIMEXMenuItem", address, "NameTxtBx", name, alsoSet)
     End Sub
 
     ' Add Controller > Add New PM Controller or RUI Gateway Online, over Ethernet. A PM answers its units register
@@ -158,8 +159,8 @@ Public Class Person
     End Sub
 
     ' The add form opened from its menu item, switched to Ethernet where it has a serial box, the address typed on the
-    ' keypad, the name given, Save And Exit.
-    Private Sub Add(Of T As Form)(item As String, address As String, nameBox As String, name As String)
+    ' keypad, the name given, what else the person sets, Save And Exit.
+    Private Sub Add(Of T As Form)(item As String, address As String, nameBox As String, name As String, Optional alsoSet As Action(Of T) = Nothing)
         Dim main = Start()
         Choose(main, item)
         Dim setup = Forms(Of T)(GetType(T).Name)
@@ -169,6 +170,7 @@ Public Class Person
         Typed.Enqueue(address)
         C(Of Button)(setup, "IPaddressBtn").PerformClick()
         If name IsNot Nothing Then C(Of TextBox)(setup, nameBox).Text = name
+        alsoSet?.Invoke(setup)
         C(Of Button)(setup, "ExitButton").PerformClick()
         Pump(1)
     End Sub
