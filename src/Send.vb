@@ -235,10 +235,10 @@ Partial Public Class Send
                     ProfileEditor.ProfileNumberLbl.Text = "Profile Number: " & PrfNumber.ToString
 
                     ' Reads one register from a table at 48002 that has one entry every two
-                    ' registers. Profile 3 reads 48002 + 3 × 2 = 48008. The value read decides
-                    ' further down whether PrfNumber is kept (nonzero) or a free slot is searched
-                    ' for (zero).
-                    ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 48002 + (PrfNumber * 2), 1, MainStartup.UpdateRate0)
+                    ' registers, entry 0 for profile 1. Profile 3 reads 48002 + 2 × 2 = 48006, as
+                    ' the list's other readers do. The value read decides further down whether
+                    ' PrfNumber is kept (nonzero) or a free slot is searched for (zero).
+                    ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 48002 + ((PrfNumber - 1) * 2), 1, MainStartup.UpdateRate0)
                     ComPort.UpdateOnce(0)
                     If (WaitFor.F4CommOK(ComPort) = True) Then
                         ' Only a successful read replaces ChosenProfileEntry. A failed read leaves it at 0,

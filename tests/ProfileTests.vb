@@ -256,6 +256,21 @@ Public Class ProfileTests
                 list.SelectedIndex = 0
                 Person.WaitFor(Function() grid.Rows.Count = 4)
                 seen.Add(Rows(grid))
+                ' With profile 1 in the controller's map (48002), sent again: written to profile 1 (18888), not a new one.
+                Plant.Oven.Register(1, 48000) = 1
+                Plant.Oven.Register(1, 48002) = 1
+                Dim written As New HashSet(Of Integer), sending = True
+                Dim watch As New Threading.Thread(Sub()
+                                                      Do While sending
+                                                          written.Add(Plant.Oven.Register(1, 18888))
+                                                      Loop
+                                                  End Sub)
+                watch.Start()
+                Person.Answers.Enqueue(DialogResult.Yes)
+                Click(f, "UpdateControllerBtn")
+                sending = False
+                watch.Join()
+                seen.Add(String.Join(",", written))
                 Person.Answers.Enqueue(DialogResult.Yes)
                 Click(f, "DeleteProfileBtn")
                 Person.WaitFor(Function() list.Items(0).ToString() = "1: (empty)")
@@ -267,7 +282,7 @@ Public Class ProfileTests
         Dim imported = "Ramp Time 2:30:00 ; Soak 1:00:00 ; End 0:00:00"
         Dim edited = "Ramp Time 2:30:00 ; Soak 1:00:00 ; Soak 2:00:00 ; End 0:00:00"
         Dim inserted = "Ramp Time 2:30:00 ; Soak 1:00:00 ; Soak 0:00:00 ; End 0:00:00"
-        Assert.Equal({"1: (empty)", imported, "True", "True", edited, inserted, imported, inserted, edited, "1:Cure", "5", edited, "1: (empty)"}, seen.ToArray())
+        Assert.Equal({"1: (empty)", imported, "True", "True", edited, inserted, imported, inserted, edited, "1:Cure", "5", edited, "1", "1: (empty)"}, seen.ToArray())
     End Sub
 
     Private Shared Function All(c As Control) As IEnumerable(Of Control)
