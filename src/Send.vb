@@ -8,8 +8,8 @@ Partial Public Class Send
     ''' one Modbus transaction per value, then rebuilds the editor's 40-entry profile list. Every
     ''' transaction uses the same pattern on buffer 0. A Preset or Read call names the target
     ''' register, the value goes into Register(0,0) or Float(0,0), and UpdateOnce(0) carries it out
-    ''' before WaitFor.F4CommOK is consulted. An exception not caught locally ends the whole send
-    ''' and is reported with the step number reached.
+    ''' before WaitFor.F4CommOK is consulted. A transaction it reports failed, or an exception not
+    ''' caught locally, ends the whole send and is reported with the step number reached.
     ''' </summary>
     Public Shared Sub ProfileValues(ByVal ControlMain As Main1, ByVal ComPort As AxMBAXPLib.AxMbaxp, ByVal SetupInfoTemp As SetupInfo, ByVal ProfileEditor As IProfileEditor)
 
@@ -29,7 +29,7 @@ Partial Public Class Send
         ' shown as a numbered "(empty)" placeholder instead of a name.
         Dim ProfileEmpty As String = String.Empty
         ' Holds the value read from the controller's table entry for the chosen profile number in
-        ' edit mode. It stays 0 outside edit mode or when that read does not report success. A
+        ' edit mode. It stays 0 outside edit mode; a failed read ends the send. A
         ' value of 0 sends the code into the free-slot search instead of reusing PrfNumber.
         Dim ChosenProfileEntry As Integer = 0
         ' One-based number of the row being sent, set at the top of each loop pass so the error
@@ -241,10 +241,11 @@ Partial Public Class Send
                     ComPort.ReadHoldingRegisters(0, SetupInfoTemp.NetworkAddr, 48002 + ((PrfNumber - 1) * 2), 1, MainStartup.UpdateRate0)
                     ComPort.UpdateOnce(0)
                     If (WaitFor.F4CommOK(ComPort) = True) Then
-                        ' Only a successful read replaces ChosenProfileEntry. A failed read leaves it at 0,
-                        ' which routes the flow into the free-slot search just as an empty slot
-                        ' would.
+                        ' Only a successful read replaces ChosenProfileEntry. A failed read ends
+                        ' the send, as every failed transaction below does.
                         ChosenProfileEntry = ComPort.Register(0, 0)
+                    Else
+                        Throw New Exception("Communication Error.")
                     End If
 
                     ' Writes the chosen number to 18888 early in edit mode. The same register is
@@ -252,13 +253,14 @@ Partial Public Class Send
                     ' later write determines what the register finally holds.
                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 18888, MainStartup.UpdateRate0)
                     ComPort.Register(0, 0) = PrfNumber
-                    ' For every write in this method, the F4CommOK result is tested with an empty
-                    ' body. The next transaction is issued whether or not it reports success, so
-                    ' only exceptions stop the send.
+                    ' For every write in this method, a False F4CommOK result throws, so the send
+                    ' stops at the first transaction that fails and the Catch at the end reports
+                    ' it.
                     ComPort.UpdateOnce(0)
 
                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                    Else
+                        Throw New Exception("Communication Error.")
                     End If
                     ' The 1772 command to 18890 goes out only when editing a profile chosen in the
                     ' list box. It always precedes the 1375 written to the same register for every
@@ -270,7 +272,8 @@ Partial Public Class Send
                         ComPort.UpdateOnce(0)
 
                         If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                        Else
+                            Throw New Exception("Communication Error.")
                         End If
                     End If
 
@@ -288,8 +291,8 @@ Partial Public Class Send
                     ComPort.UpdateOnce(0)
 
                     If (WaitFor.F4CommOK(ComPort) = True) Then
-                        ' RegAddor keeps its previous value of 0 if this read does not report
-                        ' success. In that case the map array is empty and profile 1 is chosen.
+                        ' A failed read ends the send (the Else below), so a count that was never
+                        ' read cannot make profile 1 the chosen slot.
                         RegAddor = ComPort.Register(0, 0)
                         ' The code treats the value -32000 in the count register as a firmware
                         ' problem and tells the user so.
@@ -298,6 +301,8 @@ Partial Public Class Send
 
 
                         End If
+                    Else
+                        Throw New Exception("Communication Error.")
                     End If
 
                     ' Sized to hold one entry per map slot, indexes 0 to RegAddor - 1. A count of
@@ -313,10 +318,12 @@ Partial Public Class Send
 
                         If (WaitFor.F4CommOK(ComPort) = True) Then
 
-                            ' An entry whose read fails keeps 0 in the array. Zero is never among
-                            ' the candidates 1 to 40, so such an entry hides no slot.
+                            ' An entry whose read fails ends the send, so a used profile number
+                            ' that was never read cannot be taken for a free slot.
                             ProfileMap(p) = ComPort.Register(0, 0)
 
+                        Else
+                            Throw New Exception("Communication Error.")
                         End If
                     Next p
                     ' Picks the lowest number from 1 to 40 that does not appear in the map. With
@@ -338,7 +345,8 @@ Partial Public Class Send
                     ComPort.UpdateOnce(0)
 
                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                    Else
+                        Throw New Exception("Communication Error.")
                     End If
                 Else
                     ' A nonzero ChosenProfileEntry means the chosen profile number is written unchanged, so
@@ -348,6 +356,8 @@ Partial Public Class Send
                     ComPort.UpdateOnce(0)
 
                     If (WaitFor.F4CommOK(ComPort) = True) Then
+                    Else
+                        Throw New Exception("Communication Error.")
                     End If
 
                 End If
@@ -360,7 +370,8 @@ Partial Public Class Send
                 ComPort.UpdateOnce(0)
 
                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                Else
+                    Throw New Exception("Communication Error.")
                 End If
 
                 'get the profile name written to the WELVIMEX
@@ -395,8 +406,8 @@ Partial Public Class Send
                 ComPort.UpdateOnce(0)
 
                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
-
+                Else
+                    Throw New Exception("Communication Error.")
                 End If
                 ' Row 0, column 0 of TempProfile receives the full, untruncated text, so the local
                 ' copy can differ from the 20 characters sent. An empty TempProfile throws here,
@@ -419,7 +430,8 @@ Partial Public Class Send
                 ComPort.UpdateOnce(0)
 
                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                Else
+                    Throw New Exception("Communication Error.")
                 End If
 
                 ' Progress value for the first step. Each later step adds 1 until the value
@@ -494,7 +506,8 @@ Partial Public Class Send
                                 ComPort.Register(0, 0) = 1928
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 19096 + (170 * n), MainStartup.UpdateRate0)
                                 ' Hours, Minutes and Seconds are written without a DBNull check,
@@ -502,19 +515,22 @@ Partial Public Class Send
                                 ComPort.Register(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("Hours")
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 19098 + (170 * n), MainStartup.UpdateRate0)
                                 ComPort.Register(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("Minutes")
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 19100 + (170 * n), MainStartup.UpdateRate0)
                                 ComPort.Register(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("Seconds")
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ' Each setpoint is a single-precision float spread over two 16-bit
@@ -528,7 +544,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("TargetSP1")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 ' TargetSP2 uses the register pair directly above TargetSP1 and
@@ -538,7 +555,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("TargetSP2")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("TargetSP3") IsNot DBNull.Value Then
@@ -546,7 +564,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("TargetSP3")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("TargetSP4") IsNot DBNull.Value Then
@@ -554,7 +573,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("TargetSP4")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -576,6 +596,8 @@ Partial Public Class Send
                                     ' Register(0,0) holds at this point.
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -591,6 +613,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -606,6 +630,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -621,7 +647,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -635,25 +662,29 @@ Partial Public Class Send
                                 ComPort.Register(0, 0) = 1927
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 19096 + (170 * n), MainStartup.UpdateRate0)
                                 ComPort.Register(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("InstHR")
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 19098 + (170 * n), MainStartup.UpdateRate0)
                                 ComPort.Register(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("InstMIN")
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 19100 + (170 * n), MainStartup.UpdateRate0)
                                 ComPort.Register(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("InstSEC")
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                                 ' Setpoints and enables for Instant Change use exactly the
                                 ' addresses and encoding of Ramp Time, so a change to that layout
@@ -664,7 +695,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("TargetSP1")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("TargetSP2") IsNot DBNull.Value Then
@@ -672,7 +704,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("TargetSP2")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("TargetSP3") IsNot DBNull.Value Then
@@ -680,7 +713,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("TargetSP3")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("TargetSP4") IsNot DBNull.Value Then
@@ -688,7 +722,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("TargetSP4")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -704,6 +739,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -719,6 +756,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -734,6 +773,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -749,7 +790,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -761,25 +803,29 @@ Partial Public Class Send
                                 ComPort.Register(0, 0) = 87
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 19096 + (170 * n), MainStartup.UpdateRate0)
                                 ComPort.Register(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("Hours")
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 19098 + (170 * n), MainStartup.UpdateRate0)
                                 ComPort.Register(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("Minutes")
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 19100 + (170 * n), MainStartup.UpdateRate0)
                                 ComPort.Register(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("Seconds")
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ' The four enables are sent with the same On 63 and Off 62
@@ -796,6 +842,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -811,6 +859,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -826,6 +876,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -841,7 +893,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 ' GuarSoakDev1 to GuarSoakDev4 go as floats to 19086, 19088, 19090
@@ -853,7 +906,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("GuarSoakDev1")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("GuarSoakDev2") IsNot DBNull.Value Then
@@ -861,7 +915,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("GuarSoakDev2")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("GuarSoakDev3") IsNot DBNull.Value Then
@@ -869,7 +924,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("GuarSoakDev3")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("GuarSoakDev4") IsNot DBNull.Value Then
@@ -877,7 +933,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("GuarSoakDev4")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -891,7 +948,8 @@ Partial Public Class Send
                                 ComPort.Register(0, 0) = 81
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 If ProfileEditor.TempProfile.Rows(n).Item("TargetSP1") IsNot DBNull.Value Then
@@ -899,7 +957,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("TargetSP1")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("TargetSP2") IsNot DBNull.Value Then
@@ -907,7 +966,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("TargetSP2")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("TargetSP3") IsNot DBNull.Value Then
@@ -915,7 +975,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("TargetSP3")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("TargetSP4") IsNot DBNull.Value Then
@@ -923,7 +984,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("TargetSP4")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -935,7 +997,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("Rate1")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("Rate2") IsNot DBNull.Value Then
@@ -943,7 +1006,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("Rate2")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("Rate3") IsNot DBNull.Value Then
@@ -951,7 +1015,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("Rate3")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("Rate4") IsNot DBNull.Value Then
@@ -959,7 +1024,8 @@ Partial Public Class Send
                                     ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("Rate4")
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -977,6 +1043,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -992,6 +1060,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -1007,6 +1077,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -1022,7 +1094,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -1035,19 +1108,22 @@ Partial Public Class Send
                                 ComPort.Register(0, 0) = 116
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 19102 + (170 * n), MainStartup.UpdateRate0)
                                 ComPort.Register(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("JumpStep")
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                                 ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 19104 + (170 * n), MainStartup.UpdateRate0)
                                 ComPort.Register(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("JumpCount")
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                             Case "End"
@@ -1057,7 +1133,8 @@ Partial Public Class Send
                                 ComPort.Register(0, 0) = 27
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("EndStep1") IsNot DBNull.Value Then
                                     ComPort.PresetSingleRegister(0, SetupInfoTemp.NetworkAddr, 19170 + (170 * n), MainStartup.UpdateRate0)
@@ -1080,7 +1157,8 @@ Partial Public Class Send
 
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
                                 If ProfileEditor.TempProfile.Rows(n).Item("EndStep2") IsNot DBNull.Value Then
@@ -1099,7 +1177,8 @@ Partial Public Class Send
 
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -1119,7 +1198,8 @@ Partial Public Class Send
                                     End Select
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -1139,7 +1219,8 @@ Partial Public Class Send
 
                                     ComPort.UpdateOnce(0)
                                     If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                    Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 End If
 
@@ -1160,7 +1241,8 @@ Partial Public Class Send
                                 ComPort.Register(0, 0) = 1542
                                 ComPort.UpdateOnce(0)
                                 If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ' Each condition is sent inside its own Try. A failure on one
@@ -1189,7 +1271,8 @@ Partial Public Class Send
                                         End Select
                                         ComPort.UpdateOnce(0)
                                         If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                        Else
+                                            Throw New Exception("Communication Error.")
                                         End If
                                     Catch
                                         Throw
@@ -1218,7 +1301,8 @@ Partial Public Class Send
                                         End Select
                                         ComPort.UpdateOnce(0)
                                         If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                        Else
+                                            Throw New Exception("Communication Error.")
                                         End If
                                     Catch
                                         Throw
@@ -1245,7 +1329,8 @@ Partial Public Class Send
                                         End Select
                                         ComPort.UpdateOnce(0)
                                         If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                        Else
+                                            Throw New Exception("Communication Error.")
                                         End If
                                     Catch
                                         Throw
@@ -1271,6 +1356,8 @@ Partial Public Class Send
                                         End Select
                                         ComPort.UpdateOnce(0)
                                         If (WaitFor.F4CommOK(ComPort) = True) Then
+                                        Else
+                                            Throw New Exception("Communication Error.")
                                         End If
                                     Catch
                                         Throw
@@ -1291,7 +1378,8 @@ Partial Public Class Send
                                             ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("WaitValue1")
                                             ComPort.UpdateOnce(0)
                                             If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                            Else
+                                                Throw New Exception("Communication Error.")
                                             End If
                                         End If
 
@@ -1308,7 +1396,8 @@ Partial Public Class Send
                                             ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("WaitValue2")
                                             ComPort.UpdateOnce(0)
                                             If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                            Else
+                                                Throw New Exception("Communication Error.")
                                             End If
                                         End If
 
@@ -1330,7 +1419,8 @@ Partial Public Class Send
                                             ComPort.Float(0, 0) = GuarSoakSetPoint1InValue
                                             ComPort.UpdateOnce(0)
                                             If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                            Else
+                                                Throw New Exception("Communication Error.")
                                             End If
                                         End If
 
@@ -1349,12 +1439,14 @@ Partial Public Class Send
                                             ComPort.Float(0, 0) = ProfileEditor.TempProfile.Rows(n).Item("WaitValue4")
                                             ComPort.UpdateOnce(0)
                                             If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                            Else
+                                                Throw New Exception("Communication Error.")
                                             End If
 
                                             ComPort.UpdateOnce(0)
                                             If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                                            Else
+                                                Throw New Exception("Communication Error.")
                                             End If
                                         End If
 
@@ -1390,7 +1482,8 @@ Partial Public Class Send
 
                             ComPort.UpdateOnce(0)
                             If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                            Else
+                                Throw New Exception("Communication Error.")
                             End If
                         End If
                         ' Output 2 is sent exactly like output 1, two registers higher at 19148 +
@@ -1411,7 +1504,8 @@ Partial Public Class Send
 
                             ComPort.UpdateOnce(0)
                             If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                            Else
+                                Throw New Exception("Communication Error.")
                             End If
                         End If
                         If ProfileEditor.TempProfile.Rows(n).Item("EventOut3") IsNot DBNull.Value Then
@@ -1430,7 +1524,8 @@ Partial Public Class Send
 
                             ComPort.UpdateOnce(0)
                             If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                            Else
+                                Throw New Exception("Communication Error.")
                             End If
                         End If
                         If ProfileEditor.TempProfile.Rows(n).Item("EventOut4") IsNot DBNull.Value Then
@@ -1449,7 +1544,8 @@ Partial Public Class Send
 
                             ComPort.UpdateOnce(0)
                             If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                            Else
+                                Throw New Exception("Communication Error.")
                             End If
                         End If
 
@@ -1471,7 +1567,8 @@ Partial Public Class Send
 
                             ComPort.UpdateOnce(0)
                             If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                            Else
+                                Throw New Exception("Communication Error.")
                             End If
                         End If
                         ' Outputs 6 to 8 continue in steps of two from output 5, ending at 19168,
@@ -1492,7 +1589,8 @@ Partial Public Class Send
 
                             ComPort.UpdateOnce(0)
                             If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                            Else
+                                Throw New Exception("Communication Error.")
                             End If
                         End If
 
@@ -1512,7 +1610,8 @@ Partial Public Class Send
 
                             ComPort.UpdateOnce(0)
                             If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                            Else
+                                Throw New Exception("Communication Error.")
                             End If
                         End If
                         If ProfileEditor.TempProfile.Rows(n).Item("EventOut8") IsNot DBNull.Value Then
@@ -1531,7 +1630,8 @@ Partial Public Class Send
 
                             ComPort.UpdateOnce(0)
                             If (WaitFor.F4CommOK(ComPort) = True) Then
-
+                            Else
+                                Throw New Exception("Communication Error.")
                             End If
                         End If
 
@@ -1679,10 +1779,10 @@ Partial Public Class Send
             End If
 
         Catch ex As Exception
-            ' Every exception lands here, including ones passed on by the wait-condition Try blocks and failures
-            ' during slot selection, the name write and the list refresh. StepTypeInt gives the
-            ' one-based row reached, or 0 before the loop. Register writes already sent are not
-            ' undone by this handler.
+            ' Every exception lands here: a failed transaction's, ones passed on by the wait-condition
+            ' Try blocks, and failures during slot selection, the name write and the list refresh.
+            ' StepTypeInt gives the one-based row reached, or 0 before the loop. Register writes
+            ' already sent are not undone by this handler.
             ProfileEditor.ProfileProgressBar1.Visible = False
             MessageBox.Show(ex.Message & " There was an Error downloading the profile To the controller at Step number: " & StepTypeInt.ToString & " The profile was not updated!")
         End Try

@@ -200,7 +200,8 @@ Public Class ProfileTests
 
     ' The WELVIMEX panel's Profiles menu: the controller's 40 slots listed, a profile file imported (again after a
     ' password locked it, editable), a step inserted and edited, undone and redone, its chart drawn, sent to the first
-    ' empty slot, read back from it and deleted.
+    ' empty slot, read back from it, sent again to its own profile number and deleted; sent again to a controller that
+    ' stopped answering, the user is told.
     <Fact>
     Public Sub PanelProfileEditorImportsEditsSendsReadsAndDeletes()
         Dim file = IO.Path.Combine(AppContext.BaseDirectory, "data", "Cure.xml")
@@ -275,6 +276,14 @@ Public Class ProfileTests
                 Click(f, "DeleteProfileBtn")
                 Person.WaitFor(Function() list.Items(0).ToString() = "1: (empty)")
                 seen.Add(list.Items(0).ToString())
+                ' The controller stops answering and the file is sent again: the user is told the profile was not updated.
+                FileDialogTakes(file)
+                Click(f, "ImportProfileBtn")
+                Plant.Oven.Stop()
+                Person.Answers.Enqueue(DialogResult.Yes)
+                Click(f, "UpdateControllerBtn")
+                Plant.Oven.Start()
+                seen.Add(CStr(Person.Said.Any(Function(s) s.Contains("The profile was not updated"))))
                 f.Close()
                 Return True
             End Function)
@@ -282,7 +291,7 @@ Public Class ProfileTests
         Dim imported = "Ramp Time 2:30:00 ; Soak 1:00:00 ; End 0:00:00"
         Dim edited = "Ramp Time 2:30:00 ; Soak 1:00:00 ; Soak 2:00:00 ; End 0:00:00"
         Dim inserted = "Ramp Time 2:30:00 ; Soak 1:00:00 ; Soak 0:00:00 ; End 0:00:00"
-        Assert.Equal({"1: (empty)", imported, "True", "True", edited, inserted, imported, inserted, edited, "1:Cure", "5", edited, "1", "1: (empty)"}, seen.ToArray())
+        Assert.Equal({"1: (empty)", imported, "True", "True", edited, inserted, imported, inserted, edited, "1:Cure", "5", edited, "1", "1: (empty)", "True"}, seen.ToArray())
     End Sub
 
     Private Shared Function All(c As Control) As IEnumerable(Of Control)
