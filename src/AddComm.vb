@@ -976,8 +976,9 @@ Public Class AddComm
                 End If
             End If
             ' First SelectForm.Used call, keyed by the slot number as text, for example "7". It
-            ' runs before WelvimexNumber, ComType and the port fields are set, so it sees the settings
-            ' as loaded or passed in.
+            ' runs before WelvimexNumber, ComType and the port fields are set. For a claimed slot it
+            ' points SetupInfoTemp at that slot's MainStartup.SetupInfo, so settings read from a
+            ' passed-over slot's file during the search are not what the caller gets back.
             SelectForm.Used(RowNumber.ToString, Main1, ax, SetupInfoTemp, Control1, Alarm1, Alarm2, ControllerText, Tune, DataLogSetupForm, Limit, ViewData, SetupEdit1, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit1, DataLogSettings, Variables1, Analog, Database, ReportMgr, Tolerance, PidSets)
             ' Stamps the claimed slot number into the settings; slot 7 gives WelvimexNumber 7.
             SetupInfoTemp.WelvimexNumber = RowNumber
@@ -2834,8 +2835,9 @@ Public Class AddComm
                     ControllerExists50 = True
                 End If
             End If
-            ' First SelectForm.Used call, with the slot number as text and the settings as loaded,
-            ' before any port fields change.
+            ' First SelectForm.Used call, with the slot number as text, before any port fields
+            ' change. As in ToArray it points SetupInfoTemp at the claimed slot's
+            ' MainStartup.SetupInfo, dropping settings read from a passed-over slot's file.
             SelectForm.Used(RowNumber.ToString, Main1, ax, SetupInfoTemp, Control1, Alarm1, Alarm2, ControllerText, Tune, DataLogSetupForm, Limit, ViewData, SetupEdit1, F4SetupEdit, SoftAlarms, ProfileEditor, SetupGraph, PMSetupEdit1, DataLogSettings, Variables1, Analog, Database, ReportMgr, Tolerance, PidSets)
             ' Writes the claimed slot into WelvimexNumber.
             SetupInfoTemp.WelvimexNumber = RowNumber
