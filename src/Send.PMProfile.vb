@@ -175,10 +175,11 @@ Partial Public Class Send
                         ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), 4500 + ProfileOffset + Count * 100 + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
                         ComPort.set_Register(0, 0, (CType(50, Short)))
                         ComPort.UpdateOnce(0)
-                        ' The Boolean result of F4CommOK does not change the flow; the next write
-                        ' goes out whatever it returns. The same pattern follows every send below.
+                        ' A failed F4CommOK throws, which ends the send in the outer Catch. The
+                        ' same pattern follows every send below.
                         If WaitFor.F4CommOK(ComPort) = True Then
                         Else
+                            Throw New Exception("Communication Error.")
                         End If
                     Next
                 End If
@@ -211,6 +212,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ' The duration is split across three registers. CType to Short
@@ -222,6 +224,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), 4506 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
@@ -229,6 +232,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), 4508 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
@@ -236,6 +240,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ' Setpoints are floats, so this write covers two consecutive
@@ -246,6 +251,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ' The second setpoint sits at offset 54 within the step, for
@@ -255,6 +261,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                             ' A soak step carries only its type code and duration; no setpoint is
@@ -265,6 +272,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), 4504 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
@@ -272,6 +280,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), 4506 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
@@ -279,6 +288,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), 4508 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
@@ -286,6 +296,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                             ' A rate step sends setpoints and rates instead of a duration.
@@ -295,6 +306,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ' These are the same two float setpoints as in the ramp-time step,
@@ -304,6 +316,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ComPort.PresetMultipleRegisters(0, CType(SetupInfoTemp.NetworkAddr, Short), 4554 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
@@ -311,6 +324,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ' Rate1 and Rate2 are floats of two registers each, at 4510 and
@@ -321,6 +335,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ComPort.PresetMultipleRegisters(0, CType(SetupInfoTemp.NetworkAddr, Short), 4610 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
@@ -328,6 +343,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                             ' A jump step writes its type code, then the target step number at
                             ' offset 22 and the repeat count at offset 24.
@@ -337,6 +353,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), 4522 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
@@ -344,6 +361,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ' JumpCount is cast to Short like JumpStep, so a blank or
@@ -353,6 +371,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                             ' An end step writes its type code and then the end action at offset
                             ' 26. User, Off and Hold map to 100, 62 and 47.
@@ -362,6 +381,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), 4526 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
@@ -378,6 +398,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                             ' Event waits write one condition register per input: WaitCond1 at
@@ -389,6 +410,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ' Each condition write has its own Try, so a failure in it, such
@@ -410,6 +432,7 @@ Partial Public Class Send
                                     ComPort.UpdateOnce(0)
                                     If WaitFor.F4CommOK(ComPort) = True Then
                                     Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 Catch
                                 End Try
@@ -428,6 +451,7 @@ Partial Public Class Send
                                     ComPort.UpdateOnce(0)
                                     If WaitFor.F4CommOK(ComPort) = True Then
                                     Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 Catch
                                 End Try
@@ -439,6 +463,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
                                 Try
                                     ' Above and Below lead to the same two writes. VB's Or
@@ -452,6 +477,7 @@ Partial Public Class Send
                                         ComPort.UpdateOnce(0)
                                         If WaitFor.F4CommOK(ComPort) = True Then
                                         Else
+                                            Throw New Exception("Communication Error.")
                                         End If
 
                                         ' WaitValue1 is sent as a Single across the two registers
@@ -462,6 +488,7 @@ Partial Public Class Send
                                         ComPort.UpdateOnce(0)
                                         If WaitFor.F4CommOK(ComPort) = True Then
                                         Else
+                                            Throw New Exception("Communication Error.")
                                         End If
 
                                     End If
@@ -477,6 +504,7 @@ Partial Public Class Send
                                         ComPort.UpdateOnce(0)
                                         If WaitFor.F4CommOK(ComPort) = True Then
                                         Else
+                                            Throw New Exception("Communication Error.")
                                         End If
 
                                         ComPort.PresetMultipleRegisters(0, CType(SetupInfoTemp.NetworkAddr, Short), 4520 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
@@ -484,6 +512,7 @@ Partial Public Class Send
                                         ComPort.UpdateOnce(0)
                                         If WaitFor.F4CommOK(ComPort) = True Then
                                         Else
+                                            Throw New Exception("Communication Error.")
                                         End If
                                     End If
                                 Catch
@@ -497,6 +526,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ' The event-condition writes are identical to those of the Wait
@@ -515,6 +545,7 @@ Partial Public Class Send
                                     ComPort.UpdateOnce(0)
                                     If WaitFor.F4CommOK(ComPort) = True Then
                                     Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 Catch
                                 End Try
@@ -532,6 +563,7 @@ Partial Public Class Send
                                     ComPort.UpdateOnce(0)
                                     If WaitFor.F4CommOK(ComPort) = True Then
                                     Else
+                                        Throw New Exception("Communication Error.")
                                     End If
                                 Catch
                                 End Try
@@ -547,6 +579,7 @@ Partial Public Class Send
                                         ComPort.UpdateOnce(0)
                                         If WaitFor.F4CommOK(ComPort) = True Then
                                         Else
+                                            Throw New Exception("Communication Error.")
                                         End If
 
                                         ComPort.PresetMultipleRegisters(0, CType(SetupInfoTemp.NetworkAddr, Short), 4520 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
@@ -554,6 +587,7 @@ Partial Public Class Send
                                         ComPort.UpdateOnce(0)
                                         If WaitFor.F4CommOK(ComPort) = True Then
                                         Else
+                                            Throw New Exception("Communication Error.")
                                         End If
                                     End If
                                 Catch
@@ -567,6 +601,7 @@ Partial Public Class Send
                                         ComPort.UpdateOnce(0)
                                         If WaitFor.F4CommOK(ComPort) = True Then
                                         Else
+                                            Throw New Exception("Communication Error.")
                                         End If
 
                                         ComPort.PresetMultipleRegisters(0, CType(SetupInfoTemp.NetworkAddr, Short), 4520 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, 2, MainStartup.UpdateRate0)
@@ -574,6 +609,7 @@ Partial Public Class Send
                                         ComPort.UpdateOnce(0)
                                         If WaitFor.F4CommOK(ComPort) = True Then
                                         Else
+                                            Throw New Exception("Communication Error.")
                                         End If
                                     End If
 
@@ -587,6 +623,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), 4504 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
@@ -594,6 +631,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), 4506 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
@@ -601,6 +639,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), 4508 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
@@ -608,6 +647,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                                 ' AutoStartDAY is cast to Short like the time fields, so a blank
@@ -617,6 +657,7 @@ Partial Public Class Send
                                 ComPort.UpdateOnce(0)
                                 If WaitFor.F4CommOK(ComPort) = True Then
                                 Else
+                                    Throw New Exception("Communication Error.")
                                 End If
 
                         End Select
@@ -635,6 +676,7 @@ Partial Public Class Send
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                         Else
+                            Throw New Exception("Communication Error.")
                         End If
 
                         ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), 4514 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
@@ -647,6 +689,7 @@ Partial Public Class Send
                         ComPort.UpdateOnce(0)
                         If WaitFor.F4CommOK(ComPort) = True Then
                         Else
+                            Throw New Exception("Communication Error.")
                         End If
                     End If
                 Next

@@ -164,6 +164,31 @@ Public Class PanelsTests
         Assert.True(Person.WaitFor(Function() pm.Text.StartsWith("151")), pm.Text)
     End Sub
 
+    ' The PM panel's Profiles menu: profile 1 (a soak and its end) read from the PM, named and sent back after the PM
+    ' stopped answering: the send says it failed.
+    <Fact>
+    Public Sub PmProfileSentToAControllerThatStoppedAnsweringSaysSo()
+        Plant.Pm.Register(1, 4500) = 87US
+        Plant.Pm.Register(1, 4600) = 27US
+        Dim before = Person.Said.Count
+        Dim turn As New Timer With {.Interval = 200} ' the window once it lists the PM's slots
+        AddHandler turn.Tick, Sub()
+                                  Dim f = Person.Open(Of ProfileEditorForm)()
+                                  If f Is Nothing OrElse Not f.Visible OrElse Person.C(Of ListBox)(f, "ProfileListBox").Items.Count < 40 Then Return
+                                  turn.Dispose()
+                                  Person.C(Of ListBox)(f, "ProfileListBox").SelectedIndex = 0
+                                  Person.C(Of TextBox)(f, "ProfileNameTextBox").Text = "Cure"
+                                  Plant.Pm.Stop()
+                                  Person.Answers.Enqueue(DialogResult.Yes) ' send it
+                                  Click(f, "UpdateControllerBtn")
+                                  f.Close()
+                              End Sub
+        turn.Start()
+        Person.Choose(Panel(2), "ProfilesMenuItem")
+        Plant.Pm.Start()
+        Assert.Contains(Person.Said.Skip(before), Function(s) s.Contains("Communication Error"))
+    End Sub
+
     ' Two variables of the WELVIMEX made analog ones in its Edit Setup: the Variables window shows the values the
     ' controller holds.
     <Fact>
