@@ -667,7 +667,7 @@ Partial Public Class Send
                         ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), 4512 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
                         ' Any other text, such as a blank cell, places no new value before
                         ' UpdateOnce sends.
-                        Select Case ProfileEditor.TempProfile.Rows(i)("EventOut1")
+                        Select Case ProfileEditor.TempProfile.Rows(i)("EventOut1").ToString
                             Case "On"
                                 ComPort.set_Register(0, 0, (CType(63, Short)))
                             Case "Off"
@@ -680,7 +680,7 @@ Partial Public Class Send
                         End If
 
                         ComPort.PresetSingleRegister(0, CType(SetupInfoTemp.NetworkAddr, Short), 4514 + (i * 100) + ProfileOffset + SetupInfoTemp.RuiOffset, MainStartup.UpdateRate0)
-                        Select Case ProfileEditor.TempProfile.Rows(i)("EventOut2")
+                        Select Case ProfileEditor.TempProfile.Rows(i)("EventOut2").ToString
                             Case "On"
                                 ComPort.set_Register(0, 0, (CType(63, Short)))
                             Case "Off"

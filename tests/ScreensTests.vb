@@ -164,28 +164,35 @@ Public Class PanelsTests
         Assert.True(Person.WaitFor(Function() pm.Text.StartsWith("151")), pm.Text)
     End Sub
 
-    ' The PM panel's Profiles menu: profile 1 (a soak and its end) read from the PM, named and sent back after the PM
-    ' stopped answering: the send says it failed.
+    ' The PM panel's Profiles menu: profile 1 (a soak and its end) read from the PM, named and sent back, then sent again
+    ' after the PM stopped answering: the send says it failed.
     <Fact>
     Public Sub PmProfileSentToAControllerThatStoppedAnsweringSaysSo()
         Plant.Pm.Register(1, 4500) = 87US
         Plant.Pm.Register(1, 4600) = 27US
+        Plant.Pm.Register(1, 4626) = 100US ' its end action, User
         Dim before = Person.Said.Count
         Dim turn As New Timer With {.Interval = 200} ' the window once it lists the PM's slots
         AddHandler turn.Tick, Sub()
                                   Dim f = Person.Open(Of ProfileEditorForm)()
                                   If f Is Nothing OrElse Not f.Visible OrElse Person.C(Of ListBox)(f, "ProfileListBox").Items.Count < 40 Then Return
                                   turn.Dispose()
-                                  Person.C(Of ListBox)(f, "ProfileListBox").SelectedIndex = 0
+                                  Person.C(Of ListBox)(f, "ProfileListBox").SelectedIndex = 1
+                                  Person.C(Of ListBox)(f, "ProfileListBox").SelectedIndex = 0 ' chosen, so read from the PM
+                                  Person.C(Of TextBox)(f, "ProfileNameTextBox").Text = "Cure"
+                                  Person.Answers.Enqueue(DialogResult.Yes) ' sent while the PM answers
+                                  Click(f, "UpdateControllerBtn")
                                   Person.C(Of TextBox)(f, "ProfileNameTextBox").Text = "Cure"
                                   Plant.Pm.Stop()
-                                  Person.Answers.Enqueue(DialogResult.Yes) ' send it
+                                  Person.Answers.Enqueue(DialogResult.Yes) ' sent again, the same name
+                                  Person.Answers.Enqueue(DialogResult.Yes)
                                   Click(f, "UpdateControllerBtn")
                                   f.Close()
                               End Sub
         turn.Start()
         Person.Choose(Panel(2), "ProfilesMenuItem")
         Plant.Pm.Start()
+        Assert.Equal(27US, Plant.Pm.Register(1, 4600)) ' its end step sent back (its blank event outputs had stopped the send)
         Assert.Contains(Person.Said.Skip(before), Function(s) s.Contains("Communication Error"))
     End Sub
 
